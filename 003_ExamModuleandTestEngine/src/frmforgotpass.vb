@@ -1,0 +1,111 @@
+Imports System.Data.OleDb
+Imports System.Net
+Public Class frmforgotpass
+    Private tval As String
+
+    Sub New(ByVal tmpval As String)
+        ' This call is required by the designer.
+        InitializeComponent()
+        ' Add any initialization after the InitializeComponent() call.
+        tval = tmpval
+    End Sub
+    Private Sub butenter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butenter.Click
+        Dim tmpname As String
+        If validate_data() = False Then
+            Exit Sub
+        End If
+        tmpname = txtnewpassword.Text
+        update_userlogin()
+        Dim uri As Uri
+        Dim postdata As String
+        Dim postarray As Byte()
+        Dim myrequeststream As IO.Stream
+        Dim myhttprequest As HttpWebRequest
+        Dim webresponse As WebResponse
+        Dim responsestream As IO.Stream
+        Dim streamReader As IO.StreamReader
+        Try
+            If (System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()) Then
+                Dim response As String
+                myrequeststream = Nothing
+                uri = New Uri("http://www.registration.example/authorpwdrecovery.php")
+                myhttprequest = CType(WebRequest.Create(uri), HttpWebRequest)
+                postdata = ""
+                postdata = "&data=" & WebUtility.UrlEncode(tmpname) & "&email=" & WebUtility.UrlEncode(txtemailid.Text)
+                postarray = System.Text.Encoding.UTF8.GetBytes(postdata)
+                myhttprequest.Method = "POST"
+                myhttprequest.ContentType = "application/x-www-form-urlencoded"
+                myrequeststream = myhttprequest.GetRequestStream()
+                myrequeststream.Write(postarray, 0, postarray.Length)
+                myrequeststream.Close()
+                webresponse = myhttprequest.GetResponse
+                responsestream = webresponse.GetResponseStream
+                streamReader = New IO.StreamReader(responsestream)
+                response = streamReader.ReadToEnd()
+                MsgBox("Password has been send to your email id")
+                streamReader.Close()
+                responsestream.Close()
+                webresponse.Close()
+            Else
+                MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
+                Exit Sub
+            End If
+        Catch ex As Exception
+        End Try
+        Me.Close()
+    End Sub
+
+    Private Sub update_userlogin()
+        If tval = "exp" Or tval = "exp1" Then
+            Dim cmd As New OleDbCommand("update User_login set user_pass=? where user_emailid=?", con)
+            cmd.Parameters.AddWithValue("?", txtnewpassword.Text)
+            cmd.Parameters.AddWithValue("?", txtemailid.Text)
+            cmd.ExecuteNonQuery()
+        End If
+        exportpass = txtnewpassword.Text
+    End Sub
+    Private Function validate_data() As Boolean
+        Dim cmd As OleDbCommand
+        Dim mreader As OleDbDataReader
+        Dim tmpid, stremail As String
+        tmpid = ""
+        stremail = ""
+        Dim status As Boolean = True
+        If tval = "imp" Then
+            stremail = gstremailid
+        ElseIf tval = "exp" Or tval = "exp1" Then
+            cmd = New OleDbCommand("select * from User_login", con)
+            mreader = cmd.ExecuteReader
+            If mreader.HasRows = True Then
+                mreader.Read()
+                stremail = CStr(mreader(0))
+            End If
+            mreader.Close()
+        End If
+        If txtemailid.Text = "" Then
+            MsgBox("Please enter the email id")
+            status = False
+            txtemailid.Focus()
+        ElseIf txtemailid.Text <> stremail Then
+            MsgBox("Please enter the correct email id")
+            status = False
+            txtemailid.Focus()
+        ElseIf txtnewpassword.Text = "" Then
+            MsgBox("Please enter the new password")
+            status = False
+            txtnewpassword.Focus()
+        ElseIf txtconfirmpassword.Text = "" Then
+            MsgBox("Please enter confirm password")
+            status = False
+            txtconfirmpassword.Focus()
+        ElseIf txtconfirmpassword.Text <> txtnewpassword.Text Then
+            MsgBox("Confirm password should be same as newpassword")
+            status = False
+            txtconfirmpassword.Text = ""
+            txtconfirmpassword.Focus()
+        Else
+
+        End If
+        Return status
+    End Function
+End Class
