@@ -230,7 +230,7 @@ Module ModPPE
     End Sub
     Private Function convert_hoursandminutes(ByVal intmaxtime As Integer) As String
         Dim intmins As Integer = intmaxtime
-        Dim timeSpan = TimeSpan.FromMinutes(intmins)
+        Dim timeSpan = System.TimeSpan.FromMinutes(intmins)
         Dim strfinaltime As String
         If timeSpan.Hours = 0 Then
             strfinaltime = timeSpan.Minutes & " Minutes"
@@ -466,7 +466,7 @@ Module ModPPE
         replace_doublequotes = strtmpstring
 
     End Function
-    Private Sub proto_sendqid_toserver(ByVal shcurqid As Int16)
+    Public Sub proto_sendqid_toserver(ByVal shcurqid As Int16)
         Dim strappendstrings As String
         'given by batchpreview.php
         'errmessage=1 - candidate not found 

@@ -20,7 +20,7 @@ Module Modcon
 
 
     'Get application path
-    Function App_path()
+    Function App_path() As String
         ' Calling App_path also sets gstrdatabasename as a side effect. There is no declared
         ' return type, so the path comes back as Object.
         gstrdatabasename = "author_db.mdb"
@@ -357,6 +357,167 @@ Module Modcon
         Next
         RemoveXtraSpaces = strTemp
         Return RemoveXtraSpaces
+    End Function
+
+    Public gstrmode As String
+    Public gstrcandid As String
+    Public gserverurl As String
+    Public gstrserusername As String
+    Public gstrserpasswd As String
+    Public gstradminid As String
+    Public gstradminname As String
+    Public gblnpreview As Boolean
+    Public gstrorderid As String
+    Public gstrsubtest As String
+    Public gstrexamfoldername As String
+    Public gstrexamnumber As String
+    Public gintmaxscore As Integer
+    Public gintExTotQues As Integer
+    Public gstrqids() As String
+    Public gstrauthid As String
+    Public gstrauthemailid As String
+    Public gstrpath As String
+
+    ' Controls built at run time for the question on screen, shared by the exam and preview forms.
+    Public lblmcsaques As Label
+    Public lblmcsaans() As Label
+    Public lbldragtype2qus() As Label
+    Public lbldragtype2ans() As Label
+    Public lblfilltypeques() As Label
+    Public rdomcsa() As RadioButton
+    Public chkmcma() As CheckBox
+    Public txtfillans() As derivedTextBox
+    Public rdotestsim() As RadioButton
+    Public chktestsim() As CheckBox
+    Public lbltestsimsubques As Label
+    Public buttestsimques() As Button
+    Public lbltestletques As Label
+    Public lbltestletquesdes As Label
+
+    'Folder of config.inc, ftplogin.enc and user\actinfo.txt
+    Function App_programdatapath() As String
+        Dim strpath As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\" & My.Application.Info.AssemblyName
+        Directory.CreateDirectory(strpath)
+        Return strpath
+    End Function
+
+    Public Function ToRoman(ByVal intnum As Integer) As String
+        Dim values() As Integer = {1000, 900, 500, 400, 100, 90, 50, 40, 10, 9, 5, 4, 1}
+        Dim numerals() As String = {"M", "CM", "D", "CD", "C", "XC", "L", "XL", "X", "IX", "V", "IV", "I"}
+        Dim strroman As String = ""
+        For i = 0 To values.Length - 1
+            While intnum >= values(i)
+                strroman = strroman & numerals(i)
+                intnum = intnum - values(i)
+            End While
+        Next
+        Return strroman
+    End Function
+
+    ' Only letters, digits, space, hyphen and underscore are allowed in the name before the extension.
+    Public Function validate_imagefile(ByVal strfilename As String) As Boolean
+        Return Text.RegularExpressions.Regex.IsMatch(Path.GetFileNameWithoutExtension(strfilename), "^[A-Za-z0-9 _-]+$")
+    End Function
+
+    ' False when the file is larger than 20 MB.
+    Public Function checkfor_filesize(ByVal strfilepath As String) As Boolean
+        Return FileLen(strfilepath) <= 20 * 1024 * 1024
+    End Function
+
+    ' Clears the header and footer that Internet Explorer prints on each page.
+    Public Sub IESetupFooter()
+        Dim regkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Internet Explorer\PageSetup")
+        regkey.SetValue("header", "")
+        regkey.SetValue("footer", "")
+        regkey.Close()
+    End Sub
+
+    Public Function random_password() As String
+        Const strchars As String = "ABCDEFGHJKLMNPQRSTUVWXYZabcdefghijkmnpqrstuvwxyz23456789"
+        Dim rnd As New Random()
+        Dim strpasswd As String = ""
+        For i = 1 To 8
+            strpasswd = strpasswd & strchars(rnd.Next(strchars.Length))
+        Next
+        Return strpasswd
+    End Function
+
+    ' Writes user\actinfo.txt: the logged-in admin's email, then the name the server holds for the admin.
+    Public Sub GetEmailFile()
+        Directory.CreateDirectory(App_programdatapath() & "\user")
+        File.WriteAllLines(App_programdatapath() & "\user\actinfo.txt", {gstremailid, functoret_serverreply("AuthorCreatedb.php", "&op=7&adminid=" & gstrcandid)})
+    End Sub
+
+    ' Posts strpost to a page of the server and returns its reply.
+    Private Function functoret_serverreply(ByVal strpage As String, ByVal strpost As String) As String
+        Dim request As Net.HttpWebRequest = Net.WebRequest.Create(New Uri(gserverurl & "/" & strpage))
+        Dim byteData As Byte() = Text.Encoding.UTF8.GetBytes(strpost)
+        request.Method = "POST"
+        request.ContentType = "application/x-www-form-urlencoded"
+        Using reqStream As Stream = request.GetRequestStream()
+            reqStream.Write(byteData, 0, byteData.Length)
+        End Using
+        Using response As Net.WebResponse = request.GetResponse(), reader As New StreamReader(response.GetResponseStream())
+            Return reader.ReadToEnd()
+        End Using
+    End Function
+
+    ' Number of items in a "#" list reply of the server; a reply listed in strnone means none.
+    Private Function functoret_listcount(ByVal strpage As String, ByVal strpost As String, ByVal ParamArray strnone() As String) As Integer
+        Try
+            Dim strreply As String = functoret_serverreply(strpage, strpost & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&adminid=" & gstradminid)
+            If Array.IndexOf(strnone, strreply) >= 0 Then Return 0
+            Return UBound(Split(strreply, "#")) + IIf(strreply.EndsWith("#"), 0, 1)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return 0
+        End Try
+    End Function
+
+    ' Number of strnodes in the XML file that the server writes at strurlpath when the list op replies "2".
+    Private Function functoret_xmlcount(ByVal strpage As String, ByVal strpost As String, ByVal strurlpath As String, ByVal strnodes As String) As Integer
+        Try
+            If functoret_serverreply(strpage, strpost) <> "2" Then Return 0
+            Dim myxmldoc As New Xml.XmlDocument
+            myxmldoc.Load(gserverurl & "/" & strurlpath)
+            Return myxmldoc.SelectNodes(strnodes).Count
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return 0
+        End Try
+    End Function
+
+    Public Function functoret_groupcount() As Integer
+        Return functoret_listcount("AuthorCandOperations.php", "&op=10", "1", "2")
+    End Function
+
+    Public Function functoret_seccount(ByVal strgroupname As String) As Integer
+        Return functoret_listcount("AuthorOpScript.php", "&op=3&groupname=" & strgroupname, "1", "2")
+    End Function
+
+    Public Function functoret_subgroupcount(ByVal strgroupname As String, ByVal strsectionname As String) As Integer
+        Return functoret_listcount("AuthorOpScript.php", "&op=4&groupname=" & strgroupname & "&sectionname=" & strsectionname, "1", "2")
+    End Function
+
+    Public Function functoret_catcount() As Integer
+        Return functoret_listcount("AuthorExamOperations.php", "&op=4&examname=" & gfoldername, "1")
+    End Function
+
+    Public Function functoret_subcatcount(ByVal strcategory As String) As Integer
+        Return functoret_listcount("AuthorExamOperations.php", "&op=20&examname=" & gfoldername & "&category=" & strcategory, "1")
+    End Function
+
+    Public Function functoretcandidate_count() As Integer
+        Return functoret_xmlcount("AuthorCandOperations.php", "&op=6&candidateid=" & gstrcandid & "&as=" & gstrmode & "&adminid=" & gstradminid,
+                                  "User" & IIf(gstrmode = "1", gstrcandid, gstradminid) & "/Candidates.xml", "Candidates/CandDetails")
+    End Function
+
+    Public Function functoret_noofauthors() As Integer
+        Return functoret_xmlcount("AuthorOperations.php", "&op=2&candidateid=" & gstrcandid, "User" & gstrcandid & "/AuthorDetails.xml", "Authors/AuthorDetails")
+    End Function
+
+    Public Function functoret_numofsupervisors() As Integer
+        Return functoret_xmlcount("AuthorOperations.php", "&op=2&candidateid=" & gstrcandid, "User" & gstrcandid & "/AuthorDetails.xml", "Authors/AuthorDetails[type='sup']")
     End Function
 
 End Module

@@ -213,10 +213,10 @@ Partial Public Class frmExam
         ' Image.FromFile keeps the file locked while the image is in use, and a missing banner.png
         ' throws.
         If File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-            PictureBox1.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\custombanner.png")
+            PictureBox1.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/custombanner.png")
             PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
         Else
-            PictureBox1.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\banner.png")
+            PictureBox1.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/banner.png")
             PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
         End If
 

@@ -92,7 +92,7 @@ Partial Public Class frmauthoraddeditques
                 xxx = ""
                 yyy = ""
 
-                Dim strarr, curvers() As String
+                Dim strarr(), curvers() As String
                 strarr = Split(Trim(VerNo), ".")
                 curvers = Split(Trim(curversion), ".")
                 xxx = Trim(strarr(0)) & Trim(strarr(1)) & Trim(strarr(2)) & Trim(strarr(3))

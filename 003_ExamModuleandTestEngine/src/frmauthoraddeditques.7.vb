@@ -611,10 +611,10 @@ Partial Public Class frmauthoraddeditques
         ' Otherwise banner.png is shown at its own size.
         If File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") = True Then
             ' Image.FromFile keeps the image file locked while the Image is in use.
-            PictureBox1.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\custombanner.png")
+            PictureBox1.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/custombanner.png")
             PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
         Else
-            PictureBox1.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\banner.png")
+            PictureBox1.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/banner.png")
             PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
         End If
     End Sub

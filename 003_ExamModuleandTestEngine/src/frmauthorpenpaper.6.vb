@@ -338,8 +338,8 @@ Partial Public Class frmauthorpenpaper
         struserfeedbackid = ""
         strimagingpath = ""
         strtobereplaced = ""
-        Dim options As System.Text.RegularExpressions.RegexOptions = Text.RegularExpressions.RegexOptions.IgnoreCase Or _
-        Text.RegularExpressions.RegexOptions.Singleline
+        Dim options As System.Text.RegularExpressions.RegexOptions = System.Text.RegularExpressions.RegexOptions.IgnoreCase Or _
+        System.Text.RegularExpressions.RegexOptions.Singleline
         ' An empty result from SurroundingSub fails the question without any image check.
         strtmp = SurroundingSub(strques)
         If Not strtmp = "" Then

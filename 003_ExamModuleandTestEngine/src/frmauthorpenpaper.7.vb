@@ -108,7 +108,7 @@ Partial Public Class frmauthorpenpaper
         For Each m As Match In Regex.Matches(strtempans, imgpattern, RegexOptions.IgnoreCase)
             If (m.Index > 0) Then
                 strtmpstring = strtempans.Substring(m.Index)
-                strsingleqpos1 = InStr(strtmpstring, "SRC", 1)
+                strsingleqpos1 = InStr(strtmpstring, "SRC", CompareMethod.Text)
                 If strsingleqpos1 > 0 Then
                     strsingleqpos2 = strsingleqpos1 + 4
                     ioutpos1 = strtmpstring.IndexOf("""", strsingleqpos2)
@@ -188,7 +188,7 @@ Partial Public Class frmauthorpenpaper
                         If (m.Index > 0) Then
                             strtmpstring = htmlstring
                             strtmpstring = Trim(strtmpstring)
-                            strsingleqpos1 = InStr(strtmpstring, "SRC", 1)
+                            strsingleqpos1 = InStr(strtmpstring, "SRC", CompareMethod.Text)
                             If strsingleqpos1 > 0 Then
                                 strsingleqpos2 = strsingleqpos1 + 4
                                 ioutpos1 = strtmpstring.IndexOf("""", strsingleqpos2)

@@ -241,10 +241,10 @@ Partial Public Class frmauthorpenpaper
     ''' </summary>
     Private Sub procto_addlogo()
         If System.IO.File.Exists(My.Application.Info.DirectoryPath + "\custombanner.png") Then
-            PictureBox1.Image = Drawing.Image.FromFile(My.Application.Info.DirectoryPath + "\custombanner.png")
+            PictureBox1.Image = Drawing.Image.FromFile(My.Application.Info.DirectoryPath + "/custombanner.png")
             PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
         Else
-            PictureBox1.Image = Drawing.Image.FromFile(My.Application.Info.DirectoryPath + "\banner.png")
+            PictureBox1.Image = Drawing.Image.FromFile(My.Application.Info.DirectoryPath + "/banner.png")
             PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
         End If
     End Sub

@@ -188,10 +188,10 @@ Public Class frmcreatenotescontent
         ' A custom banner is stretched to fill the header. Otherwise banner.png is shown at its
         ' own size and must exist, or Image.FromFile throws.
         If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-            PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\custombanner.png")
+            PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/custombanner.png")
             PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
         Else
-            PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\banner.png")
+            PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/banner.png")
             PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
         End If
     End Sub

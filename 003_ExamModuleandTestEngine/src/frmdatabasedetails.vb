@@ -620,10 +620,10 @@ Public Class frmdatabasedetails
     End Function
     Private Sub procto_addlogo()
         If File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-            PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\custombanner.png")
+            PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/custombanner.png")
             PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
         Else
-            PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\banner.png")
+            PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/banner.png")
             PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
         End If
     End Sub

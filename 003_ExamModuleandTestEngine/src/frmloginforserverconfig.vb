@@ -52,7 +52,7 @@ Public Class frmloginforserverconfig
     Private Function functo_getrandomnum() As String
         Const allowedChars As String = "0123456789"
         Dim chars As String = ""
-        Dim rd As New Security.Cryptography.RNGCryptoServiceProvider()
+        Dim rd As New System.Security.Cryptography.RNGCryptoServiceProvider()
         Dim rndbyte(0) As Byte
 
         chars = New String(Enumerable.Repeat(allowedChars, 6).Select(Function(s)

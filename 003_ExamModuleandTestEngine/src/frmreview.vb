@@ -1,5 +1,8 @@
 Imports System.Data.OleDb
 Public Class frmreview
+    Public Sub New(Optional ByVal strtype As String = "")
+        InitializeComponent()
+    End Sub
     ''' <summary>
     ''' Only a user close reopens the author screen. Other close reasons let the form close without
     ''' showing it. e.Cancel is set back to its value on entry.

@@ -24,6 +24,12 @@ Module modexportexam
     Dim strdomname As String
     Dim dsqus As New DataSet
 
+    ' No server set in config.inc: use the default server of the settings.
+    Public Sub procto_setdefaultserver()
+        gserverurl = My.Settings.defaultserverurl
+        gblndefserv = True
+    End Sub
+
     Public Sub procto_createfolder_andcopyfiles(ByVal strfoldername As String)
         Dim strsourceimgfilesfolder As String
         Dim strdestfilesfolder As String

@@ -43,6 +43,14 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://www.examserver.test/laas")> _
+        Public ReadOnly Property defaultserverurl() As String
+            Get
+                Return CType(Me("defaultserverurl"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 

@@ -1,0 +1,3 @@
+Public Class Frmauthor
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Public Class frmaddlessons
+    Inherits System.Windows.Forms.Form
+End Class

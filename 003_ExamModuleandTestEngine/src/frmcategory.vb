@@ -1,0 +1,3 @@
+Public Class frmcategory
+    Inherits System.Windows.Forms.Form
+End Class

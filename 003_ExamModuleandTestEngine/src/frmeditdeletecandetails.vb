@@ -1,0 +1,3 @@
+Public Class frmeditdeletecandetails
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Public Class frmeditdeleteexamdet
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Public Class frmeditdeletegroupdetails
+    Inherits System.Windows.Forms.Form
+End Class

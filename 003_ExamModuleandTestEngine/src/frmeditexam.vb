@@ -1,0 +1,3 @@
+Public Class frmeditexam
+    Inherits System.Windows.Forms.Form
+End Class

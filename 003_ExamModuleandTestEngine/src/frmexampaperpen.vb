@@ -1,0 +1,3 @@
+Public Class frmexampaperpen
+    Inherits System.Windows.Forms.Form
+End Class

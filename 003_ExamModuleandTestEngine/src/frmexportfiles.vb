@@ -1,0 +1,3 @@
+Public Class frmexportfiles
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Public Class frmmcsa
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Public Class frmreviewnotes
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Public Class frmuserlogin
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Public Class frmviewnotes
+    Inherits System.Windows.Forms.Form
+End Class
