@@ -1,7 +1,8 @@
 #!/bin/bash
 # Starts the stand-in for the exam server (server.py: the HTTP web service on 127.0.0.1:80, and FTP on 127.0.0.1:21
 # through Debian's python3-pyftpdlib), creates an admin and an author through the register ops and their activation
-# links, gives the author an exam, and writes the program's server settings (config.inc, ftplogin.enc).
+# links, gives the author an exam with two questions, and writes the program's server settings (config.inc and
+# ftplogin.enc).
 # Usage (as root: ports 80/21, /etc/hosts, /usr/share): start.sh [storage root, default /tmp/examserver]
 # Prints KEY=value lines (a shell can eval them) and how to start the program as the author.
 FTP_USER=examftp
@@ -67,6 +68,14 @@ if [ -n "$EXAM_NAME" ]; then   # the author's menus need an exam; only an admin'
         >/dev/null
     post AuthorOperations.php op=3 "candidateid=$ADMIN_ID" "authid=$AUTHOR_ID" "examname=$EXAM_NAME" \
         examtype=Online >/dev/null
+    if [ "$(post AuthorExamPreview.php op=2 "candidateid=$ADMIN_ID" "examname=$EXAM_NAME" as=1)" = 0 ]; then
+        post AuthorExamOperations.php op=1 "candidateid=$ADMIN_ID" "examname=$EXAM_NAME" as=1 category=General \
+            categorymin=0 categorypass=0 categorymust=0 >/dev/null
+        for q in "Name the largest planet of the solar system." "Explain why the sky is blue."; do   # a test needs some
+            post PaperExamScripts.php as=1 op=4 "candidateid=$ADMIN_ID" "examname=$EXAM_NAME" "qname=$q" qtype=S \
+                subqtype=NA dlevel=NA exhibit=NA grade=1 catid=General expln=NA subcatid=NA >/dev/null
+        done
+    fi
 fi
 
 b64() { printf %s "$1" | base64 -w0; echo; }
