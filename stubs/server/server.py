@@ -138,6 +138,11 @@ def csv_text(header, rows):
     return out.getvalue()
 
 
+def day(t):  # as the program writes dates: "d MMM yyyy" (frmppecorrection.vb:495)
+    t = time.localtime(t)
+    return '%d %s' % (t.tm_mday, time.strftime('%b %Y', t))
+
+
 def mail(to, subject, body):
     os.makedirs(os.path.join(ROOT, 'Emails'), exist_ok=True)
     name = '%d_%s.txt' % (int(time.time() * 1000), to.replace('/', '_'))
@@ -873,18 +878,17 @@ def paper_exam_scripts(p):
         f = os.path.join(d, os.path.basename(p['AnswerFileName']))
         if not os.path.isfile(f):
             return '0'
-        t = time.localtime(os.path.getmtime(f))
+        t = os.path.getmtime(f)
         write(os.path.join(d, 'upload.xml'), rows_xml('Uploads', 'Upload', [(
-            ('StudentName', 'NA'), ('StudentEmail', 'NA'), ('FileUploadDate', time.strftime('%d %b %Y', t)),
-            ('FileUploadTime', time.strftime('%H:%M:%S', t)))]))
+            ('StudentName', 'NA'), ('StudentEmail', 'NA'), ('FileUploadDate', day(t)),
+            ('FileUploadTime', time.strftime('%H:%M:%S', time.localtime(t))))]))
         return '1'
     if op == '6':
         papers = sorted(f for f in os.listdir(d) if f.lower().endswith('.pdf'))
         if not papers:
             return '1'
         write(os.path.join(d, 'Papers.xml'), rows_xml('Papers', 'Paper', [
-            (('FileName', f), ('ExamDate', time.strftime('%d %b %Y', time.localtime(os.path.getmtime(
-                os.path.join(d, f)))))) for f in papers]))
+            (('FileName', f), ('ExamDate', day(os.path.getmtime(os.path.join(d, f))))) for f in papers]))
         return '4'
     return '0'
 
