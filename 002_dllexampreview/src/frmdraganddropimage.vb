@@ -3,6 +3,7 @@ Option Explicit On
 Imports System.Data.OleDb
 Imports System.IO
 Public Class frmdraganddropimage
+    Dim strExpln As String
     Dim lbldragans() As Label
     Dim intctltops() As Integer
     Dim conf_file As String
@@ -53,7 +54,6 @@ Public Class frmdraganddropimage
     Private Sub proctocheckforexplanation()
         Dim recstExpln As OleDbCommand
         Dim rstExpln As OleDbDataReader
-        Dim strExpln As String
         recstExpln = New OleDbCommand("SELECT Expln FROM Questions where QId = " & gintqid & " and QType='DT1'", con)
         rstExpln = recstExpln.ExecuteReader
         ' Read's result is unchecked, so a row with this QId and QType 'DT1' must exist.
@@ -417,7 +417,7 @@ dupli_val:
     End Sub
     Private Sub butexpln_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butexpln.Click
         Dim frm As frmhtmlflashcard
-        frm = New frmhtmlflashcard
+        frm = New frmhtmlflashcard(strExpln)
         frm.ShowDialog()
         frm.Text = "Flash Card"
     End Sub

@@ -15,6 +15,7 @@ Public Class frmexam
     Dim subqtype As String
     Dim scsubqid As Integer
     Dim strhtmlpath As String
+    Dim strexp As String
     ''' <summary>
     ''' Holds the QuestIds Index of the shown question, not a position; a Short, so Index values
     ''' must stay under 32768.
@@ -537,7 +538,7 @@ Public Class frmexam
         picdragdropcorans.Visible = False
     End Sub
     Private Sub butflashcard_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butflashcard.Click
-        Dim frmweb As New frmhtmlflashcard
+        Dim frmweb As New frmhtmlflashcard(strexp)
         frmweb.ShowDialog()
         frmweb.Text = "Flash Card"
     End Sub
@@ -695,7 +696,7 @@ CheckContinue:
         reader.Close()
     End Sub
     Private Sub procto_dispquesandansoption(ByVal shqid As Short)
-        Dim strdiff, strexp As String
+        Dim strdiff As String
         Dim strquestype As String = ""
         strdiff = ""
         strexp = ""

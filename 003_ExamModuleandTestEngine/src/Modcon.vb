@@ -513,11 +513,11 @@ Module Modcon
     End Function
 
     Public Function functoret_noofauthors() As Integer
-        Return functoret_xmlcount("AuthorOperations.php", "&op=2&candidateid=" & gstrcandid, "User" & gstrcandid & "/AuthorDetails.xml", "Authors/AuthorDetails")
+        Return functoret_xmlcount("AuthorOperations.php", "&op=2&candidateid=" & gstrcandid, "User" & gstrcandid & "/AuthorDetails.xml", "Authors/AuthorDetails[Type='auth']")
     End Function
 
     Public Function functoret_numofsupervisors() As Integer
-        Return functoret_xmlcount("AuthorOperations.php", "&op=2&candidateid=" & gstrcandid, "User" & gstrcandid & "/AuthorDetails.xml", "Authors/AuthorDetails[type='sup']")
+        Return functoret_xmlcount("AuthorOperations.php", "&op=2&candidateid=" & gstrcandid, "User" & gstrcandid & "/AuthorDetails.xml", "Authors/AuthorDetails[Type='sup']")
     End Function
 
 End Module

@@ -614,7 +614,7 @@ Public Class frmadmin
         gblnpreview = True
     End Sub
 
-    Private Function check_configfileexists() As Boolean
+    Friend Shared Function check_configfileexists() As Boolean
         Dim strfile As String = "config.inc"
         Dim strread As String
 
@@ -699,7 +699,7 @@ Public Class frmadmin
     ''' <summary>
     ''' Empty input gives an empty string, because zero bytes give a zero-length char array.
     ''' </summary>
-    Private Function base64Decode(ByVal sData As String) As String
+    Private Shared Function base64Decode(ByVal sData As String) As String
 
         Dim encoder As New System.Text.UTF8Encoding()
 

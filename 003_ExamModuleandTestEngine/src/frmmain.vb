@@ -14,6 +14,7 @@ Public Class frmmain
             objnew.Show()
             Me.Dispose(False)
         ElseIf gstrmode = "2" Then
+            If Not frmadmin.check_configfileexists() OrElse gserverurl = "" Then procto_setdefaultserver()
             Dim objnew = New ExamModuleandTestEngine.frmauthoraddeditques()
             objnew.Show()
             Me.Dispose(False)

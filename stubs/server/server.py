@@ -569,7 +569,7 @@ def author_operations(p):
             return '1'
         write(os.path.join(mkdir('User%s' % num(cid)), 'AuthorDetails.xml'), rows_xml('Authors', 'AuthorDetails', [
             (('AuthId', r['id']), ('FName', r['fname']), ('LName', r['lname']), ('Email', r['email']),
-             ('Password', r['pwd']), ('Examiner', r['examiner'])) for r in rows]))
+             ('Password', r['pwd']), ('Examiner', r['examiner']), ('Type', r['role'])) for r in rows]))
         return '2'
     if op in ('3', '9'):
         e = exam(owner_of(p.get('candidateid', '')), p.get('examname', ''))

@@ -1,0 +1,10 @@
+namespace dllConvertDBLesson
+{
+    public class Class1
+    {
+        public bool ConvertDatabase(string mdbFilepath)
+        {
+            return false;
+        }
+    }
+}
