@@ -575,7 +575,7 @@ Partial Public Class clsrestrorebackup
         Dim stradminid As String = ""
         Dim intslashpos As Integer
         Dim strarray() As String
-        intslashpos = InStrRev(strzipfname, "\")
+        intslashpos = InStrRev(strzipfname.Replace("/", "\"), "\")
         If intslashpos > 0 Then
             stradminid = Mid(strzipfname, intslashpos + 1)
         End If
@@ -585,7 +585,7 @@ Partial Public Class clsrestrorebackup
         stradminid = strarray(0)
 
         Dim strfinaladminid As String
-        strfinaladminid = Right(stradminid, 1)
+        strfinaladminid = Mid(stradminid, Len("User") + 1)
 
         Return strfinaladminid
 

@@ -505,7 +505,7 @@ Partial Public Class frmauthoraddeditques
     Private Sub copy_thefiles(ByVal strfilename As String, ByVal strfilename1 As String)
         Dim savefilename As String
         savefilename = App_path() & "\" & strfilename1
-        If savefilename <> strfilename Then
+        If savefilename.Replace("\", "/") <> strfilename.Replace("\", "/") Then
             If File.Exists(App_path() & "\" & strfilename1) Then
                 File.Delete(App_path() & "\" & strfilename1)
             End If

@@ -227,6 +227,7 @@ Partial Public Class frmauthoraddeditques
         progcnt = 20
         ProgressBar1.Visible = True
         ProgressBar1.Value = progcnt
+        procto_extractadmin_details(fetch_adminid_forauthor())
         If checkfor_exams() = False Then
             MsgBox("Unable to take backup , No exams associated with this account", MsgBoxStyle.Information, "backup failure")
             ProgressBar1.Visible = False
@@ -413,7 +414,7 @@ Altered:
     End Sub
 
     Private Function functoretbackupfilepath() As String
-        Dim objDialog As New OpenFileDialog()
+        Dim objDialog As New Windows.Forms.OpenFileDialog()
         Dim strselectedtargetpath As String = ""
         objDialog.Title = "Load Backup File"
         objDialog.Filter = "Backup files (*.zip)|*.zip"

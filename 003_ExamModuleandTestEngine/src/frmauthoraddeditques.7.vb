@@ -532,6 +532,7 @@ Partial Public Class frmauthoraddeditques
         ProgressBar1.Visible = True
         ProgressBar1.Value = progcnt
 
+        procto_extractadmin_details(fetch_adminid_forauthor())
         If checkfor_exams() = False Then
             MsgBox("Unable to take backup , No exams associated with this account", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "backup data")
             ProgressBar1.Visible = False
