@@ -9,7 +9,9 @@ Namespace Global.dllscreencapture
                 Using g As Graphics = Graphics.FromImage(bmp)
                     g.CopyFromScreen(ctl.PointToScreen(Point.Empty), Point.Empty, ctl.ClientSize)
                 End Using
-                bmp.Save(strfilename, format)
+                Using fs As New IO.FileStream(strfilename, IO.FileMode.Create)   ' a managed stream, so that MONO_IOMAP maps the path
+                    bmp.Save(fs, format)
+                End Using
             End Using
         End Sub
     End Class

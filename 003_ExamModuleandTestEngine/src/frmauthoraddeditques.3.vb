@@ -590,6 +590,7 @@ Partial Public Class frmauthoraddeditques
         Dim stradminid As String
         ' Only online exams count for tests. An account with PPE exams only is refused here.
         Dim blnonline As Boolean
+        procto_extractadmin_details(fetch_adminid_forauthor())
         blnonline = checkfor_onlineexam()
         If blnonline = False Then
             MsgBox("No exams associated with this account", MsgBoxStyle.Information, "exam not found")
@@ -611,6 +612,7 @@ Partial Public Class frmauthoraddeditques
         Dim blnonline As Boolean
         ' The online check runs, and may show its own message, even when the preview flag then
         ' makes the handler do nothing.
+        procto_extractadmin_details(fetch_adminid_forauthor())
         blnonline = checkfor_onlineexam()
         If gblnpreview = False Then
             If blnonline = False Then

@@ -591,6 +591,7 @@ Partial Public Class frmauthoraddeditques
         Dim bvalidexam As Boolean
         ' The paper exam check runs before the gblnpreview guard, so it runs even when the click
         ' is then ignored.
+        procto_extractadmin_details(fetch_adminid_forauthor())
         bvalidexam = checkfor_PPEexam()
         If gblnpreview = False Then
             If bvalidexam = False Then
@@ -743,6 +744,7 @@ Partial Public Class frmauthoraddeditques
         Dim bvalidexam As Boolean
         Dim strcurradminid As String
 
+        procto_extractadmin_details(fetch_adminid_forauthor())
         bvalidexam = checkfor_onlineexam()
         If bvalidexam = False Then
             MsgBox("No exams associated with this account", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "exam not found")
@@ -762,6 +764,7 @@ Partial Public Class frmauthoraddeditques
     Private Sub mnuedittestmod_Click(sender As Object, e As EventArgs) Handles mnuedittestmod.Click
         Dim bvalidexam As Boolean
         Dim strcurradminid As String
+        procto_extractadmin_details(fetch_adminid_forauthor())
         bvalidexam = checkfor_onlineexam()
         ' The online exam check above runs before this guard, so it runs even when the click is
         ' ignored.

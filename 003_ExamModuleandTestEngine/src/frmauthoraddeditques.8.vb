@@ -151,6 +151,7 @@ Partial Public Class frmauthoraddeditques
     Private Sub mnucorrectppeexam_Click(sender As Object, e As EventArgs) Handles mnucorrectppeexam.Click
         ' checkfor_PPEexam runs on every click, even when gblnpreview is True and the click then
         ' does nothing.
+        procto_extractadmin_details(fetch_adminid_forauthor())
         Dim blnppeexams As Boolean = checkfor_PPEexam()
         If gblnpreview = False Then
             If blnppeexams = False Then

@@ -431,10 +431,13 @@ Public Class frmppecorrection
                 Dim blncorrectd As Boolean = Convert.ToBoolean(dganspaper.Rows(selectedrow).Cells(3).Value)
                 If (blncorrectd = False) Then
                     If (is_within_folder(App_path(), App_path() & "\" & strfselrow) AndAlso IO.File.Exists(App_path() & "\" & strfselrow)) Then
-                        Dim frmaddsections As New frmEditpdf(strfselrow, strexname)
-                        frmaddsections.Show()
-                        Me.Cursor = Cursors.Default
-                        Me.Dispose()
+                        Try
+                            procto_show_editpdf(strfselrow, strexname)
+                        Catch ex As Exception
+                            ' frmEditpdf hosts WPF, which Mono lacks: there the downloaded sheet is where the correction stops.
+                            MsgBox(ex.Message)
+                            Me.Cursor = Cursors.Default
+                        End Try
                     Else
                         MsgBox("Answer sheet file doesn't exist", MsgBoxStyle.Information, "Answer sheet")
                         Me.Cursor = Cursors.Default
@@ -445,6 +448,12 @@ Public Class frmppecorrection
                 End If
             End If
         End If
+    End Sub
+    Private Sub procto_show_editpdf(strfselrow As String, strexname As String)
+        Dim frmaddsections As New frmEditpdf(strfselrow, strexname)
+        frmaddsections.Show()
+        Me.Cursor = Cursors.Default
+        Me.Dispose()
     End Sub
     Private Sub procto_downloadpdffile(strpdffilename As String)
         Dim strserverpdffile As String = ""
