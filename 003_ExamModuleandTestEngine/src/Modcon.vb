@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Data.OleDb
-Module Modcon
+' Public: part 002 compiles this file as its own Modcon, and Frmauthor's Preview sets that copy's globals.
+Public Module Modcon
     ''' <summary>
     ''' con is the one shared connection. procto_accdatabase opens it, and the id shifts and the
     ''' category lookup run on it.
