@@ -8,6 +8,7 @@ Public Class frmmain
         End If
         strcmd = Command()
         Call procto_extractemailid(strcmd)
+        Net.ServicePointManager.DefaultConnectionLimit = 9999 ' as frmadmin's login sets it for the session
 
         If gstrmode = "1" Then
             Dim objnew = New ExamModuleandTestEngine.frmaddexam()
