@@ -1,0 +1,174 @@
+Imports System.Net
+
+' The program's server calls that need no window, against the running server stand-in (stubs/server/start.sh, which
+' CI runs before the tests). Each test starts from an admin, an author and an exam of its own, made with the calls
+' start.sh makes, so that no test reads what another one made.
+<Collection("Program globals")>
+Public Class ServerTests
+    Private ReadOnly strtag As String = Guid.NewGuid().ToString("N").Substring(0, 8)
+    Private ReadOnly stradminmail As String = "i34admin" & strtag & "@examserver.test"
+    Private ReadOnly strexam As String = "i34 Exam"
+    Private ReadOnly stradmin As String
+    Private ReadOnly strauthor As String
+
+    Public Sub New()
+        ' As frmmain's mode-2 start: the login's connection limit, the server of config.inc, then "email#2#id".
+        ServicePointManager.DefaultConnectionLimit = 9999
+        Assert.True(frmadmin.check_configfileexists())
+        stradmin = Register(stradminmail, Nothing)
+        strauthor = Register("i34author" & strtag & "@examserver.test", stradmin)
+        Post("AuthorCreatedb.php", "op=1", "candidateid=" & stradmin, "examname=" & strexam, "examnumber=1", "authname=I34 Admin")
+        Post("AuthorOperations.php", "op=3", "candidateid=" & stradmin, "authid=" & strauthor, "examname=" & strexam, "examtype=Online")
+        Post("AuthorExamOperations.php", "op=1", "candidateid=" & stradmin, "examname=" & strexam, "as=1", "category=i34 Cat",
+             "categorymin=0", "categorypass=0", "categorymust=0")
+        Modcon.gstremailid = "i34author" & strtag & "@examserver.test"
+        Modcon.gstrmode = "2"
+        Modcon.gstrcandid = strauthor
+        ' As the hub does before a job: the author's admin (procto_extractadmin_details keeps the id), the FTP login.
+        Modcon.gstradminid = Split(modexportexam.fetch_adminid_forauthor(), "#")(0)
+        Modcon.gfoldername = strexam
+        modexportexam.checkfor_ftploginfile()
+    End Sub
+
+    ' A call as start.sh makes it (curl --data-urlencode), for the data a test starts from.
+    Private Shared Function Post(ByVal strpage As String, ByVal ParamArray strfields() As String) As String
+        Dim values As New Specialized.NameValueCollection
+        For Each strfield In strfields
+            values.Add(Split(strfield, "=", 2)(0), Split(strfield, "=", 2)(1))
+        Next
+        Using client As New WebClient()
+            Return Text.Encoding.UTF8.GetString(client.UploadValues(Modcon.gserverurl & "/" & strpage, values))
+        End Using
+    End Function
+
+    ' An admin (no admin given) or an author of stradmin, through the register ops; returns the account's id.
+    Private Shared Function Register(ByVal strmail As String, ByVal stradmin As String) As String
+        If stradmin Is Nothing Then
+            Post("desktop_login.php", "op=1", "fname=I34", "lname=Admin", "uemail=" & strmail, "pwd=pw", "dlink=" & Modcon.gserverurl)
+            Return Post("AuthorCreatedb.php", "op=5", "uemail=" & strmail)
+        End If
+        Post("AuthorOperations.php", "op=1", "candidateid=" & stradmin, "authfirstname=I34", "authlastname=Author", "authemailid=" & strmail,
+             "authpasswd=pw", "dlink=" & Modcon.gserverurl, "type=auth", "examiner=Yes")
+        Return Post("AuthorCreatedb.php", "op=6", "uemail=" & strmail)
+    End Function
+
+    ' An upload as frmcreatesubtest.procto_upload_filetoserver makes it, with the login of ftplogin.enc.
+    Private Shared Sub FtpUpload(ByVal strurl As String, ByVal strtext As String)
+        Dim ftpRequest As FtpWebRequest = CType(WebRequest.Create(strurl), FtpWebRequest)
+        ftpRequest.Credentials = New NetworkCredential(Modcon.gstrserusername, Modcon.gstrserpasswd)
+        ftpRequest.Method = WebRequestMethods.Ftp.UploadFile
+        Dim file() As Byte = Text.Encoding.UTF8.GetBytes(strtext)
+        Using strmreader As Stream = ftpRequest.GetRequestStream()
+            strmreader.Write(file, 0, file.Length)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DesktopLoginTellsAnAuthorOfSeveralAdmins()
+        Assert.False(modexportexam.check_author_multipleadmin())
+        Register(Modcon.gstremailid, Register("i34admin2" & strtag & "@examserver.test", Nothing))
+        Assert.True(modexportexam.check_author_multipleadmin())
+        Modcon.gstremailid = "i34nobody" & strtag & "@examserver.test"
+        Assert.False(modexportexam.check_author_multipleadmin())
+    End Sub
+
+    <Fact>
+    Public Sub AuthorOperationsNameTheAdminAndCountTheAuthors()
+        Assert.Equal(stradmin & "#I34 Admin", modexportexam.fetch_adminid_forauthor())
+        Assert.Equal(stradmin & "#I34 Admin", modexportexam.fetch_adminid(stradminmail, ""))
+        Assert.Equal("1", modexportexam.fetch_adminid("i34nobody" & strtag & "@examserver.test", ""))
+        Assert.Equal(1, Modcon.functoret_noofauthors())
+        Assert.Equal(0, Modcon.functoret_numofsupervisors())
+    End Sub
+
+    <Fact>
+    Public Sub CandOperationsCountClassesAndCandidates()
+        Assert.Equal(0, Modcon.functoret_groupcount())
+        Assert.Equal(0, Modcon.functoretcandidate_count())
+        Post("AuthorCandOperations.php", "op=9", "candidateid=" & strauthor, "groupname=i34 Class", "as=2", "adminid=" & stradmin)
+        Post("AuthorCandOperations.php", "op=1", "candidateid=" & strauthor, "candname=i34 Cand", "candemailid=i34cand@example.com",
+             "candpasswd=pw", "userid=c1", "candprofpic=NA", "as=2", "adminid=" & stradmin)
+        Assert.Equal(1, Modcon.functoret_groupcount())
+        Assert.Equal(1, Modcon.functoretcandidate_count())
+    End Sub
+
+    <Fact>
+    Public Sub OpScriptCountsTheSectionsOfAClassAndTheGroupsOfASection()
+        Post("AuthorCandOperations.php", "op=9", "candidateid=" & strauthor, "groupname=i34 Class", "as=2", "adminid=" & stradmin)
+        Assert.Equal(0, Modcon.functoret_seccount("i34 Class"))
+        Assert.Equal(0, Modcon.functoret_seccount("i34 No Class"))
+        Post("AuthorOpScript.php", "op=1", "candidateid=" & strauthor, "groupname=i34 Class", "sectionname=i34 Section", "as=2", "adminid=" & stradmin)
+        Assert.Equal(1, Modcon.functoret_seccount("i34 Class"))
+        Assert.Equal(0, Modcon.functoret_subgroupcount("i34 Class", "i34 Section"))
+        Post("AuthorOpScript.php", "op=2", "candidateid=" & strauthor, "groupname=i34 Class", "sectionname=i34 Section",
+             "subsectionname=i34 Group", "as=2", "adminid=" & stradmin)
+        Assert.Equal(1, Modcon.functoret_subgroupcount("i34 Class", "i34 Section"))
+    End Sub
+
+    <Fact>
+    Public Sub ExamOperationsCountCategoriesAndNameTheExamsAdmin()
+        Assert.Equal(1, Modcon.functoret_catcount())
+        Assert.Equal(0, Modcon.functoret_subcatcount("i34 Cat"))
+        Post("AuthorExamOperations.php", "op=17", "candidateid=" & strauthor, "examname=" & strexam, "as=2", "adminid=" & stradmin,
+             "category=i34 Cat", "subcategory=i34 Sub", "subcategorymin=0", "subcategorypass=0", "subcategorymust=0")
+        Assert.Equal(1, Modcon.functoret_subcatcount("i34 Cat"))
+        Assert.Equal(stradmin, modexportexam.fetchingadminid())
+    End Sub
+
+    ' A test module is a text file put into the exam's subtests folder by FTP; op=21 lists them in SubTests.xml.
+    <Fact>
+    Public Sub UploadedTestModuleIsCounted()
+        Try
+            Assert.Equal(0, modexportexam.functoret_subtestcount(strexam))
+            FtpUpload(modexportexam.functoretfinalftppath() & "/User" & stradmin & "_" & strexam & "/subtests/i34 Mod.txt", "SubExamName: i34 Mod")
+            Assert.Equal(1, modexportexam.functoret_subtestcount(strexam))
+        Finally
+            File.Delete(Path.Combine(Modcon.App_path(), "SubTests.xml"))
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FtpUploadIsServedOverHttpAndAWrongLoginIsRefused()
+        Dim strname As String = "User" & stradmin & "/i34 upload.txt"
+        Assert.Equal("ftp://examserver.test/public_html/laas", modexportexam.functoretfinalftppath())
+        FtpUpload(modexportexam.functoretfinalftppath() & "/" & strname, "i34 upload")
+        Using client As New WebClient()
+            Assert.Equal("i34 upload", client.DownloadString(Modcon.gserverurl & "/" & strname))
+        End Using
+        Modcon.gstrserpasswd = "wrong"
+        Dim ex = Assert.Throws(Of WebException)(Sub() FtpUpload(modexportexam.functoretfinalftppath() & "/" & strname, "i34 again"))
+        Assert.Equal(FtpStatusCode.NotLoggedIn, DirectCast(ex.Response, FtpWebResponse).StatusCode)
+    End Sub
+
+    ' PaperExamScripts.php op=4 is what start.sh adds its questions with.
+    <Fact>
+    Public Sub ImportExportWritesTheExamCsvFilesThatAreDownloaded()
+        Post("PaperExamScripts.php", "as=1", "op=4", "candidateid=" & stradmin, "examname=" & strexam, "qname=Is 7 prime, or not?",
+             "qtype=S", "subqtype=NA", "dlevel=NA", "exhibit=NA", "grade=1", "catid=i34 Cat", "expln=NA", "subcatid=NA")
+        Dim strcsvs() As String = {"Questions.csv", "Answers.csv", "FillNBlankType1.csv", "DragNDropType1.csv", "Categories.csv",
+            "SubCategories.csv", "Cand_Details.csv", "group_details.csv", "section_details.csv", "subsection_details.csv", "Tbl_Examgrouplink.csv"}
+        Try
+            modexportexam.procto_sendexamdetailsto_fetchcsvfile()
+            Assert.Contains("1,""Is 7 prime, or not?"",NA,S,", File.ReadAllText(Path.Combine(Modcon.App_path(), "Questions.csv")))
+            Assert.Contains("1,i34 Cat,0,0,0", File.ReadAllText(Path.Combine(Modcon.App_path(), "Categories.csv")))
+            Assert.All(strcsvs, Sub(f) Assert.True(File.Exists(Path.Combine(Modcon.App_path(), f)), f))
+        Finally
+            For Each strcsv In strcsvs
+                File.Delete(Path.Combine(Modcon.App_path(), strcsv))
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PaperExamScriptsWriteTheQuestionPreviewThatIsDownloaded()
+        Post("PaperExamScripts.php", "as=1", "op=4", "candidateid=" & stradmin, "examname=" & strexam, "qname=Name a prime.",
+             "qtype=S", "subqtype=NA", "dlevel=NA", "exhibit=NA", "grade=1", "catid=i34 Cat", "expln=NA", "subcatid=NA")
+        Dim strpreview As String = Path.Combine(Modcon.App_path(), "Preview.xml")
+        Try
+            ModPPE.proto_sendqid_toserver(1)
+            Assert.Contains("<QName>Name a prime.</QName>", File.ReadAllText(strpreview))
+        Finally
+            File.Delete(strpreview)
+        End Try
+    End Sub
+End Class
