@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ' The local question bank: each editor's save path on an exam database, Frmauthor's preview in part 002, the
 ' renumbering after a delete and frmhtmleditor's file. The forms run in this process on the Modcon globals, as
 ' the program runs them; the rows are read back from the exam's database file with SQLite.
-<Collection("Modcon globals and forms")>
+<Collection("Program globals")>
 Public Class LocalBankTests
     Implements IDisposable
 
