@@ -449,7 +449,7 @@ Module Modcon
     End Sub
 
     ' Posts strpost to a page of the server and returns its reply.
-    Private Function functoret_serverreply(ByVal strpage As String, ByVal strpost As String) As String
+    Public Function functoret_serverreply(ByVal strpage As String, ByVal strpost As String) As String
         Dim request As Net.HttpWebRequest = Net.WebRequest.Create(New Uri(gserverurl & "/" & strpage))
         Dim byteData As Byte() = Text.Encoding.UTF8.GetBytes(strpost)
         request.Method = "POST"

@@ -11,8 +11,8 @@ Public Class frmaddexam
     Public DownloadedFileLink As String = ""
 
     Private Sub butaddexam_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butaddexam.Click
-        Dim frmadduser As frmuserlogin
-        frmadduser = New frmuserlogin
+        Dim frmadduser As frmexaminfo
+        frmadduser = New frmexaminfo("a")
         frmadduser.Show()
         Me.Dispose(False)
     End Sub
@@ -895,7 +895,7 @@ Public Class frmaddexam
 
                 lstchar = path
                 'get index of last backslash "\"
-                indexOfChar = InStrRev(path, "\")
+                indexOfChar = InStrRev(path, IO.Path.DirectorySeparatorChar)
 
                 'get string after last backslash
                 strafterbackslash = (Mid(lstchar, indexOfChar + 1))
@@ -959,7 +959,7 @@ Public Class frmaddexam
         'get string after last backslash
         strafterbackslash = (Mid(lstchar, indexOfChar + 1))
         extractPath = functo_retfoldername(strafterbackslash)
-        extractPath = "c:\imagefiles\results\" & extractPath
+        extractPath = IO.Path.GetTempPath() & "imagefiles\results\" & extractPath
 
         If check_folderexists(extractPath) = False Then
             ZipFile.ExtractToDirectory(zstrfilename, extractPath)
@@ -972,11 +972,11 @@ Public Class frmaddexam
        
         If gstremailid <> "" And exportpass <> "" Then
             check_passfileexists = True
-            procto_delete_folder("c:\imagefiles")
+            procto_delete_folder(IO.Path.GetTempPath() & "imagefiles")
 
         Else
             check_passfileexists = False
-            procto_delete_folder("c:\imagefiles")
+            procto_delete_folder(IO.Path.GetTempPath() & "imagefiles")
 
         End If
 

@@ -68,6 +68,124 @@ Module modexportexam
         Next
 
     End Sub
+    ' The exams an author can pick (frmeditexam, frmeditdeleteexamdet, frmexportfiles). Mode 1: the folders of App_path
+    ' that hold exam.enc (frmaddexam.check_exams_exists), named by the text of exam.enc before its first "_". Mode 2: the
+    ' author's exams of type strexamtype on the server, as frmcreatesubtest lists them (AuthorOperations.php op=5 replies
+    ' "names*folders*numbers", each a "#" list, or "1"). gstrfoldernames gets the value of gfoldername for each exam.
+    Public Function functoret_examnames(ByVal strexamtype As String, Optional ByRef strexamnumbers() As String = Nothing) As String()
+        Dim strnames As New List(Of String)
+        Dim strfolders As New List(Of String)
+        If gstrmode = "1" Then
+            For Each subdir As DirectoryInfo In New DirectoryInfo(App_path()).GetDirectories()
+                If subdir.Name <> "imagefiles" AndAlso File.Exists(subdir.FullName & "\exam.enc") Then
+                    strfolders.Add(subdir.Name)
+                    strnames.Add(Split(File.ReadAllLines(subdir.FullName & "\exam.enc")(0), "_")(0))
+                End If
+            Next
+            gstrfoldernames = strfolders.ToArray()
+            Return strnames.ToArray()
+        End If
+        Dim strreply As String = ""
+        Try
+            strreply = functoret_serverreply("AuthorOperations.php", "&op=5&authid=" & gstrcandid & "&adminid=" & gstradminid & "&examtype=" & strexamtype)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+        Dim strparts() As String = Split(strreply & "**", "*")
+        gstrfoldernames = {}
+        strexamnumbers = Split(strparts(2), "#")
+        If strreply <> "1" And strparts(0) <> "" Then
+            ' Each item of a list ends with "#".
+            gstrfoldernames = Split(strparts(0), "#")
+            If UBound(gstrfoldernames) > 0 Then ReDim Preserve gstrfoldernames(UBound(gstrfoldernames) - 1)
+        End If
+        Return gstrfoldernames
+    End Function
+
+    ' A new local exam (frmexaminfo "a"): its folder made from imagefiles, the examinfo row and exam.enc.
+    Public Sub procto_create_localexam(ByVal strexamname As String, ByVal strexamnumber As String, ByVal strcompanyname As String, ByVal strauthorname As String)
+        gfoldername = strexamname
+        procto_createfolder_andcopyfiles(gfoldername)
+        procto_accdatabase()
+        procto_save_examinfo(strexamname, strexamnumber, strcompanyname, strauthorname)
+        con.Close()
+        gstrexamfoldername = strexamname
+        create_examencfile(gfoldername)
+    End Sub
+
+    ' The examinfo row of the exam gfoldername, on the open con; it replaces the row there was.
+    Public Sub procto_save_examinfo(ByVal strexamname As String, ByVal strexamnumber As String, ByVal strcompanyname As String, ByVal strauthorname As String)
+        Dim cmd As New OleDbCommand("delete from examinfo", con)
+        cmd.ExecuteNonQuery()
+        cmd = New OleDbCommand("insert into examinfo(examname,examnumber,companyname,authorname,examfoldername,examfilepath,examid) values(?,?,?,?,?,?,?)", con)
+        cmd.Parameters.AddWithValue("@examname", strexamname)
+        cmd.Parameters.AddWithValue("@examnumber", strexamnumber)
+        cmd.Parameters.AddWithValue("@companyname", strcompanyname)
+        cmd.Parameters.AddWithValue("@authorname", strauthorname)
+        cmd.Parameters.AddWithValue("@examfoldername", gfoldername)
+        cmd.Parameters.AddWithValue("@examfilepath", "")
+        cmd.Parameters.AddWithValue("@examid", 1)
+        cmd.ExecuteNonQuery()
+    End Sub
+
+    ' Export of the exam gfoldername (frmexportfiles) to <strdestpath>\<gfoldername>.auth. Mode 1 copies the local exam;
+    ' mode 2 builds it from the server's bank (strexamtype "Online" or "PPE"; gstrexportmode "mt" or "st"). Then the
+    ' export password (User_login, which the import reads), the mobile copies of the database (part 001), and the zip.
+    Public Sub procto_export_exam(ByVal strexamtype As String, ByVal strdestpath As String)
+        Dim strexpfolder As String = "User" & IIf(gstrmode = "1", gstrcandid, gstradminid) & "_" & gfoldername
+        Dim strexppath As String = App_path() & "\" & strexpfolder
+        Dim strpass As String = exportpass
+        Dim cmd As OleDbCommand
+        If Directory.Exists(strexppath) Then Directory.Delete(strexppath, True)
+        If gstrmode = "1" Then
+            procto_accdatabase()
+            cmd = New OleDbCommand("update examinfo set examfilepath=? where examfoldername=?", con)
+            cmd.Parameters.AddWithValue("@examfilepath", strdestpath)
+            cmd.Parameters.AddWithValue("@examfoldername", gfoldername)
+            cmd.ExecuteNonQuery()
+            con.Close()
+            My.Computer.FileSystem.CopyDirectory(App_path() & "\" & gfoldername, strexppath, True)
+        Else
+            gstrexamfoldername = gfoldername
+            procto_createfolder_andcopyfiles(strexpfolder)
+            If strexamtype = "PPE" Then
+                procto_sendexamdetailsto_fetchcsvfile_forPPE()
+                procto_importcsvto_mdbdatabase_forPPE(strexpfolder)
+                add_PPEconfto_file(strexpfolder)
+                create_textfile_forPPEexamenc(strexpfolder)
+            Else
+                procto_sendexamdetailsto_fetchcsvfile()
+                procto_importcsvto_mdbdatabase(strexpfolder)
+                create_textfile_forexamenc(strexpfolder)
+            End If
+            If File.Exists(App_programdatapath() & "\config.inc") Then
+                File.Copy(App_programdatapath() & "\config.inc", strexppath & "\config.inc", True)
+            Else
+                procto_create_configfile(strexpfolder)
+            End If
+            If check_ftplogingfile_exists() Then proctocopy_ftploginfile(strexpfolder)
+        End If
+        procto_accdatabase1(strexpfolder)
+        cmd = New OleDbCommand("delete from User_login", con)
+        cmd.ExecuteNonQuery()
+        If strpass <> "" Then
+            cmd = New OleDbCommand("insert into User_login(user_emailid,User_pass) values(?,?)", con)
+            cmd.Parameters.AddWithValue("@user_emailid", If(gstremailid, ""))
+            cmd.Parameters.AddWithValue("@User_pass", strpass)
+            cmd.ExecuteNonQuery()
+            If strexamtype = "PPE" Then create_textfile_PPE_exportpass(strexpfolder) Else create_textfile_forpass(strexpfolder)
+        End If
+        con.Close()
+        con = Nothing
+        Dim objconverter As New dllConvertDB.AuthorDatabaseConverter
+        objconverter.ConvertDatabase(strexppath)
+        Dim strzippath As String = strdestpath & "\" & gfoldername & ".zip"
+        If File.Exists(strzippath) Then File.Delete(strzippath)
+        ZipFile.CreateFromDirectory(strexppath, strzippath)
+        If File.Exists(strzippath.Replace(".zip", ".auth")) Then File.Delete(strzippath.Replace(".zip", ".auth"))
+        File.Move(strzippath, strzippath.Replace(".zip", ".auth"))
+        Directory.Delete(strexppath, True)
+    End Sub
     Private Sub create_examencfile(ByVal strfoldername As String)
         Dim strsysdate As String
         Dim strtmpfoldername As String

@@ -1,3 +1,0 @@
-Public Class frmuserlogin
-    Inherits System.Windows.Forms.Form
-End Class
