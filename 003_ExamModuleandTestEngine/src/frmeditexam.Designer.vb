@@ -39,7 +39,7 @@ Partial Class frmeditexam
         '
         Me.lblcurserver.AutoSize = True
         Me.lblcurserver.Font = New System.Drawing.Font("Segoe UI Semibold", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblcurserver.Location = New System.Drawing.Point(345, 9)
+        Me.lblcurserver.Location = New System.Drawing.Point(300, 9)
         Me.lblcurserver.Name = "lblcurserver"
         Me.lblcurserver.Size = New System.Drawing.Size(118, 20)
         Me.lblcurserver.TabIndex = 0

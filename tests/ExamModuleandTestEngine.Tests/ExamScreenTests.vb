@@ -1,0 +1,160 @@
+Imports System.Data.SQLite
+Imports System.IO.Compression
+Imports System.Reflection
+Imports System.Windows.Forms
+
+' The program keeps its state in module globals (gstrmode, gfoldername, con ...): tests must not run side by side.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' The mode 1 exam jobs of frmaddexam (Add New Exam, Export Exam, Import Exam) and the mode 2 export, through the
+' module functions the screens call, in the order they call them.
+Public Class ExamScreenTests
+    Implements IDisposable
+
+    Private ReadOnly strdest As String = Path.Combine(Path.GetTempPath(), "i5t_exports")
+
+    Public Sub New()
+        Directory.CreateDirectory(strdest)
+        gstrmode = "1"
+        gstrcandid = "1"
+        gstremailid = "author@example.com"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not con Is Nothing Then con.Close()
+        con = Nothing
+        For Each strdir As String In Directory.GetDirectories(App_path(), "i5t*")
+            Directory.Delete(strdir, True)
+        Next
+        Directory.Delete(strdest, True)
+        exportpass = ""
+    End Sub
+
+    ' frmexaminfo("a"), then the exam list that frmeditdeleteexamdet, frmeditexam and frmexportfiles show.
+    <Fact>
+    Public Sub NewExamHasItsDatabaseAndIsListed()
+        procto_create_localexam("i5t Algebra", "ALG-1", "i5t Company", "i5t Author")
+
+        Dim strnames() As String = functoret_examnames("")
+        Assert.Contains("i5t Algebra", strnames)
+        Assert.Equal("i5t Algebra", gstrfoldernames(Array.IndexOf(strnames, "i5t Algebra")))
+        Assert.Equal("ALG-1|i5t Company|i5t Author", Query("i5t Algebra", "select examnumber||'|'||companyname||'|'||authorname from examinfo"))
+        ' The template's settings came with it.
+        Assert.Equal(25L, Query("i5t Algebra", "select NofQues from AdminConfig"))
+    End Sub
+
+    ' frmexportfiles (mode 1), then frmaddexam's Import Exam: check_passfileexists decides whether frmpassword
+    ' asks the export password, and the exam comes back with its question.
+    <Theory>
+    <InlineData("i5secret", True)>
+    <InlineData("", False)>
+    Public Sub ExportedExamImportsBackWithItsQuestions(ByVal strpassword As String, ByVal blnasks As Boolean)
+        procto_create_localexam("i5t Geometry", "GEO-1", "i5t Company", "i5t Author")
+        Query("i5t Geometry", "insert into Questions(QId,QName,QType,CatInd) values(1,'i5t Sum of angles?','S',1)")
+
+        exportpass = strpassword
+        procto_export_exam("Online", strdest)
+        Dim strauth As String = Path.Combine(strdest, "i5t Geometry.auth")
+        Using zip As ZipArchive = ZipFile.OpenRead(strauth)
+            Assert.NotNull(zip.GetEntry("author_db.sqlite"))
+        End Using
+        Directory.Delete(App_path() & "/i5t Geometry", True)
+
+        Dim frmhub As New frmaddexam
+        Dim blnpass As Boolean = GetType(frmaddexam).GetMethod("check_passfileexists", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmhub, {strauth})
+        Assert.Equal(blnasks, blnpass)
+        Assert.Equal(strpassword, exportpass)
+        Assert.True(New frmpassword("imp", strauth).procto_importexam())
+        Assert.True(File.Exists(strauth))
+        Assert.Contains("i5t Geometry", functoret_examnames(""))
+        Assert.Equal("i5t Sum of angles?", Query("i5t Geometry", "select QName from Questions where QId=1"))
+    End Sub
+
+    ' The converter of part 001 is reached from the export: the mobile copy holds the exam's questions.
+    <Fact>
+    Public Sub ExportWritesTheMobileDatabase()
+        procto_create_localexam("i5t Physics", "PHY-1", "i5t Company", "i5t Author")
+        Query("i5t Physics", "insert into Questions(QId,QName,QType,CatInd) values(1,'i5t Unit of force?','S',1)")
+
+        procto_export_exam("Online", strdest)
+        Dim strunzip As String = Path.Combine(strdest, "unzipped")
+        ZipFile.ExtractToDirectory(Path.Combine(strdest, "i5t Physics.auth"), strunzip)
+        Assert.Equal("i5t Unit of force?", Query(Path.Combine(strunzip, "author_db.sqlite"), "select QName from Questions"))
+        Assert.False(Directory.Exists(App_path() & "/User1_i5t Physics"))
+    End Sub
+
+    ' frmexportfiles in mode 2 (the server stand-in must run): the exam of the server's bank, fetched as CSV files and
+    ' imported into a copy of the template; the converter copies its login (Singuser_login, the admin's id).
+    <Fact>
+    Public Sub ServerExamExportsWithItsQuestions()
+        gstrmode = "2"
+        gstrcandid = "2"
+        gstremailid = "author@examserver.test"
+        Assert.True(frmadmin.check_configfileexists())
+        gstradminid = Split(fetch_adminid_forauthor(), "#")(0)
+        Dim strexamnumbers() As String = Nothing
+        Dim strnames() As String = functoret_examnames("Online", strexamnumbers)
+        Assert.Contains("Sample Exam", strnames)
+        gfoldername = "Sample Exam"
+        gstrexamnumber = strexamnumbers(Array.IndexOf(strnames, "Sample Exam"))
+        gstrexportmode = "mt"
+        expversnum = "1.0"
+
+        procto_export_exam("Online", strdest)
+        Dim strunzip As String = Path.Combine(strdest, "unzipped")
+        ZipFile.ExtractToDirectory(Path.Combine(strdest, "Sample Exam.auth"), strunzip)
+        Dim lngques As Long = Query(Path.Combine(strunzip, "author_db.sqlite"), "select count(*) from Questions")
+        Assert.True(lngques > 0)
+        Assert.Equal(CLng(gstradminid), Query(Path.Combine(strunzip, "author_db.sqlite"), "select User_id from Singuser_login"))
+        Assert.StartsWith("Sample Exam_", File.ReadAllText(Path.Combine(strunzip, "exam.enc")))
+        Assert.False(Directory.Exists(App_path() & "/User" & gstradminid & "_Sample Exam"))
+    End Sub
+
+    ' A wrong or an empty password says so and imports nothing.
+    <Theory>
+    <InlineData("wrongpass")>
+    <InlineData("")>
+    Public Sub WrongPasswordImportsNothing(ByVal strtyped As String)
+        procto_create_localexam("i5t Chemistry", "CHE-1", "i5t Company", "i5t Author")
+        exportpass = "i5secret"
+        procto_export_exam("Online", strdest)
+        Directory.Delete(App_path() & "/i5t Chemistry", True)
+
+        Dim frmpass As New frmpassword("imp", Path.Combine(strdest, "i5t Chemistry.auth"))
+        frmpass.Show()
+        frmpass.txtpassword.Text = strtyped
+        Dim strshown As String = ClickAndCloseMessage(frmpass.butok)
+        Assert.Contains("password", strshown)
+        Assert.False(Directory.Exists(App_path() & "/i5t Chemistry"))
+        frmpass.Dispose()
+    End Sub
+
+    ' Runs strsql on a database: an exam folder's author_db.mdb (an SQLite file under the OleDb stand-in), or a file.
+    Private Shared Function Query(ByVal strdb As String, ByVal strsql As String) As Object
+        If Not strdb.EndsWith(".sqlite") Then strdb = Path.Combine(App_path(), strdb, "author_db.mdb")
+        Using sqlite As New SQLiteConnection("data source=" & strdb)
+            sqlite.Open()
+            Return New SQLiteCommand(strsql, sqlite).ExecuteScalar()
+        End Using
+    End Function
+
+    ' Clicks butclick and closes the message box it shows (Mono's MessageBoxForm); returns the message.
+    Private Function ClickAndCloseMessage(ByVal butclick As Button) As String
+        Dim fldtext As FieldInfo = GetType(Form).Assembly.GetType("System.Windows.Forms.MessageBox+MessageBoxForm").GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim strmessage As String = ""
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 For Each frm As Form In Application.OpenForms
+                                     If frm.GetType() Is fldtext.DeclaringType Then
+                                         strmessage = fldtext.GetValue(frm)
+                                         frm.Close()
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        butclick.PerformClick()
+        tmr.Dispose()
+        Return strmessage
+    End Function
+End Class
