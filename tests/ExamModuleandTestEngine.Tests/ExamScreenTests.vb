@@ -43,8 +43,8 @@ Public Class ExamScreenTests
         Assert.Equal(25L, Query("i5t Algebra", "select NofQues from AdminConfig"))
     End Sub
 
-    ' frmexportfiles (mode 1), then frmaddexam's Import Exam: check_passfileexists decides whether frmpassword
-    ' asks the export password, and the exam comes back with its question.
+    ' frmexportfiles (mode 1): the .auth holds the mobile copy of the database that part 001 writes. Then frmaddexam's
+    ' Import Exam: check_passfileexists decides whether frmpassword asks the export password, and the exam comes back.
     <Theory>
     <InlineData("i5secret", True)>
     <InlineData("", False)>
@@ -56,8 +56,10 @@ Public Class ExamScreenTests
         procto_export_exam("Online", strdest)
         Dim strauth As String = Path.Combine(strdest, "i5t Geometry.auth")
         Using zip As ZipArchive = ZipFile.OpenRead(strauth)
-            Assert.NotNull(zip.GetEntry("author_db.sqlite"))
+            zip.GetEntry("author_db.sqlite").ExtractToFile(Path.Combine(strdest, "author_db.sqlite"))
         End Using
+        Assert.Equal("i5t Sum of angles?", Query(Path.Combine(strdest, "author_db.sqlite"), "select QName from Questions"))
+        Assert.False(Directory.Exists(App_path() & "/User1_i5t Geometry"))
         Directory.Delete(App_path() & "/i5t Geometry", True)
 
         Dim frmhub As New frmaddexam
@@ -68,19 +70,6 @@ Public Class ExamScreenTests
         Assert.True(File.Exists(strauth))
         Assert.Contains("i5t Geometry", functoret_examnames(""))
         Assert.Equal("i5t Sum of angles?", Query("i5t Geometry", "select QName from Questions where QId=1"))
-    End Sub
-
-    ' The converter of part 001 is reached from the export: the mobile copy holds the exam's questions.
-    <Fact>
-    Public Sub ExportWritesTheMobileDatabase()
-        procto_create_localexam("i5t Physics", "PHY-1", "i5t Company", "i5t Author")
-        Query("i5t Physics", "insert into Questions(QId,QName,QType,CatInd) values(1,'i5t Unit of force?','S',1)")
-
-        procto_export_exam("Online", strdest)
-        Dim strunzip As String = Path.Combine(strdest, "unzipped")
-        ZipFile.ExtractToDirectory(Path.Combine(strdest, "i5t Physics.auth"), strunzip)
-        Assert.Equal("i5t Unit of force?", Query(Path.Combine(strunzip, "author_db.sqlite"), "select QName from Questions"))
-        Assert.False(Directory.Exists(App_path() & "/User1_i5t Physics"))
     End Sub
 
     ' frmexportfiles in mode 2 (the server stand-in must run): the exam of the server's bank, fetched as CSV files and
