@@ -71,11 +71,12 @@ Partial Public Class frmauthoraddeditques
     Dim strexmessage As String
     Dim blnskipoverwriteall As Boolean
     ''' <summary>
-    ''' These four arrays are Nothing until something assigns them, so code that reads them must
-    ''' check for Nothing or size them first.
+    ''' Three of these arrays are Nothing until something assigns them, so code that reads them must
+    ''' check for Nothing or size them first. strcandemailidarr starts with its one empty slot: an
+    ''' account with no candidates yet has none to compare an import with.
     ''' </summary>
     Dim strcanduseridarr() As String
-    Dim strcandemailidarr() As String
+    Dim strcandemailidarr(0) As String
     Dim strcanduseridarr1() As String
     Dim strcandemailidarr1() As String
     ''' <summary>

@@ -1,0 +1,283 @@
+Imports System.Net
+Imports System.Reflection
+Imports System.Windows.Forms
+
+' Mode 2's jobs that run without a window of their own, through the program's code, against the running server
+' stand-in (stubs/server/start.sh). Each test starts from an admin and an author of its own, made with the register
+' ops start.sh uses, and an exam the admin assigns to the author.
+<Collection("Program globals")>
+Public Class Mode2JobTests
+    Implements IDisposable
+
+    Private ReadOnly strtag As String = Guid.NewGuid().ToString("N").Substring(0, 8)
+    Private ReadOnly strexam As String = "i10 Exam"
+    Private ReadOnly lstadmins As New List(Of String)
+
+    Public Sub New()
+        ServicePointManager.DefaultConnectionLimit = 9999
+        Assert.True(frmadmin.check_configfileexists())
+        Modcon.gstrmode = "2"
+        Modcon.gblnpreview = False
+        modexportexam.checkfor_ftploginfile()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            frm.Dispose()
+        Next
+        For Each stradmin In lstadmins
+            For Each strdir In Directory.GetDirectories(App_path(), "User" & stradmin & "_*")
+                Directory.Delete(strdir, True)
+            Next
+            For Each strfile In Directory.GetFiles(App_path(), "User" & stradmin & "_*")
+                File.Delete(strfile)
+            Next
+        Next
+        If Directory.Exists(App_path() & "/import_candidates") Then
+            For Each strfile In Directory.GetFiles(App_path() & "/import_candidates", "i10t*")
+                File.Delete(strfile)
+            Next
+        End If
+    End Sub
+
+    ' An admin, an author of his and the admin's exam (strexamtype Online or PPE) with a category, assigned to the
+    ' author; then the globals as the start command and the hub set them for that author. Returns the admin's id.
+    Private Function NewAuthor(ByVal strexamtype As String) As String
+        Dim strname As String = "i10" & strtag & lstadmins.Count
+        Post("desktop_login.php", "op=1", "fname=I10", "lname=Admin", "uemail=" & strname & "admin@examserver.test", "pwd=pw", "dlink=" & Modcon.gserverurl)
+        Dim stradmin As String = Post("AuthorCreatedb.php", "op=5", "uemail=" & strname & "admin@examserver.test")
+        Post("AuthorOperations.php", "op=1", "candidateid=" & stradmin, "authfirstname=I10", "authlastname=Author", "authemailid=" & strname & "@examserver.test",
+             "authpasswd=pw", "dlink=" & Modcon.gserverurl, "type=auth", "examiner=Yes")
+        Post(IIf(strexamtype = "PPE", "PaperExamScripts.php", "AuthorCreatedb.php"), "op=1", "candidateid=" & stradmin, "examname=" & strexam, "examnumber=1", "authname=I10 Admin")
+        Modcon.gstremailid = strname & "@examserver.test"
+        Modcon.gstrcandid = Post("AuthorCreatedb.php", "op=6", "uemail=" & Modcon.gstremailid)
+        Post("AuthorOperations.php", "op=3", "candidateid=" & stradmin, "authid=" & Modcon.gstrcandid, "examname=" & strexam, "examtype=" & strexamtype)
+        Post("AuthorExamOperations.php", "op=1", "candidateid=" & stradmin, "examname=" & strexam, "as=1", "category=i10 Cat", "categorymin=0", "categorypass=0", "categorymust=0")
+        Modcon.gstradminid = Split(modexportexam.fetch_adminid_forauthor(), "#")(0)
+        Modcon.gfoldername = strexam
+        lstadmins.Add(stradmin)
+        Return stradmin
+    End Function
+
+    ' A call as start.sh makes it (curl --data-urlencode), for the data a test starts from.
+    Private Shared Function Post(ByVal strpage As String, ByVal ParamArray strfields() As String) As String
+        Dim values As New Specialized.NameValueCollection
+        For Each strfield In strfields
+            values.Add(Split(strfield, "=", 2)(0), Split(strfield, "=", 2)(1))
+        Next
+        Using client As New WebClient()
+            Return Text.Encoding.UTF8.GetString(client.UploadValues(Modcon.gserverurl & "/" & strpage, values))
+        End Using
+    End Function
+
+    ' A file put into the admin's storage by FTP, as the candidate side and the program's uploads put them.
+    Private Shared Sub FtpUpload(ByVal strpath As String, ByVal bytfile() As Byte)
+        Dim ftpRequest As FtpWebRequest = CType(WebRequest.Create(modexportexam.functoretfinalftppath() & "/" & strpath), FtpWebRequest)
+        ftpRequest.Credentials = New NetworkCredential(Modcon.gstrserusername, Modcon.gstrserpasswd)
+        ftpRequest.Method = WebRequestMethods.Ftp.UploadFile
+        Using strm As Stream = ftpRequest.GetRequestStream()
+            strm.Write(bytfile, 0, bytfile.Length)
+        End Using
+    End Sub
+
+    ' A one-page PDF holding strtext.
+    Private Shared Function PdfOf(ByVal strtext As String) As Byte()
+        Dim strcontent As String = "BT /F1 14 Tf 60 760 Td (" & strtext & ") Tj ET"
+        Dim strobjs() As String = {"<< /Type /Catalog /Pages 2 0 R >>", "<< /Type /Pages /Kids [3 0 R] /Count 1 >>",
+            "<< /Type /Page /Parent 2 0 R /MediaBox [0 0 612 792] /Resources << /Font << /F1 4 0 R >> >> /Contents 5 0 R >>",
+            "<< /Type /Font /Subtype /Type1 /BaseFont /Helvetica >>", "<< /Length " & strcontent.Length & " >>" & vbLf & "stream" & vbLf & strcontent & vbLf & "endstream"}
+        Dim sbpdf As New Text.StringBuilder("%PDF-1.4" & vbLf)
+        Dim lstoffsets As New List(Of Integer)
+        For i = 0 To strobjs.Length - 1
+            lstoffsets.Add(sbpdf.Length)
+            sbpdf.Append(i + 1 & " 0 obj" & vbLf & strobjs(i) & vbLf & "endobj" & vbLf)
+        Next
+        Dim intxref As Integer = sbpdf.Length
+        sbpdf.Append("xref" & vbLf & "0 6" & vbLf & "0000000000 65535 f " & vbLf)
+        For Each intoffset In lstoffsets
+            sbpdf.Append(intoffset.ToString("0000000000") & " 00000 n " & vbLf)
+        Next
+        sbpdf.Append("trailer" & vbLf & "<< /Size 6 /Root 1 0 R >>" & vbLf & "startxref" & vbLf & intxref & vbLf & "%%EOF" & vbLf)
+        Return Text.Encoding.ASCII.GetBytes(sbpdf.ToString())
+    End Function
+
+    ' Runs job and closes the message boxes and the error log (frmexcelfileerrorlog) it shows; returns their texts.
+    Private Shared Function CloseDialogs(ByVal job As Action) As List(Of String)
+        Dim typmsgbox As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.MessageBox+MessageBoxForm")
+        Dim fldtext As FieldInfo = typmsgbox.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim lsttexts As New List(Of String)
+        Using tmr As New Timer With {.Interval = 100}
+            AddHandler tmr.Tick, Sub()
+                                     For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                         If frm.GetType() Is typmsgbox Then
+                                             lsttexts.Add(fldtext.GetValue(frm))
+                                             frm.Close()
+                                         ElseIf TypeOf frm Is frmexcelfileerrorlog Then
+                                             lsttexts.Add(DirectCast(frm, frmexcelfileerrorlog).txtlog.Text)
+                                             frm.Close()
+                                         End If
+                                     Next
+                                 End Sub
+            tmr.Start()
+            job()
+        End Using
+        Return lsttexts
+    End Function
+
+    Private Shared Function CallPrivate(ByVal obj As Object, ByVal strmethod As String, ByVal ParamArray args() As Object) As Object
+        Return obj.GetType().GetMethod(strmethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(obj, args)
+    End Function
+
+    ' The hub's Backup (the server zips the author's exams, the program fetches the zip by FTP), then Restore of that
+    ' zip into an account that has the exam but nothing in it, as after losing the server's data.
+    <Fact>
+    Public Sub BackupThenRestoreBringsBackQuestionsCandidatesAndClasses()
+        Dim strsrcadmin As String = NewAuthor("Online")
+        Post("AuthorExamOperations.php", "op=5", "candidateid=" & strsrcadmin, "as=1", "examname=" & strexam, "qname=Which planet is red?", "difflevel=NA",
+             "qtype=S", "exhibit=NA", "grade=1", "catid=i10 Cat", "expln=NA", "ans1=Venus", "ans2=Mars", "c1=0", "c2=1", "subcatid=NA", "subqtype=NA")
+        Post("AuthorCandOperations.php", "op=9", "candidateid=" & Modcon.gstrcandid, "as=2", "adminid=" & strsrcadmin, "groupname=i10 Class")
+        Post("AuthorCandOperations.php", "op=1", "candidateid=" & Modcon.gstrcandid, "as=2", "adminid=" & strsrcadmin, "candname=i10 Cand",
+             "candemailid=i10cand@example.com", "candpasswd=secret1", "userid=c1", "candprofpic=NA")
+        Modcon.gstradminid = ""   ' as at the program's start: Backup is the first button pressed
+        CloseDialogs(Sub() CallPrivate(New frmauthoraddeditques, "butbackup_Click", Nothing, EventArgs.Empty))
+        Dim strzip As String = Directory.GetFiles(App_path(), "User" & strsrcadmin & "_*Backup.zip").Single()
+
+        Dim stradmin As String = NewAuthor("Online")
+        Assert.Equal(0, Modcon.functoretcandidate_count())
+        Dim objrestore As New clsrestrorebackup
+        Dim strmsg As String = "not run"
+        CloseDialogs(Sub() strmsg = objrestore.proctorestore_examdata(strzip))
+        Assert.Null(strmsg)
+        Assert.True(objrestore.gblnrestore)
+        Assert.Equal("1", Post("AuthorExamPreview.php", "op=2", "candidateid=" & stradmin, "examname=" & strexam, "as=1"))
+        Assert.Equal(1, Modcon.functoretcandidate_count())
+        Assert.Equal(1, Modcon.functoret_groupcount())
+    End Sub
+
+    ' Import Candidate(s) from a CSV sheet: a bad row stops the import and is named in the error log; the good rows of
+    ' the sheet, imported again without it, become candidates of their class.
+    <Fact>
+    Public Sub ImportedSheetReportsItsBadRowAndAddsItsGoodRows()
+        NewAuthor("Online")
+        Dim strhead As String = "Slno,Name,UserId,EmailId,Password,ProfilePic,ClassName,SectionName,GroupName"
+        Dim strgood() As String = {"1,i10 One,i10one,i10one@example.com,secret1,,i10 Class,i10 Sec,i10 Grp",
+                                   "2,i10 Two,i10two,i10two@example.com,secret2,,i10 Class,i10 Sec,i10 Grp"}
+        Dim strsheet As String = Path.Combine(App_path(), "import_candidates", "i10t" & strtag & ".csv")
+        Directory.CreateDirectory(Path.GetDirectoryName(strsheet))
+        File.WriteAllLines(strsheet, {strhead, strgood(0), strgood(1), "3,i10 Bad,i10bad,not-an-email,secret3,,i10 Class,i10 Sec,i10 Grp"})
+        Dim frmhub As New frmauthoraddeditques
+
+        Dim lsttexts = CloseDialogs(Sub() CallPrivate(frmhub, "procto_import_candidatedetails_fromcsv", Path.GetFileName(strsheet)))
+        Assert.Contains(lsttexts, Function(strtext) strtext.Contains("Srl No.: 3 Please check the email id , Invalid Email id"))
+        Assert.DoesNotContain(lsttexts, Function(strtext) strtext.Contains("Srl No.: 1"))
+        Assert.Equal(0, Modcon.functoretcandidate_count())
+
+        File.WriteAllLines(strsheet, {strhead, strgood(0), strgood(1)})
+        lsttexts = CloseDialogs(Sub() CallPrivate(frmhub, "procto_import_candidatedetails_fromcsv", Path.GetFileName(strsheet)))
+        Assert.Contains("Imported successfully", lsttexts)
+        Assert.Equal(2, Modcon.functoretcandidate_count())
+        Assert.Equal(1, Modcon.functoret_groupcount())
+    End Sub
+
+    ' Export to PDF: frmselecttopic writes the exam's questions into testexpln.html, a PDF question as the picture
+    ' frmcaptureimage takes of it, and opens frmexportpdf on that page.
+    <Fact>
+    Public Sub ExportToPdfWritesTheQuestionsIntoTestexpln()
+        Dim stradmin As String = NewAuthor("Online")
+        Post("AuthorExamOperations.php", "op=5", "candidateid=" & stradmin, "as=1", "examname=" & strexam, "qname=Which planet is known as the red planet?",
+             "difflevel=NA", "qtype=S", "exhibit=NA", "grade=1", "catid=i10 Cat", "expln=Iron oxide.", "ans1=Venus", "ans2=Mars", "c1=0", "c2=1", "subcatid=NA", "subqtype=NA")
+        Post("AuthorExamOperations.php", "op=5", "candidateid=" & stradmin, "as=1", "examname=" & strexam, "qname=i10q.pdf", "difflevel=NA", "qtype=PDF",
+             "exhibit=NA", "grade=1", "catid=i10 Cat", "expln=NA", "ans1=A", "ans2=B", "c1=1", "c2=0", "subcatid=NA", "subqtype=NA")
+        FtpUpload("User" & stradmin & "_" & strexam & "/i10q.pdf", PdfOf("Which gas do plants take in?"))
+
+        Dim frmselect As New frmselecttopic
+        frmselect.Show()
+        frmselect.cboexamname.SelectedIndex = frmselect.cboexamname.Items.IndexOf(strexam)
+        CloseDialogs(Sub() frmselect.butok.PerformClick())
+
+        Dim strfolder As String = Path.Combine(App_path(), "User" & stradmin & "_" & strexam)
+        Dim strpage As String = File.ReadAllText(Path.Combine(strfolder, "testexpln.html"))
+        Assert.Contains("1. Which planet is known as the red planet?", strpage)
+        Assert.Contains("<label>B. Mars</label>", strpage)
+        Assert.Contains("Correct Answer: B", strpage)
+        Assert.Contains("Explanation:Iron oxide.", strpage)
+        Assert.Contains("<img src=""img2_pdfques.jpg"">", strpage)
+        Assert.True(New FileInfo(Path.Combine(strfolder, "img2_pdfques.jpg")).Length > 0)
+        Assert.Single(Application.OpenForms.OfType(Of frmexportpdf)())
+    End Sub
+
+    ' Paper Exam configuration: the exam's settings and a section with its questions, saved to the server by
+    ' Update & Close, are what the screen shows when it opens again.
+    <Fact>
+    Public Sub PaperExamConfigurationIsReadBackAsSaved()
+        Dim stradmin As String = NewAuthor("PPE")
+        For Each strques In {"State Newton's first law.", "Name the three states of matter."}
+            Post("PaperExamScripts.php", "op=4", "as=1", "candidateid=" & stradmin, "examname=" & strexam, "qname=" & strques, "qtype=S", "subqtype=NA",
+                 "dlevel=NA", "exhibit=NA", "grade=2", "catid=i10 Cat", "expln=NA", "subcatid=NA")
+        Next
+        Dim frmconf As New frmpaperconf
+        frmconf.Show()
+        frmconf.txtexamtitle.Text = "i10 Midterm"
+        frmconf.txtclasstitle.Text = "Grade 9"
+        frmconf.txtsubjectname.Text = "Physics"
+        frmconf.txtmaxscore.Text = "4"
+        frmconf.txtmaxtime.Text = "90"
+        frmconf.txtpasspercentage.Text = "40"
+        frmconf.txtinstructions.Text = "Answer all questions."
+        frmconf.chkotp.Checked = True
+        Dim fldflags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        DirectCast(GetType(frmpaperconf).GetField("txtsec", fldflags).GetValue(frmconf), TextBox())(0).Text = "Part A"
+        DirectCast(GetType(frmpaperconf).GetField("txtnumques", fldflags).GetValue(frmconf), TextBox())(0).Text = "2"
+        CloseDialogs(Sub() DirectCast(GetType(frmpaperconf).GetField("butselqus", fldflags).GetValue(frmconf), Button())(0).PerformClick())
+        For Each row As DataGridViewRow In frmconf.dgqus.Rows
+            row.Cells(2).Value = True
+        Next
+        CloseDialogs(Sub() frmconf.butsavequs.PerformClick())
+        Assert.Contains("Exam configuration updated", CloseDialogs(Sub() frmconf.butupdateandclose.PerformClick()))
+
+        Dim frmread As New frmpaperconf
+        CloseDialogs(Sub() frmread.Show())
+        Assert.Equal({"i10 Midterm", "Grade 9", "Physics", "4", "90", "40", "Answer all questions."},
+                     {frmread.txtexamtitle.Text, frmread.txtclasstitle.Text, frmread.txtsubjectname.Text, frmread.txtmaxscore.Text,
+                      frmread.txtmaxtime.Text, frmread.txtpasspercentage.Text, frmread.txtinstructions.Text})
+        Assert.True(frmread.chkotp.Checked)
+        Assert.Equal("Part A", DirectCast(GetType(frmpaperconf).GetField("txtsec", fldflags).GetValue(frmread), TextBox())(0).Text)
+        Assert.Equal({"State Newton's first law.", "Name the three states of matter."},
+                     frmread.dgqusselected.Rows.Cast(Of DataGridViewRow)().Select(Function(row) CStr(row.Cells(1).Value)).ToArray())
+    End Sub
+
+    ' Generate Question Paper (ModPPE, as the paper exam's export runs it): the configured paper with the server's
+    ' questions as <exam>_questpaper.html, and frmgenquespdf turns it into <exam>_questpaper.pdf.
+    <Fact>
+    Public Sub GenerateQuestionPaperWritesItsHtmlAndPdf()
+        Dim stradmin As String = NewAuthor("PPE")
+        For Each strques In {"State Newton's first law.", "Name the three states of matter."}
+            Post("PaperExamScripts.php", "op=4", "as=1", "candidateid=" & stradmin, "examname=" & strexam, "qname=" & strques, "qtype=S", "subqtype=NA",
+                 "dlevel=NA", "exhibit=NA", "grade=2", "catid=i10 Cat", "expln=NA", "subcatid=NA")
+        Next
+        Dim strfolder As String = "User" & stradmin & "_" & strexam
+        ' The three files frmpaperconf saves (Update & Close), as it writes them.
+        FtpUpload(strfolder & "/exampaperconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><ExamDet><examname>" & strexam & "</examname>" &
+            "<classtitle>Grade 9</classtitle><examtitle>i10 Midterm</examtitle><maxmarks>4</maxmarks><maxtime>90</maxtime><mintime>0</mintime>" &
+            "<passperc>40</passperc><noofsec>1</noofsec><instructions>Answer all questions.</instructions><subject>Physics</subject></ExamDet></DocumentElement>"))
+        FtpUpload(strfolder & "/exampapersecconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><Sections><secind>1</secind><secname>A</secname>" &
+            "<noofques>2</noofques><noofsec>1</noofsec><bitsenabled>no</bitsenabled></Sections></DocumentElement>"))
+        FtpUpload(strfolder & "/exampapersecbitconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement>" &
+            "<Secbits><bitind>1</bitind><secname>A</secname><secslno>1</secslno><qid>1</qid><qname>State Newton's first law.</qname><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>" &
+            "<Secbits><bitind>2</bitind><secname>A</secname><secslno>2</secslno><qid>2</qid><qname>Name the three states of matter.</qname><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>" &
+            "</DocumentElement>"))
+        Directory.CreateDirectory(Path.Combine(App_path(), strfolder))
+
+        CloseDialogs(Sub() ModPPE.add_PPEconfto_file(strfolder))
+
+        Dim strpaper As String = File.ReadAllText(Path.Combine(App_path(), strfolder, strexam & "_questpaper.html"))
+        Assert.Contains("<td align=""center"">i10 Midterm</td>", strpaper)
+        Assert.Contains("Time : 1 hrs 30 Mins", strpaper)
+        Assert.Contains("<b>Part A</b>", strpaper)
+        Assert.Contains("1. State Newton's first law.", strpaper)
+        Assert.Contains("2. Name the three states of matter.", strpaper)
+        Dim strpdf As String = File.ReadAllText(Path.Combine(App_path(), strfolder, strexam & "_questpaper.pdf"))
+        Assert.StartsWith("%PDF", strpdf)
+        Assert.Contains("Name the three states of matter.", strpdf)
+    End Sub
+End Class
