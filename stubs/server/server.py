@@ -946,6 +946,16 @@ def author_createdb_notes(p):
         ex('insert into notes(owner,title,notes,type,l1,l2,l3) values(?,?,?,?,?,?,?)', oid, p.get('Title', ''),
            p.get('Notes', ''), p.get('Type', ''), p.get('L1Id', ''), p.get('L2Id', ''), p.get('L3Id', ''))
         return '1'
+    if op in ('10', '11'):  # update / delete one content item by the SrNo of Notes.csv (frmreviewnotes): "0" not found
+        nid = num(p.get('NotesId'))
+        if not q1('select 1 from notes where owner=? and id=?', oid, nid):
+            return '0'
+        if op == '10':
+            ex('update notes set title=?, notes=?, type=? where id=?', p.get('Title', ''), p.get('Notes', ''),
+               p.get('Type', ''), nid)
+        else:
+            ex('delete from notes where id=?', nid)
+        return '1'
     if op in ('14', '15', '16'):
         lv = int(op) - 13
         r = find(p.get('Name', ''), lv, ids[0] if lv > 1 else None, ids[1] if lv > 2 else None)

@@ -2,7 +2,7 @@
 # Starts the stand-in for the exam server (server.py: the HTTP web service on 127.0.0.1:80, and FTP on 127.0.0.1:21
 # through Debian's python3-pyftpdlib), creates an admin and an author through the register ops and their activation
 # links, gives the author an exam with two questions, and writes the program's server settings (config.inc and
-# ftplogin.enc).
+# ftplogin.enc), and records a PDF viewer in Mono's registry.
 # Usage (as root: ports 80/21, /etc/hosts, /usr/share): start.sh [storage root, default /tmp/examserver]
 # Prints KEY=value lines (a shell can eval them) and how to start the program as the author.
 FTP_USER=examftp
@@ -82,6 +82,10 @@ b64() { printf %s "$1" | base64 -w0; echo; }
 mkdir -p "$PROGRAMDATA"
 { b64 "$DB_HOST"; b64 "$FTP_USER"; b64 "$FTP_PASS"; b64 "$DB_NAME"; b64 "$SERVER_URL"; } >"$PROGRAMDATA/config.inc"
 { b64 "$FTP_USER"; b64 "$FTP_PASS"; } >"$PROGRAMDATA/ftplogin.enc"
+# The content preview (frmcreatenotescontent) and frmselnumques look for Adobe Reader in the Windows registry; Mono keeps
+# its registry in files: record the PDF viewer there (an InstallPath key under Software\Adobe\Acrobat Reader).
+REG="/etc/mono/registry/LocalMachine/software/adobe/acrobat reader/dc/installpath"
+mkdir -p "$REG" && printf '<values>\n<value name=""\ntype="string">/usr/bin</value>\n</values>\n' >"$REG/values.xml"
 
 echo "EXAMSERVER_ROOT=$ROOT"
 echo "ADMIN_EMAIL=$ADMIN_EMAIL"
