@@ -340,8 +340,8 @@ Public Class frmexportnotes
             objconverter.ConvertDatabase(zp)
             Dim strzipfile As String = strbrowsepath + "\" + strnotesfname + ".zip"
             If File.Exists(strzipfile) Then File.Delete(strzipfile)
-            My.Computer.FileSystem.CopyDirectory(App_path() & "\" & strnotesfname, "C:\" + strnotesfname, True)
-            Dim directoryToZip = "C:\" + strnotesfname
+            Dim directoryToZip = Path.GetTempPath() & strnotesfname
+            My.Computer.FileSystem.CopyDirectory(App_path() & "\" & strnotesfname, directoryToZip, True)
             Dim destinationDirectory = strzipfile
 
             If Directory.Exists(directoryToZip) Then
@@ -353,7 +353,7 @@ Public Class frmexportnotes
                 Return
 
             End If
-            Dim di2 As New DirectoryInfo("C:\" + strnotesfname)
+            Dim di2 As New DirectoryInfo(directoryToZip)
             If di2.Exists Then
                 di2.Delete(True)
             End If
