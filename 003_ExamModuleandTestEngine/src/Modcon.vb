@@ -48,6 +48,29 @@ Module Modcon
 
     End Sub
 
+    ' Mode 1 keeps its candidates and groups in imagefiles\author_db.mdb. Runs strsql there with the values as its ?
+    ' parameters; a select returns its rows, any other statement an empty table.
+    Public Function functoret_authordbrows(ByVal strsql As String, ByVal ParamArray values() As Object) As DataTable
+        Dim dbcon As New OleDbConnection("provider=microsoft.jet.oledb.4.0;Data Source=" & App_path() & "\imagefiles\author_db.mdb;Persist Security Info=True;Jet OLEDB:Database Password=YOUR_DB_PASSWORD")
+        Dim cmd As New OleDbCommand(strsql, dbcon)
+        Dim dt As New DataTable
+        For Each value In values
+            cmd.Parameters.AddWithValue("", value)
+        Next
+        dbcon.Open()
+        Try
+            If LCase(Left(strsql, 6)) = "select" Then
+                Dim adapter As New OleDbDataAdapter(cmd)
+                adapter.Fill(dt)
+            Else
+                cmd.ExecuteNonQuery()
+            End If
+        Finally
+            dbcon.Close()
+        End Try
+        Return dt
+    End Function
+
     ''' <summary>
     ''' Each statement commits on its own, with no transaction around them. If one fails, the tables
     ''' before it are already shifted and the ones after are not. A table that stores QId but is
@@ -449,7 +472,7 @@ Module Modcon
     End Sub
 
     ' Posts strpost to a page of the server and returns its reply.
-    Private Function functoret_serverreply(ByVal strpage As String, ByVal strpost As String) As String
+    Public Function functoret_serverreply(ByVal strpage As String, ByVal strpost As String) As String
         Dim request As Net.HttpWebRequest = Net.WebRequest.Create(New Uri(gserverurl & "/" & strpage))
         Dim byteData As Byte() = Text.Encoding.UTF8.GetBytes(strpost)
         request.Method = "POST"
@@ -462,12 +485,21 @@ Module Modcon
         End Using
     End Function
 
+    ' The items of a "#" list reply of the server (every item ends with "#"); a reply listed in strnone means none.
+    Public Function functoret_listitems(ByVal strpage As String, ByVal strpost As String, ByVal ParamArray strnone() As String) As List(Of String)
+        Dim stritems As New List(Of String)
+        Dim strreply As String = functoret_serverreply(strpage, strpost & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&adminid=" & gstradminid)
+        If Array.IndexOf(strnone, strreply) < 0 Then
+            stritems.AddRange(Split(strreply, "#"))
+            If strreply.EndsWith("#") Then stritems.RemoveAt(stritems.Count - 1)
+        End If
+        Return stritems
+    End Function
+
     ' Number of items in a "#" list reply of the server; a reply listed in strnone means none.
     Private Function functoret_listcount(ByVal strpage As String, ByVal strpost As String, ByVal ParamArray strnone() As String) As Integer
         Try
-            Dim strreply As String = functoret_serverreply(strpage, strpost & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&adminid=" & gstradminid)
-            If Array.IndexOf(strnone, strreply) >= 0 Then Return 0
-            Return UBound(Split(strreply, "#")) + IIf(strreply.EndsWith("#"), 0, 1)
+            Return functoret_listitems(strpage, strpost, strnone).Count
         Catch ex As Exception
             MsgBox(ex.Message)
             Return 0
@@ -485,6 +517,16 @@ Module Modcon
             MsgBox(ex.Message)
             Return 0
         End Try
+    End Function
+
+    ' The groups (mode 1, in the author database) or classes (mode 2, on the server) that candidates are put in.
+    Public Function functoret_groupnames() As List(Of String)
+        If gstrmode = "2" Then Return functoret_listitems("AuthorCandOperations.php", "&op=10", "1", "2")
+        Dim strgroups As New List(Of String)
+        For Each row As DataRow In functoret_authordbrows("select groupname from group_details order by groupid").Rows
+            strgroups.Add(row(0))
+        Next
+        Return strgroups
     End Function
 
     Public Function functoret_groupcount() As Integer

@@ -152,7 +152,7 @@ Partial Public Class frmauthoraddeditques
         End Try
     End Sub
 
-    Private Sub copy_thefiles_toapppath(ByVal strfilename As String, ByVal strfilename1 As String)
+    Friend Sub copy_thefiles_toapppath(ByVal strfilename As String, ByVal strfilename1 As String)
         Dim savefilename As String
         savefilename = App_path() & "\import_candidates\" & strfilename1
         If savefilename <> strfilename Then
@@ -277,7 +277,7 @@ Partial Public Class frmauthoraddeditques
             File.Delete(strfname)
         End If
     End Sub
-    Private Function update_canddetails_toserver(ByVal strcandname As String, ByVal strcandemailid As String, ByVal strcandpasswd As String,
+    Friend Function update_canddetails_toserver(ByVal strcandname As String, ByVal strcandemailid As String, ByVal strcandpasswd As String,
                                                  ByVal strcanduserid As String, ByVal strcandprofpic As String) As Boolean
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             If gstrmode = "1" Then
@@ -359,7 +359,7 @@ Partial Public Class frmauthoraddeditques
         Next
         Return blnalreadyexists
     End Function
-    Private Sub save_Tbl_Examgrouplink(ByVal strgrpname As String, ByVal stremailid As String, ByVal strsecname As String,
+    Friend Sub save_Tbl_Examgrouplink(ByVal strgrpname As String, ByVal stremailid As String, ByVal strsecname As String,
                                        ByVal strsubsec As String)
         If gstrmode = "1" Then
             gstradminid = "0"
@@ -423,7 +423,7 @@ Partial Public Class frmauthoraddeditques
 
 
     End Sub
-    Private Function fetch_candidateid_fromserver(ByVal stremailid As String) As Integer
+    Friend Function fetch_candidateid_fromserver(ByVal stremailid As String) As Integer
         If gstrmode = "1" Then
             gstradminid = "0"
         End If
@@ -478,7 +478,7 @@ Partial Public Class frmauthoraddeditques
 
     End Function
 
-    Private Function proctorenameimage(ByVal strfilename1 As String, ByVal stremailid As String) As String
+    Friend Function proctorenameimage(ByVal strfilename1 As String, ByVal stremailid As String) As String
         Dim stroriginalstring As String = stremailid
         Dim strnewstring As String = ""
         Dim struniquestring As String = ""

@@ -7,7 +7,7 @@ Imports Syncfusion.Licensing
 Partial Public Class frmauthoraddeditques
     Inherits System.Windows.Forms.Form
 
-    Private Sub save_groupdetails_toserver(strgrpname As String)
+    Friend Sub save_groupdetails_toserver(strgrpname As String)
 
         If gstrmode = "1" Then
             gstradminid = "0"
@@ -273,7 +273,7 @@ Partial Public Class frmauthoraddeditques
 
     End Sub
 
-    Private Sub save_candidatedetailsto_server(strcandname As String, strcandemailid As String, strcandpasswd As String, strcanduserid As String, strcandprofpic As String)
+    Friend Sub save_candidatedetailsto_server(strcandname As String, strcandemailid As String, strcandpasswd As String, strcanduserid As String, strcandprofpic As String)
 
         Dim struserid As String
         struserid = strcanduserid
@@ -643,7 +643,7 @@ Partial Public Class frmauthoraddeditques
 
     End Function
 
-    Private Function validate_candidatename(ByVal strcandname As String) As String
+    Friend Function validate_candidatename(ByVal strcandname As String) As String
         If strcandname <> "" Then
             If validate_candidate_name(strcandname) = False Then
                 Return "Enter valid candidate name, alphanumeric character and space is allowed"

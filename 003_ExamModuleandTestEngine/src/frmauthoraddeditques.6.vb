@@ -42,7 +42,7 @@ Partial Public Class frmauthoraddeditques
         If blnalpha = True Then validate_candidate_name = True
     End Function
 
-    Private Function validate_groupname(ByVal strgrpname As String, ByVal strstat As String) As String
+    Friend Function validate_groupname(ByVal strgrpname As String, ByVal strstat As String) As String
         If Not strgrpname = "" Then
             If check_groupname_alphanumeric(strgrpname) = False Then
                 If strstat = "class" Then
@@ -101,7 +101,7 @@ Partial Public Class frmauthoraddeditques
         If intcntsame > 1 Then check_emailidsame = True
     End Function
 
-    Private Function validate_emailid(ByVal stremailid As String) As String
+    Friend Function validate_emailid(ByVal stremailid As String) As String
         If stremailid = "" Then
             Return "Email Id cannot be blank"
         ElseIf Not IsValidEmail(stremailid) Then
@@ -152,7 +152,7 @@ Partial Public Class frmauthoraddeditques
         End If
     End Function
 
-    Private Function validate_userid(ByVal struserid As String) As String
+    Friend Function validate_userid(ByVal struserid As String) As String
         If struserid <> "" Then
             If IsAlphaNum2(struserid) = False Then Return "Enter valid user-id ,alphanumeric characters, hyphen,underscore is allowed"
         End If
@@ -160,7 +160,7 @@ Partial Public Class frmauthoraddeditques
         Return ""
     End Function
 
-    Private Function validate_password(ByVal strpasswd As String) As String
+    Friend Function validate_password(ByVal strpasswd As String) As String
         If strpasswd = "" Then
             Return "Password cannot be blank"
         Else

@@ -255,7 +255,7 @@ Public Class frmeditdeletesubgroup
 
         End Try
     End Sub
-    Private Sub delete_tblgroup(ByVal strgrpname As String)
+    Friend Sub delete_tblgroup(ByVal strgrpname As String)
         Dim strgrptableresult As String
         Dim strtypeid As String
         If gstrmode = "1" Then
@@ -289,7 +289,7 @@ Public Class frmeditdeletesubgroup
                     MsgBox("Candidate with this name already exists,give different name", MsgBoxStyle.Information, "Edit/Delete group")
                     Exit Sub
                 ElseIf res3 = "2" Then
-                    MsgBox("Group Name added sucessfully", MsgBoxStyle.Information, "Edit/Delete group")
+                    MsgBox("Group Name deleted sucessfully", MsgBoxStyle.Information, "Edit/Delete group")
                 ElseIf res3 = "3" Then
                     MsgBox("Error in fetching email id", MsgBoxStyle.Information, "Edit/Delete group")
                     Exit Sub
@@ -340,7 +340,7 @@ Public Class frmeditdeletesubgroup
             e.Handled = True
         End If
     End Sub
-    Private Function check_candassignto_group_inserver(ByVal strgrpname As String) As Boolean
+    Friend Function check_candassignto_group_inserver(ByVal strgrpname As String) As Boolean
         Dim groupstrresult As String
         Dim strtypeid As String
 

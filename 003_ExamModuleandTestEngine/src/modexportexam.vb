@@ -1770,7 +1770,7 @@ Module modexportexam
             MsgBox(ex.Message)
         End Try
     End Function
-    Private Function functo_decrypt_candpasswd(ByVal strpasswd As String) As String
+    Friend Function functo_decrypt_candpasswd(ByVal strpasswd As String) As String
         Dim op As String
         op = "5"
         Try
