@@ -96,9 +96,9 @@ Public Class frmcandidatedetails
     End Sub
 
     Private Sub cboclassname_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboclassname.SelectedIndexChanged
-        If gstrmode = "2" Then
-            cbosectioname.Items.Clear()
-            cbogroupname.Items.Clear()
+        cbosectioname.Items.Clear()
+        cbogroupname.Items.Clear()
+        If gstrmode = "2" And cboclassname.SelectedIndex <> -1 Then
             Try
                 cbosectioname.Items.AddRange(functoret_listitems("AuthorOpScript.php", "&op=3&groupname=" & cboclassname.Text, "1", "2").ToArray())
             Catch ex As Exception
@@ -109,11 +109,13 @@ Public Class frmcandidatedetails
 
     Private Sub cbosectioname_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbosectioname.SelectedIndexChanged
         cbogroupname.Items.Clear()
-        Try
-            cbogroupname.Items.AddRange(functoret_listitems("AuthorOpScript.php", "&op=4&groupname=" & cboclassname.Text & "&sectionname=" & cbosectioname.Text, "1", "2").ToArray())
-        Catch ex As Exception
-            MsgBox(ex.Message)
-        End Try
+        If cbosectioname.SelectedIndex <> -1 Then
+            Try
+                cbogroupname.Items.AddRange(functoret_listitems("AuthorOpScript.php", "&op=4&groupname=" & cboclassname.Text & "&sectionname=" & cbosectioname.Text, "1", "2").ToArray())
+            Catch ex As Exception
+                MsgBox(ex.Message)
+            End Try
+        End If
     End Sub
 
     Private Sub butbrowse_Click(sender As Object, e As EventArgs) Handles butbrowse.Click
@@ -274,8 +276,6 @@ Public Class frmcandidatedetails
         strpicpath = ""
         strprofpic = "NA"
         cboclassname.SelectedIndex = -1
-        cbosectioname.Items.Clear()
-        cbogroupname.Items.Clear()
         txtcandname.Focus()
     End Sub
 

@@ -42,7 +42,7 @@ Partial Class frmeditdeletegroupdetails
         '
         Me.lblcurserver.AutoSize = True
         Me.lblcurserver.Font = New System.Drawing.Font("Segoe UI Semibold", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblcurserver.Location = New System.Drawing.Point(350, 9)
+        Me.lblcurserver.Location = New System.Drawing.Point(300, 9)
         Me.lblcurserver.Name = "lblcurserver"
         Me.lblcurserver.Size = New System.Drawing.Size(118, 20)
         Me.lblcurserver.TabIndex = 59
@@ -155,7 +155,7 @@ Partial Class frmeditdeletegroupdetails
         Me.lbleditdel.Name = "lbleditdel"
         Me.lbleditdel.Size = New System.Drawing.Size(496, 17)
         Me.lbleditdel.TabIndex = 52
-        Me.lbleditdel.Text = "Please click ""Edit"" button to rename  or  ""Delete"" button to remove it permanently"
+        Me.lbleditdel.Text = "Please select a row, then click a button below"
         '
         'frmeditdeletegroupdetails
         '

@@ -55,36 +55,37 @@ Public Class frmgroupdetails
 
     Private Sub butok_Click(sender As Object, e As EventArgs) Handles butok.Click
         Dim strmessage As String
-        Dim objhub As New frmauthoraddeditques
-        strmessage = objhub.validate_groupname(txtgroupname.Text, "class")
-        objhub.Dispose()
-        If strmessage <> "" Then
-            MsgBox(strmessage, MsgBoxStyle.Information, lbltemptext.Text)
-            txtgroupname.Focus()
-            Exit Sub
-        End If
-
-        If strtype = "cr" Then
-            If save_groupdetails() = False Then
+        ' frmauthoraddeditques holds the name check and the server's class operation.
+        Using objhub As New frmauthoraddeditques
+            strmessage = objhub.validate_groupname(txtgroupname.Text, "class")
+            If strmessage <> "" Then
+                MsgBox(strmessage, MsgBoxStyle.Information, lbltemptext.Text)
+                txtgroupname.Focus()
                 Exit Sub
             End If
-            If MsgBox(strclass & " created. Do You want to add another " & LCase(strclass) & "?", MsgBoxStyle.YesNo, lbltemptext.Text) = MsgBoxResult.No Then
-                Me.Close()
-            Else
-                txtgroupname.Text = ""
-                txtgroupname.Focus()
-            End If
-        ElseIf strtype = "e" Then
-            If txtgroupname.Text <> strtemptext Then
-                If update_groupdetails() = False Then
+
+            If strtype = "cr" Then
+                If save_groupdetails(objhub) = False Then
                     Exit Sub
                 End If
+                If MsgBox(strclass & " created. Do You want to add another " & LCase(strclass) & "?", MsgBoxStyle.YesNo, lbltemptext.Text) = MsgBoxResult.No Then
+                    Me.Close()
+                Else
+                    txtgroupname.Text = ""
+                    txtgroupname.Focus()
+                End If
+            ElseIf strtype = "e" Then
+                If txtgroupname.Text <> strtemptext Then
+                    If update_groupdetails() = False Then
+                        Exit Sub
+                    End If
+                End If
+                Me.Close()
             End If
-            Me.Close()
-        End If
+        End Using
     End Sub
 
-    Private Function save_groupdetails() As Boolean
+    Private Function save_groupdetails(ByVal objhub As frmauthoraddeditques) As Boolean
         If gstrmode = "1" Then
             If functoret_authordbrows("select groupid from group_details where groupname=?", txtgroupname.Text).Rows.Count > 0 Then
                 MsgBox("Group name already present", MsgBoxStyle.Information, lbltemptext.Text)
@@ -110,9 +111,7 @@ Public Class frmgroupdetails
                 MsgBox(ex.Message)
                 Return False
             End Try
-            Dim objhub As New frmauthoraddeditques
             objhub.save_groupdetails_toserver(txtgroupname.Text)
-            objhub.Dispose()
         End If
         Return True
     End Function

@@ -1,0 +1,230 @@
+Imports System.Reflection
+
+' The candidate and class/group screens driven through their own buttons: mode 1 against the author database of the
+' test output (imagefiles\author_db.mdb), mode 2 against the server stand-in (stubs/server, started by .ci/run).
+' Needs DISPLAY. The screens' message boxes are answered by MessageBoxAnswerer.
+Public Class CandidateGroupTests
+    Implements IDisposable
+
+    Private ReadOnly answerer As New MessageBoxAnswerer()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        answerer.Dispose()
+        ' The screens open the hub or the list again when they finish; nothing else is wanted here.
+        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            frm.Dispose()
+        Next
+    End Sub
+
+    Private Shared Function OpenForm(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T).Last()
+    End Function
+
+    Private Shared Sub SelectRow(ByVal dg As DataGridView, ByVal intcol As Integer, ByVal strvalue As String)
+        dg.ClearSelection()
+        dg.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(intcol).Value) = strvalue).Selected = True
+    End Sub
+
+    Private Shared Sub StartMode1()
+        Modcon.gstrmode = "1"
+        For Each strtable In {"Cand_Details", "group_details", "Tbl_Examgrouplink"}
+            Modcon.functoret_authordbrows("delete from " & strtable)
+        Next
+    End Sub
+
+    ' The author of the stand-in's start script, as the program's mode 2 start and hub set him up before they open
+    ' these screens.
+    Private Shared Sub StartMode2()
+        Modcon.gstrmode = "2"
+        Net.ServicePointManager.DefaultConnectionLimit = 9999
+        Modcon.gserverurl = "http://www.examserver.test/laas"
+        Modcon.gstremailid = "author@examserver.test"
+        Modcon.gstrcandid = Modcon.functoret_serverreply("AuthorCreatedb.php", "&op=6&uemail=" & Modcon.gstremailid)
+        Modcon.gstradminid = Split(modexportexam.fetch_adminid_forauthor(), "#")(0)
+    End Sub
+
+    Private Shared Function Mode1Rows(ByVal strsql As String) As List(Of String)
+        Return Modcon.functoret_authordbrows(strsql).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToList()
+    End Function
+
+    Private Sub AddGroup(ByVal strname As String)
+        Dim frm As New frmgroupdetails("cr", "cr")
+        frm.Show()
+        frm.txtgroupname.Text = strname
+        frm.butok.PerformClick()
+        frm.Dispose()
+    End Sub
+
+    Private Sub AddCandidate(ByVal strname As String, ByVal stremail As String, ByVal strgroup As String)
+        Dim frm As New frmcandidatedetails("cr", "cr")
+        frm.Show()
+        frm.txtcandname.Text = strname
+        frm.txtuserid.Text = "t6user"
+        frm.txtemailid.Text = stremail
+        frm.txtpassword.Text = "secret6"
+        frm.cboclassname.SelectedItem = strgroup
+        frm.butok.PerformClick()
+        frm.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Mode1GroupIsAddedRenamedAndDeleted()
+        StartMode1()
+        AddGroup("t6 Group")
+        Assert.Equal({"1|t6 Group"}, Mode1Rows("select groupid,groupname from group_details"))
+
+        Dim frmlist As New frmeditdeletegroupdetails
+        frmlist.Show()
+        SelectRow(frmlist.dgeditreuseract, 1, "t6 Group")
+        frmlist.butedit.PerformClick()
+        Dim frmedit = OpenForm(Of frmgroupdetails)()
+        Assert.Equal("t6 Group", frmedit.txtgroupname.Text)
+        frmedit.txtgroupname.Text = "t6 Group B"
+        frmedit.butok.PerformClick()
+        Assert.Equal({"1|t6 Group B"}, Mode1Rows("select groupid,groupname from group_details"))
+        Assert.Contains("Group name updated successfully", answerer.Texts)
+
+        frmlist = New frmeditdeletegroupdetails
+        frmlist.Show()
+        SelectRow(frmlist.dgeditreuseract, 1, "t6 Group B")
+        frmlist.butdelete.PerformClick()
+        Assert.Empty(Mode1Rows("select groupid from group_details"))
+        Assert.Equal(0, frmlist.dgeditreuseract.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Mode1CandidateIsAddedToAGroupEditedAndDeleted()
+        StartMode1()
+        AddGroup("t6 Group")
+        AddCandidate("T6 Candidate", "t6cand@example.com", "t6 Group")
+        Assert.Equal({"1|T6 Candidate|t6cand@example.com|secret6|t6user|NA"},
+                     Mode1Rows("select candid,candname,candemailid,candpassword,user_id,candprofpic from Cand_Details"))
+        ' The link that Assign Exam to Group (frmexamgrouplink) reads.
+        Assert.Equal({"cg|1|t6 Group"}, Mode1Rows("select typeid,candid,groupname from Tbl_Examgrouplink"))
+
+        Dim frmlist As New frmeditdeletecandetails
+        frmlist.Show()
+        SelectRow(frmlist.dgeditreuseract, 2, "t6cand@example.com")
+        frmlist.butedit.PerformClick()
+        Dim frmedit = OpenForm(Of frmcandidatedetails)()
+        Assert.Equal("t6 Group", frmedit.cboclassname.Text)
+        frmedit.txtcandname.Text = "T6 Renamed"
+        frmedit.butok.PerformClick()
+        frmlist = OpenForm(Of frmeditdeletecandetails)()
+        Assert.Equal("T6 Renamed", frmlist.dgeditreuseract.Rows(0).Cells(1).Value)
+
+        ' A group that has candidates is not deleted.
+        Dim frmgroups As New frmeditdeletegroupdetails
+        frmgroups.Show()
+        SelectRow(frmgroups.dgeditreuseract, 1, "t6 Group")
+        frmgroups.butdelete.PerformClick()
+        Assert.Contains("Candidates are there in this group, it cannot be deleted", answerer.Texts)
+        Assert.Single(Mode1Rows("select groupid from group_details"))
+
+        SelectRow(frmlist.dgeditreuseract, 2, "t6cand@example.com")
+        frmlist.butdelete.PerformClick()
+        Assert.Empty(Mode1Rows("select candid from Cand_Details"))
+        Assert.Empty(Mode1Rows("select candid from Tbl_Examgrouplink"))
+    End Sub
+
+    <Theory>
+    <InlineData("", "t6bad@example.com", "Candidate Name cannot be blank")>
+    <InlineData("T6 Bad", "t6bad@example", "Please check the email id , Invalid Email id")>
+    Public Sub CandidateWithoutNameOrWithBadEmailIsRefused(ByVal strname As String, ByVal stremail As String, ByVal strmessage As String)
+        StartMode1()
+        AddGroup("t6 Group")
+        AddCandidate(strname, stremail, "t6 Group")
+        Assert.Contains(strmessage, answerer.Texts)
+        Assert.Empty(Mode1Rows("select candid from Cand_Details"))
+    End Sub
+
+    <Fact>
+    Public Sub GroupWithoutNameIsRefused()
+        StartMode1()
+        AddGroup("")
+        Assert.Contains("Group Name cannot be blank", answerer.Texts)
+        Assert.Empty(Mode1Rows("select groupid from group_details"))
+    End Sub
+
+    <Fact>
+    Public Sub Mode2ClassIsAddedAndDeletedOnTheServer()
+        StartMode2()
+        Dim strclass As String = "t6 " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        AddGroup(strclass)
+        Assert.Contains(strclass, Modcon.functoret_groupnames())
+
+        Dim frmlist As New frmeditdeletegroupdetails
+        frmlist.Show()
+        ' The server has no op that renames a class.
+        Assert.False(frmlist.butedit.Visible)
+        SelectRow(frmlist.dgeditreuseract, 1, strclass)
+        frmlist.butdelete.PerformClick()
+        Assert.Contains("Group Name deleted sucessfully", answerer.Texts)
+        Assert.DoesNotContain(strclass, Modcon.functoret_groupnames())
+    End Sub
+
+    <Fact>
+    Public Sub Mode2CandidateIsAddedToAClassAndEditedOnTheServer()
+        StartMode2()
+        Dim strid As String = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim strclass As String = "t6 " & strid
+        Dim stremail As String = "t6" & strid & "@example.com"
+        AddGroup(strclass)
+        AddCandidate("T6 Candidate", stremail, strclass)
+        Dim strcandid As String = Modcon.functoret_serverreply("AuthorCandOperations.php", "&op=3&candidatemailid=" & stremail &
+                                  "&candidateid=" & Modcon.gstrcandid & "&as=2&adminid=" & Modcon.gstradminid)
+        Assert.NotEqual("0", strcandid)
+        Assert.Equal("1", Modcon.functoret_serverreply("AuthorCandOperations.php", "&op=13&typeid=cg&candid=" & strcandid & "&groupname=" & strclass &
+                     "&sectionname=&subsectionname=&candidateid=" & Modcon.gstrcandid & "&as=2&adminid=" & Modcon.gstradminid))
+
+        Dim frmlist As New frmeditdeletecandetails
+        frmlist.Show()
+        Assert.False(frmlist.butdelete.Visible)
+        SelectRow(frmlist.dgeditreuseract, 2, stremail)
+        frmlist.butedit.PerformClick()
+        Dim frmedit = OpenForm(Of frmcandidatedetails)()
+        ' The password comes back decrypted from the server.
+        Assert.Equal("secret6", frmedit.txtpassword.Text)
+        frmedit.txtcandname.Text = "T6 Renamed"
+        frmedit.butok.PerformClick()
+        frmlist = OpenForm(Of frmeditdeletecandetails)()
+        Assert.Equal("T6 Renamed", frmlist.dgeditreuseract.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(2).Value) = stremail).Cells(1).Value)
+
+        ' A class that has candidates is not deleted.
+        Dim frmgroups As New frmeditdeletegroupdetails
+        frmgroups.Show()
+        SelectRow(frmgroups.dgeditreuseract, 1, strclass)
+        frmgroups.butdelete.PerformClick()
+        Assert.Contains("Candidates are there in this class, it cannot be deleted", answerer.Texts)
+        Assert.Contains(strclass, Modcon.functoret_groupnames())
+    End Sub
+End Class
+
+' Answers the message boxes that a screen shows while its code runs on the test thread: each box's text is kept in
+' Texts and the box is closed with Yes where it asks, else OK. A WinForms timer of the test thread ticks inside the
+' message box's own loop.
+Friend Class MessageBoxAnswerer
+    Implements IDisposable
+
+    Public ReadOnly Texts As New List(Of String)
+    Private WithEvents tmranswer As New Timer With {.Interval = 100}
+
+    Public Sub New()
+        tmranswer.Start()
+    End Sub
+
+    Private Sub tmranswer_Tick(sender As Object, e As EventArgs) Handles tmranswer.Tick
+        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If frm.GetType().Name = "MessageBoxForm" AndAlso frm.Visible Then
+                Texts.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
+                Dim buttons = frm.Controls.OfType(Of Button)().ToList()
+                Dim butanswer = If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes"), buttons.First(Function(b) b.Text.Replace("&", "") = "OK"))
+                butanswer.PerformClick()
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        tmranswer.Dispose()
+    End Sub
+End Class
