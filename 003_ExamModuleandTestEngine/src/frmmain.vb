@@ -16,8 +16,6 @@ Public Class frmmain
             Me.Dispose(False)
         ElseIf gstrmode = "2" Then
             If Not frmadmin.check_configfileexists() OrElse gserverurl = "" Then procto_setdefaultserver()
-            ' As frmadmin's login sets it: Mono holds a connection until its response is closed, and not every request closes it.
-            Net.ServicePointManager.DefaultConnectionLimit = 9999
             Dim objnew = New ExamModuleandTestEngine.frmauthoraddeditques()
             objnew.Show()
             Me.Dispose(False)
