@@ -135,6 +135,7 @@ Partial Public Class frmExam
 
         strcont = System.IO.File.ReadAllText(App_path() & "\Question1.txt")
         strnewcont = strcont.Replace("<Question></Question>", strres)
+        stransreplace = strnewcont
         Dim j As Integer
 
 
@@ -165,8 +166,6 @@ Partial Public Class frmExam
             ' both steps must see the same flag value.
             strnewcont1 = stransreplace.Replace("<expln></expln>", strflashcard)
         Else
-            ' intansopt must be at least 1, because the page text comes from stransreplace, which
-            ' is set only inside the loop.
             strnewcont1 = stransreplace
         End If
         strfileName = App_path() & "\" & "testexpln.html"
@@ -486,7 +485,7 @@ Partial Public Class frmExam
 
 
     End Sub
-    Private Sub butshowans_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub butshowans_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butshowans.Click
         ' The button's BackColor is the toggle state: Control means answers hidden and White means
         ' shown. Any other color makes a click do nothing.
         If butshowans.BackColor = Color.FromKnownColor(KnownColor.Control) Then

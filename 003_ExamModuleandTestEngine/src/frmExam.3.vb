@@ -93,7 +93,7 @@ Partial Public Class frmExam
 
     End Sub
 
-    Private Sub butflashcard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub butflashcard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butflashcard.Click
         Dim frmnew As frmflashcard
         Dim frmnewpdfflashcard As frmpdfflashcard
 
@@ -127,7 +127,7 @@ Partial Public Class frmExam
         End If
     End Sub
 
-    Private Sub butnext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub butnext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butnext.Click
         Dim blnFound As Boolean
         Dim intThisQuesCount As Integer
         Dim intThisQuestionid As Integer
@@ -278,7 +278,7 @@ Partial Public Class frmExam
 
     End Sub
 
-    Private Sub butprev_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub butprev_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butprev.Click
         Dim blnFound As Boolean
         Dim intThisQuesCount As Integer
         Dim intThisQuestionid As Integer
@@ -473,8 +473,9 @@ Partial Public Class frmExam
                         ' The child count fixes the number of answer options: six question fields,
                         ' two fields per option, then entered-by and edited-by, so options =
                         ' (count - 8) / 2. For example, 16 children give 4 options in children 6
-                        ' to 13, with 14 and 15 as the authors. Counts other than the even values
-                        ' 10 to 32 leave intansopt at 0 and no answers read.
+                        ' to 13, with 14 and 15 as the authors; 8 children are a question without
+                        ' options, as the paper bank's are. Counts other than the even values 8 to
+                        ' 32 leave intansopt at 0 and no answers read.
                         If intTotalNodes = 16 Then
 
                             intansopt = 4
@@ -585,6 +586,11 @@ Partial Public Class frmExam
 
                             strenteredby = nodeques.ChildNodes.Item(30).InnerText
                             streditedby = nodeques.ChildNodes.Item(31).InnerText
+
+                        ElseIf intTotalNodes = 8 Then
+
+                            strenteredby = nodeques.ChildNodes.Item(6).InnerText
+                            streditedby = nodeques.ChildNodes.Item(7).InnerText
 
                         ElseIf intTotalNodes = 10 Then
 
@@ -741,7 +747,7 @@ Partial Public Class frmExam
 
     End Function
 
-    Private Sub butsimulator_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub butsimulator_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butsimulator.Click
         Dim tmpForm As frmaudiovideo
         Dim tmpdandform As frmdraganddropimage
 

@@ -31,7 +31,7 @@ Partial Public Class frmExam
         End If
     End Sub
 
-    Private Sub butaudiovideoexpln_Click(sender As Object, e As System.EventArgs)
+    Private Sub butaudiovideoexpln_Click(sender As Object, e As System.EventArgs) Handles butaudiovideoexpln.Click
         Dim myforum As New frmaudiovideo(straudvidexpln)
         myforum.ShowDialog()
     End Sub
