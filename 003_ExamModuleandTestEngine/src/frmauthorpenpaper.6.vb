@@ -207,7 +207,7 @@ Partial Public Class frmauthorpenpaper
     ''' Every early exit therefore means invalid. Only a name of 1 to 50 allowed characters returns
     ''' True.
     ''' </summary>
-    Private Function validate_category(ByVal strcategory As String) As Boolean
+    Friend Shared Function validate_category(ByVal strcategory As String) As Boolean
         Dim flag As Boolean = True
         If strcategory = "" Then
             flag = False
@@ -227,7 +227,7 @@ Partial Public Class frmauthorpenpaper
         End If
         Return flag
     End Function
-    Private Function validate_subcategory(ByVal strsubcategory As String) As Boolean
+    Friend Shared Function validate_subcategory(ByVal strsubcategory As String) As Boolean
         Dim flag As Boolean = True
         If validate_catname(strsubcategory) = False Then
 
@@ -250,7 +250,7 @@ Partial Public Class frmauthorpenpaper
     ''' A" passes and "Unit_2" fails. An empty string returns False because isvalid never becomes
     ''' True.
     ''' </summary>
-    Private Function validate_catname(ByVal strtmpvalue As String) As Boolean
+    Friend Shared Function validate_catname(ByVal strtmpvalue As String) As Boolean
         Dim intctr, ascval As Integer
         Dim tmpstr, strtmporig As String
         Dim flag As Boolean = False
@@ -527,7 +527,7 @@ Partial Public Class frmauthorpenpaper
     ''' A server reply of "1" or "3" returns True and "2" returns False. Any other reply, no
     ''' network, or an exception returns False.
     ''' </summary>
-    Private Function procto_add_category(ByVal strcategory As String, ByVal intmaxscore As Integer, ByVal intpassscore As Integer, ByVal intmustpass As Integer) As Boolean
+    Friend Shared Function procto_add_category(ByVal strcategory As String, ByVal intmaxscore As Integer, ByVal intpassscore As Integer, ByVal intmustpass As Integer) As Boolean
 
         Dim strop As String = "1"
         Dim stresponse As String = ""
@@ -619,7 +619,7 @@ Partial Public Class frmauthorpenpaper
     ''' The server reply and any exception are not reported, so the caller cannot tell whether the
     ''' subcategory was saved.
     ''' </summary>
-    Private Sub procto_save_subcategorydetailsto_server(ByVal strcategory As String, ByVal strsubcategory As String, ByVal intmaxscore As Integer, ByVal intpassscore As Integer, ByVal intmustpass As Integer)
+    Friend Shared Sub procto_save_subcategorydetailsto_server(ByVal strcategory As String, ByVal strsubcategory As String, ByVal intmaxscore As Integer, ByVal intpassscore As Integer, ByVal intmustpass As Integer)
 
         Dim strop As String = "17"
         Dim stresponse As String = ""
