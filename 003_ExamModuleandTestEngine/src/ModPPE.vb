@@ -596,7 +596,7 @@ Module ModPPE
         Next
 
     End Function
-    Private Sub fetch_quscsvfile(ByVal strexname As String)
+    Friend Sub fetch_quscsvfile(ByVal strexname As String)
         Dim candid As String = ""
         Dim respdata As String
         If gstrmode = "1" Then
@@ -681,7 +681,7 @@ Module ModPPE
             GetFile(strfilename, newFile)
         End If
     End Sub
-    Private Function get_quesfrom_csv() As DataTable
+    Friend Function get_quesfrom_csv() As DataTable
         Dim dtnewques As New DataTable
         Dim excelconnString As String
         Dim ftpfile As String = App_path() & "\" & "Questions.csv"
