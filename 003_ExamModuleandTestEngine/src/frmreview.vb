@@ -1,7 +1,12 @@
 Imports System.Data.OleDb
 Public Class frmreview
+    ''' <summary>
+    ''' "PPE" reviews the server (paper) bank of frmauthorpenpaper; no type, the local bank of Frmauthor.
+    ''' </summary>
+    Dim strreviewtype As String
     Public Sub New(Optional ByVal strtype As String = "")
         InitializeComponent()
+        strreviewtype = strtype
     End Sub
     ''' <summary>
     ''' Only a user close reopens the author screen. Other close reasons let the form close without
@@ -11,8 +16,13 @@ Public Class frmreview
         Dim closeflag As Boolean = e.Cancel
         Select Case e.CloseReason
             Case CloseReason.UserClosing
-                Dim ObjauthorForm As New Frmauthor
-                ObjauthorForm.Show()
+                If strreviewtype = "PPE" Then
+                    Dim objpaperauthor As New frmauthorpenpaper
+                    objpaperauthor.Show()
+                Else
+                    Dim ObjauthorForm As New Frmauthor
+                    ObjauthorForm.Show()
+                End If
                 Me.Dispose()
                 e.Cancel = closeflag
                 Exit Sub
@@ -38,8 +48,31 @@ Public Class frmreview
         End While
         drdqueslist.Close()
     End Sub
+    ''' <summary>
+    ''' The server bank's list is the Review.xml that AuthorExamOperations op 12 has the server write
+    ''' (frmauthorpenpaper.fetch_quesdetfor_review): QuestionList/Question, children qid and qname
+    ''' first. Deleting and editing from this list work on the local bank only.
+    ''' </summary>
+    Private Sub display_serverquesdet()
+        Dim doc As New System.Xml.XmlDocument
+        butdelete.Visible = False
+        butdeleteall.Visible = False
+        lblclickres.Visible = False
+        Try
+            doc.Load(gserverurl & "/User" & IIf(gstrmode = "1", gstrcandid, gstradminid) & "_" & gfoldername & "/Review.xml")
+            For Each node As System.Xml.XmlNode In doc.SelectNodes("QuestionList/Question")
+                dgreview.Rows.Add(node.ChildNodes(0).InnerText, node.ChildNodes(1).InnerText)
+            Next
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
     Private Sub frmreview_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        display_quesdet()
+        If strreviewtype = "PPE" Then
+            display_serverquesdet()
+        Else
+            display_quesdet()
+        End If
     End Sub
     Private Sub butclose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butclose.Click
         Me.Close()
@@ -309,6 +342,7 @@ Public Class frmreview
         Dim intqid As Integer
         Dim strreview_qtype As String
 
+        If strreviewtype = "PPE" Then Exit Sub
         intqid = dgreview.CurrentRow.Cells(0).Value
         ' Getting the question type
         cmdtogettypeques = New OleDbCommand("SELECT QType FROM Questions where QId = " & intqid, con)
