@@ -32,6 +32,7 @@ Partial Class frmpaperconf
         Me.txtmaxscore = New System.Windows.Forms.TextBox()
         Me.lblnumofsec = New System.Windows.Forms.Label()
         Me.txtmaxtime = New System.Windows.Forms.TextBox()
+        Me.txtnoofsections = New System.Windows.Forms.TextBox()
         Me.lblsubname = New System.Windows.Forms.Label()
         Me.lblmaxtime = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
@@ -112,6 +113,7 @@ Partial Class frmpaperconf
         Me.panelexamconf.Controls.Add(Me.txtmaxscore)
         Me.panelexamconf.Controls.Add(Me.lblnumofsec)
         Me.panelexamconf.Controls.Add(Me.txtmaxtime)
+        Me.panelexamconf.Controls.Add(Me.txtnoofsections)
         Me.panelexamconf.Controls.Add(Me.lblsubname)
         Me.panelexamconf.Controls.Add(Me.lblmaxtime)
         Me.panelexamconf.Controls.Add(Me.Label2)
@@ -284,6 +286,14 @@ Partial Class frmpaperconf
         Me.txtmaxtime.Size = New System.Drawing.Size(180, 27)
         Me.txtmaxtime.TabIndex = 5
         Me.ToolTip1.SetToolTip(Me.txtmaxtime, "Allows to set Maximum" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "time for the exam." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10))
+        '
+        'txtnoofsections
+        '
+        Me.txtnoofsections.Font = New System.Drawing.Font("Segoe UI", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtnoofsections.Location = New System.Drawing.Point(445, 45)
+        Me.txtnoofsections.Name = "txtnoofsections"
+        Me.txtnoofsections.Size = New System.Drawing.Size(180, 27)
+        Me.txtnoofsections.TabIndex = 26
         '
         'lblsubname
         '
