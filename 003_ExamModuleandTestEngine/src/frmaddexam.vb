@@ -512,7 +512,7 @@ Public Class frmaddexam
         End If
 
         Dim retbol As Boolean
-        Dim version As String = "http://updates.vendor.example/CBTUpdates/Author.xml"
+        Dim version As String = My.Settings.updatesurl
         Dim xmlversion As String
         Dim xmlmessage As String
         Dim serverversion As String

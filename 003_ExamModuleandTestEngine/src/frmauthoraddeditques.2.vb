@@ -63,7 +63,7 @@ Partial Public Class frmauthoraddeditques
             File.Delete(outfile)
         End If
 
-        Dim infile As String = "https://updates.example/LaasUpdates/Author.xml"
+        Dim infile As String = My.Settings.updatesurl
         Dim VerNo As String = ""
         Dim DwLn As String = ""
         Dim curversion As String = My.Application.Info.Version.ToString()

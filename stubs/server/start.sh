@@ -1,8 +1,8 @@
 #!/bin/bash
 # Starts the stand-in for the exam server (server.py: the HTTP web service on 127.0.0.1:80, and FTP on 127.0.0.1:21
 # through Debian's python3-pyftpdlib), creates an admin and an author through the register ops and their activation
-# links, gives the author an exam with two questions, and writes the program's server settings (config.inc and
-# ftplogin.enc).
+# links, gives the author an exam with two questions, serves the update check's Author.xml, and writes the program's
+# server settings (config.inc and ftplogin.enc).
 # Usage (as root: ports 80/21, /etc/hosts, /usr/share): start.sh [storage root, default /tmp/examserver]
 # Prints KEY=value lines (a shell can eval them) and how to start the program as the author.
 FTP_USER=examftp
@@ -77,6 +77,12 @@ if [ -n "$EXAM_NAME" ]; then   # the author's menus need an exam; only an admin'
         done
     fi
 fi
+
+# Help > Check for Updates reads Author.xml (setting updatesurl): a version newer than the program's (Version in its
+# vbproj) and the link of the installer, which is a plain stand-in file here (no installer of the program can be had).
+printf '<Author><version>2.1.0.1</version><message>Version 2.1.0.1</message><link>%s/AuthorSetup.exe</link></Author>\n' \
+    "$SERVER_URL" >"$ROOT/public_html/laas/Author.xml"
+echo "stand-in for the installer of the program's update (Help > Check for Updates downloads it)" >"$ROOT/public_html/laas/AuthorSetup.exe"
 
 b64() { printf %s "$1" | base64 -w0; echo; }
 mkdir -p "$PROGRAMDATA"

@@ -51,6 +51,14 @@ Namespace My
                 Return CType(Me("defaultserverurl"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://www.examserver.test/laas/Author.xml")> _
+        Public ReadOnly Property updatesurl() As String
+            Get
+                Return CType(Me("updatesurl"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
