@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Data.OleDb
-Module Modcon
+' Public: part 002 compiles this file as its own Modcon, and Frmauthor's Preview sets that copy's globals.
+Public Module Modcon
     ''' <summary>
     ''' con is the one shared connection. procto_accdatabase opens it, and the id shifts and the
     ''' category lookup run on it.
@@ -449,7 +450,7 @@ Module Modcon
     End Sub
 
     ' Posts strpost to a page of the server and returns its reply.
-    Private Function functoret_serverreply(ByVal strpage As String, ByVal strpost As String) As String
+    Public Function functoret_serverreply(ByVal strpage As String, ByVal strpost As String) As String
         Dim request As Net.HttpWebRequest = Net.WebRequest.Create(New Uri(gserverurl & "/" & strpage))
         Dim byteData As Byte() = Text.Encoding.UTF8.GetBytes(strpost)
         request.Method = "POST"
