@@ -11,6 +11,7 @@ Public Class UpdateTests
     Private ReadOnly bytservedxml As Byte()   ' the start script's Author.xml, served again after each test
 
     Public Sub New()
+        Net.ServicePointManager.DefaultConnectionLimit = 9999   ' as frmmain sets it at the start
         If File.Exists(strservedxml) Then bytservedxml = File.ReadAllBytes(strservedxml)
     End Sub
 
@@ -23,7 +24,8 @@ Public Class UpdateTests
                           "</message><link>" & strlink & "</link></Author>")
     End Sub
 
-    ' The served version is the program's own as the hubs read it (My.Application.Info), moved by a step in its first or last part.
+    ' The served version is the program's own (its vbproj's Version, which the hubs read from My.Application.Info), moved by a
+    ' step in its first or last part.
     <Theory>
     <InlineData(GetType(frmaddexam), 0, 1, True)>
     <InlineData(GetType(frmaddexam), 0, 0, False)>
@@ -32,7 +34,7 @@ Public Class UpdateTests
     <InlineData(GetType(frmauthoraddeditques), 0, 0, False)>
     <InlineData(GetType(frmauthoraddeditques), -1, 0, False)>
     Public Sub CheckForUpdatesOffersOnlyANewerVersion(ByVal typhub As Type, ByVal intmajorstep As Integer, ByVal intrevisionstep As Integer, ByVal blnoffered As Boolean)
-        Dim v As Version = Global.ExamModuleandTestEngine.My.MyProject.Application.Info.Version
+        Dim v As Version = typhub.Assembly.GetName().Version
         ServeAuthorXml((v.Major + intmajorstep) & "." & v.Minor & "." & v.Build & "." & (v.Revision + intrevisionstep), "http://www.examserver.test/laas/i9_setup.exe")
         Modcon.DwLink = ""
         Using frmhub As Form = CType(Activator.CreateInstance(typhub), Form)
