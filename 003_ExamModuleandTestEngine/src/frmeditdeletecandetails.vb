@@ -22,8 +22,6 @@ Public Class frmeditdeletecandetails
         If gstrmode = "2" Then
             lblcurserver.Text = "Currently using: " + functo_display_domainname()
         End If
-        ' The server has no op that deletes a candidate.
-        butdelete.Visible = (gstrmode = "1")
         populate_canddetails()
     End Sub
 
@@ -90,9 +88,6 @@ Public Class frmeditdeletecandetails
         Me.Dispose()
     End Sub
 
-    ''' <summary>
-    ''' Mode 1 only (see Load).
-    ''' </summary>
     Private Sub butdelete_Click(sender As Object, e As EventArgs) Handles butdelete.Click
         Dim j As Integer
         Dim intcandid As Integer
@@ -109,9 +104,22 @@ Public Class frmeditdeletecandetails
             Exit Sub
         End If
         intcandid = CInt(dgeditreuseract.Rows(j).Cells(0).Tag)
+        If gstrmode = "1" Then
+            functoret_authordbrows("delete from Cand_Details where candid=?", intcandid)
+            functoret_authordbrows("delete from Tbl_Examgrouplink where typeid='cg' and candid=?", intcandid)
+        ElseIf gstrmode = "2" Then
+            ' The server drops the candidate's class links with him.
+            Try
+                If functoret_serverreply("AuthorCandOperations.php", "&op=4&candidateid=" & gstrcandid & "&candid=" & intcandid & "&as=" & gstrmode & "&adminid=" & gstradminid) <> "2" Then
+                    MsgBox("Could not delete", MsgBoxStyle.Information, "Delete candidate")
+                    Exit Sub
+                End If
+            Catch ex As Exception
+                MsgBox(ex.Message)
+                Exit Sub
+            End Try
+        End If
         dgeditreuseract.Rows.RemoveAt(j)
-        functoret_authordbrows("delete from Cand_Details where candid=?", intcandid)
-        functoret_authordbrows("delete from Tbl_Examgrouplink where typeid='cg' and candid=?", intcandid)
         MsgBox("Candidate deleted successfully", MsgBoxStyle.Information, "Delete candidate")
     End Sub
 

@@ -28,8 +28,6 @@ Public Class frmeditdeletegroupdetails
         If gstrmode = "2" Then
             lblcurserver.Text = "Currently using: " + functo_display_domainname()
         End If
-        ' The server has no op that renames a class.
-        butedit.Visible = (gstrmode = "1")
         populate_groupdetails()
     End Sub
 

@@ -117,10 +117,28 @@ Public Class frmgroupdetails
     End Function
 
     ''' <summary>
-    ''' Mode 1 only: the server has no op that renames a class, so frmeditdeletegroupdetails offers no Edit there.
-    ''' Candidates are linked to their group by its name, so the links are renamed too.
+    ''' Candidates are linked to their group by its name, so the links are renamed too (in mode 2 by the server).
     ''' </summary>
     Private Function update_groupdetails() As Boolean
+        If gstrmode = "2" Then
+            Dim strreply As String
+            Try
+                strreply = functoret_serverreply("AuthorCandOperations.php", "&op=5&candidateid=" & gstrcandid & "&groupname=" & strtemptext &
+                                                 "&newname=" & txtgroupname.Text & "&as=" & gstrmode & "&adminid=" & gstradminid)
+            Catch ex As Exception
+                MsgBox(ex.Message)
+                Return False
+            End Try
+            If strreply = "1" Then
+                MsgBox("New class name already exist", MsgBoxStyle.Information, lbltemptext.Text)
+                Return False
+            ElseIf strreply <> "3" Then
+                MsgBox("Could not update", MsgBoxStyle.Information, lbltemptext.Text)
+                Return False
+            End If
+            MsgBox("Class name updated successfully", MsgBoxStyle.Information, lbltemptext.Text)
+            Return True
+        End If
         If functoret_authordbrows("select groupid from group_details where groupname=?", txtgroupname.Text).Rows.Count > 0 Then
             MsgBox("New group name already exist", MsgBoxStyle.Information, lbltemptext.Text)
             Return False

@@ -603,7 +603,7 @@ def author_cand_operations(p):
     op = p.get('op')
     oid = owner_of(p.get('candidateid', ''), p.get('adminid', ''))
     if oid is None:
-        return {'3': '0', '6': '1', '10': '1', '18': '0'}.get(op, '2')
+        return {'3': '0', '4': '1', '6': '1', '10': '1', '18': '0'}.get(op, '2')
     if op in ('1', '15'):
         c = q1('select * from cands where owner=? and lower(email)=lower(?)', oid, p.get('candemailid', ''))
         vals = (p.get('candname', ''), p.get('candemailid', ''), encode(p.get('candpasswd', '')), p.get('userid', ''),
@@ -620,6 +620,13 @@ def author_cand_operations(p):
     if op == '3':
         c = q1('select id from cands where owner=? and lower(email)=lower(?)', oid, p.get('candidatemailid', ''))
         return str(c[0]) if c else '0'
+    if op == '4':  # delete a candidate and his class links (frmeditdeletecandetails): "1" not found; "2" deleted
+        c = q1('select id from cands where owner=? and id=?', oid, num(p.get('candid')))
+        if not c:
+            return '1'
+        ex("delete from glinks where owner=? and typeid='cg' and candid=?", oid, str(c[0]))
+        ex('delete from cands where id=?', c[0])
+        return '2'
     if op == '6':
         rows = q('select * from cands where owner=? order by id', oid)
         if not rows:
@@ -636,6 +643,15 @@ def author_cand_operations(p):
     if op == '10':
         rows = q('select name from groups where owner=? order by id', oid)
         return lst(r[0] for r in rows) if rows else '1'
+    if op == '5':  # rename a class (frmgroupdetails), codes as AuthorOpScript op=5; its sections follow by id
+        g, new = q1('select id from groups where owner=? and name=?', oid, p.get('groupname', '')), p.get('newname', '')
+        if not g:
+            return '2'
+        if q1('select 1 from groups where owner=? and name=?', oid, new):
+            return '1'
+        ex('update groups set name=? where id=?', new, g[0])
+        ex('update glinks set groupname=? where owner=? and groupname=?', new, oid, p.get('groupname', ''))
+        return '3'
     if op == '8':
         if p.get('typeid') == 'lg':  # content module assigned to a class that has candidates
             return '1' if q1("select 1 from glinks l where l.owner=? and l.typeid='lg' and l.examname=? and exists "

@@ -147,7 +147,7 @@ Public Class CandidateGroupTests
     End Sub
 
     <Fact>
-    Public Sub Mode2ClassIsAddedAndDeletedOnTheServer()
+    Public Sub Mode2ClassIsAddedRenamedAndDeletedOnTheServer()
         StartMode2()
         Dim strclass As String = "t6 " & Guid.NewGuid().ToString("N").Substring(0, 8)
         AddGroup(strclass)
@@ -155,31 +155,43 @@ Public Class CandidateGroupTests
 
         Dim frmlist As New frmeditdeletegroupdetails
         frmlist.Show()
-        ' The server has no op that renames a class.
-        Assert.False(frmlist.butedit.Visible)
         SelectRow(frmlist.dgeditreuseract, 1, strclass)
+        frmlist.butedit.PerformClick()
+        Dim frmedit = OpenForm(Of frmgroupdetails)()
+        Assert.Equal(strclass, frmedit.txtgroupname.Text)
+        frmedit.txtgroupname.Text = strclass & "B"
+        frmedit.butok.PerformClick()
+        Assert.Contains("Class name updated successfully", answerer.Texts)
+        Assert.Contains(strclass & "B", Modcon.functoret_groupnames())
+        Assert.DoesNotContain(strclass, Modcon.functoret_groupnames())
+
+        frmlist = New frmeditdeletegroupdetails
+        frmlist.Show()
+        SelectRow(frmlist.dgeditreuseract, 1, strclass & "B")
         frmlist.butdelete.PerformClick()
         Assert.Contains("Group Name deleted sucessfully", answerer.Texts)
-        Assert.DoesNotContain(strclass, Modcon.functoret_groupnames())
+        Assert.DoesNotContain(strclass & "B", Modcon.functoret_groupnames())
     End Sub
 
     <Fact>
-    Public Sub Mode2CandidateIsAddedToAClassAndEditedOnTheServer()
+    Public Sub Mode2CandidateIsAddedToAClassEditedAndDeletedOnTheServer()
         StartMode2()
         Dim strid As String = Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim strclass As String = "t6 " & strid
         Dim stremail As String = "t6" & strid & "@example.com"
         AddGroup(strclass)
         AddCandidate("T6 Candidate", stremail, strclass)
-        Dim strcandid As String = Modcon.functoret_serverreply("AuthorCandOperations.php", "&op=3&candidatemailid=" & stremail &
-                                  "&candidateid=" & Modcon.gstrcandid & "&as=2&adminid=" & Modcon.gstradminid)
+        ' The candidate's id on the server ("0" none) and his class link ("1" linked).
+        Dim candidateof = Function() Modcon.functoret_serverreply("AuthorCandOperations.php", "&op=3&candidatemailid=" & stremail &
+                                     "&candidateid=" & Modcon.gstrcandid & "&as=2&adminid=" & Modcon.gstradminid)
+        Dim strcandid As String = candidateof()
+        Dim linkof = Function() Modcon.functoret_serverreply("AuthorCandOperations.php", "&op=13&typeid=cg&candid=" & strcandid & "&groupname=" & strclass &
+                                "&sectionname=&subsectionname=&candidateid=" & Modcon.gstrcandid & "&as=2&adminid=" & Modcon.gstradminid)
         Assert.NotEqual("0", strcandid)
-        Assert.Equal("1", Modcon.functoret_serverreply("AuthorCandOperations.php", "&op=13&typeid=cg&candid=" & strcandid & "&groupname=" & strclass &
-                     "&sectionname=&subsectionname=&candidateid=" & Modcon.gstrcandid & "&as=2&adminid=" & Modcon.gstradminid))
+        Assert.Equal("1", linkof())
 
         Dim frmlist As New frmeditdeletecandetails
         frmlist.Show()
-        Assert.False(frmlist.butdelete.Visible)
         SelectRow(frmlist.dgeditreuseract, 2, stremail)
         frmlist.butedit.PerformClick()
         Dim frmedit = OpenForm(Of frmcandidatedetails)()
@@ -197,6 +209,13 @@ Public Class CandidateGroupTests
         frmgroups.butdelete.PerformClick()
         Assert.Contains("Candidates are there in this class, it cannot be deleted", answerer.Texts)
         Assert.Contains(strclass, Modcon.functoret_groupnames())
+
+        ' Deleted with his class link.
+        SelectRow(frmlist.dgeditreuseract, 2, stremail)
+        frmlist.butdelete.PerformClick()
+        Assert.Contains("Candidate deleted successfully", answerer.Texts)
+        Assert.Equal("0", candidateof())
+        Assert.Equal("0", linkof())
     End Sub
 End Class
 
