@@ -1,12 +1,10 @@
-Imports System.Reflection
-
 ' The candidate and class/group screens driven through their own buttons: mode 1 against the author database of the
 ' test output (imagefiles\author_db.mdb), mode 2 against the server stand-in (stubs/server, started by .ci/run).
-' Needs DISPLAY. The screens' message boxes are answered by MessageBoxAnswerer.
+' Needs DISPLAY. The screens' message boxes are answered by DialogAnswerer.
 Public Class CandidateGroupTests
     Implements IDisposable
 
-    Private ReadOnly answerer As New MessageBoxAnswerer()
+    Private ReadOnly answerer As New DialogAnswerer()
 
     Public Sub Dispose() Implements IDisposable.Dispose
         answerer.Dispose()
@@ -82,7 +80,7 @@ Public Class CandidateGroupTests
         frmedit.txtgroupname.Text = "t6 Group B"
         frmedit.butok.PerformClick()
         Assert.Equal({"1|t6 Group B"}, Mode1Rows("select groupid,groupname from group_details"))
-        Assert.Contains("Group name updated successfully", answerer.Texts)
+        Assert.Contains("Group name updated successfully", answerer.Messages)
 
         frmlist = New frmeditdeletegroupdetails
         frmlist.Show()
@@ -118,7 +116,7 @@ Public Class CandidateGroupTests
         frmgroups.Show()
         SelectRow(frmgroups.dgeditreuseract, 1, "t6 Group")
         frmgroups.butdelete.PerformClick()
-        Assert.Contains("Candidates are there in this group, it cannot be deleted", answerer.Texts)
+        Assert.Contains("Candidates are there in this group, it cannot be deleted", answerer.Messages)
         Assert.Single(Mode1Rows("select groupid from group_details"))
 
         SelectRow(frmlist.dgeditreuseract, 2, "t6cand@example.com")
@@ -134,7 +132,7 @@ Public Class CandidateGroupTests
         StartMode1()
         AddGroup("t6 Group")
         AddCandidate(strname, stremail, "t6 Group")
-        Assert.Contains(strmessage, answerer.Texts)
+        Assert.Contains(strmessage, answerer.Messages)
         Assert.Empty(Mode1Rows("select candid from Cand_Details"))
     End Sub
 
@@ -142,7 +140,7 @@ Public Class CandidateGroupTests
     Public Sub GroupWithoutNameIsRefused()
         StartMode1()
         AddGroup("")
-        Assert.Contains("Group Name cannot be blank", answerer.Texts)
+        Assert.Contains("Group Name cannot be blank", answerer.Messages)
         Assert.Empty(Mode1Rows("select groupid from group_details"))
     End Sub
 
@@ -161,7 +159,7 @@ Public Class CandidateGroupTests
         Assert.Equal(strclass, frmedit.txtgroupname.Text)
         frmedit.txtgroupname.Text = strclass & "B"
         frmedit.butok.PerformClick()
-        Assert.Contains("Class name updated successfully", answerer.Texts)
+        Assert.Contains("Class name updated successfully", answerer.Messages)
         Assert.Contains(strclass & "B", Modcon.functoret_groupnames())
         Assert.DoesNotContain(strclass, Modcon.functoret_groupnames())
 
@@ -169,7 +167,7 @@ Public Class CandidateGroupTests
         frmlist.Show()
         SelectRow(frmlist.dgeditreuseract, 1, strclass & "B")
         frmlist.butdelete.PerformClick()
-        Assert.Contains("Group Name deleted sucessfully", answerer.Texts)
+        Assert.Contains("Group Name deleted sucessfully", answerer.Messages)
         Assert.DoesNotContain(strclass & "B", Modcon.functoret_groupnames())
     End Sub
 
@@ -207,43 +205,14 @@ Public Class CandidateGroupTests
         frmgroups.Show()
         SelectRow(frmgroups.dgeditreuseract, 1, strclass)
         frmgroups.butdelete.PerformClick()
-        Assert.Contains("Candidates are there in this class, it cannot be deleted", answerer.Texts)
+        Assert.Contains("Candidates are there in this class, it cannot be deleted", answerer.Messages)
         Assert.Contains(strclass, Modcon.functoret_groupnames())
 
         ' Deleted with his class link.
         SelectRow(frmlist.dgeditreuseract, 2, stremail)
         frmlist.butdelete.PerformClick()
-        Assert.Contains("Candidate deleted successfully", answerer.Texts)
+        Assert.Contains("Candidate deleted successfully", answerer.Messages)
         Assert.Equal("0", candidateof())
         Assert.Equal("0", linkof())
-    End Sub
-End Class
-
-' Answers the message boxes that a screen shows while its code runs on the test thread: each box's text is kept in
-' Texts and the box is closed with Yes where it asks, else OK. A WinForms timer of the test thread ticks inside the
-' message box's own loop.
-Friend Class MessageBoxAnswerer
-    Implements IDisposable
-
-    Public ReadOnly Texts As New List(Of String)
-    Private WithEvents tmranswer As New Timer With {.Interval = 100}
-
-    Public Sub New()
-        tmranswer.Start()
-    End Sub
-
-    Private Sub tmranswer_Tick(sender As Object, e As EventArgs) Handles tmranswer.Tick
-        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If frm.GetType().Name = "MessageBoxForm" AndAlso frm.Visible Then
-                Texts.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
-                Dim buttons = frm.Controls.OfType(Of Button)().ToList()
-                Dim butanswer = If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes"), buttons.First(Function(b) b.Text.Replace("&", "") = "OK"))
-                butanswer.PerformClick()
-            End If
-        Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        tmranswer.Dispose()
     End Sub
 End Class

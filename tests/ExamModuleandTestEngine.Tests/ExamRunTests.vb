@@ -40,19 +40,6 @@ Public Class ExamRunTests
         End Using
     End Function
 
-    ' Runs actcode as the user would answer its message boxes: each one is closed once shown.
-    Private Shared Sub procto_answermessages(ByVal actcode As Action)
-        Using tmrclose As New Timer With {.Interval = 300}
-            AddHandler tmrclose.Tick, Sub()
-                                          For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                              If frm.GetType().Name = "MessageBoxForm" Then frm.Close()
-                                          Next
-                                      End Sub
-            tmrclose.Start()
-            actcode()
-        End Using
-    End Sub
-
     Private Shared Function functoret_openform(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T)().Single(Function(frm) Not frm.IsDisposed)
     End Function
@@ -77,7 +64,7 @@ Public Class ExamRunTests
         Dim frmselect As New frmselnumques("online")
         frmselect.Show()
         Assert.Equal("6", frmselect.txtnoofques.Text)
-        procto_answermessages(Sub() frmselect.butnext.PerformClick())
+        CloseDialogs(Sub() frmselect.butnext.PerformClick())
         Dim frmrun As frmExam = functoret_openform(Of frmExam)()
         Try
             Assert.Equal("1 of 6", frmrun.lblqidslno.Text)
@@ -126,15 +113,15 @@ Public Class ExamRunTests
             frmcat.Show()
             frmcat.txtcategory.Text = strcategory
             frmcat.txtcatmaxscore.Text = "20"
-            procto_answermessages(Sub() frmcat.butaddcat.PerformClick())
+            CloseDialogs(Sub() frmcat.butaddcat.PerformClick())
             Assert.Contains(strcategory, frmcat.lstcategory.Items.Cast(Of String)())
             Assert.Equal(strcategory, frmcat.cbocategory.Text)
             frmcat.txtsubcategory.Text = "Sub one"
-            procto_answermessages(Sub() frmcat.butaddsubcat.PerformClick())
+            CloseDialogs(Sub() frmcat.butaddsubcat.PerformClick())
             Assert.Equal({"Sub one"}, frmcat.lstsubcategory.Items.Cast(Of String)())
             ' A name already listed is not sent again, and the list stays as it was.
             frmcat.txtcategory.Text = strcategory.ToUpper()
-            procto_answermessages(Sub() frmcat.butaddcat.PerformClick())
+            CloseDialogs(Sub() frmcat.butaddcat.PerformClick())
             Assert.Equal(1, frmcat.lstcategory.Items.Cast(Of String)().Count(Function(str) str.ToUpper() = strcategory.ToUpper()))
         End Using
         Assert.Contains(strcategory & "#", functoret_reply("AuthorExamOperations.php", "op=4&as=1"))
@@ -149,7 +136,7 @@ Public Class ExamRunTests
         Using frmdup As New frmremoveduplicateques("PPE")
             frmdup.Show()
             Assert.Equal({"3", "4"}, frmdup.dgduplicates.Rows.Cast(Of DataGridViewRow)().Select(Function(row) CStr(row.Cells(0).Value)))
-            procto_answermessages(Sub() frmdup.butdelete.PerformClick())
+            CloseDialogs(Sub() frmdup.butdelete.PerformClick())
             Assert.Equal(0, frmdup.dgduplicates.Rows.Count)
             Assert.False(frmdup.butdelete.Enabled)
         End Using
@@ -167,7 +154,7 @@ Public Class ExamRunTests
             functoret_reply("PaperExamScripts.php", "as=1&op=4&qname=" & strques & "&qtype=S&exhibit=NA&grade=1&catid=General&expln=NA&subcatid=NA&subqtype=NA&dlevel=NA")
         Next
         Dim frmhub As New frmauthorpenpaper()
-        procto_answermessages(Sub() frmhub.Show())
+        CloseDialogs(Sub() frmhub.Show())
         frmhub.butreview.PerformClick()
         Dim frmrev As frmreview = functoret_openform(Of frmreview)()
         Try

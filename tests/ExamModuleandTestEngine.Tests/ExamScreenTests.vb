@@ -112,7 +112,7 @@ Public Class ExamScreenTests
         Dim frmpass As New frmpassword("imp", Path.Combine(strdest, "i5t Chemistry.auth"))
         frmpass.Show()
         frmpass.txtpassword.Text = strtyped
-        Dim strshown As String = ClickAndCloseMessage(frmpass.butok)
+        Dim strshown As String = CloseDialogs(Sub() frmpass.butok.PerformClick()).LastOrDefault()
         Assert.Contains("password", strshown)
         Assert.False(Directory.Exists(App_path() & "/i5t Chemistry"))
         frmpass.Dispose()
@@ -125,25 +125,5 @@ Public Class ExamScreenTests
             sqlite.Open()
             Return New SQLiteCommand(strsql, sqlite).ExecuteScalar()
         End Using
-    End Function
-
-    ' Clicks butclick and closes the message box it shows (Mono's MessageBoxForm); returns the message.
-    Private Function ClickAndCloseMessage(ByVal butclick As Button) As String
-        Dim fldtext As FieldInfo = GetType(Form).Assembly.GetType("System.Windows.Forms.MessageBox+MessageBoxForm").GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim strmessage As String = ""
-        Dim tmr As New Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 For Each frm As Form In Application.OpenForms
-                                     If frm.GetType() Is fldtext.DeclaringType Then
-                                         strmessage = fldtext.GetValue(frm)
-                                         frm.Close()
-                                         Exit For
-                                     End If
-                                 Next
-                             End Sub
-        tmr.Start()
-        butclick.PerformClick()
-        tmr.Dispose()
-        Return strmessage
     End Function
 End Class

@@ -59,26 +59,15 @@ Public Class Mode2JobTests
         Return stradmin
     End Function
 
-    ' A call as start.sh makes it (curl --data-urlencode), for the data a test starts from.
-    Private Shared Function Post(ByVal strpage As String, ByVal ParamArray strfields() As String) As String
-        Dim values As New Specialized.NameValueCollection
-        For Each strfield In strfields
-            values.Add(Split(strfield, "=", 2)(0), Split(strfield, "=", 2)(1))
+    ' NewAuthor("PPE"), whose paper exam has two questions of 2 marks each. Returns the admin's id.
+    Private Function NewPaperAuthor() As String
+        Dim stradmin As String = NewAuthor("PPE")
+        For Each strques In {"State Newton's first law.", "Name the three states of matter."}
+            Post("PaperExamScripts.php", "op=4", "as=1", "candidateid=" & stradmin, "examname=" & strexam, "qname=" & strques, "qtype=S", "subqtype=NA",
+                 "dlevel=NA", "exhibit=NA", "grade=2", "catid=i10 Cat", "expln=NA", "subcatid=NA")
         Next
-        Using client As New WebClient()
-            Return Text.Encoding.UTF8.GetString(client.UploadValues(Modcon.gserverurl & "/" & strpage, values))
-        End Using
+        Return stradmin
     End Function
-
-    ' A file put into the admin's storage by FTP, as the candidate side and the program's uploads put them.
-    Private Shared Sub FtpUpload(ByVal strpath As String, ByVal bytfile() As Byte)
-        Dim ftpRequest As FtpWebRequest = CType(WebRequest.Create(modexportexam.functoretfinalftppath() & "/" & strpath), FtpWebRequest)
-        ftpRequest.Credentials = New NetworkCredential(Modcon.gstrserusername, Modcon.gstrserpasswd)
-        ftpRequest.Method = WebRequestMethods.Ftp.UploadFile
-        Using strm As Stream = ftpRequest.GetRequestStream()
-            strm.Write(bytfile, 0, bytfile.Length)
-        End Using
-    End Sub
 
     ' A one-page PDF holding strtext.
     Private Shared Function PdfOf(ByVal strtext As String) As Byte()
@@ -99,29 +88,6 @@ Public Class Mode2JobTests
         Next
         sbpdf.Append("trailer" & vbLf & "<< /Size 6 /Root 1 0 R >>" & vbLf & "startxref" & vbLf & intxref & vbLf & "%%EOF" & vbLf)
         Return Text.Encoding.ASCII.GetBytes(sbpdf.ToString())
-    End Function
-
-    ' Runs job and closes the message boxes and the error log (frmexcelfileerrorlog) it shows; returns their texts.
-    Private Shared Function CloseDialogs(ByVal job As Action) As List(Of String)
-        Dim typmsgbox As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.MessageBox+MessageBoxForm")
-        Dim fldtext As FieldInfo = typmsgbox.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim lsttexts As New List(Of String)
-        Using tmr As New Timer With {.Interval = 100}
-            AddHandler tmr.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-                                         If frm.GetType() Is typmsgbox Then
-                                             lsttexts.Add(fldtext.GetValue(frm))
-                                             frm.Close()
-                                         ElseIf TypeOf frm Is frmexcelfileerrorlog Then
-                                             lsttexts.Add(DirectCast(frm, frmexcelfileerrorlog).txtlog.Text)
-                                             frm.Close()
-                                         End If
-                                     Next
-                                 End Sub
-            tmr.Start()
-            job()
-        End Using
-        Return lsttexts
     End Function
 
     Private Shared Function CallPrivate(ByVal obj As Object, ByVal strmethod As String, ByVal ParamArray args() As Object) As Object
@@ -210,11 +176,7 @@ Public Class Mode2JobTests
     ' Update & Close, are what the screen shows when it opens again.
     <Fact>
     Public Sub PaperExamConfigurationIsReadBackAsSaved()
-        Dim stradmin As String = NewAuthor("PPE")
-        For Each strques In {"State Newton's first law.", "Name the three states of matter."}
-            Post("PaperExamScripts.php", "op=4", "as=1", "candidateid=" & stradmin, "examname=" & strexam, "qname=" & strques, "qtype=S", "subqtype=NA",
-                 "dlevel=NA", "exhibit=NA", "grade=2", "catid=i10 Cat", "expln=NA", "subcatid=NA")
-        Next
+        NewPaperAuthor()
         Dim frmconf As New frmpaperconf
         frmconf.Show()
         frmconf.txtexamtitle.Text = "i10 Midterm"
@@ -250,11 +212,7 @@ Public Class Mode2JobTests
     ' questions as <exam>_questpaper.html, and frmgenquespdf turns it into <exam>_questpaper.pdf.
     <Fact>
     Public Sub GenerateQuestionPaperWritesItsHtmlAndPdf()
-        Dim stradmin As String = NewAuthor("PPE")
-        For Each strques In {"State Newton's first law.", "Name the three states of matter."}
-            Post("PaperExamScripts.php", "op=4", "as=1", "candidateid=" & stradmin, "examname=" & strexam, "qname=" & strques, "qtype=S", "subqtype=NA",
-                 "dlevel=NA", "exhibit=NA", "grade=2", "catid=i10 Cat", "expln=NA", "subcatid=NA")
-        Next
+        Dim stradmin As String = NewPaperAuthor()
         Dim strfolder As String = "User" & stradmin & "_" & strexam
         ' The three files frmpaperconf saves (Update & Close), as it writes them.
         FtpUpload(strfolder & "/exampaperconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><ExamDet><examname>" & strexam & "</examname>" &

@@ -30,17 +30,6 @@ Public Class ServerTests
         modexportexam.checkfor_ftploginfile()
     End Sub
 
-    ' A call as start.sh makes it (curl --data-urlencode), for the data a test starts from.
-    Private Shared Function Post(ByVal strpage As String, ByVal ParamArray strfields() As String) As String
-        Dim values As New Specialized.NameValueCollection
-        For Each strfield In strfields
-            values.Add(Split(strfield, "=", 2)(0), Split(strfield, "=", 2)(1))
-        Next
-        Using client As New WebClient()
-            Return Text.Encoding.UTF8.GetString(client.UploadValues(Modcon.gserverurl & "/" & strpage, values))
-        End Using
-    End Function
-
     ' An admin (no admin given) or an author of stradmin, through the register ops; returns the account's id.
     Private Shared Function Register(ByVal strmail As String, ByVal stradmin As String) As String
         If stradmin Is Nothing Then
@@ -51,17 +40,6 @@ Public Class ServerTests
              "authpasswd=pw", "dlink=" & Modcon.gserverurl, "type=auth", "examiner=Yes")
         Return Post("AuthorCreatedb.php", "op=6", "uemail=" & strmail)
     End Function
-
-    ' An upload as frmcreatesubtest.procto_upload_filetoserver makes it, with the login of ftplogin.enc.
-    Private Shared Sub FtpUpload(ByVal strurl As String, ByVal strtext As String)
-        Dim ftpRequest As FtpWebRequest = CType(WebRequest.Create(strurl), FtpWebRequest)
-        ftpRequest.Credentials = New NetworkCredential(Modcon.gstrserusername, Modcon.gstrserpasswd)
-        ftpRequest.Method = WebRequestMethods.Ftp.UploadFile
-        Dim file() As Byte = Text.Encoding.UTF8.GetBytes(strtext)
-        Using strmreader As Stream = ftpRequest.GetRequestStream()
-            strmreader.Write(file, 0, file.Length)
-        End Using
-    End Sub
 
     <Fact>
     Public Sub DesktopLoginTellsAnAuthorOfSeveralAdmins()
@@ -120,7 +98,7 @@ Public Class ServerTests
     Public Sub UploadedTestModuleIsCounted()
         Try
             Assert.Equal(0, modexportexam.functoret_subtestcount(strexam))
-            FtpUpload(modexportexam.functoretfinalftppath() & "/User" & stradmin & "_" & strexam & "/subtests/i34 Mod.txt", "SubExamName: i34 Mod")
+            FtpUpload("User" & stradmin & "_" & strexam & "/subtests/i34 Mod.txt", Text.Encoding.UTF8.GetBytes("SubExamName: i34 Mod"))
             Assert.Equal(1, modexportexam.functoret_subtestcount(strexam))
         Finally
             File.Delete(Path.Combine(Modcon.App_path(), "SubTests.xml"))
@@ -131,12 +109,12 @@ Public Class ServerTests
     Public Sub FtpUploadIsServedOverHttpAndAWrongLoginIsRefused()
         Dim strname As String = "User" & stradmin & "/i34 upload.txt"
         Assert.Equal("ftp://examserver.test/public_html/laas", modexportexam.functoretfinalftppath())
-        FtpUpload(modexportexam.functoretfinalftppath() & "/" & strname, "i34 upload")
+        FtpUpload(strname, Text.Encoding.UTF8.GetBytes("i34 upload"))
         Using client As New WebClient()
             Assert.Equal("i34 upload", client.DownloadString(Modcon.gserverurl & "/" & strname))
         End Using
         Modcon.gstrserpasswd = "wrong"
-        Dim ex = Assert.Throws(Of WebException)(Sub() FtpUpload(modexportexam.functoretfinalftppath() & "/" & strname, "i34 again"))
+        Dim ex = Assert.Throws(Of WebException)(Sub() FtpUpload(strname, Text.Encoding.UTF8.GetBytes("i34 again")))
         Assert.Equal(FtpStatusCode.NotLoggedIn, DirectCast(ex.Response, FtpWebResponse).StatusCode)
     End Sub
 
