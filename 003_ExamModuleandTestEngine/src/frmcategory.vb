@@ -20,17 +20,7 @@ Public Class frmcategory
         Dim strreply As String = ""
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
-                System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.SystemDefault
-                Dim request As HttpWebRequest = DirectCast(WebRequest.Create(New Uri(gserverurl & "/AuthorExamOperations.php")), HttpWebRequest)
-                Dim byteData As Byte() = Encoding.UTF8.GetBytes("&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&as=" & gstrmode & "&category=" & strcategory)
-                request.Method = "POST"
-                request.ContentType = "application/x-www-form-urlencoded"
-                Using dataStream As Stream = request.GetRequestStream()
-                    dataStream.Write(byteData, 0, byteData.Length)
-                End Using
-                Using response As WebResponse = request.GetResponse(), reader As New StreamReader(response.GetResponseStream())
-                    strreply = reader.ReadToEnd()
-                End Using
+                strreply = functoret_serverreply("AuthorExamOperations.php", "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&as=" & gstrmode & "&category=" & strcategory)
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
             End If

@@ -72,17 +72,7 @@ Public Class frmremoveduplicateques
         Dim strreply As String = ""
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
-                System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.SystemDefault
-                Dim request As HttpWebRequest = DirectCast(WebRequest.Create(New Uri(gserverurl & "/PaperExamScripts.php")), HttpWebRequest)
-                Dim byteData As Byte() = Encoding.UTF8.GetBytes("&op=10&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&startqid=" & intqid & "&as=" & gstrmode)
-                request.Method = "POST"
-                request.ContentType = "application/x-www-form-urlencoded"
-                Using dataStream As Stream = request.GetRequestStream()
-                    dataStream.Write(byteData, 0, byteData.Length)
-                End Using
-                Using response As WebResponse = request.GetResponse(), reader As New StreamReader(response.GetResponseStream())
-                    strreply = reader.ReadToEnd()
-                End Using
+                strreply = functoret_serverreply("PaperExamScripts.php", "&op=10&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&startqid=" & intqid & "&as=" & gstrmode)
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
             End If

@@ -33,17 +33,7 @@ Module modnotes
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Return ""
             End If
-            ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
-            Dim req As HttpWebRequest = CType(WebRequest.Create(New Uri(gserverurl & "/AuthorCreatedbNotes.php")), HttpWebRequest)
-            Dim bytdata As Byte() = Encoding.UTF8.GetBytes(strpost)
-            req.Method = "POST"
-            req.ContentType = "application/x-www-form-urlencoded"
-            Using reqstream As Stream = req.GetRequestStream()
-                reqstream.Write(bytdata, 0, bytdata.Length)
-            End Using
-            Using resp As WebResponse = req.GetResponse(), reader As New StreamReader(resp.GetResponseStream())
-                Return reader.ReadToEnd()
-            End Using
+            Return functoret_serverreply("AuthorCreatedbNotes.php", strpost)
         Catch ex As Exception
             Return ""
         End Try
