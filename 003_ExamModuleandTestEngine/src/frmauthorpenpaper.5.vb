@@ -15,7 +15,7 @@ Partial Public Class frmauthorpenpaper
         Dim strconn As String
         Dim dtdetails As New DataTable
         Dim ftransfile As String = strfilepath
-        Dim intpos As Integer = InStrRev(strfilepath, "\")
+        Dim intpos As Integer = InStrRev(strfilepath, IO.Path.DirectorySeparatorChar)
         If intpos > 0 Then
             strfilepath = Mid(strfilepath, 1, intpos - 1)
         End If

@@ -249,7 +249,7 @@ Public Class frmhotspot
             sqlrdr.Read()
             ' Image.FromFile keeps the file open while the image is in use, so that file in
             ' gfoldername cannot be replaced or deleted meanwhile.
-            picmainimage.Image = Image.FromFile(App_path() & "\" & gfoldername & "\" & sqlrdr("CtlPath"))
+            picmainimage.Image = Image.FromFile(IO.Path.Combine(App_path(), gfoldername, sqlrdr("CtlPath")))
             strmainimgpath = sqlrdr("CtlPath")
             picmainimage.Width = sqlrdr("CtlWidth")
             picmainimage.Height = sqlrdr("CtlHeight")
@@ -302,7 +302,7 @@ Public Class frmhotspot
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             mypathpic = OpenFileDialog1.FileName
 
-            LocPos = InStrRev(mypathpic, "\")
+            LocPos = InStrRev(mypathpic, IO.Path.DirectorySeparatorChar)
             picmainimage.Load(OpenFileDialog1.FileName)
             ' Left 11 and Top 15 match the designer position; the saved picture row always records
             ' top 15.

@@ -130,14 +130,30 @@ Public Class LocalBankTests
         Assert.Equal({"1|one|1", "2|two|2", "3|NA|NA"}, Rows("select AnsInd,Question,Answer from DragNDrop1 where QId=1 and AnsInd<=3 order by AnsInd"))
     End Sub
 
+    ' The picture is picked through the editor's file dialog from another folder: it is copied into the exam folder,
+    ' and the saved question shows it again when Edit/Delete opens it.
     <Fact>
     Public Sub HotspotEditorSavesPictureAndHotspotArea()
+        Dim strpic As String = Path.Combine(Path.GetTempPath(), strexam & ".jpg")
+        Using bmp As New Drawing.Bitmap(40, 30)
+            bmp.Save(strpic, Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
         Using frm As frmhotspot = OpenEditor(Of frmhotspot)("HS")
             frm.txtquestion.Text = "Click the door"
+            answerer.Inputs.Enqueue(strpic)
+            frm.butbrowsepic.PerformClick()
             frm.butsave.PerformClick()
         End Using
+        File.Delete(strpic)
         Assert.Equal({"1|HS|Click the door"}, Rows("select QId,QType,QName from Questions"))
-        Assert.Equal({"PictureBox", "Panel"}, Rows("select CtlType from HSImgCoord where Qid=1"))
+        Assert.Equal({"PictureBox|" & strexam & ".jpg", "Panel|NA"}, Rows("select CtlType,CtlPath from HSImgCoord where Qid=1"))
+        Assert.True(File.Exists(Path.Combine(Modcon.App_path(), strexam, strexam & ".jpg")))
+        Modcon.gstrevent = "r"
+        Modcon.gintqid = 1
+        Using frm As New frmhotspot
+            frm.Show()
+            Assert.Equal(New Drawing.Size(40, 30), frm.picmainimage.Image.Size)
+        End Using
     End Sub
 
     ' The editor's Delete takes the question out and moves every later QId down by one in each table

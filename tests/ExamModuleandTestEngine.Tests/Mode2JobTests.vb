@@ -145,6 +145,26 @@ Public Class Mode2JobTests
         Assert.Equal(1, Modcon.functoret_groupcount())
     End Sub
 
+    ' Import questions from a .csv sheet in a folder of its own, picked in frmauthorpenpaper's file dialog: both of its
+    ' questions go into the server's bank.
+    <Fact>
+    Public Sub CsvSheetOfQuestionsImportsIntoTheServerBank()
+        Dim stradmin As String = NewAuthor("PPE")
+        Dim strsheet As String = Path.Combine(Path.GetTempPath(), "i10t" & strtag, "questions.csv")
+        Directory.CreateDirectory(Path.GetDirectoryName(strsheet))
+        File.WriteAllLines(strsheet, {"Slno,Question,QType,ExhibitPath,Grade,Category,SubCategory,Expln",
+            "1,State Newton's first law.,S,NA,2,i10 Cat,NA,NA", "2,Name the three states of matter.,S,NA,2,i10 Cat,NA,NA"})
+        Using answerer As New DialogAnswerer
+            Dim frmhub As New frmauthorpenpaper
+            frmhub.Show()
+            answerer.Inputs.Enqueue(strsheet)
+            frmhub.butimportques.PerformClick()
+            Assert.Contains("Imported successfully", answerer.Messages)
+        End Using
+        Directory.Delete(Path.GetDirectoryName(strsheet), True)
+        Assert.Equal("2", Post("AuthorExamPreview.php", "op=2", "candidateid=" & stradmin, "examname=" & strexam, "as=1"))
+    End Sub
+
     ' Export to PDF: frmselecttopic writes the exam's questions into testexpln.html, a PDF question as the picture
     ' frmcaptureimage takes of it, and opens frmexportpdf on that page.
     <Fact>

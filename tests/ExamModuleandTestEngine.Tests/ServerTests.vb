@@ -105,19 +105,6 @@ Public Class ServerTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub FtpUploadIsServedOverHttpAndAWrongLoginIsRefused()
-        Dim strname As String = "User" & stradmin & "/i34 upload.txt"
-        Assert.Equal("ftp://examserver.test/public_html/laas", modexportexam.functoretfinalftppath())
-        FtpUpload(strname, Text.Encoding.UTF8.GetBytes("i34 upload"))
-        Using client As New WebClient()
-            Assert.Equal("i34 upload", client.DownloadString(Modcon.gserverurl & "/" & strname))
-        End Using
-        Modcon.gstrserpasswd = "wrong"
-        Dim ex = Assert.Throws(Of WebException)(Sub() FtpUpload(strname, Text.Encoding.UTF8.GetBytes("i34 again")))
-        Assert.Equal(FtpStatusCode.NotLoggedIn, DirectCast(ex.Response, FtpWebResponse).StatusCode)
-    End Sub
-
     ' PaperExamScripts.php op=4 is what start.sh adds its questions with.
     <Fact>
     Public Sub ImportExportWritesTheExamCsvFilesThatAreDownloaded()

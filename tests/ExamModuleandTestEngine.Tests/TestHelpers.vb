@@ -58,9 +58,9 @@ Friend Module TestHelpers
     End Function
 End Module
 
-' Answers the program's message boxes (Yes, or OK) and input boxes (the next queued text) while a test drives
-' a form, and keeps what the message boxes said. A WinForms timer of the test thread ticks inside the dialog's
-' own loop.
+' Answers the program's message boxes (Yes, or OK), input boxes (the next queued text) and Mono's file dialogs (the
+' next queued text as the file name, then Open) while a test drives a form, and keeps what the message boxes said.
+' A WinForms timer of the test thread ticks inside the dialog's own loop.
 Friend NotInheritable Class DialogAnswerer
     Implements IDisposable
 
@@ -75,6 +75,14 @@ Friend NotInheritable Class DialogAnswerer
     Private Sub tmrdialogs_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrdialogs.Tick
         For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToArray()
             If Not frm.Modal OrElse frm.IsDisposed Then Continue For
+            Dim dlgfile As FileDialog = TryCast(frm.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(frm), FileDialog)
+            If dlgfile IsNot Nothing Then
+                If Inputs.Count > 0 Then
+                    GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlgfile).Text = Inputs.Dequeue()
+                    GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlgfile).PerformClick()
+                End If
+                Continue For
+            End If
             Dim ctls = Descendants(frm)
             Dim txtinput As TextBox = ctls.OfType(Of TextBox)().FirstOrDefault()
             If txtinput Is Nothing Then

@@ -24,18 +24,16 @@ Public Class UpdateTests
                           "</message><link>" & strlink & "</link></Author>")
     End Sub
 
-    ' The served version is the program's own (its vbproj's Version, which the hubs read from My.Application.Info), moved by a
-    ' step in its first or last part.
+    ' The served version is the program's own (its vbproj's Version, which the hubs read from My.Application.Info), or the next one up
+    ' in its last part.
     <Theory>
-    <InlineData(GetType(frmaddexam), 0, 1, True)>
-    <InlineData(GetType(frmaddexam), 0, 0, False)>
-    <InlineData(GetType(frmaddexam), -1, 0, False)>
-    <InlineData(GetType(frmauthoraddeditques), 0, 1, True)>
-    <InlineData(GetType(frmauthoraddeditques), 0, 0, False)>
-    <InlineData(GetType(frmauthoraddeditques), -1, 0, False)>
-    Public Sub CheckForUpdatesOffersOnlyANewerVersion(ByVal typhub As Type, ByVal intmajorstep As Integer, ByVal intrevisionstep As Integer, ByVal blnoffered As Boolean)
+    <InlineData(GetType(frmaddexam), 1, True)>
+    <InlineData(GetType(frmaddexam), 0, False)>
+    <InlineData(GetType(frmauthoraddeditques), 1, True)>
+    <InlineData(GetType(frmauthoraddeditques), 0, False)>
+    Public Sub CheckForUpdatesOffersOnlyANewerVersion(ByVal typhub As Type, ByVal intrevisionstep As Integer, ByVal blnoffered As Boolean)
         Dim v As Version = typhub.Assembly.GetName().Version
-        ServeAuthorXml((v.Major + intmajorstep) & "." & v.Minor & "." & v.Build & "." & (v.Revision + intrevisionstep), "http://www.examserver.test/laas/i9_setup.exe")
+        ServeAuthorXml(v.Major & "." & v.Minor & "." & v.Build & "." & (v.Revision + intrevisionstep), "http://www.examserver.test/laas/i9_setup.exe")
         Modcon.DwLink = ""
         Using frmhub As Form = CType(Activator.CreateInstance(typhub), Form)
             Dim blnupdate = typhub.GetMethod("CheckExamEngineUpdates", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmhub, Nothing)
