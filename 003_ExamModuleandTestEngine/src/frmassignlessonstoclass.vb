@@ -67,8 +67,8 @@ Public Class frmassignlessonstoclass
             add_level1to_datatable()
             populate_submodules()
         End If
-        populate_classdetails()
         populate_canddetails()
+        populate_classdetails()
         Dim tempdomname As String
         tempdomname = functo_display_domainname()
         lblcurserver.Text = ""

@@ -457,6 +457,8 @@ Altered:
             End If
             proctodelete_blankrowsfromdatatable(dtcandidate)
             fetch_canddetails_from_server()
+            blnskipoverwriteall = False
+            gstrdialogtext = ""
             For Each DR As DataRow In dtcandidate.Rows()
                 Me.Cursor = Cursors.WaitCursor
                 strname = IIf(IsDBNull(DR.Item("Name")) = True, "", DR.Item("Name"))

@@ -1696,11 +1696,14 @@ regetloc:
             txtfind.Focus()
 
         Else
+            Dim intprevqid As Integer = gintqid, intprevind As Short = curqind
             intqid = CShort(txtfind.Text)
             gintqid = intqid
             If check_questidexists() = True Then
                 PopulatequestionandAnswer()
             Else
+                gintqid = intprevqid
+                curqind = intprevind
                 MsgBox("This question is not found", MsgBoxStyle.Information, "no question")
             End If
         End If

@@ -976,11 +976,14 @@ Public Class frmmcsa2
                 txtfind.Focus()
             Else
                 Dim intfindid As Int16
+                Dim intprevqid As Integer = gintqid, intprevind As Int16 = curqind
                 intfindid = txtfind.Text
                 gintqid = intfindid
                 If check_questidexists() = True Then
                     PopulatequestionandAnswer()
                 Else
+                    gintqid = intprevqid
+                    curqind = intprevind
 
                     MsgBox("This question is not found", vbInformation, "No question")
 

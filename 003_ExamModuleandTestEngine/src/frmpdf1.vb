@@ -990,11 +990,14 @@ Public Class frmpdf1
                 txtfind.Focus()
             Else
                 Dim shtqid As Short = CShort(txtfind.Text)
+                Dim intprevqid As Integer = gintqid, shtprevind As Short = curqind
                 gintqid = shtqid
 
                 If check_questidexists() = True Then
                     PopulatequestionandAnswer()
                 Else
+                    gintqid = intprevqid
+                    curqind = shtprevind
                     MsgBox("This question is not found", vbInformation, "find questions")
 
                 End If

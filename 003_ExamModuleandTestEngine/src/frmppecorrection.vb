@@ -533,7 +533,7 @@ Public Class frmppecorrection
                     upload_scoresheet(stranssheetfname)
                     save_results_toserver(stranssheetfname)
                     update_xmlfile(stranssheetfname)
-                    dganspaper.Rows(intind).Cells(3).Value = True
+                    dganspaper.Rows(intind).Cells(4).Value = True
                     Me.Cursor = Cursors.Default
                 ElseIf strresult = "2" Then
                     Me.Cursor = Cursors.Default
@@ -580,7 +580,7 @@ Public Class frmppecorrection
             objstremwriter.Close()
             objstremwriter.Dispose()
             update_xmlfile(stranssheetfname)
-            dganspaper.Rows(intind).Cells(3).Value = True
+            dganspaper.Rows(intind).Cells(4).Value = True
             Me.Cursor = Cursors.Default
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -670,6 +670,8 @@ def author_cand_operations(p):
         return '3'
     if op in ('13', '16', '17'):
         sel = keys[:3] + keys[5:] if op == '13' else keys[:1] + keys[2:]
+        if op == '17' and p.get('typeid') == 'lg':  # sent with examname L1 and subtest NA: it names no module
+            sel = keys[:1] + keys[2:3] + keys[5:]
         link = q1('select id from glinks where owner=? and ' + ' and '.join('%s=?' % k for k in sel), oid,
                   *[p.get(k, '') for k in sel])
         if op != '17':

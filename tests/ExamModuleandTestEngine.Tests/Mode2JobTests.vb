@@ -165,6 +165,124 @@ Public Class Mode2JobTests
         Assert.Equal("2", Post("AuthorExamPreview.php", "op=2", "candidateid=" & stradmin, "examname=" & strexam, "as=1"))
     End Sub
 
+    ' The server bank editors' Find of a question the editor's type does not hold says so and leaves the shown question
+    ' as it was: Save then updates the shown question, not the one typed into Find.
+    <Theory>
+    <InlineData(GetType(frmmcsa2), "S", "HT")>
+    <InlineData(GetType(frmmcsa1), "HT", "S")>
+    <InlineData(GetType(frmpdf1), "PDF", "S")>
+    Public Sub FindOfAQuestionOfAnotherTypeThenSaveKeepsThatQuestion(ByVal typeditor As Type, ByVal strqtype As String, ByVal strothertype As String)
+        Dim stradmin As String = NewAuthor("Online")
+        For Each strques In {"i10 first." & strqtype.ToLower(), "i10 second." & strothertype.ToLower()}
+            Post("AuthorExamOperations.php", "op=5", "candidateid=" & stradmin, "as=1", "examname=" & strexam, "qname=" & strques, "difflevel=NA",
+                 "qtype=" & IIf(strques.StartsWith("i10 first"), strqtype, strothertype), "exhibit=NA", "grade=1", "catid=i10 Cat", "expln=NA",
+                 "ans1=A", "ans2=B", "c1=1", "c2=0", "subcatid=NA", "subqtype=NA")
+        Next
+        Modcon.gstrevent = "e"
+        Modcon.gstrqtype = strqtype
+        Using answerer As New DialogAnswerer
+            Dim frm As Form = CType(Activator.CreateInstance(typeditor), Form)
+            Dim ctl = Function(strname As String) CType(typeditor.GetProperty(strname, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), Control)
+            frm.Show()
+            ctl("txtfind").Text = "2"
+            CType(ctl("butfind"), Button).PerformClick()
+            Assert.Contains("This question is not found", answerer.Messages)
+            CType(ctl("butsave"), Button).PerformClick()
+            frm.Dispose()
+        End Using
+        Post("AuthorExamOperations.php", "op=12", "candidateid=" & stradmin, "as=1", "examname=" & strexam)
+        Using client As New WebClient()
+            Dim strreview As String = client.DownloadString(Modcon.gserverurl & "/User" & stradmin & "_" & strexam & "/Review.xml")
+            Assert.Contains("<QName>i10 first." & strqtype.ToLower() & "</QName>", strreview)
+            Assert.Contains("<QName>i10 second." & strothertype.ToLower() & "</QName>", strreview)
+        End Using
+    End Sub
+
+    ' Correct PPE Exam: Upload Corrected Answer sends a sheet that frmEditpdf corrected (its files, as it leaves them)
+    ' and ticks the sheet's row Uploaded.
+    <Fact>
+    Public Sub UploadCorrectedAnswerTicksTheSheetUploaded()
+        Dim strfolder As String = "User" & NewPaperAuthor() & "_" & strexam
+        FtpUpload(strfolder & "/cand_uploads/i10sheet.pdf", PdfOf("My answers"))
+        FtpUpload(strfolder & "/examiner_uploads/examinerdet.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><examiner>" &
+            "<filename>i10sheet.pdf</filename><corrected>yes</corrected><uploaded>no</uploaded></examiner></DocumentElement>"))
+        Dim strcorrected As String = Path.Combine(App_path(), "corrected_anspaper")
+        Directory.CreateDirectory(strcorrected)
+        File.WriteAllBytes(Path.Combine(strcorrected, "i10sheet.pdf"), PdfOf("My answers, marked"))
+        File.WriteAllLines(Path.Combine(strcorrected, "i10sheet.txt"), {"MaxScore: 4", "Passscore: 2", "Percobt: 50", "Scoreobt: 2", "result: Pass"})
+        Dim frm As New frmppecorrection
+        CloseDialogs(Sub() frm.Show())
+        Dim row As DataGridViewRow = frm.dganspaper.Rows(0)
+        Assert.Equal({True, False}, {CBool(row.Cells(3).Value), CBool(row.Cells(4).Value)})
+        CloseDialogs(Sub() CallPrivate(frm, "lblupload_LinkClicked", Nothing, Nothing))
+        Assert.True(CBool(row.Cells(4).Value))
+        File.Delete(Path.Combine(strcorrected, "i10sheet.pdf"))
+        File.Delete(Path.Combine(strcorrected, "i10sheet.txt"))
+    End Sub
+
+    ' Assign Content to Class (as Export Content opens it): the class's one section lists, on open, its group that holds a
+    ' candidate; ticked and OK links the content module to it on the server, unticked and OK takes the link away.
+    <Fact>
+    Public Sub AssignContentListsTheGroupOnOpenAndUntickingRemovesTheLink()
+        Dim stradmin As String = NewAuthor("Online")
+        Dim strclass() As String = {"candidateid=" & Modcon.gstrcandid, "as=2", "adminid=" & stradmin, "groupname=i10 Class", "sectionname=i10 Sec"}
+        Post("AuthorCandOperations.php", strclass.Concat({"op=9"}).ToArray())
+        Post("AuthorOpScript.php", strclass.Concat({"op=1"}).ToArray())
+        For Each strgroup In {"X", "Y"}
+            Post("AuthorOpScript.php", strclass.Concat({"op=2", "subsectionname=" & strgroup}).ToArray())
+        Next
+        Post("AuthorCandOperations.php", strclass.Concat({"op=1", "candname=i10 Cand", "candemailid=i10cand@example.com", "candpasswd=secret1", "userid=c1", "candprofpic=NA"}).ToArray())
+        Dim strcandid As String = Post("AuthorCandOperations.php", strclass.Concat({"op=3", "candidatemailid=i10cand@example.com"}).ToArray())
+        Post("AuthorCandOperations.php", strclass.Concat({"op=2", "typeid=cg", "candid=" & strcandid, "examname=NA", "subtest=NA", "subsectionname=X"}).ToArray())
+        Dim strlink() As String = strclass.Concat({"op=16", "typeid=lg", "examname=i10 L1", "subtest=i10 Module", "subsectionname=X"}).ToArray()
+        Modcon.gstrsubtest = "i10 Module"
+        Dim frm As New frmassignlessonstoclass("exp", "i10 L1")
+        CloseDialogs(Sub() frm.Show())
+        Assert.Equal({"X"}, frm.dggroupdetails.Rows.Cast(Of DataGridViewRow)().Select(Function(row) CStr(row.Cells(1).Value)))
+        frm.dggroupdetails.Rows(0).Cells(2).Value = True
+        CloseDialogs(Sub() frm.butok.PerformClick())
+        Assert.Equal("1", Post("AuthorCandOperations.php", strlink))
+        frm.dggroupdetails.Rows(0).Cells(2).Value = False
+        CloseDialogs(Sub() frm.butok.PerformClick())
+        Assert.Equal("0", Post("AuthorCandOperations.php", strlink))
+    End Sub
+
+    ' Import Candidate(s) from .csv twice in one session: the Skip All given for the first sheet's existing candidate
+    ' does not answer for the second sheet, which asks again; Overwrite there renames the candidate on the server.
+    <Fact>
+    Public Sub SecondCsvImportAsksAgainAboutAnExistingCandidate()
+        Dim stradmin As String = NewAuthor("Online")
+        Dim strsheet As String = Path.Combine(App_path(), "import_candidates", "i10t" & strtag & ".csv")
+        Directory.CreateDirectory(Path.GetDirectoryName(strsheet))
+        Dim frmhub As New frmauthoraddeditques
+        Dim lstasked As New List(Of String)
+        Dim strbutton As String = ""
+        Dim import = Sub(strname As String)
+                         File.WriteAllLines(strsheet, {"Slno,Name,UserId,EmailId,Password,ProfilePic,ClassName,SectionName,GroupName",
+                                                       "1," & strname & ",i10one,i10one@example.com,secret1,,i10 Class,i10 Sec,i10 Grp"})
+                         CloseDialogs(Sub() CallPrivate(frmhub, "procto_import_candidatedetails_fromcsv", Path.GetFileName(strsheet)))
+                     End Sub
+        Using tmr As New Timer With {.Interval = 50}
+            AddHandler tmr.Tick, Sub()
+                                     For Each frm In Application.OpenForms.OfType(Of frmdialog)().ToArray()
+                                         lstasked.Add(frm.lbldialogtext.Text)
+                                         If strbutton = "skipall" Then frm.butskipall.PerformClick() Else frm.butoverwrite.PerformClick()
+                                     Next
+                                 End Sub
+            tmr.Start()
+            import("i10 One")
+            strbutton = "skipall"
+            import("i10 One")
+            strbutton = "overwrite"
+            import("i10 Renamed")
+        End Using
+        Assert.Equal(2, lstasked.Count)
+        Post("AuthorCandOperations.php", "op=6", "candidateid=" & Modcon.gstrcandid, "as=2", "adminid=" & stradmin)
+        Using client As New WebClient()
+            Assert.Contains("<CandName>i10 Renamed</CandName>", client.DownloadString(Modcon.gserverurl & "/User" & stradmin & "/Candidates.xml"))
+        End Using
+    End Sub
+
     ' Export to PDF: frmselecttopic writes the exam's questions into testexpln.html, a PDF question as the picture
     ' frmcaptureimage takes of it, and opens frmexportpdf on that page.
     <Fact>
