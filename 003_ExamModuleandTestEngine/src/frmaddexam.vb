@@ -342,7 +342,7 @@ Public Class frmaddexam
         Const SettingsFilename As String = "\author.chm"
         Dim SettingsFilename1 As String
         SettingsFilename1 = My.Application.Info.DirectoryPath & SettingsFilename
-        Help.ShowHelp(Me.ParentForm, SettingsFilename1, HelpNavigator.TableOfContents)
+        Help.ShowHelp(Me.ParentForm, SettingsFilename1)
 
     End Sub
 

@@ -30,6 +30,31 @@ Public Class ExamScreenTests
         exportpass = ""
     End Sub
 
+    ' Help > View Help hands the help file that ships with the program to the help viewer (MONO_HELP_VIEWER, here a
+    ' script that writes down what it is given).
+    <Fact>
+    Public Sub ViewHelpHandsTheShippedHelpFileToTheViewer()
+        Dim strseen As String = Path.Combine(strdest, "viewer.txt")
+        Dim strscript As String = Path.Combine(strdest, "viewer.sh")
+        File.WriteAllText(strscript, "#!/bin/sh" & vbLf & "echo ""$1"" > '" & strseen & ".tmp' && mv '" & strseen & ".tmp' '" & strseen & "'" & vbLf)
+        Process.Start("chmod", "+x " & strscript).WaitForExit()
+        Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", strscript)
+        Try
+            Using frm As New frmaddexam
+                frm.mnucontents.PerformClick()
+            End Using
+            For i = 1 To 100
+                If File.Exists(strseen) Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Dim strfile As String = File.ReadAllText(strseen).Trim()
+            Assert.Equal("author.chm", Path.GetFileName(strfile))
+            Assert.True(File.Exists(strfile))
+        Finally
+            Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", Nothing)
+        End Try
+    End Sub
+
     ' frmexaminfo("a"), then the exam list that frmeditdeleteexamdet, frmeditexam and frmexportfiles show.
     <Fact>
     Public Sub NewExamHasItsDatabaseAndIsListed()
