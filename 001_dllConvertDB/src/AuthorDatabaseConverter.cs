@@ -623,7 +623,7 @@ namespace dllConvertDB
                     {
                         m_dbConnection.Open();
                         command.CommandText = "Insert Into examinfo Values(@num,@ename,@enum,@comp,@auth,@folder,@file)";
-                        command.Parameters.AddWithValue("@num", it);
+                        command.Parameters.AddWithValue("@num", it++);
                         command.Parameters.AddWithValue("@ename", reader1[0]);
                         command.Parameters.AddWithValue("@enum", reader1[1]);
                         command.Parameters.AddWithValue("@comp", reader1[2]);
@@ -1108,7 +1108,7 @@ namespace dllConvertDB
                     {
                         m_dbConnection.Open();
                         command.CommandText = "Insert Into examinfo Values(@num,@ename,@enum,@comp,@auth,@folder,@file)";
-                        command.Parameters.AddWithValue("@num", it);
+                        command.Parameters.AddWithValue("@num", it++);
                         command.Parameters.AddWithValue("@ename", reader1[0]);
                         command.Parameters.AddWithValue("@enum", reader1[1]);
                         command.Parameters.AddWithValue("@comp", reader1[2]);
