@@ -191,8 +191,8 @@ Public Class frmdraganddropimage
     End Sub
     Private Sub dispdragtypeansoption()
         Dim intrndnumber As Short
-        Dim anomity() As Short
-        ReDim anomity(12)
+        Dim intdrawnnums() As Short
+        ReDim intdrawnnums(12)
         Dim intcount As Short
         Dim intlopcnt As Short
         Dim intmax As Short
@@ -220,17 +220,17 @@ Public Class frmdraganddropimage
                     ' Rnd() is in [0, 1), so this yields a whole number from intmin to intmax.
                     ' With intmin = 1 and intmax = 4, Int(4 * Rnd() + 1) gives 1, 2, 3 or 4.
                     intrndnumber = Int(((intmax - intmin) + 1) * Rnd() + intmin)
-                    ' Redraws until the number is not already in anomity. Unfilled slots still
+                    ' Redraws until the number is not already in intdrawnnums. Unfilled slots still
                     ' hold 0, so a drawn value of 0 would also be redrawn.
                     For intlopcnt = 0 To (intmax - 1)
-                        If intrndnumber = anomity(intlopcnt) Then
+                        If intrndnumber = intdrawnnums(intlopcnt) Then
                             GoTo 21
                         End If
                     Next intlopcnt
-                    anomity(intcount) = intrndnumber
+                    intdrawnnums(intcount) = intrndnumber
                     Try
                         cmd = New OleDbCommand("Update DragDropType1 set AnsRnd =? where QID=? and AnsSrNo=? and AnsCtlVisible=yes", con)
-                        cmd.Parameters.AddWithValue("@AnsRnd", anomity(intcount))
+                        cmd.Parameters.AddWithValue("@AnsRnd", intdrawnnums(intcount))
                         cmd.Parameters.AddWithValue("@QID", gintqid)
                         ' Rows are addressed as AnsSrNo 1 through intmax, so the serial numbers
                         ' must run from 1 with no gaps for every row to get a shuffled value.

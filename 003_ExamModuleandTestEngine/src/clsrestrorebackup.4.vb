@@ -168,7 +168,7 @@ Partial Public Class clsrestrorebackup
                 Dim strmreader As StreamReader
                 Dim objresp As WebResponse
                 Dim externalUri As System.Uri = New System.Uri(gserverurl & "/AuthorExamOperations.php")
-                Dim reqFTP As HttpWebRequest = DirectCast(WebRequest.Create(externalUri), HttpWebRequest)
+                Dim httpreq As HttpWebRequest = DirectCast(WebRequest.Create(externalUri), HttpWebRequest)
                 Dim postData As String = ""
                 postData = "&op=" & stroperation & "&candidateid=" & gstrcandid
                 postData += "&examname=" & strexname & "&qname=" & strqus & "&difflevel=" & strdifflvl
@@ -181,12 +181,12 @@ Partial Public Class clsrestrorebackup
                 postData += "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype
 
                 Dim postBuffer As Byte() = Encoding.UTF8.GetBytes(postData)
-                reqFTP.Method = "POST"
-                reqFTP.ContentType = "application/x-www-form-urlencoded"
-                stmWriter = reqFTP.GetRequestStream()
+                httpreq.Method = "POST"
+                httpreq.ContentType = "application/x-www-form-urlencoded"
+                stmWriter = httpreq.GetRequestStream()
                 stmWriter.Write(postBuffer, 0, postBuffer.Length)
                 stmWriter.Close()
-                objresp = reqFTP.GetResponse()
+                objresp = httpreq.GetResponse()
                 stmWriter = objresp.GetResponseStream()
                 strmreader = New StreamReader(stmWriter)
                 Dim tmpstrmstr As String = strmreader.ReadToEnd

@@ -92,7 +92,7 @@ Partial Public Class clsrestrorebackup
     End Sub
 
     Private Function check_noofexams() As Boolean
-        Dim strnoperof As Integer
+        Dim intnoofexams As Integer
         Dim blnAllow As Boolean = False
         Dim intctr As Integer = 0
         Dim strcreate() As String
@@ -152,21 +152,21 @@ Partial Public Class clsrestrorebackup
                 If (UBound(strmodeid) > 0) Then
                     For intctr = 0 To UBound(strmodeid) - 1
 
-                        strnoperof = strnoperof + 1
+                        intnoofexams = intnoofexams + 1
                     Next
                 ElseIf (UBound(strmodeid) = 0) Then
-                    strnoperof = 1
+                    intnoofexams = 1
                 End If
             Else
 
             End If
         Else
-            strnoperof = 0
+            intnoofexams = 0
         End If
 
         If (gblndefserv = True) Then
 
-            If (strnoperof >= 10) Then
+            If (intnoofexams >= 10) Then
                 blnAllow = False
             Else
                 blnAllow = True

@@ -98,7 +98,7 @@ Partial Public Class clsrestrorebackup
     End Function
 
     Private Sub procto_readfoldersandfiles(ByVal extractpath As String)
-        Dim strquestogdetails, strexamogdetails, destdir As String
+        Dim strfoldername, destdir As String
         Dim userfolder As String = "User" + strbackupadminid
         Dim userfoldernotes As String = "User" + strbackupadminid + "_Notes"
 
@@ -114,38 +114,38 @@ Partial Public Class clsrestrorebackup
 
         For Each Dir As String In allQuestionDirectories
 
-            strexamogdetails = Path.GetFileName(Dir)
+            strfoldername = Path.GetFileName(Dir)
 
             ' Every top-level folder except the user folder and the notes folder is treated as one
             ' exam's folder.
-            If Not strexamogdetails = userfolder And Not strexamogdetails = userfoldernotes Then
-                procto_readexamqusdetails(strexamogdetails)
+            If Not strfoldername = userfolder And Not strfoldername = userfoldernotes Then
+                procto_readexamqusdetails(strfoldername)
             End If
 
         Next
 
-        strexamogdetails = "User" + strbackupadminid
+        strfoldername = "User" + strbackupadminid
 
         ' Candidate data is sent only if the exam check for the current mode succeeds. Author
         ' details and notes are read in every case.
         If gstrmode = "1" Then
             If checkfor_exams() Then
-                procto_readcanddetails(strexamogdetails)
+                procto_readcanddetails(strfoldername)
                 procto_increment_progress()
             End If
         ElseIf gstrmode = "2" Then
             If checkfor_exams_forauthor() Then
-                procto_readcanddetails(strexamogdetails)
+                procto_readcanddetails(strfoldername)
                 procto_increment_progress()
             End If
         End If
 
         procto_increment_progress()
-        procto_readauthdetails(strexamogdetails)
+        procto_readauthdetails(strfoldername)
 
-        strexamogdetails = "User" + strbackupadminid + "_Notes"
+        strfoldername = "User" + strbackupadminid + "_Notes"
         procto_increment_progress()
-        procto_read_usernotes(strexamogdetails)
+        procto_read_usernotes(strfoldername)
 
     End Sub
 
@@ -234,7 +234,7 @@ Partial Public Class clsrestrorebackup
     Private Sub procto_assign_candtogroup(ByVal destfilepath As String, ByVal candemailid As String, ByVal intcandid As Integer)
         Dim datarows() As DataRow, datarows1() As DataRow, groupname, examname, subtest As String
         Dim sectionname, subsectionname As String
-        Dim strcandcommand, stremailid, usinfo, typeid As String
+        Dim strcandcommand, stridcand, usinfo, typeid As String
 
         If File.Exists(destfilepath) Then
 
@@ -244,11 +244,11 @@ Partial Public Class clsrestrorebackup
 
                 typeid = IIf(IsDBNull(datarow("typeid")), "", datarow("typeid"))
 
-                stremailid = IIf(IsDBNull(datarow("candid")), "0", datarow("candid"))
+                stridcand = IIf(IsDBNull(datarow("candid")), "0", datarow("candid"))
 
                 ' candid must be numeric. A null cell reads as 0, but other text throws, and
                 ' nothing in this method catches it.
-                Dim intemailid As Integer = CInt(stremailid)
+                Dim introwcandid As Integer = CInt(stridcand)
 
                 groupname = IIf(IsDBNull(datarow("groupname")), "", datarow("groupname"))
                 examname = IIf(IsDBNull(datarow("examname")), "", datarow("examname"))
@@ -260,7 +260,7 @@ Partial Public Class clsrestrorebackup
 
                 ' Only "cg" rows whose candid matches this candidate's backup id are sent. Other
                 ' link types are sent by procto_assignexamtogroup.
-                If (typeid = "cg" And intcandid = intemailid) Then
+                If (typeid = "cg" And intcandid = introwcandid) Then
                     save_Tbl_Examgrouplink(typeid, candemailid, groupname, examname, sectionname, subsectionname)
                 End If
 
@@ -402,7 +402,7 @@ Partial Public Class clsrestrorebackup
     Private Sub procto_assignexamtogroup(ByVal destfilepath As String)
         Dim strexamgroup, groupname, examname, subtest, typeid, candemailid As String
         Dim sectionname, subsectionname As String
-        Dim stremailid As String
+        Dim stridcand As String
         Dim intcandid As Integer
 
         Dim dtexamgroup As DataTable = get_datafrom_csv(destfilepath)
@@ -411,9 +411,9 @@ Partial Public Class clsrestrorebackup
 
             typeid = IIf(IsDBNull(datarow("typeid")), "", datarow("typeid"))
 
-            stremailid = IIf(IsDBNull(datarow("candid")), "0", datarow("candid"))
+            stridcand = IIf(IsDBNull(datarow("candid")), "0", datarow("candid"))
 
-            intcandid = CInt(stremailid)
+            intcandid = CInt(stridcand)
 
             groupname = IIf(IsDBNull(datarow("groupname")), "", datarow("groupname"))
             examname = IIf(IsDBNull(datarow("examname")), "", datarow("examname"))

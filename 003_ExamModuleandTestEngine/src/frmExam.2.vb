@@ -75,11 +75,11 @@ Partial Public Class frmExam
         Dim matchIndex As Integer, src As Integer, strt As Integer, ending As Integer = Nothing
         Dim imageaddress As String = ""
         Dim imageaddressprocessed As String = Nothing
-        Dim strAccessControlmemtype As String = "IMG"
-        strAccessControlmemtype = Regex.Escape(strAccessControlmemtype)
+        Dim strimgtag As String = "IMG"
+        strimgtag = Regex.Escape(strimgtag)
         ' This matches the letters img anywhere, ignoring case, not only as a tag name. SRC is
         ' then the first occurrence after that point.
-        For Each match As Match In Regex.Matches(input, strAccessControlmemtype, RegexOptions.IgnoreCase)
+        For Each match As Match In Regex.Matches(input, strimgtag, RegexOptions.IgnoreCase)
             matchIndex = match.Index
 
             ' A match at index 0 is skipped, so an image reference at the very start of the string

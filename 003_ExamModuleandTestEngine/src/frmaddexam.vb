@@ -11,9 +11,9 @@ Public Class frmaddexam
     Public DownloadedFileLink As String = ""
 
     Private Sub butaddexam_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butaddexam.Click
-        Dim frmadduser As frmexaminfo
-        frmadduser = New frmexaminfo("a")
-        frmadduser.Show()
+        Dim fmexaminfo As frmexaminfo
+        fmexaminfo = New frmexaminfo("a")
+        fmexaminfo.Show()
         Me.Dispose(False)
     End Sub
 
@@ -200,10 +200,10 @@ Public Class frmaddexam
         Application.Exit()
     End Sub
     Private Sub lblhelp_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        Const SettingsFilename As String = "\author.chm"
-        Dim SettingsFilename1 As String
-        SettingsFilename1 = My.Application.Info.DirectoryPath & SettingsFilename
-        Help.ShowHelp(Me.ParentForm, SettingsFilename1, HelpNavigator.TableOfContents)
+        Const HelpFilename As String = "\author.chm"
+        Dim HelpFilepath As String
+        HelpFilepath = My.Application.Info.DirectoryPath & HelpFilename
+        Help.ShowHelp(Me.ParentForm, HelpFilepath, HelpNavigator.TableOfContents)
     End Sub
 
     Private Sub buteditdeleteexam_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buteditdeleteexam.Click
@@ -339,10 +339,10 @@ Public Class frmaddexam
     End Sub
 
     Private Sub mnucontents_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnucontents.Click
-        Const SettingsFilename As String = "\author.chm"
-        Dim SettingsFilename1 As String
-        SettingsFilename1 = My.Application.Info.DirectoryPath & SettingsFilename
-        Help.ShowHelp(Me.ParentForm, SettingsFilename1)
+        Const HelpFilename As String = "\author.chm"
+        Dim HelpFilepath As String
+        HelpFilepath = My.Application.Info.DirectoryPath & HelpFilename
+        Help.ShowHelp(Me.ParentForm, HelpFilepath)
 
     End Sub
 
@@ -512,7 +512,7 @@ Public Class frmaddexam
         End If
 
         Dim retbol As Boolean
-        Dim version As String = My.Settings.updatesurl
+        Dim strupdatesurl As String = My.Settings.updatesurl
         Dim xmlversion As String
         Dim xmlmessage As String
         Dim serverversion As String
@@ -523,7 +523,7 @@ Public Class frmaddexam
         appversion = My.Application.Info.Version.ToString
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable Then
-                retbol = GetFile(version, exampath)
+                retbol = GetFile(strupdatesurl, exampath)
                 If retbol = True Then
                     Dim doc As XmlDocument
                     doc = New XmlDocument
@@ -654,7 +654,7 @@ Public Class frmaddexam
         Dim isdown As Integer
         If updateavailable = True Then
             isdown = MsgBox("New version of CBT - Author Module is available.Do you want to update now?", MsgBoxStyle.YesNo, "Updates Available")
-            If isdown = 6 Then
+            If isdown = MsgBoxResult.Yes Then
                 frmDownload.url = Trim(DwLink)
 
                 frmDownload.ShowDialog()

@@ -163,7 +163,7 @@ Public Class frmaddsection
         Dim captulen As Integer
         Dim strchar As String
         Dim strnewtext As String
-        Dim ibus As Integer
+        Dim ascval As Integer
         Dim bflg As Boolean
 
         strnewtext = txtsecname.Text
@@ -175,9 +175,9 @@ Public Class frmaddsection
 
         For t = 1 To captulen
             strchar = Microsoft.VisualBasic.Left(arrtext, 1)
-            ibus = Asc(strchar)
-            If (((ibus >= 48) And (ibus <= 57)) Or ((ibus >= 65) And (ibus <= 90)) Or
-                ((ibus >= 97) And (ibus <= 122)) Or (ibus = 45) Or (ibus = 32)) Then
+            ascval = Asc(strchar)
+            If (((ascval >= 48) And (ascval <= 57)) Or ((ascval >= 65) And (ascval <= 90)) Or
+                ((ascval >= 97) And (ascval <= 122)) Or (ascval = 45) Or (ascval = 32)) Then
                 bflg = True
             Else
                 bflg = False

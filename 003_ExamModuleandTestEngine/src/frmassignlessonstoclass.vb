@@ -569,10 +569,10 @@ Public Class frmassignlessonstoclass
 
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
         System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.SystemDefault
-        Dim reqFTP As System.Net.HttpWebRequest
-        reqFTP = DirectCast(System.Net.WebRequest.Create(filename), System.Net.HttpWebRequest)
+        Dim httpreq As System.Net.HttpWebRequest
+        httpreq = DirectCast(System.Net.WebRequest.Create(filename), System.Net.HttpWebRequest)
         Try
-            Dim response As System.Net.HttpWebResponse = CType(reqFTP.GetResponse(), System.Net.HttpWebResponse)
+            Dim response As System.Net.HttpWebResponse = CType(httpreq.GetResponse(), System.Net.HttpWebResponse)
 
             Dim reader As System.IO.Stream = response.GetResponseStream()
 

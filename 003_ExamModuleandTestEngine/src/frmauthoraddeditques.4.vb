@@ -175,8 +175,8 @@ Partial Public Class frmauthoraddeditques
         Try
             If NetworkInterface.GetIsNetworkAvailable() = True Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-                Dim strri As Uri
-                Dim sri As HttpWebRequest
+                Dim objuri As Uri
+                Dim httpreq As HttpWebRequest
                 Dim postString As String
                 Dim rstream As Stream = Nothing
                 Dim wresponse As WebResponse
@@ -184,20 +184,20 @@ Partial Public Class frmauthoraddeditques
                 Dim responsedata As String
                 'prepare the web page we will be asking for
 
-                strri = New Uri(gserverurl & "/AuthorCandOperations.php")
-                sri = WebRequest.Create(strri)
+                objuri = New Uri(gserverurl & "/AuthorCandOperations.php")
+                httpreq = WebRequest.Create(objuri)
                 'and this is the data, in the correct format
                 postString = ""
                 postString = "&op=" + strop + "&candidateid=" + gstrcandid + "&as=" + gstrmode +
                         "&adminid=" + gstradminid
                 Dim byteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(postString)
-                sri.Method = "POST"
-                sri.ContentType = "application/x-www-form-urlencoded"
-                rstream = sri.GetRequestStream()
+                httpreq.Method = "POST"
+                httpreq.ContentType = "application/x-www-form-urlencoded"
+                rstream = httpreq.GetRequestStream()
                 rstream.Write(byteArray, 0, byteArray.Length)
                 rstream.Close()
 
-                wresponse = sri.GetResponse()
+                wresponse = httpreq.GetResponse()
                 rstream = wresponse.GetResponseStream()
                 rsreader = New StreamReader(rstream)
                 responsedata = rsreader.ReadToEnd()
@@ -293,28 +293,28 @@ Partial Public Class frmauthoraddeditques
             Try
                 If NetworkInterface.GetIsNetworkAvailable() = True Then
                     ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-                    Dim strri As Uri
-                    Dim sri As HttpWebRequest
+                    Dim objuri As Uri
+                    Dim httpreq As HttpWebRequest
                     Dim postString As String
                     Dim rstream As Stream = Nothing
                     Dim wresponse As WebResponse
                     Dim rsreader As StreamReader
                     Dim responsedata As String
                     'For updating candidate details to server
-                    strri = New Uri(gserverurl & "/AuthorCandOperations.php")
-                    sri = WebRequest.Create(strri)
+                    objuri = New Uri(gserverurl & "/AuthorCandOperations.php")
+                    httpreq = WebRequest.Create(objuri)
                     postString = ""
                     postString = "&op=" + strop + "&candidateid=" + gstrcandid +
                         "&candname=" + strcandname + "&candemailid=" + strcandemailid + "&candpasswd=" + strcandpasswd +
                         "&as=" + gstrmode + "&adminid=" + gstradminid + "&userid=" + struserid +
                         "&candprofpic=" + strprofpic
                     Dim byteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(postString)
-                    sri.Method = "POST"
-                    sri.ContentType = "application/x-www-form-urlencoded"
-                    rstream = sri.GetRequestStream()
+                    httpreq.Method = "POST"
+                    httpreq.ContentType = "application/x-www-form-urlencoded"
+                    rstream = httpreq.GetRequestStream()
                     rstream.Write(byteArray, 0, byteArray.Length)
                     rstream.Close()
-                    wresponse = sri.GetResponse()
+                    wresponse = httpreq.GetResponse()
                     rstream = wresponse.GetResponseStream()
                     rsreader = New StreamReader(rstream)
                     responsedata = rsreader.ReadToEnd()
@@ -371,8 +371,8 @@ Partial Public Class frmauthoraddeditques
         Try
             If NetworkInterface.GetIsNetworkAvailable() = True Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-                Dim strri As Uri
-                Dim sri As HttpWebRequest
+                Dim objuri As Uri
+                Dim httpreq As HttpWebRequest
                 Dim postString As String
                 Dim rstream As Stream = Nothing
                 Dim wresponse As WebResponse
@@ -380,8 +380,8 @@ Partial Public Class frmauthoraddeditques
                 Dim responsedata As String
                 'prepare the web page we will be asking for
 
-                strri = New Uri(gserverurl & "/AuthorCandOperations.php")
-                sri = WebRequest.Create(strri)
+                objuri = New Uri(gserverurl & "/AuthorCandOperations.php")
+                httpreq = WebRequest.Create(objuri)
                 'and this is the data, in the correct format
 
                 postString = ""
@@ -389,12 +389,12 @@ Partial Public Class frmauthoraddeditques
                     "&candid=" + CStr(struserid) + "&groupname=" + strgrpname + "&as=" + gstrmode + "&adminid=" + gstradminid +
                     "&sectionname=" + strsecname + "&subsectionname=" + strsubsec
                 Dim byteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(postString)
-                sri.Method = "POST"
-                sri.ContentType = "application/x-www-form-urlencoded"
-                rstream = sri.GetRequestStream()
+                httpreq.Method = "POST"
+                httpreq.ContentType = "application/x-www-form-urlencoded"
+                rstream = httpreq.GetRequestStream()
                 rstream.Write(byteArray, 0, byteArray.Length)
                 rstream.Close()
-                wresponse = sri.GetResponse()
+                wresponse = httpreq.GetResponse()
                 rstream = wresponse.GetResponseStream()
                 rsreader = New StreamReader(rstream)
                 responsedata = rsreader.ReadToEnd()
@@ -432,8 +432,8 @@ Partial Public Class frmauthoraddeditques
         Try
             If NetworkInterface.GetIsNetworkAvailable() = True Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-                Dim strri As Uri
-                Dim sri As HttpWebRequest
+                Dim objuri As Uri
+                Dim httpreq As HttpWebRequest
                 Dim postString As String
                 Dim rstream As Stream = Nothing
                 Dim wresponse As WebResponse
@@ -441,20 +441,20 @@ Partial Public Class frmauthoraddeditques
                 Dim responsedata As String
                 'prepare the web page we will be asking for
 
-                strri = New Uri(gserverurl & "/AuthorCandOperations.php")
-                sri = WebRequest.Create(strri)
+                objuri = New Uri(gserverurl & "/AuthorCandOperations.php")
+                httpreq = WebRequest.Create(objuri)
                 'and this is the data, in the correct format
 
                 postString = ""
                 postString = "&op=" + strop + "&candidateid=" + gstrcandid + "&candidatemailid=" + stremailid +
                         "&as=" + gstrmode + "&adminid=" + gstradminid
                 Dim byteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(postString)
-                sri.Method = "POST"
-                sri.ContentType = "application/x-www-form-urlencoded"
-                rstream = sri.GetRequestStream()
+                httpreq.Method = "POST"
+                httpreq.ContentType = "application/x-www-form-urlencoded"
+                rstream = httpreq.GetRequestStream()
                 rstream.Write(byteArray, 0, byteArray.Length)
                 rstream.Close()
-                wresponse = sri.GetResponse()
+                wresponse = httpreq.GetResponse()
                 rstream = wresponse.GetResponseStream()
                 rsreader = New StreamReader(rstream)
                 responsedata = rsreader.ReadToEnd()

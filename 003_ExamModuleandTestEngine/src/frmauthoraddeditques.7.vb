@@ -296,7 +296,7 @@ Partial Public Class frmauthoraddeditques
                 ms = httpreq.GetRequestStream()
                 ms.Write(byteData, 0, byteData.Length)
                 ms.Close()
-                Dim objfrmaddessomes As frmaddlessons
+                Dim objfrmaddlessons As frmaddlessons
                 httpresp = httpreq.GetResponse()
                 ms = httpresp.GetResponseStream()
                 reader = New StreamReader(ms)
@@ -309,8 +309,8 @@ Partial Public Class frmauthoraddeditques
                     ' becomes the active one.
                     Me.Dispose()
                 ElseIf lstr = "1" Then
-                    objfrmaddessomes = New frmaddlessons
-                    objfrmaddessomes.Show()
+                    objfrmaddlessons = New frmaddlessons
+                    objfrmaddlessons.Show()
                     Me.Dispose()
                 Else
 

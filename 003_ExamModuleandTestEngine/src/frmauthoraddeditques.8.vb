@@ -14,10 +14,10 @@ Partial Public Class frmauthoraddeditques
     ''' </summary>
     Private Sub mnueditsec_Click(sender As Object, e As EventArgs) Handles mnueditsec.Click
         If gblnpreview = False Then
-            Dim strtogetobjs As frmadminemailids
+            Dim objfrm As frmadminemailids
             If check_author_multipleadmin() = True Then
-                strtogetobjs = New frmadminemailids("grpedit")
-                strtogetobjs.Show()
+                objfrm = New frmadminemailids("grpedit")
+                objfrm.Show()
                 ' This form is disposed once the next form is shown. The edit and add paths do not
                 ' set gblnpreview.
                 Me.Dispose(False)
@@ -47,8 +47,8 @@ Partial Public Class frmauthoraddeditques
                 ' modeless. Nothing in this form clears the flag, so its menus stay inert until
                 ' other code resets it.
                 gblnpreview = True
-                Dim strtogetobjs As New frmadminemailids("candlog")
-                strtogetobjs.Show()
+                Dim objfrm As New frmadminemailids("candlog")
+                objfrm.Show()
             Else
                 Dim strtogetadmid As String
                 strtogetadmid = fetch_adminid_forauthor()
@@ -64,8 +64,8 @@ Partial Public Class frmauthoraddeditques
     Private Sub mnuaddsubgroup_Click(sender As Object, e As EventArgs) Handles mnuaddsubgroup.Click
         If gblnpreview = False Then
             If check_author_multipleadmin() = True Then
-                Dim strtogetobjs As New frmadminemailids("grpadd")
-                strtogetobjs.Show()
+                Dim objfrm As New frmadminemailids("grpadd")
+                objfrm.Show()
                 Me.Dispose(False)
             Else
                 Dim strtogetadmid As String
@@ -80,8 +80,8 @@ Partial Public Class frmauthoraddeditques
                     Exit Sub
                 End If
                 If check_group_exists() = True Then
-                    Dim strtogetobjs As New frmaddsubgroup("cr", "cr")
-                    strtogetobjs.Show()
+                    Dim objfrm As New frmaddsubgroup("cr", "cr")
+                    objfrm.Show()
                     Me.Dispose(False)
                 Else
                     MsgBox("Please add atleast one class and section before adding the group", MsgBoxStyle.Information, "Add group")
@@ -95,8 +95,8 @@ Partial Public Class frmauthoraddeditques
     Private Sub mnueditsubgroup_Click(sender As Object, e As EventArgs) Handles mnueditsubgroup.Click
         If gblnpreview = False Then
             If check_author_multipleadmin() = True Then
-                Dim strtogetobjs As New frmadminemailids("grpedit")
-                strtogetobjs.Show()
+                Dim objfrm As New frmadminemailids("grpedit")
+                objfrm.Show()
                 Me.Dispose(False)
             Else
                 Dim strtogetadmid As String
@@ -120,8 +120,8 @@ Partial Public Class frmauthoraddeditques
             Me.Cursor = Cursors.WaitCursor  'can set hour galss here but it midht not impact as there is no processing backgournd
             If check_author_multipleadmin() = True Then
                 gblnpreview = True
-                Dim strtogetobjs As New frmadminemailids("exportpdf")
-                strtogetobjs.Show()
+                Dim objfrm As New frmadminemailids("exportpdf")
+                objfrm.Show()
                 ' Show returns at once, so the cursor goes back to default as soon as the next
                 ' form opens.
                 Me.Cursor = Cursors.Default
@@ -141,8 +141,8 @@ Partial Public Class frmauthoraddeditques
                 End If
                 Me.Cursor = Cursors.WaitCursor
                 gblnpreview = True
-                Dim strtogetobjs As New frmselecttopic
-                strtogetobjs.Show()
+                Dim objfrm As New frmselecttopic
+                objfrm.Show()
                 Me.Cursor = Cursors.Default
             End If
         End If
@@ -177,8 +177,8 @@ Partial Public Class frmauthoraddeditques
         If gblnpreview = False Then
             If check_author_multipleadmin() = True Then
                 gblnpreview = True
-                Dim strtogetobjs As New frmadminemailids("candlog")
-                strtogetobjs.Show()
+                Dim objfrm As New frmadminemailids("candlog")
+                objfrm.Show()
             Else
                 Dim strtogetadmid As String
                 strtogetadmid = fetch_adminid_forauthor()

@@ -32,20 +32,20 @@ Partial Public Class frmauthorpenpaper
         ' FormClosing, so no parent form is reopened here.
         If rdomcma.Checked = True Then
             gstrqtype = "S"
-            Dim objaaa As New frmmcsa2
-            objaaa.Show()
+            Dim objfrm As New frmmcsa2
+            objfrm.Show()
             Me.Hide()
 
         ElseIf rdohtmltype.Checked = True Then
             gstrqtype = "HT"
-            Dim objaaa As New frmmcsa1
-            objaaa.Show()
+            Dim objfrm As New frmmcsa1
+            objfrm.Show()
             Me.Hide()
 
         ElseIf rdopdftype.Checked = True Then
             gstrqtype = "PDF"
-            Dim objaaa As New frmpdf1
-            objaaa.Show()
+            Dim objfrm As New frmpdf1
+            objfrm.Show()
             Me.Hide()
         Else
             MsgBox("Plese select the question type", vbInformation, "Add new question")
@@ -178,8 +178,8 @@ Partial Public Class frmauthorpenpaper
             ' gstrqtype is set just above because check_questionexists sends it as qtype.
             Dim bln_qexists As Boolean = check_questionexists()
             If bln_qexists = True Then
-                Dim objaaa As New frmmcsa2
-                objaaa.Show()
+                Dim objfrm As New frmmcsa2
+                objfrm.Show()
                 Me.Hide()
             Else
                 MsgBox("Questions are not available for editing", vbInformation, "edit questions")
@@ -191,8 +191,8 @@ Partial Public Class frmauthorpenpaper
             gstrqtype = "HT"
             Dim bln_qexists As Boolean = check_questionexists()
             If bln_qexists = True Then
-                Dim objaaa As New frmmcsa1
-                objaaa.Show()
+                Dim objfrm As New frmmcsa1
+                objfrm.Show()
                 Me.Hide()
             Else
                 MsgBox("Questions are not available for editing", vbInformation, "edit questions")
@@ -204,8 +204,8 @@ Partial Public Class frmauthorpenpaper
             gstrqtype = "PDF"
             Dim bln_qexists As Boolean = check_questionexists()
             If bln_qexists = True Then
-                Dim objaaa As New frmpdf1
-                objaaa.Show()
+                Dim objfrm As New frmpdf1
+                objfrm.Show()
                 Me.Hide()
             Else
                 MsgBox("Questions are not available for editing", vbInformation, "edit questions")
@@ -301,8 +301,8 @@ Partial Public Class frmauthorpenpaper
 
     Private Sub butexamconf_Click(sender As Object, e As EventArgs) Handles butexamconf.Click
         Me.Cursor = Cursors.WaitCursor
-        Dim objaaa As New frmpaperconf
-        objaaa.Show()
+        Dim objfrm As New frmpaperconf
+        objfrm.Show()
         Me.Cursor = Cursors.Default
         Me.Hide()
 
@@ -388,8 +388,8 @@ Partial Public Class frmauthorpenpaper
         objwriter.Close()
 
         ' The export form is given the folder name, not a file path.
-        Dim objaaa As New frmexportpdf(strtempfoldername)
-        objaaa.Show()
+        Dim objfrm As New frmexportpdf(strtempfoldername)
+        objfrm.Show()
     End Sub
 
     Private Sub procto_createfile()

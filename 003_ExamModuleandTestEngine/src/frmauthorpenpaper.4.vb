@@ -64,10 +64,10 @@ Partial Public Class frmauthorpenpaper
         Dim intcnt As Integer = 0
         Dim strtmplist As String = ""
         Dim strderpath As String
-        Dim strtmpozrequest As String
+        Dim struserfolder As String
         intauthcnt = 0
-        strtmpozrequest = "User" + gstrcandid
-        strfiles = gserverurl + "/" + strtmpozrequest + "/AuthorDetails.xml"
+        struserfolder = "User" + gstrcandid
+        strfiles = gserverurl + "/" + struserfolder + "/AuthorDetails.xml"
         stroldtpath = App_path() & "\AuthorDetails.xml"
         If checkfor_fileexists(stroldtpath) Then
             procto_delete_file(stroldtpath)
@@ -101,11 +101,11 @@ Partial Public Class frmauthorpenpaper
     End Sub
     Private Function GetFile1(ByVal filename As String, ByVal newFile As String) As Boolean
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
-        Dim _FtpRequest As System.Net.HttpWebRequest = WebRequest.Create(filename)
+        Dim _HttpRequest As System.Net.HttpWebRequest = WebRequest.Create(filename)
         Try
             ' Read the File from the Server as Binary Data 
-            Dim _FtpResponse As System.Net.HttpWebResponse = _FtpRequest.GetResponse()
-            Dim _Stream As System.IO.Stream = _FtpResponse.GetResponseStream
+            Dim _HttpResponse As System.Net.HttpWebResponse = _HttpRequest.GetResponse()
+            Dim _Stream As System.IO.Stream = _HttpResponse.GetResponseStream
             Const ChunkSize As Integer = 20000001
             ' Buffer for reading the Bytes from the Stream 
             Dim buffer As Byte() = New Byte(ChunkSize - 1) {}

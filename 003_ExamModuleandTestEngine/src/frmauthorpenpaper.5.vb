@@ -97,7 +97,7 @@ Partial Public Class frmauthorpenpaper
         Dim Regex_Options As System.Text.RegularExpressions.RegexOptions
         Dim strurl As String = Nothing
 
-        retques = SurroundingSub(strques)
+        retques = functoret_htmlbody(strques)
         If retques <> "" Then
             strques1 = retques
             strques1 = strques1.Replace("&nbsp;", " ")
@@ -146,7 +146,7 @@ Partial Public Class frmauthorpenpaper
         End If
     End Sub
 
-    Private Function SurroundingSub(strhtml As String) As String
+    Private Function functoret_htmlbody(strhtml As String) As String
         Dim Regex_Options As RegexOptions = RegexOptions.IgnoreCase Or RegexOptions.Singleline
         Dim strbody As String = ""
         Dim regbody As New Regex("<\s*body.*?>(?<theBody>.*)</body>", Regex_Options)

@@ -340,8 +340,8 @@ Partial Public Class frmauthorpenpaper
         strtobereplaced = ""
         Dim options As System.Text.RegularExpressions.RegexOptions = System.Text.RegularExpressions.RegexOptions.IgnoreCase Or _
         System.Text.RegularExpressions.RegexOptions.Singleline
-        ' An empty result from SurroundingSub fails the question without any image check.
-        strtmp = SurroundingSub(strques)
+        ' An empty result from functoret_htmlbody fails the question without any image check.
+        strtmp = functoret_htmlbody(strques)
         If Not strtmp = "" Then
             strres = strtmp
             ' The &nbsp; entity is turned into a space before image paths are searched.

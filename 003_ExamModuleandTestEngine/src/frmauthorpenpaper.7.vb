@@ -77,7 +77,7 @@ Partial Public Class frmauthorpenpaper
         Dim strouttxt As String = ""
         Dim strtmp As String = ""
         Dim Options As RegexOptions = RegexOptions.IgnoreCase Or RegexOptions.Singleline
-        strcontent = SurroundingSub(strhtml)
+        strcontent = functoret_htmlbody(strhtml)
         strtmp = "<P STYLE=""margin-bottom: 0in""><FONT FACE=""Microsoft Sans Serif, sans-serif"">"
         If Not strcontent = "" Then
             strouttxt = strcontent

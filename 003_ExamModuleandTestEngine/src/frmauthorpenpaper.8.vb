@@ -161,9 +161,9 @@ Partial Public Class frmauthorpenpaper
         Dim ret_val As Boolean = True
         Dim strhtmlques As String
         Dim str_desca As String
-        ' An empty result from SurroundingSub counts as invalid, so an HT question with no usable
+        ' An empty result from functoret_htmlbody counts as invalid, so an HT question with no usable
         ' HTML always fails.
-        strhtmlques = SurroundingSub(strques)
+        strhtmlques = functoret_htmlbody(strques)
         Dim stringToSearch As String = "<P STYLE=""margin-bottom: 0in""><FONT FACE=""Microsoft Sans Serif, sans-serif"">"
         Dim NewstartTag As String = ""
         Dim newendTag As String = ""
@@ -201,10 +201,10 @@ Partial Public Class frmauthorpenpaper
         Dim intEndsrcTag As Integer
         Dim strfilename As String = ""
 
-        Dim ExamToker As String = Regex.Escape(START_IMAGE_TAG)
+        Dim strimgtag As String = Regex.Escape(START_IMAGE_TAG)
         ' This matches "IMG" case-insensitively anywhere in the text, not only inside tags. Each
         ' match triggers a search for the next "SRC" after it.
-        For Each match As Match In Regex.Matches(strhtmlContent, ExamToker, RegexOptions.IgnoreCase)
+        For Each match As Match In Regex.Matches(strhtmlContent, strimgtag, RegexOptions.IgnoreCase)
 
             ' A match at index 0 is skipped, so an image reference at the very start of the text
             ' is not checked.

@@ -757,15 +757,15 @@ Repeatloop:
 
         System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
 
-        Dim wcfilename As System.Net.HttpWebRequest = CType(System.Net.HttpWebRequest.Create(filename), System.Net.HttpWebRequest)
+        Dim request As System.Net.HttpWebRequest = CType(System.Net.HttpWebRequest.Create(filename), System.Net.HttpWebRequest)
 
         Try
 
             System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
 
 
-            Dim filestream As System.Net.HttpWebResponse = CType(wcfilename.GetResponse(), System.Net.HttpWebResponse)
-            Dim strSrr As System.IO.Stream = filestream.GetResponseStream()
+            Dim response As System.Net.HttpWebResponse = CType(request.GetResponse(), System.Net.HttpWebResponse)
+            Dim responsestream As System.IO.Stream = response.GetResponseStream()
 
             ' VB array bounds are inclusive, so this holds 5,000,001 bytes. The loop stops at end
             ' of stream or when the buffer is full, and only intPos bytes are written.
@@ -776,7 +776,7 @@ Repeatloop:
 
             Do While sizDat > 0
 
-                Dim intSize As Integer = strSrr.Read(bytedat, intPos, sizDat)
+                Dim intSize As Integer = responsestream.Read(bytedat, intPos, sizDat)
                 If intSize = 0 Then Exit Do
 
                 intPos = intPos + intSize
@@ -786,7 +786,7 @@ Repeatloop:
 
             Dim fsFile As New System.IO.FileStream(newFile, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write)
             fsFile.Write(bytedat, 0, intPos)
-            strSrr.Close()
+            responsestream.Close()
             fsFile.Close()
 
             Return True

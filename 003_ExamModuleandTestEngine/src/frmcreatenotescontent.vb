@@ -406,11 +406,10 @@ Public Class frmcreatenotescontent
     End Sub
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
-        Dim fullName As String = filename
-        Dim ftpReq As HttpWebRequest = CType(WebRequest.Create(fullName), HttpWebRequest)
+        Dim httpReq As HttpWebRequest = CType(WebRequest.Create(filename), HttpWebRequest)
         Try
-            Dim ftpResp As HttpWebResponse = CType(ftpReq.GetResponse(), HttpWebResponse)
-            Dim rs As System.IO.Stream = ftpResp.GetResponseStream()
+            Dim httpResp As HttpWebResponse = CType(httpReq.GetResponse(), HttpWebResponse)
+            Dim rs As System.IO.Stream = httpResp.GetResponseStream()
             ' The bound 5000000 gives 5,000,001 bytes. At most that many are written to disk, and
             ' the loop stops early when the stream ends.
             Dim buf As Byte() = New Byte(5000000) {}

@@ -632,17 +632,17 @@ Public Class frmdragndropmatchtype1
         Dim cmdanswer As OleDb.OleDbCommand
         Dim strquestionstmt, stranswer As String
         Dim intinc As Short
-        Dim ansqtrans, verifyanswcor As Boolean
+        Dim boolansvisible, verifyanswcor As Boolean
         For intinc = 0 To UBound(txtques) - 1
             strquestionstmt = IIf(Trim(txtques(intinc).Text) = "", "NA", txtques(intinc).Text)
             verifyanswcor = IIf(chkanscor(intinc).CheckState = CheckState.Checked, True, False)
             stranswer = IIf(Trim(txtans(intinc).Text) = "", "NA", txtans(intinc).Text)
             boolQstatement = False
-            ansqtrans = False
+            boolansvisible = False
             boolQstatement = IIf(txtques(intinc).Visible = True, True, False)
-            ansqtrans = IIf(txtans(intinc).Visible = True, True, False)
+            boolansvisible = IIf(txtans(intinc).Visible = True, True, False)
 
-            cmdanswer = New OleDb.OleDbCommand("INSERT into DragNDrop(AnsSrno,Question,Answer,Quesctlvisible,AnsctlVisible,Qid,AnsCor)values(" & intinc + 1 & ",'" & Replace(strquestionstmt, "'", "''") & "','" & Replace(stranswer, "'", "''") & "'," & boolQstatement & "," & ansqtrans & "," & intins & "," & verifyanswcor & ")", con)
+            cmdanswer = New OleDb.OleDbCommand("INSERT into DragNDrop(AnsSrno,Question,Answer,Quesctlvisible,AnsctlVisible,Qid,AnsCor)values(" & intinc + 1 & ",'" & Replace(strquestionstmt, "'", "''") & "','" & Replace(stranswer, "'", "''") & "'," & boolQstatement & "," & boolansvisible & "," & intins & "," & verifyanswcor & ")", con)
             cmdanswer.ExecuteNonQuery()
         Next
         MsgBox("Record Inserted successfully", MsgBoxStyle.Information, "New Record")

@@ -53,8 +53,8 @@ Public Class frmeditdeleteauthor
                         strauthemailid & "#" & _
                         strnewmsg & "#" & strexaminer1
        
-        Dim print_cand_detail As frmaddauthor = New frmaddauthor("e", strcandrecord)
-        print_cand_detail.Show()
+        Dim frmobj As frmaddauthor = New frmaddauthor("e", strcandrecord)
+        frmobj.Show()
         Me.Dispose()
     End Sub
 
@@ -97,9 +97,9 @@ Public Class frmeditdeleteauthor
             strauthid = result(0)
 
 
-            Dim print_cand_detail As frmauthorlist1 = New frmauthorlist1(strauthid)
+            Dim frmobj As frmauthorlist1 = New frmauthorlist1(strauthid)
 
-            print_cand_detail.ShowDialog()
+            frmobj.ShowDialog()
 
 
             If (gstrauthid = "") Then

@@ -450,8 +450,8 @@ Public Class frmppecorrection
         End If
     End Sub
     Private Sub procto_show_editpdf(strfselrow As String, strexname As String)
-        Dim frmaddsections As New frmEditpdf(strfselrow, strexname)
-        frmaddsections.Show()
+        Dim objeditpdf As New frmEditpdf(strfselrow, strexname)
+        objeditpdf.Show()
         Me.Cursor = Cursors.Default
         Me.Dispose()
     End Sub

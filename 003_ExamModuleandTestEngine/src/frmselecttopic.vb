@@ -1688,12 +1688,12 @@ Public Class frmselecttopic
         procto_update_qus_anstable(intqid)
     End Sub
     Private Sub procto_writexmltodatatable()
-        Dim Dstrkdt As DataSet = New DataSet
+        Dim dsques As DataSet = New DataSet
         dtques = New DataTable
         dtques.Clear()
         If System.IO.File.Exists(App_path() & "\" & strpdffoldername & "\Question.xml") Then
-            Dstrkdt.ReadXml(App_path() & "\" & strpdffoldername & "\Question.xml")
-            dtques = Dstrkdt.Tables(0)
+            dsques.ReadXml(App_path() & "\" & strpdffoldername & "\Question.xml")
+            dtques = dsques.Tables(0)
         End If
 
     End Sub
