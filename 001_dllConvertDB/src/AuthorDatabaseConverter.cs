@@ -461,8 +461,7 @@ namespace dllConvertDB
                     {
                         m_dbConnection.Open();
                         command.CommandText = "Insert Into Categories(EIndex,CatName) Values(@srno,@cat)";
-                        int a = reader1.GetInt32(0);
-                        CatRowid[j] = a;
+                        CatRowid[j] = reader1.GetInt32(0);
                         CatRowINdex[j] = j;
                         command.Parameters.AddWithValue("@srno", j);
                         command.Parameters.AddWithValue("@cat", reader1[1]);
@@ -937,8 +936,7 @@ namespace dllConvertDB
                     {
                         m_dbConnection.Open();
                         command.CommandText = "Insert Into Categories(SrNo,CatName) Values(@srno,@cat)";
-                        int a = reader1.GetInt32(0);
-                        CatRowid[j] = a;
+                        CatRowid[j] = reader1.GetInt32(0);
                         CatRowINdex[j] = j;
                         command.Parameters.AddWithValue("@srno", j);
                         command.Parameters.AddWithValue("@cat", reader1[1]);

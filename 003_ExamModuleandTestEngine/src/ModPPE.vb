@@ -229,8 +229,7 @@ Module ModPPE
         End If
     End Sub
     Private Function convert_hoursandminutes(ByVal intmaxtime As Integer) As String
-        Dim intmins As Integer = intmaxtime
-        Dim timeSpan = System.TimeSpan.FromMinutes(intmins)
+        Dim timeSpan = System.TimeSpan.FromMinutes(intmaxtime)
         Dim strfinaltime As String
         If timeSpan.Hours = 0 Then
             strfinaltime = timeSpan.Minutes & " Minutes"

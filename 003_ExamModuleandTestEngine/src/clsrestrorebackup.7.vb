@@ -539,17 +539,15 @@ Partial Public Class clsrestrorebackup
 
                     For Each sMatch As Match In Regex.Matches(strantihtmlstring, strtagname, RegexOptions.IgnoreCase)
                         If sMatch.Index > 0 Then
-                            Dim pleme As String = strantihtmlstring
-
-                            srcpos = InStr(pleme, "SRC", CompareMethod.Text)
+                            srcpos = InStr(strantihtmlstring, "SRC", CompareMethod.Text)
 
                             If srcpos > 0 Then
 
                                 quotpos = srcpos + 4
 
-                                Dim nextquotposition As Integer = pleme.IndexOf("""", quotpos)
+                                Dim nextquotposition As Integer = strantihtmlstring.IndexOf("""", quotpos)
                                 If nextquotposition > -1 Then
-                                    strimgsrc = pleme.Substring(quotpos - 1, nextquotposition + 1 - quotpos)
+                                    strimgsrc = strantihtmlstring.Substring(quotpos - 1, nextquotposition + 1 - quotpos)
                                     strimgsrc = strimgsrc.Replace("""", "")
                                     strimgfname = Path.GetFileName(strimgsrc)
 

@@ -38,7 +38,7 @@ Partial Public Class clsrestrorebackup
 
         Dim strnofuserrec, strtype As String
         Dim intnofuserrec As Integer = 0
-        Dim intauth As Integer = CInt(functoret_noofauthors())
+        Dim intauth As Integer = functoret_noofauthors()
         Dim intsup As Integer = functoret_numofsupervisors()
 
         For Each row As DataRow In dt.Rows

@@ -450,7 +450,7 @@ Public Class frmaddeditsubject
         End If
     End Sub
     Private Sub butaddtopic_Click(sender As Object, e As EventArgs) Handles butaddtopic.Click
-        Dim intsubjectselection As Integer = CStr(cboaddsubject1.SelectedIndex) 'selected index of combo box
+        Dim intsubjectselection As Integer = cboaddsubject1.SelectedIndex 'selected index of combo box
         Dim strsubjectid As String
         If intsubjectselection = -1 Then
             MsgBox("Please select a Level1 to for which Level2 added", MsgBoxStyle.Information, "Level1")
@@ -700,8 +700,8 @@ Public Class frmaddeditsubject
     End Sub
 
     Private Sub butaddsubtopic_Click(sender As Object, e As EventArgs) Handles butaddsubtopic.Click
-        Dim intsubjectselection As Integer = CStr(cboaddsubject2.SelectedIndex)
-        Dim inttopicselection As Integer = CStr(cboaddtopic2.SelectedIndex)
+        Dim intsubjectselection As Integer = cboaddsubject2.SelectedIndex
+        Dim inttopicselection As Integer = cboaddtopic2.SelectedIndex
         Dim strsubjectid As String
         Dim strtopicid As String
         Dim intsubtopiccount As Integer
@@ -1168,7 +1168,7 @@ Public Class frmaddeditsubject
     End Sub
     Private Function validate_editsubject() As Boolean
         validate_editsubject = True
-        Dim intsubjectselection As Integer = CStr(cboeditsubject.SelectedIndex)
+        Dim intsubjectselection As Integer = cboeditsubject.SelectedIndex
         If intsubjectselection = -1 Then
             MsgBox("Please select a Level1 to edit", MsgBoxStyle.Information, "Level1")
             validate_editsubject = False
@@ -1265,7 +1265,7 @@ Public Class frmaddeditsubject
         End Try
     End Sub
     Private Sub butdeletesubject_Click(sender As Object, e As EventArgs) Handles butdeletesubject.Click
-        Dim intsubjectselection As Integer = CStr(cboeditsubject.SelectedIndex)
+        Dim intsubjectselection As Integer = cboeditsubject.SelectedIndex
         If intsubjectselection = -1 Then
             MsgBox("Please select a Level1 to delete", MsgBoxStyle.Information, "Delete Level1")
             cboeditsubject.Focus()
@@ -1347,8 +1347,8 @@ Public Class frmaddeditsubject
     End Sub
     Private Function validate_edittopic() As Boolean
         validate_edittopic = True
-        Dim intsubjectselection As Integer = CStr(cboeditsubject1.SelectedIndex)
-        Dim inttopicselection As Integer = CStr(cboedittopic1.SelectedIndex)
+        Dim intsubjectselection As Integer = cboeditsubject1.SelectedIndex
+        Dim inttopicselection As Integer = cboedittopic1.SelectedIndex
         If inttopicselection = -1 Then
             MsgBox("Please select a Level2 to edit", MsgBoxStyle.Information, "Level2")
             validate_edittopic = False
@@ -1397,7 +1397,7 @@ Public Class frmaddeditsubject
         Dim strtopicnew As String = txtedittopic.Text
         strtopicnew = Trim(strtopicnew)
         Dim strtopic As String = txtedittopic.Text
-        Dim intlistposition As Integer = CStr(cboedittopic1.SelectedIndex)
+        Dim intlistposition As Integer = cboedittopic1.SelectedIndex
         Dim strvalue As String = "15"
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable = True Then
@@ -1435,7 +1435,7 @@ Public Class frmaddeditsubject
                     Exit Sub
                 ElseIf tmpstr = "3" Then
                     MsgBox("Edited successfully", MsgBoxStyle.Information, "edit level")
-                    cboedittopic1.Items.RemoveAt(CShort(intlistposition))
+                    cboedittopic1.Items.RemoveAt(intlistposition)
                     cboedittopic1.Text = "[SELECT]"
                     cboedittopic1.Items.Add(strtopic)
                     txtedittopic.Text = ""
@@ -1457,8 +1457,8 @@ Public Class frmaddeditsubject
     End Sub
 
     Private Sub butdeletetopic_Click(sender As Object, e As EventArgs) Handles butdeletetopic.Click
-        Dim intsubjectselection As Integer = CStr(cboeditsubject1.SelectedIndex)
-        Dim inttopicselection As Integer = CStr(cboedittopic1.SelectedIndex)
+        Dim intsubjectselection As Integer = cboeditsubject1.SelectedIndex
+        Dim inttopicselection As Integer = cboedittopic1.SelectedIndex
         If inttopicselection = -1 Then
             MsgBox("Please select a Level2 to delete", MsgBoxStyle.Information, "delete Topic")
             cboedittopic1.Focus()
@@ -1482,7 +1482,7 @@ Public Class frmaddeditsubject
         strname = Trim(strname)
         Dim strsl1id As String = fetch_subjectidfortopic(cboeditsubject1.Text)
         Dim strsl2id As String = fetchtopicidforsubtopic(strname)
-        Dim intlistposition As Integer = CStr(cboedittopic1.SelectedIndex)
+        Dim intlistposition As Integer = cboedittopic1.SelectedIndex
 
         Dim strvalue As String = "18"
         Try
@@ -1520,7 +1520,7 @@ Public Class frmaddeditsubject
                     MsgBox("Could not delete L2 values", MsgBoxStyle.Information, "delete Topic")
                     Exit Sub
                 ElseIf tmpstr = "3" Then
-                    cboedittopic1.Items.RemoveAt(CShort(intlistposition))
+                    cboedittopic1.Items.RemoveAt(intlistposition)
                     MsgBox(strname & " is deleted", MsgBoxStyle.Information, "delete Topic")
                     cboedittopic1.Text = "[SELECT]"
                     Exit Sub
@@ -1545,9 +1545,9 @@ Public Class frmaddeditsubject
     End Sub
     Private Function validate_editsubtopic() As Boolean
         validate_editsubtopic = True
-        Dim intsubjectselection As Integer = CStr(cboeditsubject2.SelectedIndex)
-        Dim inttopicselection As Integer = CStr(cboedittopic2.SelectedIndex)
-        Dim intsubtopicselection As Integer = CStr(cboeditsubtopic.SelectedIndex)
+        Dim intsubjectselection As Integer = cboeditsubject2.SelectedIndex
+        Dim inttopicselection As Integer = cboedittopic2.SelectedIndex
+        Dim intsubtopicselection As Integer = cboeditsubtopic.SelectedIndex
         If inttopicselection = -1 Then
             MsgBox("Please select a Level2", MsgBoxStyle.Information, "Level2")
             validate_editsubtopic = False
@@ -1603,7 +1603,7 @@ Public Class frmaddeditsubject
         Dim strtopicnew As String = txteditsubtopic.Text
         strtopicnew = Trim(strtopicnew)
         Dim strtopic As String = txteditsubtopic.Text
-        Dim intlistposition As Integer = CStr(cboeditsubtopic.SelectedIndex)
+        Dim intlistposition As Integer = cboeditsubtopic.SelectedIndex
         Dim strvalue As String = "16"
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable = True Then
@@ -1641,7 +1641,7 @@ Public Class frmaddeditsubject
                     Exit Sub
                 ElseIf tmpstr = "3" Then
                     MsgBox("Edited successfully", MsgBoxStyle.Information, "edit sub Topic")
-                    cboeditsubtopic.Items.RemoveAt(CShort(intlistposition))
+                    cboeditsubtopic.Items.RemoveAt(intlistposition)
                     cboeditsubtopic.Text = "[SELECT]"
                     cboeditsubtopic.Items.Add(strtopic)
                     txteditsubtopic.Text = ""
@@ -1662,9 +1662,9 @@ Public Class frmaddeditsubject
         End Try
     End Sub
     Private Sub butdeletesubtopic_Click(sender As Object, e As EventArgs) Handles butdeletesubtopic.Click
-        Dim intsubjectselection As Integer = CStr(cboeditsubject2.SelectedIndex)
-        Dim inttopicselection As Integer = CStr(cboedittopic2.SelectedIndex)
-        Dim intsubtopicselection As Integer = CStr(cboeditsubtopic.SelectedIndex)
+        Dim intsubjectselection As Integer = cboeditsubject2.SelectedIndex
+        Dim inttopicselection As Integer = cboedittopic2.SelectedIndex
+        Dim intsubtopicselection As Integer = cboeditsubtopic.SelectedIndex
 
         If inttopicselection = -1 Then
             MsgBox("Please select a Level2", MsgBoxStyle.Information, "Level2")
@@ -1694,7 +1694,7 @@ Public Class frmaddeditsubject
         Dim strsl2id As String = fetchtopicidforsubtopic(cboedittopic2.Text)
         Dim stredittopic As String = cboeditsubtopic.Text
         stredittopic = Trim(stredittopic)
-        Dim intlistposition As Integer = CStr(cboeditsubtopic.SelectedIndex)
+        Dim intlistposition As Integer = cboeditsubtopic.SelectedIndex
         Dim strvalue As String = "17"
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable = True Then

@@ -11,12 +11,10 @@ Public Class frmaddlessons
     End Sub
 
     Private Sub frmaddlessons_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Dim tmpcancel As Boolean = e.Cancel
         If e.CloseReason = CloseReason.UserClosing Then
             Dim frm As New frmcreatenotescontent
             frm.Show()
             Me.Dispose()
-            e.Cancel = tmpcancel
         End If
     End Sub
 

@@ -22,7 +22,7 @@ Public Class frmadminemailids
     Private Sub butok_Click(sender As Object, e As EventArgs) Handles butok.Click
         ' SelectedIndex is -1 while nothing is picked. The designer text "[SELECT]" is not a list
         ' item, so it never counts as a selection.
-        Dim ndx As Integer = CInt(CStr(cboadminid.SelectedIndex))
+        Dim ndx As Integer = cboadminid.SelectedIndex
         If ndx = -1 Then
             MsgBox("Please select the admin email-id from the drop down", MsgBoxStyle.Information, "admin email-id")
             Exit Sub

@@ -104,9 +104,7 @@ Public Class frmassignexamtoauthor
             strdere = dummyarr(1)
             strexamstaken = dummyarr(2)
             Dim stringcat() As String
-            Dim s As String
-            s = strexnames
-            stringcat = Split(s, "#")
+            stringcat = Split(strexnames, "#")
             If UBound(stringcat) > 0 Then
                 For intexams = 0 To UBound(stringcat) - 1
                     cboexamname.Items.Add(stringcat(intexams))

@@ -384,7 +384,6 @@ Partial Public Class frmauthoraddeditques
         Dim strftploginpath As String
         strftploginpath = ""
         Dim exftplogin As Boolean
-        Dim error_message As String
         Dim strinitialftp As String
         Dim ftpRequest As System.Net.FtpWebRequest
         Dim struserid1 As String
@@ -430,8 +429,7 @@ Partial Public Class frmauthoraddeditques
                 Me.Cursor = Cursors.Default
                 Exit Do
             Catch ex As Exception
-                error_message = ex.Message
-                strexmessage = error_message
+                strexmessage = ex.Message
                 If strexmessage = "The remote server returned an error: (530) Not logged in." Then
                     If counter < 3 Then
                         login = True

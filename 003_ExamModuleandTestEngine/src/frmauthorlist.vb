@@ -230,7 +230,7 @@ Public Class frmauthorlist
         Dim i As Integer = 0
         If cboauthorname.Items.Count > 0 Then
             ' -1 when no list item is chosen, as with the initial "[SELECT]" text.
-            i = CInt(cboauthorname.SelectedIndex)
+            i = cboauthorname.SelectedIndex
             If i = -1 Then
                 MsgBox("Select author from the drop down list", MsgBoxStyle.Information, "Author List")
                 cboauthorname.Focus()

@@ -223,7 +223,7 @@ Public Class frmauthorlist1
         Dim intselecteditem As Integer = 0
         Dim strauthtype As String = ""
         If cboauthorname.Items.Count > 0 Then
-            intselecteditem = CInt(CStr(cboauthorname.SelectedIndex))
+            intselecteditem = cboauthorname.SelectedIndex
             If intselecteditem = -1 Then
                 MsgBox("Select author from the drop down list", MsgBoxStyle.Information, "Author List")
                 cboauthorname.Focus()

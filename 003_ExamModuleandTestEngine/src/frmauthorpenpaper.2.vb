@@ -565,9 +565,7 @@ Partial Public Class frmauthorpenpaper
     ''' Mins".
     ''' </summary>
     Private Function convert_hoursandminutes(ByVal intmaxtime As Integer) As String
-        Dim serverTime As Integer = intmaxtime
-
-        Dim span As TimeSpan = TimeSpan.FromMinutes(serverTime)
+        Dim span As TimeSpan = TimeSpan.FromMinutes(intmaxtime)
 
         Dim strvalue As String
         If span.Hours = 0 Then

@@ -210,9 +210,7 @@ Partial Public Class frmauthorpenpaper
                     Me.Cursor = Cursors.Default
                     Exit Sub
                 Else
-                    Dim strdownloadexport As String
-                    strdownloadexport = strtmp
-                    proctodownload_userquestions(strdownloadexport)
+                    proctodownload_userquestions(strtmp)
                 End If
                 reader.Close()
                 stream.Close()
@@ -262,9 +260,7 @@ Partial Public Class frmauthorpenpaper
                     Me.Cursor = Cursors.Default
                     Exit Sub
                 Else
-                    Dim strdownloadexport As String
-                    strdownloadexport = strtmp
-                    proctodownload_userquestions(strdownloadexport)
+                    proctodownload_userquestions(strtmp)
                 End If
                 reader.Close()
                 stream.Close()
@@ -409,9 +405,7 @@ Partial Public Class frmauthorpenpaper
                     Me.Cursor = Cursors.Default
                     Exit Sub
                 Else
-                    Dim strdownloadexport As String
-                    strdownloadexport = strtmp
-                    proctodownload_userquestions(strdownloadexport)
+                    proctodownload_userquestions(strtmp)
                 End If
 
                 Me.Cursor = Cursors.Default

@@ -280,7 +280,6 @@ Partial Public Class frmauthorpenpaper
         Dim uri As Uri
         Dim strresult As String
         Dim strinput As String
-        Dim strtp As System.Text.Encoding
         Dim bytearr() As Byte
         Dim writestrm As Stream
         Dim stresponse As WebResponse
@@ -305,8 +304,7 @@ Partial Public Class frmauthorpenpaper
                     "&expln=" & strexpln & "&startqid=" & inttmpqid & _
                     "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype & _
                     "&dlevel=" & strdlevel
-                strtp = System.Text.Encoding.UTF8
-                bytearr = strtp.GetBytes(strinput)
+                bytearr = System.Text.Encoding.UTF8.GetBytes(strinput)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
                 writestrm = request.GetRequestStream()

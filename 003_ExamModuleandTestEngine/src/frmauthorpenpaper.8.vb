@@ -149,8 +149,7 @@ Partial Public Class frmauthorpenpaper
             ret_val = False
             Return ret_val
         End If
-        Dim str_indfilname As String = strques
-        If System.IO.File.Exists(Modcon.App_path() & "\import_questions\" & str_indfilname) = False Then
+        If System.IO.File.Exists(Modcon.App_path() & "\import_questions\" & strques) = False Then
             ret_val = False
             Return ret_val
         End If

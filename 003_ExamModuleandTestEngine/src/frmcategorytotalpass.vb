@@ -350,9 +350,7 @@ Public Class frmcategorytotalpass
 
         iscount = cbosubcatname.Items.Count
         strcname = ""
-        Dim objval As Object
-        objval = CStr(cbocategory.SelectedIndex)
-        inum = CInt(objval)
+        inum = cbocategory.SelectedIndex
 
         ' SelectedIndex is -1 when no category is chosen.
         If inum = -1 Then

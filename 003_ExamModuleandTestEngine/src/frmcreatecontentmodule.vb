@@ -34,12 +34,10 @@ Public Class frmcreatecontentmodule
     End Sub
 
     Private Sub frmcreatecontentmodule_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Dim tmpcancel As Boolean = e.Cancel
         If e.CloseReason = CloseReason.UserClosing Then
             Dim frm As New frmcreatenotescontent
             frm.Show()
             Me.Dispose()
-            e.Cancel = tmpcancel
         End If
     End Sub
 

@@ -346,7 +346,6 @@ Public Class frmdragndropmatchtype2
         Return t2
     End Function
     Private Sub PopulatequestionandAnswer()
-        Dim dps As String
         Dim drow As DataRow
         Dim table As New DataTable
         clearcontrols()
@@ -368,8 +367,7 @@ Public Class frmdragndropmatchtype2
                 Case "E"
                     cboLevel.Text = "Expert"
             End Select
-            dps = fetch_categoryname(drow("catInd"))
-            cboCategory.Text = dps
+            cboCategory.Text = fetch_categoryname(drow("catInd"))
             lblqid.Text = CStr(drow("Qid"))
             If txtExhibitPath.Text = "NA" Then
                 txtExhibitPath.Text = ""

@@ -698,8 +698,8 @@ Public Class frmimagedragndrop
         Dim ctlname, ctltype As String
         Dim ctltop, ctlleft As Single
         Dim strconffile As String = "NA"
-        Dim strquestion As String = txtquestion.Text.ToString
-        Dim strexhibitpath As String = txtExhibitPath.Text.ToString
+        Dim strquestion As String = txtquestion.Text
+        Dim strexhibitpath As String = txtExhibitPath.Text
         For i = 0 To UBound(lblimgtyp) - 1
             ctlname = lblimgtyp(i).Name
             ctltype = "Label"

@@ -69,7 +69,7 @@ Public Class frmppecorrection
                 System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
                 Dim objuri As System.Uri
                 objuri = New System.Uri(gserverurl & "/AuthorCreatedb.php")
-                objhttp = CType(CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest), System.Net.HttpWebRequest)
+                objhttp = CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest)
                 Dim strparameters As String = ""
                 strparameters = "&op=" + struserdet1 + "&candidateid=" + gstrcandid + "&examtype=" + strexamtype
                 Dim byteparam() As Byte = System.Text.Encoding.UTF8.GetBytes(strparameters)
@@ -177,7 +177,7 @@ Public Class frmppecorrection
                 System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
                 Dim objuri As System.Uri
                 objuri = New System.Uri(gserverurl & "/PaperExamScripts.php")
-                objhttp = CType(CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest), System.Net.HttpWebRequest)
+                objhttp = CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest)
                 Dim strparameters As String = ""
                 strparameters = "&op=" + struserdet1 + "&candidateid=" + gstrcandid + "&examname=" + strexamname + "&as=" + gstrmode + "&subtest=" + strsubtestname
                 Dim byteparam() As Byte = System.Text.Encoding.UTF8.GetBytes(strparameters)
@@ -512,7 +512,7 @@ Public Class frmppecorrection
                 Dim strresult As String
                 Dim objuri As System.Uri
                 objuri = New System.Uri(gserverurl & "/PaperExamScripts.php")
-                objhttp = CType(CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest), System.Net.HttpWebRequest)
+                objhttp = CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest)
                 Dim strparameters As String = ""
                 strparameters = "&op=" + struserdet1 + "&ExamName=" + strexamname + "&AnswerFileName=" + stranssheetfname + "&FileUploadDate=" + struploaddate + "&FileUploadTime=" + struploadtime + "&CorrectionDone=" & intcorrectiondone & "&adminid=" + stradminid + "&candidateid=" + gstrcandid + "&as=" + gstrmode + "&subtest=" + strsubtestname
                 Dim byteparam() As Byte = System.Text.Encoding.UTF8.GetBytes(strparameters)
@@ -690,7 +690,7 @@ Public Class frmppecorrection
                 Dim strresult As String
                 Dim objuri As System.Uri
                 objuri = New System.Uri(gserverurl & "/PaperExamScripts.php")
-                objhttp = CType(CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest), System.Net.HttpWebRequest)
+                objhttp = CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest)
                 Dim strparameters As String = ""
                 strparameters = "&op=" + struserdet1 + "&examname=" + strexname + "&AnswerFileName=" + stranssheetfname + "&candidateid=" + gstrcandid + "&as=" + gstrmode
                 Dim byteparam() As Byte = System.Text.Encoding.UTF8.GetBytes(strparameters)
@@ -740,7 +740,7 @@ Public Class frmppecorrection
                 Dim strresult As String
                 Dim objuri As System.Uri
                 objuri = New System.Uri(gserverurl & "/desktop_login.php")
-                objhttp = CType(CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest), System.Net.HttpWebRequest)
+                objhttp = CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest)
                 Dim strparameters As String = ""
                 strparameters = "&op=" & struserdet1 & "&adminid=" + stradminid + "&exam=" + strexname + "&CandidateName=" + strcname + "&UserName=" + stremailid + "&ExamName=" + strexname + "&ExDate=" + strexdate + "&ExTime=" + strextime + "&Score=" & intscoreobt & "&PassScore=" & intpassscore & "&MaxScore=" & intmaxscore & "&Percentage=" & intperobt & "&Result=" + strres + "&FileName=" + stranssheetfname + "&ExamNum=" & strnum & "&Exammode=" & strmode & "&SubTestName=" & strsubtestname & "&activeexamid=" & extr
                 Dim byteparam() As Byte = System.Text.Encoding.UTF8.GetBytes(strparameters)
@@ -907,7 +907,7 @@ Public Class frmppecorrection
                 System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
                 Dim objuri As System.Uri
                 objuri = New System.Uri(gserverurl & "/AuthorExamOperations.php")
-                objhttp = CType(CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest), System.Net.HttpWebRequest)
+                objhttp = CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest)
                 Dim strparameters As String = ""
                 strparameters = "&op=" + struseroperation + "&candidateid=" + gstrcandid + "&examname=" + strtmpexamname + "&as=" + gstrmode
                 Dim byteparam() As Byte = System.Text.Encoding.UTF8.GetBytes(strparameters)
