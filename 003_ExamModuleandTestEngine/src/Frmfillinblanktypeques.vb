@@ -360,11 +360,9 @@ Public Class Frmfillinblanktypeques
     Private Sub butinsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butinsert.Click
         gstrevent = "I"
         Dim strans As String
-        ' Style 35 is YesNoCancel with a question icon. The result compares against 6 for Yes, 7
-        ' for No and 2 for Cancel.
         strans = MsgBox("Do you want to perform insert operation for this question type or other question types?" & vbCrLf & "Click yes for inserting this particular question type" & vbCrLf & _
-        "Click no for inserting for other question type", 35)
-        If strans = 6 Then
+        "Click no for inserting for other question type", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question)
+        If strans = MsgBoxResult.Yes Then
             gintqid = CShort(lblqid.Text)
             clearcontrol()
             cboLevel.Items.Clear()
@@ -376,13 +374,13 @@ Public Class Frmfillinblanktypeques
             fillLevel()
             fillcombo()
             rtxtquest.Focus()
-        ElseIf strans = 7 Then
+        ElseIf strans = MsgBoxResult.No Then
             gintqid = CShort(lblqid.Text)
             Dim objgotoinsert As New frminsert
 
             objgotoinsert.Show()
             Me.Close()
-        ElseIf strans = 2 Then
+        ElseIf strans = MsgBoxResult.Cancel Then
             Return
         End If
 

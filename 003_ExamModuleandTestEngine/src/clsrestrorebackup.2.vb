@@ -30,7 +30,7 @@ Partial Public Class clsrestrorebackup
 
         srcfilename = strfilepath & "\" & strprofpic
         Try
-            System.Net.ServicePointManager.SecurityProtocol = 3072 Or 768 Or 192 Or 48
+            System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
 
             Dim reqFTP As FtpWebRequest
 
@@ -119,7 +119,7 @@ Partial Public Class clsrestrorebackup
 
             If NetworkInterface.GetIsNetworkAvailable() Then
 
-                System.Net.ServicePointManager.SecurityProtocol = 3072 Or 768 Or 192 Or 48
+                System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
 
 
                 Dim fileReader As String
@@ -395,7 +395,7 @@ Partial Public Class clsrestrorebackup
 
 
             If NetworkInterface.GetIsNetworkAvailable() Then
-                System.Net.ServicePointManager.SecurityProtocol = 3072 Or 768 Or 192 Or 48
+                System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
                 Dim fileReader As String
                 Dim request As HttpWebRequest
                 Dim strResult As String
@@ -458,7 +458,7 @@ Partial Public Class clsrestrorebackup
 
 
             If NetworkInterface.GetIsNetworkAvailable() Then
-                System.Net.ServicePointManager.SecurityProtocol = 3072 Or 768 Or 192 Or 48
+                System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
                 Dim fileReader As String
                 Dim request As HttpWebRequest
                 Dim strResult As String
@@ -554,7 +554,7 @@ Partial Public Class clsrestrorebackup
 
 
             If NetworkInterface.GetIsNetworkAvailable() Then
-                System.Net.ServicePointManager.SecurityProtocol = 3072 Or 768 Or 192 Or 48
+                System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
                 Dim fileReader As String
                 Dim request As HttpWebRequest
                 Dim strResult As String

@@ -293,7 +293,7 @@ Partial Public Class clsrestrorebackup
                 ' The protocol flags are combined with Or so several versions are allowed at once.
                 ' This setting is process-wide and affects every later web request in the
                 ' application.
-                ServicePointManager.SecurityProtocol = 48 Or 192 Or 768 Or 3072
+                ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
                 Dim myHttpWebRequest3 As Net.HttpWebRequest
                 Dim mystream1 As Stream = Nothing
                 Dim uri1 As Uri = New Uri(gserverurl + "/AuthorCandOperations.php")
@@ -354,7 +354,7 @@ Partial Public Class clsrestrorebackup
         Try
 
             If NetworkInterface.GetIsNetworkAvailable() Then
-                ServicePointManager.SecurityProtocol = 48 Or 192 Or 768 Or 3072
+                ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
                 Dim myHttpWebRequest3 As Net.HttpWebRequest
                 Dim mystream1 As Stream = Nothing
                 Dim uri1 As Uri = New Uri(gserverurl + "/AuthorCandOperations.php")
@@ -447,7 +447,7 @@ Partial Public Class clsrestrorebackup
 
         Try
             If NetworkInterface.GetIsNetworkAvailable() Then
-                ServicePointManager.SecurityProtocol = 48 Or 192 Or 768 Or 3072
+                ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
 
                 Dim myHttpWebRequest3 As Net.HttpWebRequest
                 Dim mystream1 As Stream = Nothing
@@ -569,7 +569,7 @@ Partial Public Class clsrestrorebackup
             Try
 
                 If NetworkInterface.GetIsNetworkAvailable() Then
-                    ServicePointManager.SecurityProtocol = 48 Or 192 Or 768 Or 3072
+                    ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
                     Dim myHttpWebRequest3 As Net.HttpWebRequest
                     Dim mystream1 As Stream = Nothing
                     Dim uri1 As Uri = New Uri(gserverurl + "/AuthorCandOperations.php")

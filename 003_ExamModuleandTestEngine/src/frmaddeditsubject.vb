@@ -287,7 +287,7 @@ Public Class frmaddeditsubject
 
     Private Sub cboaddsubject1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboaddsubject1.KeyPress
         ' prevent the content type modification
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -302,7 +302,7 @@ Public Class frmaddeditsubject
 
     Private Sub cboaddsubject2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboaddsubject2.KeyPress
         ' prevent the content type modification
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -323,7 +323,7 @@ Public Class frmaddeditsubject
 
     Private Sub cboaddsubtopic_KeyPress(sender As Object, e As KeyPressEventArgs)
         ' prevent the content type modification
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -332,7 +332,7 @@ Public Class frmaddeditsubject
 
     Private Sub cboaddtopic1_KeyPress(sender As Object, e As KeyPressEventArgs)
         ' prevent the content type modification
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -347,7 +347,7 @@ Public Class frmaddeditsubject
 
     Private Sub cboaddtopic2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboaddtopic2.KeyPress
         ' prevent the content type modification
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -362,7 +362,7 @@ Public Class frmaddeditsubject
 
     Private Sub cboeditsubject_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboeditsubject.KeyPress
         ' prevent the content type modification
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -377,7 +377,7 @@ Public Class frmaddeditsubject
 
     Private Sub cboeditsubject1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboeditsubject1.KeyPress
         ' prevent the content type modification
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -398,7 +398,7 @@ Public Class frmaddeditsubject
 
     Private Sub cboeditsubject2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboeditsubject2.KeyPress
         ' prevent the content type modification
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -407,7 +407,7 @@ Public Class frmaddeditsubject
 
     Private Sub cboeditsubtopic_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboeditsubtopic.KeyPress
         ' prevent the content type modification
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -422,7 +422,7 @@ Public Class frmaddeditsubject
 
     Private Sub cboedittopic1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboedittopic1.KeyPress
         ' prevent the content type modification
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -443,7 +443,7 @@ Public Class frmaddeditsubject
 
     Private Sub cboedittopic2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboedittopic2.KeyPress
         ' prevent the content type modification
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True

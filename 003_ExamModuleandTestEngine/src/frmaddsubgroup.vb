@@ -432,7 +432,7 @@ Public Class frmaddsubgroup
         End If
     End Sub
     Private Sub cboclassname_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboclassname.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -444,7 +444,7 @@ Public Class frmaddsubgroup
         End If
     End Sub
     Private Sub cbosectioname_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cbosectioname.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True

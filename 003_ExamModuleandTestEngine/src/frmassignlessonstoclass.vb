@@ -20,7 +20,7 @@ Public Class frmassignlessonstoclass
     End Sub
 
     Private Sub cboclassname_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboclassname.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
             Exit Sub
         End If
@@ -34,7 +34,7 @@ Public Class frmassignlessonstoclass
     End Sub
 
     Private Sub cbosectioname_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cbosectioname.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
             Exit Sub
         End If
@@ -785,7 +785,7 @@ Public Class frmassignlessonstoclass
 
     Private Sub cbosubject_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cbosubject.KeyPress
 
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
             Exit Sub
         End If
@@ -870,7 +870,7 @@ Public Class frmassignlessonstoclass
     End Sub
 
     Private Sub cbosubtest_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cbosubtest.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
             Exit Sub
         End If

@@ -203,7 +203,7 @@ Public Class frmauthorlist1
     ''' the list, never typed.
     ''' </summary>
     Private Sub cboauthorname_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboauthorname.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
 
         Else

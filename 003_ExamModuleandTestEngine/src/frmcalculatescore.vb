@@ -662,7 +662,7 @@ Public Class frmcalculatescore
     Private Sub dgqidmarks_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles dgqidmarks.KeyPress
         If dgqidmarks.CurrentCell.ColumnIndex = 5 Then
 
-            If Not (IsNumeric(e.KeyChar) Or Asc(e.KeyChar) = 8) Then
+            If Not (IsNumeric(e.KeyChar) Or e.KeyChar = ControlChars.Back) Then
                 e.Handled = True
 
             End If

@@ -255,7 +255,7 @@ Public Class frmeditdeletecontmodule
     ''' Every key is swallowed so a subject can only be picked from the list, never typed.
     ''' </summary>
     Private Sub cbosubject_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cbosubject.KeyPress
-        If e.KeyChar = ChrW(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True

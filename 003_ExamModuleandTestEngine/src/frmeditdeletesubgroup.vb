@@ -314,7 +314,7 @@ Public Class frmeditdeletesubgroup
     End Sub
 
     Private Sub cboclassname_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboclassname.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -328,7 +328,7 @@ Public Class frmeditdeletesubgroup
     End Sub
 
     Private Sub cbosectioname_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cbosectioname.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True

@@ -52,7 +52,7 @@ Public Class frmeditdeletesubtest
         strop = "5"
         Try
             If NetworkInterface.GetIsNetworkAvailable() = True Then
-                ServicePointManager.SecurityProtocol = CType(48 Or 192 Or 768 Or 3072, SecurityProtocolType)
+                ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
                 Dim netRequest As HttpWebRequest
                 Dim netResponse As WebResponse
                 Dim netResponseStream As IO.Stream = Nothing
@@ -192,7 +192,7 @@ Public Class frmeditdeletesubtest
         strop = "2"
         Try
             If NetworkInterface.GetIsNetworkAvailable() = True Then
-                ServicePointManager.SecurityProtocol = CType(48 Or 192 Or 768 Or 3072, SecurityProtocolType)
+                ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
                 Dim netRequest As HttpWebRequest
                 Dim netResponse As WebResponse
                 Dim netResponseStream As IO.Stream = Nothing
@@ -287,7 +287,7 @@ Public Class frmeditdeletesubtest
         strop = "21"
         Try
             If NetworkInterface.GetIsNetworkAvailable() = True Then
-                ServicePointManager.SecurityProtocol = CType(48 Or 192 Or 768 Or 3072, SecurityProtocolType)
+                ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
                 Dim netRequest As HttpWebRequest
                 Dim netResponse As WebResponse
                 Dim netResponseStream As IO.Stream = Nothing
@@ -372,7 +372,7 @@ Public Class frmeditdeletesubtest
         Next
     End Sub
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
-        ServicePointManager.SecurityProtocol = CType(48 Or 192 Or 768 Or 3072, SecurityProtocolType)
+        ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
         Dim theRequest As HttpWebRequest
         Dim theResponse As HttpWebResponse
         Dim theResponseStream As IO.Stream
@@ -461,7 +461,7 @@ Public Class frmeditdeletesubtest
         str_upfilename = strsubexamname & ".txt"
 
         If CheckIfFtpFileExists(strdestnpath & "/" & str_serverfolder & "/subtests/" & str_upfilename) = True Then
-            ServicePointManager.SecurityProtocol = CType(48 Or 192 Or 768 Or 3072, SecurityProtocolType)
+            ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
             Dim reqFTP As FtpWebRequest
             reqFTP = DirectCast(FtpWebRequest.Create(strdestnpath & "/" & str_serverfolder & "/subtests/" & str_upfilename), FtpWebRequest)
             reqFTP.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
@@ -474,7 +474,7 @@ Public Class frmeditdeletesubtest
         End If
     End Sub
     Private Function CheckIfFtpFileExists(ByVal fileUri As String) As Boolean
-        ServicePointManager.SecurityProtocol = CType(48 Or 192 Or 768 Or 3072, SecurityProtocolType)
+        ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
         Dim ftpRequest As FtpWebRequest = CType(WebRequest.Create(fileUri), FtpWebRequest)
         ftpRequest.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
         ftpRequest.Method = WebRequestMethods.Ftp.GetFileSize

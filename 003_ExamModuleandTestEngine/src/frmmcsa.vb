@@ -320,8 +320,8 @@ Public Class frmmcsa
         gstrevent = "I"
         Dim strans As String
         strans = MsgBox("Do you want to perform insert operation for this question type or other question types?" & vbCrLf & "Click yes for inserting this particular question type" & vbCrLf & _
-        "Click no for inserting for other question type", 35)
-        If strans = 6 Then
+        "Click no for inserting for other question type", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question)
+        If strans = MsgBoxResult.Yes Then
             gintqid = CShort(lblqid.Text)
             clearcontrols()
             cboLevel.Items.Clear()
@@ -333,12 +333,12 @@ Public Class frmmcsa
             fillLevel()
             fillcombo()
             txtquestion.Focus()
-        ElseIf strans = 7 Then
+        ElseIf strans = MsgBoxResult.No Then
             gintqid = CShort(lblqid.Text)
             Dim objgotoinsert As New frminsert
             objgotoinsert.Show()
             Me.Close()
-        ElseIf strans = 2 Then
+        ElseIf strans = MsgBoxResult.Cancel Then
             Return
         End If
     End Sub

@@ -1710,7 +1710,7 @@ regetloc:
     End Sub
 
     Private Sub cbocategory_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cbocategory.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -1724,7 +1724,7 @@ regetloc:
     End Sub
 
     Private Sub cbosubcategory_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cbosubcategory.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -1926,7 +1926,7 @@ regetloc:
     End Function
 
     Private Sub cboscore_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboscore.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True

@@ -24,7 +24,7 @@ Public Class frmppecorrection
         End If
     End Sub
     Private Sub cboexamname_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboexamname.KeyPress
-        If e.KeyChar = ChrW(8) Then
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = True
