@@ -32,7 +32,7 @@ Public Class frmexam
     ''' <summary>
     ''' Compared with WM_SIZE's wParam, where 0 means the window was restored.
     ''' </summary>
-    Const SC_RESTORE = 0
+    Const SIZE_RESTORED = 0
     Const WM_SIZE = 5
     Const SIZE_MINIMIZED = 1
     Const SIZE_MAXIMIZED = 2
@@ -67,7 +67,7 @@ Public Class frmexam
                         Case "FB1"
                             setscreenfor_fillinblanktypeques()
                     End Select
-                Case SC_RESTORE
+                Case SIZE_RESTORED
                     panelques.VerticalScroll.Value = 0
                     Select Case strQuestType
                         Case "S", "M"

@@ -8,7 +8,7 @@ Partial Public Class frmExam
     Protected Overrides Sub WndProc(ByRef m As Message)
         If m.Msg = WM_SIZE Then
             Select Case m.WParam.ToInt64()
-                Case SIZE_MAXIMIZED, SC_RESTORE
+                Case SIZE_MAXIMIZED, SIZE_RESTORED
                     panelques.VerticalScroll.Value = 0
                     Select Case strQuestType
                         Case "S", "M"

@@ -55,7 +55,7 @@ Partial Public Class frmExam
     Dim strexhibitpath As String
     Dim strflashcard As String
     Dim IntPrevQuestionId As Short
-    Const SC_RESTORE As Integer = 0
+    Const SIZE_RESTORED As Integer = 0
     ''' <summary>
     ''' Under Option Strict Off these untyped constants take the type of their values (Integer).
     ''' They are the Win32 WM_SIZE message and its minimized and maximized resize codes.

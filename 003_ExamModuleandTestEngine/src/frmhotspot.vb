@@ -7,7 +7,7 @@ Imports PickBoxTest
 Public Class frmhotspot
     Dim strmainimgpath As String = ""
 
-    Private Const SC_RESTORE As Integer = 0
+    Private Const SIZE_RESTORED As Integer = 0
     Private Const WM_SIZE As Integer = &H5
     Private Const SIZE_MINIMIZED As Integer = 1
     Private Const SIZE_MAXIMIZED = 2

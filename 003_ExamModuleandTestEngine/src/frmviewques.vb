@@ -15,7 +15,7 @@ Public Class frmviewques
     Dim dtques As DataTable
     Dim mxquswt, mxqusht, mxanswt, mxansht, tmpmaxquslen, tmpmaxanslen As Integer
     Dim strqtype As String
-    Private Const SC_RESTORE As Integer = 0
+    Private Const SIZE_RESTORED As Integer = 0
     Private Const WM_SIZE As Integer = &H5
     Private Const SIZE_MINIMIZED As Integer = &H1
     Private Const SIZE_MAXIMIZED As Integer = 2
@@ -32,7 +32,7 @@ Public Class frmviewques
                         setscreenfor_dragtype2questions()
                 End Select
 
-            ElseIf m.WParam.ToInt64() = SC_RESTORE Then
+            ElseIf m.WParam.ToInt64() = SIZE_RESTORED Then
                 Panel1.VerticalScroll.Value = 0
                 Select Case strqtype
                     Case "DT2"
