@@ -22,8 +22,7 @@ Public Module Modcon
 
     'Get application path
     Function App_path() As String
-        ' Calling App_path also sets gstrdatabasename as a side effect. There is no declared
-        ' return type, so the path comes back as Object.
+        ' Calling App_path also sets gstrdatabasename as a side effect.
         gstrdatabasename = "author_db.mdb"
         Return My.Application.Info.DirectoryPath
     End Function

@@ -4,24 +4,24 @@ Namespace Global.System.Data.OleDb
 
     Public NotInheritable Class OleDbDataReader
 
-        Private ReadOnly rows As DataTable
+        Private ReadOnly table As DataTable
         Private position As Integer = -1
         Private closed As Boolean
 
-        Friend Sub New(rows As DataTable)
-            Me.rows = rows
+        Friend Sub New(table As DataTable)
+            Me.table = table
         End Sub
 
         Public ReadOnly Property HasRows As Boolean
             Get
-                Return rows.Rows.Count > 0
+                Return table.Rows.Count > 0
             End Get
         End Property
 
         Public Function Read() As Boolean
             If closed Then Throw New InvalidOperationException("Invalid attempt to call Read when reader is closed.")
-            If position < rows.Rows.Count Then position += 1
-            Return position < rows.Rows.Count
+            If position < table.Rows.Count Then position += 1
+            Return position < table.Rows.Count
         End Function
 
         Default Public ReadOnly Property Item(ordinal As Integer) As Object
@@ -32,7 +32,7 @@ Namespace Global.System.Data.OleDb
 
         Default Public ReadOnly Property Item(name As String) As Object
             Get
-                Dim column As DataColumn = rows.Columns(name)
+                Dim column As DataColumn = table.Columns(name)
                 If column Is Nothing Then Throw New IndexOutOfRangeException(name)
                 Return Current()(column)
             End Get
@@ -51,8 +51,8 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Private Function Current() As DataRow
-            If closed OrElse position < 0 OrElse position >= rows.Rows.Count Then Throw New InvalidOperationException("No data exists for the row/column.")
-            Return rows.Rows(position)
+            If closed OrElse position < 0 OrElse position >= table.Rows.Count Then Throw New InvalidOperationException("No data exists for the row/column.")
+            Return table.Rows(position)
         End Function
 
     End Class

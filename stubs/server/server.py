@@ -339,7 +339,7 @@ def restore_answers(p, op):
             if p.get('ans%d' % i, 'NA') not in ('', 'NA')]
 
 
-def qnames(e, r):
+def cat_names(e, r):
     c = q1('select name from cats where exam=? and idx=?', e['id'], r['cat'])
     s = q1('select name from subcats where exam=? and idx=?', e['id'], r['subcat'])
     return (c[0] if c else ''), (s[0] if s else 'NA')
@@ -361,7 +361,7 @@ def answer_fields(r):
 
 
 def write_question(e, r, preview):
-    cname, sname = qnames(e, r)
+    cname, sname = cat_names(e, r)
     if preview:  # Preview.xml: 6 question fields first (frmExam.3.vb:462)
         head = [('QName', r['qname']), ('QType', r['qtype']), ('Exhibit', r['exhibit']), ('Grade', r['grade']),
                 ('CatName', cname), ('Expln', r['expln'])]
@@ -831,7 +831,7 @@ def author_exam_operations(p):
         if not rows:
             return '2'
         write(os.path.join(mkdir(folder(e)), 'Review.xml'), rows_xml('QuestionList', 'Question', [
-            (('QId', r['qid']), ('QName', r['qname'])) + tuple(zip(('CatName', 'SubCatName'), qnames(e, r)))
+            (('QId', r['qid']), ('QName', r['qname'])) + tuple(zip(('CatName', 'SubCatName'), cat_names(e, r)))
             for r in rows]))
         return '1'
     if op == '21':
@@ -1060,7 +1060,7 @@ def author_export_questions(p, admin=False):
     name = '%s_Questions.csv' % e['name']
     write(os.path.join(mkdir(folder(e)), name), csv_text(
         ('Slno', 'Question', 'QType', 'ExhibitPath', 'Grade', 'Category', 'SubCategory', 'Expln'),
-        [(r['qid'], r['qname'], r['qtype'], r['exhibit'], r['grade']) + qnames(e, r) + (r['expln'],) for r in rows]))
+        [(r['qid'], r['qname'], r['qtype'], r['exhibit'], r['grade']) + cat_names(e, r) + (r['expln'],) for r in rows]))
     return '%s/%s' % (folder(e), name)
 
 

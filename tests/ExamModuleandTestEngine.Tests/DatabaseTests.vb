@@ -145,15 +145,15 @@ Public Class DatabaseTests
         WriteWorkbook(Path.Combine(strdir, strfile), New Dictionary(Of String, String()) From {
                       {"Questions", {"QName,Grade", "What is 2+2?,1"}}, {"Sheet Two", {"Name,EmailId", "i34 Ann,ann@example.com"}}})
         Try
-            Dim jet = GetType(Modcon).Assembly
-            Dim cnxls As Object = Activator.CreateInstance(jet.GetType("System.Data.OleDb.OleDbConnection"),
+            Dim asmprogram = GetType(Modcon).Assembly
+            Dim cnxls As Object = Activator.CreateInstance(asmprogram.GetType("System.Data.OleDb.OleDbConnection"),
                 "provider=Microsoft.jet.OLEDB.4.0;Data Source=" & Modcon.App_path() & "\import_questions\" & strfile & ";Extended Properties=Excel 8.0;")
             cnxls.Open()
-            Dim dtsize As DataTable = cnxls.GetOleDbSchemaTable(jet.GetType("System.Data.OleDb.OleDbSchemaGuid").GetField("Tables").GetValue(Nothing), Nothing)
+            Dim dtsize As DataTable = cnxls.GetOleDbSchemaTable(asmprogram.GetType("System.Data.OleDb.OleDbSchemaGuid").GetField("Tables").GetValue(Nothing), Nothing)
             Dim sheets As New SortedDictionary(Of String, String)(StringComparer.Ordinal)
             For Each dr As DataRow In dtsize.Rows
                 Dim strsheetname As String = dr("TABLE_NAME").ToString()
-                Dim dadata As Object = Activator.CreateInstance(jet.GetType("System.Data.OleDb.OleDbDataAdapter"), "Select * from [" & strsheetname & "]", cnxls)
+                Dim dadata As Object = Activator.CreateInstance(asmprogram.GetType("System.Data.OleDb.OleDbDataAdapter"), "Select * from [" & strsheetname & "]", cnxls)
                 dadata.TableMappings.Add("Table", "TestTable")
                 Dim dsdata As New DataSet()
                 dadata.Fill(dsdata)

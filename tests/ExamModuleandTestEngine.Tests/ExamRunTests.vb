@@ -14,7 +14,7 @@ Public Class ExamRunTests
 
     ' The program's server settings as start.sh writes them (config.inc, Base64 lines: 2 FTP user,
     ' 3 FTP password, 5 server URL); the admin works on his own exam strexam (mode "1", as=1). The
-    ' connection limit is the one of the program's App.config, which this test process does not read.
+    ' connection limit is raised as frmmain raises it for the session.
     Private Shared Sub procto_openexam(ByVal strexam As String)
         ServicePointManager.DefaultConnectionLimit = 1000
         Dim strlines() As String = File.ReadAllLines(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ExamModuleandTestEngine", "config.inc"))
