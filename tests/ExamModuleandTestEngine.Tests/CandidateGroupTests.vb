@@ -57,9 +57,9 @@ Public Class CandidateGroupTests
         Dim frm As New frmcandidatedetails("cr", "cr")
         frm.Show()
         frm.txtcandname.Text = strname
-        frm.txtuserid.Text = "t6user"
+        frm.txtuserid.Text = "canduser"
         frm.txtemailid.Text = stremail
-        frm.txtpassword.Text = "secret6"
+        frm.txtpassword.Text = "candsecret"
         frm.cboclassname.SelectedItem = strgroup
         frm.butok.PerformClick()
         frm.Dispose()
@@ -68,23 +68,23 @@ Public Class CandidateGroupTests
     <Fact>
     Public Sub Mode1GroupIsAddedRenamedAndDeleted()
         StartMode1()
-        AddGroup("t6 Group")
-        Assert.Equal({"1|t6 Group"}, Mode1Rows("select groupid,groupname from group_details"))
+        AddGroup("Test Group")
+        Assert.Equal({"1|Test Group"}, Mode1Rows("select groupid,groupname from group_details"))
 
         Dim frmlist As New frmeditdeletegroupdetails
         frmlist.Show()
-        SelectRow(frmlist.dgeditreuseract, 1, "t6 Group")
+        SelectRow(frmlist.dgeditreuseract, 1, "Test Group")
         frmlist.butedit.PerformClick()
         Dim frmedit = OpenForm(Of frmgroupdetails)()
-        Assert.Equal("t6 Group", frmedit.txtgroupname.Text)
-        frmedit.txtgroupname.Text = "t6 Group B"
+        Assert.Equal("Test Group", frmedit.txtgroupname.Text)
+        frmedit.txtgroupname.Text = "Test Group B"
         frmedit.butok.PerformClick()
-        Assert.Equal({"1|t6 Group B"}, Mode1Rows("select groupid,groupname from group_details"))
+        Assert.Equal({"1|Test Group B"}, Mode1Rows("select groupid,groupname from group_details"))
         Assert.Contains("Group name updated successfully", answerer.Messages)
 
         frmlist = New frmeditdeletegroupdetails
         frmlist.Show()
-        SelectRow(frmlist.dgeditreuseract, 1, "t6 Group B")
+        SelectRow(frmlist.dgeditreuseract, 1, "Test Group B")
         frmlist.butdelete.PerformClick()
         Assert.Empty(Mode1Rows("select groupid from group_details"))
         Assert.Equal(0, frmlist.dgeditreuseract.Rows.Count)
@@ -93,45 +93,45 @@ Public Class CandidateGroupTests
     <Fact>
     Public Sub Mode1CandidateIsAddedToAGroupEditedAndDeleted()
         StartMode1()
-        AddGroup("t6 Group")
-        AddCandidate("T6 Candidate", "t6cand@example.com", "t6 Group")
-        Assert.Equal({"1|T6 Candidate|t6cand@example.com|secret6|t6user|NA"},
+        AddGroup("Test Group")
+        AddCandidate("Test Candidate", "testcand@example.com", "Test Group")
+        Assert.Equal({"1|Test Candidate|testcand@example.com|candsecret|canduser|NA"},
                      Mode1Rows("select candid,candname,candemailid,candpassword,user_id,candprofpic from Cand_Details"))
         ' The link that Assign Exam to Group (frmexamgrouplink) reads.
-        Assert.Equal({"cg|1|t6 Group"}, Mode1Rows("select typeid,candid,groupname from Tbl_Examgrouplink"))
+        Assert.Equal({"cg|1|Test Group"}, Mode1Rows("select typeid,candid,groupname from Tbl_Examgrouplink"))
 
         Dim frmlist As New frmeditdeletecandetails
         frmlist.Show()
-        SelectRow(frmlist.dgeditreuseract, 2, "t6cand@example.com")
+        SelectRow(frmlist.dgeditreuseract, 2, "testcand@example.com")
         frmlist.butedit.PerformClick()
         Dim frmedit = OpenForm(Of frmcandidatedetails)()
-        Assert.Equal("t6 Group", frmedit.cboclassname.Text)
-        frmedit.txtcandname.Text = "T6 Renamed"
+        Assert.Equal("Test Group", frmedit.cboclassname.Text)
+        frmedit.txtcandname.Text = "Test Renamed"
         frmedit.butok.PerformClick()
         frmlist = OpenForm(Of frmeditdeletecandetails)()
-        Assert.Equal("T6 Renamed", frmlist.dgeditreuseract.Rows(0).Cells(1).Value)
+        Assert.Equal("Test Renamed", frmlist.dgeditreuseract.Rows(0).Cells(1).Value)
 
         ' A group that has candidates is not deleted.
         Dim frmgroups As New frmeditdeletegroupdetails
         frmgroups.Show()
-        SelectRow(frmgroups.dgeditreuseract, 1, "t6 Group")
+        SelectRow(frmgroups.dgeditreuseract, 1, "Test Group")
         frmgroups.butdelete.PerformClick()
         Assert.Contains("Candidates are there in this group, it cannot be deleted", answerer.Messages)
         Assert.Single(Mode1Rows("select groupid from group_details"))
 
-        SelectRow(frmlist.dgeditreuseract, 2, "t6cand@example.com")
+        SelectRow(frmlist.dgeditreuseract, 2, "testcand@example.com")
         frmlist.butdelete.PerformClick()
         Assert.Empty(Mode1Rows("select candid from Cand_Details"))
         Assert.Empty(Mode1Rows("select candid from Tbl_Examgrouplink"))
     End Sub
 
     <Theory>
-    <InlineData("", "t6bad@example.com", "Candidate Name cannot be blank")>
-    <InlineData("T6 Bad", "t6bad@example", "Please check the email id , Invalid Email id")>
+    <InlineData("", "testbad@example.com", "Candidate Name cannot be blank")>
+    <InlineData("Test Bad", "testbad@example", "Please check the email id , Invalid Email id")>
     Public Sub CandidateWithoutNameOrWithBadEmailIsRefused(ByVal strname As String, ByVal stremail As String, ByVal strmessage As String)
         StartMode1()
-        AddGroup("t6 Group")
-        AddCandidate(strname, stremail, "t6 Group")
+        AddGroup("Test Group")
+        AddCandidate(strname, stremail, "Test Group")
         Assert.Contains(strmessage, answerer.Messages)
         Assert.Empty(Mode1Rows("select candid from Cand_Details"))
     End Sub
@@ -147,7 +147,7 @@ Public Class CandidateGroupTests
     <Fact>
     Public Sub Mode2ClassIsAddedRenamedAndDeletedOnTheServer()
         StartMode2()
-        Dim strclass As String = "t6 " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim strclass As String = "Test " & Guid.NewGuid().ToString("N").Substring(0, 8)
         AddGroup(strclass)
         Assert.Contains(strclass, Modcon.functoret_groupnames())
 
@@ -175,10 +175,10 @@ Public Class CandidateGroupTests
     Public Sub Mode2CandidateIsAddedToAClassEditedAndDeletedOnTheServer()
         StartMode2()
         Dim strid As String = Guid.NewGuid().ToString("N").Substring(0, 8)
-        Dim strclass As String = "t6 " & strid
-        Dim stremail As String = "t6" & strid & "@example.com"
+        Dim strclass As String = "Test " & strid
+        Dim stremail As String = "test" & strid & "@example.com"
         AddGroup(strclass)
-        AddCandidate("T6 Candidate", stremail, strclass)
+        AddCandidate("Test Candidate", stremail, strclass)
         ' The candidate's id on the server ("0" none) and his class link ("1" linked).
         Dim candidateof = Function() Modcon.functoret_serverreply("AuthorCandOperations.php", "&op=3&candidatemailid=" & stremail &
                                      "&candidateid=" & Modcon.gstrcandid & "&as=2&adminid=" & Modcon.gstradminid)
@@ -194,11 +194,11 @@ Public Class CandidateGroupTests
         frmlist.butedit.PerformClick()
         Dim frmedit = OpenForm(Of frmcandidatedetails)()
         ' The password comes back decrypted from the server.
-        Assert.Equal("secret6", frmedit.txtpassword.Text)
-        frmedit.txtcandname.Text = "T6 Renamed"
+        Assert.Equal("candsecret", frmedit.txtpassword.Text)
+        frmedit.txtcandname.Text = "Test Renamed"
         frmedit.butok.PerformClick()
         frmlist = OpenForm(Of frmeditdeletecandetails)()
-        Assert.Equal("T6 Renamed", frmlist.dgeditreuseract.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(2).Value) = stremail).Cells(1).Value)
+        Assert.Equal("Test Renamed", frmlist.dgeditreuseract.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(2).Value) = stremail).Cells(1).Value)
 
         ' A class that has candidates is not deleted.
         Dim frmgroups As New frmeditdeletegroupdetails

@@ -28,7 +28,7 @@ Public Class ContentTests
             gstrcandid = client.UploadString(gserverurl & "/AuthorCreatedb.php", "&op=6&uemail=" & gstremailid)
         End Using
         gstradminid = Split(fetch_adminid_forauthor(), "#")(0)
-        Dim strl1name As String = "i8 Test " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim strl1name As String = "Content Test " & Guid.NewGuid().ToString("N").Substring(0, 8)
         Assert.Equal("1", functo_postnotes("2", "Name", strl1name, "Type", "L1"))
         Return strl1name
     End Function
@@ -83,9 +83,9 @@ Public Class ContentTests
     Public Sub ReviewNotesListsTheLevelsOwnContentAndEditsIt()
         Dim strl1name As String = CreateLevel1()
         Try
-            Assert.Equal("1", functo_postnotes("3", "Name", "i8 Sound", "Type", "L2", "L1", functo_postnotes("5", "Name", strl1name, "Type", "L1")))
+            Assert.Equal("1", functo_postnotes("3", "Name", "Content Sound", "Type", "L2", "L1", functo_postnotes("5", "Name", strl1name, "Type", "L1")))
             AddText(strl1name, "", "Echo", "Sound comes back.")
-            AddText(strl1name, "i8 Sound", "Pitch", "High or low.")
+            AddText(strl1name, "Content Sound", "Pitch", "High or low.")
             Using frm As New frmreviewnotes
                 frm.cbolevel1.Items.Add(strl1name)
                 frm.cbolevel1.SelectedIndex = 0
@@ -128,7 +128,7 @@ Public Class ContentTests
     ' A copy of the author database (an SQLite file under the OleDb stand-in) in a folder of App_path(), with content
     ' under Level1 "Optics L1" (id 1) and its Level2 "Optics" (id 2).
     Private Shared Function CreateContentDatabase(ByVal ParamArray strmoresql() As String) As String
-        Dim strfolder As String = Path.Combine(App_path(), "i8content" & Guid.NewGuid().ToString("N"))
+        Dim strfolder As String = Path.Combine(App_path(), "contenttest" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(strfolder)
         File.Copy(Path.Combine(AppContext.BaseDirectory, "imagefiles", "author_db.mdb"), Path.Combine(strfolder, "author_db.mdb"))
         Using conn As New SQLiteConnection("Data Source=" & Path.Combine(strfolder, "author_db.mdb"))

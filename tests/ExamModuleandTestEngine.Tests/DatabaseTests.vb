@@ -7,7 +7,7 @@ Imports System.IO.Compression
 Public Class DatabaseTests
     Implements IDisposable
 
-    Private ReadOnly strfolder As String = "i34db_" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    Private ReadOnly strfolder As String = "dbtest_" & Guid.NewGuid().ToString("N").Substring(0, 8)
 
     ' Every table that keeps a question id, as updatetableafterinsert shifts them.
     Private Shared ReadOnly strqidtables() As String = {"Questions", "Answers", "DragNDrop", "DragNDrop1", "DragDropType1",
@@ -61,8 +61,8 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub NewExamFolderOpensAndNamesItsCategoriesByIndex()
-        Exec(ExamDb(), "insert into Categories([Index], CatName) values (1, ?), (2, ?)", "i34 Algebra", "i34 Geometry")
-        Assert.Equal("i34 Geometry", Modcon.fetch_categoryname(2))
+        Exec(ExamDb(), "insert into Categories([Index], CatName) values (1, ?), (2, ?)", "Db Algebra", "Db Geometry")
+        Assert.Equal("Db Geometry", Modcon.fetch_categoryname(2))
         Assert.Equal("", Modcon.fetch_categoryname(3))
         Assert.Empty(Column(Path.Combine(Modcon.App_path(), "imagefiles", "author_db.mdb"), "select CatName from Categories"))
     End Sub
@@ -109,13 +109,13 @@ Public Class DatabaseTests
             {"Answers.csv", "AnswerID,Answer,CorrectAns,QId" & vbCrLf & "1,4,0,1" & vbCrLf & "2,7,1,1"},
             {"FillNBlankType1.csv", "AnsSrNo,Answer,QID" & vbCrLf & "1,4,2"},
             {"DragNDropType1.csv", "AnsSrNo,Question,Answer,Quesctlvisible,Ansctlvisible,QID,AnsCor" & vbCrLf & "1,Red,Apple,1,1,3,1"},
-            {"Categories.csv", "CatIndex,CatName,CatMinScore,CatPassScore,CatMustPass" & vbCrLf & "1,i34 Numbers,0,0,0"},
+            {"Categories.csv", "CatIndex,CatName,CatMinScore,CatPassScore,CatMustPass" & vbCrLf & "1,Db Numbers,0,0,0"},
             {"SubCategories.csv", "SubCatIndex,SubCatName,MainCatId,SubCatMinScore,SubCatPassScore,SubCatMustPass"},
-            {"Cand_Details.csv", "candid,candname,candemailid,candpassword,canduserid,candprofilepic" & vbCrLf & "5,i34 Cand,i34cand@example.com,pw,c5,NA"},
-            {"group_details.csv", "groupid,groupname" & vbCrLf & "7,i34 Class"},
-            {"section_details.csv", "sectionid,sectionname,groupid" & vbCrLf & "8,i34 Section,7"},
+            {"Cand_Details.csv", "candid,candname,candemailid,candpassword,canduserid,candprofilepic" & vbCrLf & "5,Db Cand,dbcand@example.com,pw,c5,NA"},
+            {"group_details.csv", "groupid,groupname" & vbCrLf & "7,Db Class"},
+            {"section_details.csv", "sectionid,sectionname,groupid" & vbCrLf & "8,Db Section,7"},
             {"subsection_details.csv", "subsectionid,subsectionname,sectionid,groupid"},
-            {"Tbl_Examgrouplink.csv", "srno,typeid,candid,groupname,examname,subtest,sectionname,subsectionname" & vbCrLf & "1,cg,5,i34 Class,,,i34 Section,"}}
+            {"Tbl_Examgrouplink.csv", "srno,typeid,candid,groupname,examname,subtest,sectionname,subsectionname" & vbCrLf & "1,cg,5,Db Class,,,Db Section,"}}
         For Each csv In csvs
             File.WriteAllText(Path.Combine(Modcon.App_path(), csv.Key), csv.Value & vbCrLf)
         Next
@@ -126,10 +126,10 @@ Public Class DatabaseTests
         Assert.Equal({"7"}, Column(ExamDb(), "select Answer from Answers where CorrectAns = 1"))
         Assert.Equal({"4"}, Column(ExamDb(), "select Answer from FillNBlankType1 where QID = 2 and AnsCtlVisible = 1"))
         Assert.Equal({"Apple"}, Column(ExamDb(), "select Answer from DragNDrop where Qid = 3 and AnsCor = 1 and Quesctlvisible = 1"))
-        Assert.Equal({"i34 Numbers"}, Column(ExamDb(), "select CatName from Categories where [Index] = 1"))
-        Assert.Equal({"0"}, Column(ExamDb(), "select adminid from Cand_Details where candname = 'i34 Cand'"))
-        Assert.Equal({"i34 Section"}, Column(ExamDb(), "select sectionname from section_details where groupid = 7"))
-        Assert.Equal({"5"}, Column(ExamDb(), "select candid from Tbl_Examgrouplink where typeid = 'cg' and groupname = 'i34 Class'"))
+        Assert.Equal({"Db Numbers"}, Column(ExamDb(), "select CatName from Categories where [Index] = 1"))
+        Assert.Equal({"0"}, Column(ExamDb(), "select adminid from Cand_Details where candname = 'Db Cand'"))
+        Assert.Equal({"Db Section"}, Column(ExamDb(), "select sectionname from section_details where groupid = 7"))
+        Assert.Equal({"5"}, Column(ExamDb(), "select candid from Tbl_Examgrouplink where typeid = 'cg' and groupname = 'Db Class'"))
         Assert.Equal({strfolder}, Column(ExamDb(), "select ExamName from AdminConfig"))
         Assert.False(csvs.Keys.Any(Function(f) File.Exists(Path.Combine(Modcon.App_path(), f))))
     End Sub
@@ -143,7 +143,7 @@ Public Class DatabaseTests
         Dim strdir As String = Path.Combine(Modcon.App_path(), "import_questions")
         Directory.CreateDirectory(strdir)
         WriteWorkbook(Path.Combine(strdir, strfile), New Dictionary(Of String, String()) From {
-                      {"Questions", {"QName,Grade", "What is 2+2?,1"}}, {"Sheet Two", {"Name,EmailId", "i34 Ann,ann@example.com"}}})
+                      {"Questions", {"QName,Grade", "What is 2+2?,1"}}, {"Sheet Two", {"Name,EmailId", "Db Ann,ann@example.com"}}})
         Try
             Dim asmprogram = GetType(Modcon).Assembly
             Dim cnxls As Object = Activator.CreateInstance(asmprogram.GetType("System.Data.OleDb.OleDbConnection"),
@@ -162,7 +162,7 @@ Public Class DatabaseTests
                 sheets.Add(strsheetname, String.Join(",", dtgrid.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName & "=" & Convert.ToString(dtgrid.Rows(0)(c)))))
             Next
             Assert.Equal({"'Sheet Two$'", "Questions$"}, sheets.Keys)
-            Assert.Equal({"Name=i34 Ann,EmailId=ann@example.com", "QName=What is 2+2?,Grade=1"}, sheets.Values)
+            Assert.Equal({"Name=Db Ann,EmailId=ann@example.com", "QName=What is 2+2?,Grade=1"}, sheets.Values)
         Finally
             File.Delete(Path.Combine(strdir, strfile))
         End Try
@@ -204,7 +204,7 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub ConverterWritesTheAndroidAndIosCopiesOfAFilledExam()
-        Exec(ExamDb(), "insert into Categories([Index], CatName) values (4, ?)", "i34 Numbers")
+        Exec(ExamDb(), "insert into Categories([Index], CatName) values (4, ?)", "Db Numbers")
         Exec(ExamDb(), "insert into Questions(QId, QName, DiffLevel, QType, Grade, CatInd, Expln) values (1, ?, 'NA', 'S', 1, 4, 'NA')", "Which is prime?")
         Exec(ExamDb(), "insert into Answers([Index], Answer, CorrectAns, QId) values (1, '4', 0, 1), (2, '7', 1, 1)")
         Exec(ExamDb(), "insert into Coordinates(CtlName, CtlType, CtlVisible, Qid) values ('lblshown', 'Label', 1, 1), " &

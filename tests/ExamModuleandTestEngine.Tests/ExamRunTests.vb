@@ -46,17 +46,17 @@ Public Class ExamRunTests
 
     <Fact>
     Public Sub ExamRunShowsEachTypeOfTheServerBankAndShowAnswerMarksTheRightOptions()
-        procto_openexam("7bExamRun")
+        procto_openexam("RunExam")
         ' As the program saves them: the restore's MCQ, fill-in-blank and drag-drop ops, the HTML and PDF editors' op.
         functoret_reply("AuthorExamOperations.php", "op=5&as=1&qname=Which planet is the largest?&difflevel=NA&qtype=S&exhibit=NA&grade=1&catid=General&expln=NA&subcatid=NA&subqtype=NA&ans1=Mars&ans2=Jupiter&ans3=Venus&ans4=NA&ans5=NA&ans6=NA&c1=0&c2=1&c3=0&c4=0&c5=0&c6=0")
         functoret_reply("AuthorExamOperations.php", "op=5&as=1&qname=Which are prime?&difflevel=NA&qtype=M&exhibit=NA&grade=1&catid=General&expln=NA&subcatid=NA&subqtype=NA&ans1=2&ans2=4&ans3=7&ans4=9&ans5=NA&ans6=NA&c1=1&c2=0&c3=1&c4=0&c5=0&c6=0")
         functoret_reply("PaperExamScripts.php", "as=1&op=4&qname=<p>The formula of <b>water</b>?</p>&qtype=HT&exhibit=NA&grade=1&catid=General&expln=NA&subcatid=NA&subqtype=NA&dlevel=NA")
-        functoret_reply("PaperExamScripts.php", "as=1&op=4&qname=7bques.pdf&qtype=PDF&exhibit=NA&grade=1&catid=General&expln=NA&subcatid=NA&subqtype=NA&dlevel=NA")
+        functoret_reply("PaperExamScripts.php", "as=1&op=4&qname=runques.pdf&qtype=PDF&exhibit=NA&grade=1&catid=General&expln=NA&subcatid=NA&subqtype=NA&dlevel=NA")
         functoret_reply("AuthorExamOperations.php", "op=29&as=1&qname=Water boils at ******** and freezes at ********&difflevel=NA&qtype=FB1&exhibit=NA&grade=1&catid=General&expln=NA&subcatid=NA&subqtype=NA&ans1=100&ans2=0&c1=1&c2=1")
         functoret_reply("AuthorExamOperations.php", "op=31&as=1&qname=Match the sounds&difflevel=NA&qtype=DT2&exhibit=NA&grade=1&catid=General&expln=NA&subcatid=NA&subqtype=NA&ques1=Dog&ques2=Cat&ans1=Bark&ans2=Meow&qv1=1&qv2=1&av1=1&av2=1&cor1=1&cor2=1")
         Using client As New WebClient()
             client.Credentials = New NetworkCredential(Modcon.gstrserusername, Modcon.gstrserpasswd)
-            client.UploadData(modexportexam.functoretfinalftppath() & "/User" & Modcon.gstrcandid & "_" & Modcon.gfoldername & "/7bques.pdf",
+            client.UploadData(modexportexam.functoretfinalftppath() & "/User" & Modcon.gstrcandid & "_" & Modcon.gfoldername & "/runques.pdf",
                               Encoding.ASCII.GetBytes("%PDF-1.4" & vbLf & "1 0 obj <</Type /Page>> endobj" & vbLf & "%%EOF"))
         End Using
 
@@ -107,7 +107,7 @@ Public Class ExamRunTests
 
     <Fact>
     Public Sub CategoryAndSubcategoryAddedThroughFrmcategoryAreListed()
-        procto_openexam("7bCategories")
+        procto_openexam("RunCategories")
         Dim strcategory As String = "Cat " & DateTime.Now.ToString("HHmmssfff")
         Using frmcat As New frmcategory()
             frmcat.Show()
@@ -129,7 +129,7 @@ Public Class ExamRunTests
 
     <Fact>
     Public Sub DuplicatesAreDeletedAndTheFirstOfEachStays()
-        procto_openexam("7bDuplicates")
+        procto_openexam("RunDuplicates")
         For Each strques As String In {"Name the largest planet.", "Explain why the sky is blue.", "name the LARGEST planet.", "Name the largest planet."}
             functoret_reply("PaperExamScripts.php", "as=1&op=4&qname=" & strques & "&qtype=S&exhibit=NA&grade=1&catid=General&expln=NA&subcatid=NA&subqtype=NA&dlevel=NA")
         Next
@@ -149,7 +149,7 @@ Public Class ExamRunTests
 
     <Fact>
     Public Sub ReviewFromTheServerBankHubListsItsQuestions()
-        procto_openexam("7bReview")
+        procto_openexam("RunReview")
         For Each strques As String In {"First question", "Second question"}
             functoret_reply("PaperExamScripts.php", "as=1&op=4&qname=" & strques & "&qtype=S&exhibit=NA&grade=1&catid=General&expln=NA&subcatid=NA&subqtype=NA&dlevel=NA")
         Next

@@ -11,7 +11,7 @@ Imports System.Windows.Forms
 Public Class ExamScreenTests
     Implements IDisposable
 
-    Private ReadOnly strdest As String = Path.Combine(Path.GetTempPath(), "i5t_exports")
+    Private ReadOnly strdest As String = Path.Combine(Path.GetTempPath(), "screentest_exports")
 
     Public Sub New()
         Directory.CreateDirectory(strdest)
@@ -23,7 +23,7 @@ Public Class ExamScreenTests
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not con Is Nothing Then con.Close()
         con = Nothing
-        For Each strdir As String In Directory.GetDirectories(App_path(), "i5t*")
+        For Each strdir As String In Directory.GetDirectories(App_path(), "screentest*")
             Directory.Delete(strdir, True)
         Next
         Directory.Delete(strdest, True)
@@ -58,34 +58,34 @@ Public Class ExamScreenTests
     ' frmexaminfo("a"), then the exam list that frmeditdeleteexamdet, frmeditexam and frmexportfiles show.
     <Fact>
     Public Sub NewExamHasItsDatabaseAndIsListed()
-        procto_create_localexam("i5t Algebra", "ALG-1", "i5t Company", "i5t Author")
+        procto_create_localexam("screentest Algebra", "ALG-1", "screentest Company", "screentest Author")
 
         Dim strnames() As String = functoret_examnames("")
-        Assert.Contains("i5t Algebra", strnames)
-        Assert.Equal("i5t Algebra", gstrfoldernames(Array.IndexOf(strnames, "i5t Algebra")))
-        Assert.Equal("ALG-1|i5t Company|i5t Author", Query("i5t Algebra", "select examnumber||'|'||companyname||'|'||authorname from examinfo"))
+        Assert.Contains("screentest Algebra", strnames)
+        Assert.Equal("screentest Algebra", gstrfoldernames(Array.IndexOf(strnames, "screentest Algebra")))
+        Assert.Equal("ALG-1|screentest Company|screentest Author", Query("screentest Algebra", "select examnumber||'|'||companyname||'|'||authorname from examinfo"))
         ' The template's settings came with it.
-        Assert.Equal(25L, Query("i5t Algebra", "select NofQues from AdminConfig"))
+        Assert.Equal(25L, Query("screentest Algebra", "select NofQues from AdminConfig"))
     End Sub
 
     ' frmexportfiles (mode 1): the .auth holds the mobile copy of the database that part 001 writes. Then frmaddexam's
     ' Import Exam: check_passfileexists decides whether frmpassword asks the export password, and the exam comes back.
     <Theory>
-    <InlineData("i5secret", True)>
+    <InlineData("examsecret", True)>
     <InlineData("", False)>
     Public Sub ExportedExamImportsBackWithItsQuestions(ByVal strpassword As String, ByVal blnasks As Boolean)
-        procto_create_localexam("i5t Geometry", "GEO-1", "i5t Company", "i5t Author")
-        Query("i5t Geometry", "insert into Questions(QId,QName,QType,CatInd) values(1,'i5t Sum of angles?','S',1)")
+        procto_create_localexam("screentest Geometry", "GEO-1", "screentest Company", "screentest Author")
+        Query("screentest Geometry", "insert into Questions(QId,QName,QType,CatInd) values(1,'screentest Sum of angles?','S',1)")
 
         exportpass = strpassword
         procto_export_exam("Online", strdest)
-        Dim strauth As String = Path.Combine(strdest, "i5t Geometry.auth")
+        Dim strauth As String = Path.Combine(strdest, "screentest Geometry.auth")
         Using zip As ZipArchive = ZipFile.OpenRead(strauth)
             zip.GetEntry("author_db.sqlite").ExtractToFile(Path.Combine(strdest, "author_db.sqlite"))
         End Using
-        Assert.Equal("i5t Sum of angles?", Query(Path.Combine(strdest, "author_db.sqlite"), "select QName from Questions"))
-        Assert.False(Directory.Exists(App_path() & "/User1_i5t Geometry"))
-        Directory.Delete(App_path() & "/i5t Geometry", True)
+        Assert.Equal("screentest Sum of angles?", Query(Path.Combine(strdest, "author_db.sqlite"), "select QName from Questions"))
+        Assert.False(Directory.Exists(App_path() & "/User1_screentest Geometry"))
+        Directory.Delete(App_path() & "/screentest Geometry", True)
 
         Dim frmhub As New frmaddexam
         Dim blnpass As Boolean = GetType(frmaddexam).GetMethod("check_passfileexists", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmhub, {strauth})
@@ -93,8 +93,8 @@ Public Class ExamScreenTests
         Assert.Equal(strpassword, exportpass)
         Assert.True(New frmpassword("imp", strauth).procto_importexam())
         Assert.True(File.Exists(strauth))
-        Assert.Contains("i5t Geometry", functoret_examnames(""))
-        Assert.Equal("i5t Sum of angles?", Query("i5t Geometry", "select QName from Questions where QId=1"))
+        Assert.Contains("screentest Geometry", functoret_examnames(""))
+        Assert.Equal("screentest Sum of angles?", Query("screentest Geometry", "select QName from Questions where QId=1"))
     End Sub
 
     ' frmexportfiles in mode 2 (the server stand-in must run): the exam of the server's bank, fetched as CSV files and
@@ -129,17 +129,17 @@ Public Class ExamScreenTests
     <InlineData("wrongpass")>
     <InlineData("")>
     Public Sub WrongPasswordImportsNothing(ByVal strtyped As String)
-        procto_create_localexam("i5t Chemistry", "CHE-1", "i5t Company", "i5t Author")
-        exportpass = "i5secret"
+        procto_create_localexam("screentest Chemistry", "CHE-1", "screentest Company", "screentest Author")
+        exportpass = "examsecret"
         procto_export_exam("Online", strdest)
-        Directory.Delete(App_path() & "/i5t Chemistry", True)
+        Directory.Delete(App_path() & "/screentest Chemistry", True)
 
-        Dim frmpass As New frmpassword("imp", Path.Combine(strdest, "i5t Chemistry.auth"))
+        Dim frmpass As New frmpassword("imp", Path.Combine(strdest, "screentest Chemistry.auth"))
         frmpass.Show()
         frmpass.txtpassword.Text = strtyped
         Dim strshown As String = CloseDialogs(Sub() frmpass.butok.PerformClick()).LastOrDefault()
         Assert.Contains("password", strshown)
-        Assert.False(Directory.Exists(App_path() & "/i5t Chemistry"))
+        Assert.False(Directory.Exists(App_path() & "/screentest Chemistry"))
         frmpass.Dispose()
     End Sub
 

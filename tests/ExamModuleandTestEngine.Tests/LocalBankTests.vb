@@ -9,7 +9,7 @@ Imports System.Windows.Forms
 Public Class LocalBankTests
     Implements IDisposable
 
-    Private ReadOnly strexam As String = "i7test_" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    Private ReadOnly strexam As String = "banktest_" & Guid.NewGuid().ToString("N").Substring(0, 8)
     Private ReadOnly answerer As New DialogAnswerer()
 
     ' An exam folder holds a copy of the template database (what procto_createfolder_andcopyfiles copies), opened

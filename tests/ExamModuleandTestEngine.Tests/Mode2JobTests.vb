@@ -10,7 +10,7 @@ Public Class Mode2JobTests
     Implements IDisposable
 
     Private ReadOnly strtag As String = Guid.NewGuid().ToString("N").Substring(0, 8)
-    Private ReadOnly strexam As String = "i10 Exam"
+    Private ReadOnly strexam As String = "Job Exam"
     Private ReadOnly lstadmins As New List(Of String)
 
     Public Sub New()
@@ -34,7 +34,7 @@ Public Class Mode2JobTests
             Next
         Next
         If Directory.Exists(App_path() & "/import_candidates") Then
-            For Each strfile In Directory.GetFiles(App_path() & "/import_candidates", "i10t*")
+            For Each strfile In Directory.GetFiles(App_path() & "/import_candidates", "jobimport*")
                 File.Delete(strfile)
             Next
         End If
@@ -43,16 +43,16 @@ Public Class Mode2JobTests
     ' An admin, an author of his and the admin's exam (strexamtype Online or PPE) with a category, assigned to the
     ' author; then the globals as the start command and the hub set them for that author. Returns the admin's id.
     Private Function NewAuthor(ByVal strexamtype As String) As String
-        Dim strname As String = "i10" & strtag & lstadmins.Count
-        Post("desktop_login.php", "op=1", "fname=I10", "lname=Admin", "uemail=" & strname & "admin@examserver.test", "pwd=pw", "dlink=" & Modcon.gserverurl)
+        Dim strname As String = "job" & strtag & lstadmins.Count
+        Post("desktop_login.php", "op=1", "fname=Job", "lname=Admin", "uemail=" & strname & "admin@examserver.test", "pwd=pw", "dlink=" & Modcon.gserverurl)
         Dim stradmin As String = Post("AuthorCreatedb.php", "op=5", "uemail=" & strname & "admin@examserver.test")
-        Post("AuthorOperations.php", "op=1", "candidateid=" & stradmin, "authfirstname=I10", "authlastname=Author", "authemailid=" & strname & "@examserver.test",
+        Post("AuthorOperations.php", "op=1", "candidateid=" & stradmin, "authfirstname=Job", "authlastname=Author", "authemailid=" & strname & "@examserver.test",
              "authpasswd=pw", "dlink=" & Modcon.gserverurl, "type=auth", "examiner=Yes")
-        Post(IIf(strexamtype = "PPE", "PaperExamScripts.php", "AuthorCreatedb.php"), "op=1", "candidateid=" & stradmin, "examname=" & strexam, "examnumber=1", "authname=I10 Admin")
+        Post(IIf(strexamtype = "PPE", "PaperExamScripts.php", "AuthorCreatedb.php"), "op=1", "candidateid=" & stradmin, "examname=" & strexam, "examnumber=1", "authname=Job Admin")
         Modcon.gstremailid = strname & "@examserver.test"
         Modcon.gstrcandid = Post("AuthorCreatedb.php", "op=6", "uemail=" & Modcon.gstremailid)
         Post("AuthorOperations.php", "op=3", "candidateid=" & stradmin, "authid=" & Modcon.gstrcandid, "examname=" & strexam, "examtype=" & strexamtype)
-        Post("AuthorExamOperations.php", "op=1", "candidateid=" & stradmin, "examname=" & strexam, "as=1", "category=i10 Cat", "categorymin=0", "categorypass=0", "categorymust=0")
+        Post("AuthorExamOperations.php", "op=1", "candidateid=" & stradmin, "examname=" & strexam, "as=1", "category=Job Cat", "categorymin=0", "categorypass=0", "categorymust=0")
         Modcon.gstradminid = Split(modexportexam.fetch_adminid_forauthor(), "#")(0)
         Modcon.gfoldername = strexam
         lstadmins.Add(stradmin)
@@ -64,7 +64,7 @@ Public Class Mode2JobTests
         Dim stradmin As String = NewAuthor("PPE")
         For Each strques In {"State Newton's first law.", "Name the three states of matter."}
             Post("PaperExamScripts.php", "op=4", "as=1", "candidateid=" & stradmin, "examname=" & strexam, "qname=" & strques, "qtype=S", "subqtype=NA",
-                 "dlevel=NA", "exhibit=NA", "grade=2", "catid=i10 Cat", "expln=NA", "subcatid=NA")
+                 "dlevel=NA", "exhibit=NA", "grade=2", "catid=Job Cat", "expln=NA", "subcatid=NA")
         Next
         Return stradmin
     End Function
@@ -100,10 +100,10 @@ Public Class Mode2JobTests
     Public Sub BackupThenRestoreBringsBackQuestionsCandidatesAndClasses()
         Dim strsrcadmin As String = NewAuthor("Online")
         Post("AuthorExamOperations.php", "op=5", "candidateid=" & strsrcadmin, "as=1", "examname=" & strexam, "qname=Which planet is red?", "difflevel=NA",
-             "qtype=S", "exhibit=NA", "grade=1", "catid=i10 Cat", "expln=NA", "ans1=Venus", "ans2=Mars", "c1=0", "c2=1", "subcatid=NA", "subqtype=NA")
-        Post("AuthorCandOperations.php", "op=9", "candidateid=" & Modcon.gstrcandid, "as=2", "adminid=" & strsrcadmin, "groupname=i10 Class")
-        Post("AuthorCandOperations.php", "op=1", "candidateid=" & Modcon.gstrcandid, "as=2", "adminid=" & strsrcadmin, "candname=i10 Cand",
-             "candemailid=i10cand@example.com", "candpasswd=secret1", "userid=c1", "candprofpic=NA")
+             "qtype=S", "exhibit=NA", "grade=1", "catid=Job Cat", "expln=NA", "ans1=Venus", "ans2=Mars", "c1=0", "c2=1", "subcatid=NA", "subqtype=NA")
+        Post("AuthorCandOperations.php", "op=9", "candidateid=" & Modcon.gstrcandid, "as=2", "adminid=" & strsrcadmin, "groupname=Job Class")
+        Post("AuthorCandOperations.php", "op=1", "candidateid=" & Modcon.gstrcandid, "as=2", "adminid=" & strsrcadmin, "candname=Job Cand",
+             "candemailid=jobcand@example.com", "candpasswd=secret1", "userid=c1", "candprofpic=NA")
         Modcon.gstradminid = ""   ' as at the program's start: Backup is the first button pressed
         CloseDialogs(Sub() CallPrivate(New frmauthoraddeditques, "butbackup_Click", Nothing, EventArgs.Empty))
         Dim strzip As String = Directory.GetFiles(App_path(), "User" & strsrcadmin & "_*Backup.zip").Single()
@@ -126,11 +126,11 @@ Public Class Mode2JobTests
     Public Sub ImportedSheetReportsItsBadRowAndAddsItsGoodRows()
         NewAuthor("Online")
         Dim strhead As String = "Slno,Name,UserId,EmailId,Password,ProfilePic,ClassName,SectionName,GroupName"
-        Dim strgood() As String = {"1,i10 One,i10one,i10one@example.com,secret1,,i10 Class,i10 Sec,i10 Grp",
-                                   "2,i10 Two,i10two,i10two@example.com,secret2,,i10 Class,i10 Sec,i10 Grp"}
-        Dim strsheet As String = Path.Combine(App_path(), "import_candidates", "i10t" & strtag & ".csv")
+        Dim strgood() As String = {"1,Job One,jobone,jobone@example.com,secret1,,Job Class,Job Sec,Job Grp",
+                                   "2,Job Two,jobimportwo,jobimportwo@example.com,secret2,,Job Class,Job Sec,Job Grp"}
+        Dim strsheet As String = Path.Combine(App_path(), "import_candidates", "jobimport" & strtag & ".csv")
         Directory.CreateDirectory(Path.GetDirectoryName(strsheet))
-        File.WriteAllLines(strsheet, {strhead, strgood(0), strgood(1), "3,i10 Bad,i10bad,not-an-email,secret3,,i10 Class,i10 Sec,i10 Grp"})
+        File.WriteAllLines(strsheet, {strhead, strgood(0), strgood(1), "3,Job Bad,jobbad,not-an-email,secret3,,Job Class,Job Sec,Job Grp"})
         Dim frmhub As New frmauthoraddeditques
 
         Dim lsttexts = CloseDialogs(Sub() CallPrivate(frmhub, "procto_import_candidatedetails_fromcsv", Path.GetFileName(strsheet)))
@@ -150,10 +150,10 @@ Public Class Mode2JobTests
     <Fact>
     Public Sub CsvSheetOfQuestionsImportsIntoTheServerBank()
         Dim stradmin As String = NewAuthor("PPE")
-        Dim strsheet As String = Path.Combine(Path.GetTempPath(), "i10t" & strtag, "questions.csv")
+        Dim strsheet As String = Path.Combine(Path.GetTempPath(), "jobimport" & strtag, "questions.csv")
         Directory.CreateDirectory(Path.GetDirectoryName(strsheet))
         File.WriteAllLines(strsheet, {"Slno,Question,QType,ExhibitPath,Grade,Category,SubCategory,Expln",
-            "1,State Newton's first law.,S,NA,2,i10 Cat,NA,NA", "2,Name the three states of matter.,S,NA,2,i10 Cat,NA,NA"})
+            "1,State Newton's first law.,S,NA,2,Job Cat,NA,NA", "2,Name the three states of matter.,S,NA,2,Job Cat,NA,NA"})
         Using answerer As New DialogAnswerer
             Dim frmhub As New frmauthorpenpaper
             frmhub.Show()
@@ -173,9 +173,9 @@ Public Class Mode2JobTests
     <InlineData(GetType(frmpdf1), "PDF", "S")>
     Public Sub FindOfAQuestionOfAnotherTypeThenSaveKeepsThatQuestion(ByVal typeditor As Type, ByVal strqtype As String, ByVal strothertype As String)
         Dim stradmin As String = NewAuthor("Online")
-        For Each strques In {"i10 first." & strqtype.ToLower(), "i10 second." & strothertype.ToLower()}
+        For Each strques In {"Job first." & strqtype.ToLower(), "Job second." & strothertype.ToLower()}
             Post("AuthorExamOperations.php", "op=5", "candidateid=" & stradmin, "as=1", "examname=" & strexam, "qname=" & strques, "difflevel=NA",
-                 "qtype=" & IIf(strques.StartsWith("i10 first"), strqtype, strothertype), "exhibit=NA", "grade=1", "catid=i10 Cat", "expln=NA",
+                 "qtype=" & IIf(strques.StartsWith("Job first"), strqtype, strothertype), "exhibit=NA", "grade=1", "catid=Job Cat", "expln=NA",
                  "ans1=A", "ans2=B", "c1=1", "c2=0", "subcatid=NA", "subqtype=NA")
         Next
         Modcon.gstrevent = "e"
@@ -193,8 +193,8 @@ Public Class Mode2JobTests
         Post("AuthorExamOperations.php", "op=12", "candidateid=" & stradmin, "as=1", "examname=" & strexam)
         Using client As New WebClient()
             Dim strreview As String = client.DownloadString(Modcon.gserverurl & "/User" & stradmin & "_" & strexam & "/Review.xml")
-            Assert.Contains("<QName>i10 first." & strqtype.ToLower() & "</QName>", strreview)
-            Assert.Contains("<QName>i10 second." & strothertype.ToLower() & "</QName>", strreview)
+            Assert.Contains("<QName>Job first." & strqtype.ToLower() & "</QName>", strreview)
+            Assert.Contains("<QName>Job second." & strothertype.ToLower() & "</QName>", strreview)
         End Using
     End Sub
 
@@ -203,21 +203,21 @@ Public Class Mode2JobTests
     <Fact>
     Public Sub UploadCorrectedAnswerTicksTheSheetUploaded()
         Dim strfolder As String = "User" & NewPaperAuthor() & "_" & strexam
-        FtpUpload(strfolder & "/cand_uploads/i10sheet.pdf", PdfOf("My answers"))
+        FtpUpload(strfolder & "/cand_uploads/jobsheet.pdf", PdfOf("My answers"))
         FtpUpload(strfolder & "/examiner_uploads/examinerdet.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><examiner>" &
-            "<filename>i10sheet.pdf</filename><corrected>yes</corrected><uploaded>no</uploaded></examiner></DocumentElement>"))
+            "<filename>jobsheet.pdf</filename><corrected>yes</corrected><uploaded>no</uploaded></examiner></DocumentElement>"))
         Dim strcorrected As String = Path.Combine(App_path(), "corrected_anspaper")
         Directory.CreateDirectory(strcorrected)
-        File.WriteAllBytes(Path.Combine(strcorrected, "i10sheet.pdf"), PdfOf("My answers, marked"))
-        File.WriteAllLines(Path.Combine(strcorrected, "i10sheet.txt"), {"MaxScore: 4", "Passscore: 2", "Percobt: 50", "Scoreobt: 2", "result: Pass"})
+        File.WriteAllBytes(Path.Combine(strcorrected, "jobsheet.pdf"), PdfOf("My answers, marked"))
+        File.WriteAllLines(Path.Combine(strcorrected, "jobsheet.txt"), {"MaxScore: 4", "Passscore: 2", "Percobt: 50", "Scoreobt: 2", "result: Pass"})
         Dim frm As New frmppecorrection
         CloseDialogs(Sub() frm.Show())
         Dim row As DataGridViewRow = frm.dganspaper.Rows(0)
         Assert.Equal({True, False}, {CBool(row.Cells(3).Value), CBool(row.Cells(4).Value)})
         CloseDialogs(Sub() CallPrivate(frm, "lblupload_LinkClicked", Nothing, Nothing))
         Assert.True(CBool(row.Cells(4).Value))
-        File.Delete(Path.Combine(strcorrected, "i10sheet.pdf"))
-        File.Delete(Path.Combine(strcorrected, "i10sheet.txt"))
+        File.Delete(Path.Combine(strcorrected, "jobsheet.pdf"))
+        File.Delete(Path.Combine(strcorrected, "jobsheet.txt"))
     End Sub
 
     ' Assign Content to Class (as Export Content opens it): the class's one section lists, on open, its group that holds a
@@ -225,18 +225,18 @@ Public Class Mode2JobTests
     <Fact>
     Public Sub AssignContentListsTheGroupOnOpenAndUntickingRemovesTheLink()
         Dim stradmin As String = NewAuthor("Online")
-        Dim strclass() As String = {"candidateid=" & Modcon.gstrcandid, "as=2", "adminid=" & stradmin, "groupname=i10 Class", "sectionname=i10 Sec"}
+        Dim strclass() As String = {"candidateid=" & Modcon.gstrcandid, "as=2", "adminid=" & stradmin, "groupname=Job Class", "sectionname=Job Sec"}
         Post("AuthorCandOperations.php", strclass.Concat({"op=9"}).ToArray())
         Post("AuthorOpScript.php", strclass.Concat({"op=1"}).ToArray())
         For Each strgroup In {"X", "Y"}
             Post("AuthorOpScript.php", strclass.Concat({"op=2", "subsectionname=" & strgroup}).ToArray())
         Next
-        Post("AuthorCandOperations.php", strclass.Concat({"op=1", "candname=i10 Cand", "candemailid=i10cand@example.com", "candpasswd=secret1", "userid=c1", "candprofpic=NA"}).ToArray())
-        Dim strcandid As String = Post("AuthorCandOperations.php", strclass.Concat({"op=3", "candidatemailid=i10cand@example.com"}).ToArray())
+        Post("AuthorCandOperations.php", strclass.Concat({"op=1", "candname=Job Cand", "candemailid=jobcand@example.com", "candpasswd=secret1", "userid=c1", "candprofpic=NA"}).ToArray())
+        Dim strcandid As String = Post("AuthorCandOperations.php", strclass.Concat({"op=3", "candidatemailid=jobcand@example.com"}).ToArray())
         Post("AuthorCandOperations.php", strclass.Concat({"op=2", "typeid=cg", "candid=" & strcandid, "examname=NA", "subtest=NA", "subsectionname=X"}).ToArray())
-        Dim strlink() As String = strclass.Concat({"op=16", "typeid=lg", "examname=i10 L1", "subtest=i10 Module", "subsectionname=X"}).ToArray()
-        Modcon.gstrsubtest = "i10 Module"
-        Dim frm As New frmassignlessonstoclass("exp", "i10 L1")
+        Dim strlink() As String = strclass.Concat({"op=16", "typeid=lg", "examname=Job L1", "subtest=Job Module", "subsectionname=X"}).ToArray()
+        Modcon.gstrsubtest = "Job Module"
+        Dim frm As New frmassignlessonstoclass("exp", "Job L1")
         CloseDialogs(Sub() frm.Show())
         Assert.Equal({"X"}, frm.dggroupdetails.Rows.Cast(Of DataGridViewRow)().Select(Function(row) CStr(row.Cells(1).Value)))
         frm.dggroupdetails.Rows(0).Cells(2).Value = True
@@ -252,14 +252,14 @@ Public Class Mode2JobTests
     <Fact>
     Public Sub SecondCsvImportAsksAgainAboutAnExistingCandidate()
         Dim stradmin As String = NewAuthor("Online")
-        Dim strsheet As String = Path.Combine(App_path(), "import_candidates", "i10t" & strtag & ".csv")
+        Dim strsheet As String = Path.Combine(App_path(), "import_candidates", "jobimport" & strtag & ".csv")
         Directory.CreateDirectory(Path.GetDirectoryName(strsheet))
         Dim frmhub As New frmauthoraddeditques
         Dim lstasked As New List(Of String)
         Dim strbutton As String = ""
         Dim import = Sub(strname As String)
                          File.WriteAllLines(strsheet, {"Slno,Name,UserId,EmailId,Password,ProfilePic,ClassName,SectionName,GroupName",
-                                                       "1," & strname & ",i10one,i10one@example.com,secret1,,i10 Class,i10 Sec,i10 Grp"})
+                                                       "1," & strname & ",jobone,jobone@example.com,secret1,,Job Class,Job Sec,Job Grp"})
                          CloseDialogs(Sub() CallPrivate(frmhub, "procto_import_candidatedetails_fromcsv", Path.GetFileName(strsheet)))
                      End Sub
         Using tmr As New Timer With {.Interval = 50}
@@ -270,16 +270,16 @@ Public Class Mode2JobTests
                                      Next
                                  End Sub
             tmr.Start()
-            import("i10 One")
+            import("Job One")
             strbutton = "skipall"
-            import("i10 One")
+            import("Job One")
             strbutton = "overwrite"
-            import("i10 Renamed")
+            import("Job Renamed")
         End Using
         Assert.Equal(2, lstasked.Count)
         Post("AuthorCandOperations.php", "op=6", "candidateid=" & Modcon.gstrcandid, "as=2", "adminid=" & stradmin)
         Using client As New WebClient()
-            Assert.Contains("<CandName>i10 Renamed</CandName>", client.DownloadString(Modcon.gserverurl & "/User" & stradmin & "/Candidates.xml"))
+            Assert.Contains("<CandName>Job Renamed</CandName>", client.DownloadString(Modcon.gserverurl & "/User" & stradmin & "/Candidates.xml"))
         End Using
     End Sub
 
@@ -289,10 +289,10 @@ Public Class Mode2JobTests
     Public Sub ExportToPdfWritesTheQuestionsIntoTestexpln()
         Dim stradmin As String = NewAuthor("Online")
         Post("AuthorExamOperations.php", "op=5", "candidateid=" & stradmin, "as=1", "examname=" & strexam, "qname=Which planet is known as the red planet?",
-             "difflevel=NA", "qtype=S", "exhibit=NA", "grade=1", "catid=i10 Cat", "expln=Iron oxide.", "ans1=Venus", "ans2=Mars", "c1=0", "c2=1", "subcatid=NA", "subqtype=NA")
-        Post("AuthorExamOperations.php", "op=5", "candidateid=" & stradmin, "as=1", "examname=" & strexam, "qname=i10q.pdf", "difflevel=NA", "qtype=PDF",
-             "exhibit=NA", "grade=1", "catid=i10 Cat", "expln=NA", "ans1=A", "ans2=B", "c1=1", "c2=0", "subcatid=NA", "subqtype=NA")
-        FtpUpload("User" & stradmin & "_" & strexam & "/i10q.pdf", PdfOf("Which gas do plants take in?"))
+             "difflevel=NA", "qtype=S", "exhibit=NA", "grade=1", "catid=Job Cat", "expln=Iron oxide.", "ans1=Venus", "ans2=Mars", "c1=0", "c2=1", "subcatid=NA", "subqtype=NA")
+        Post("AuthorExamOperations.php", "op=5", "candidateid=" & stradmin, "as=1", "examname=" & strexam, "qname=jobq.pdf", "difflevel=NA", "qtype=PDF",
+             "exhibit=NA", "grade=1", "catid=Job Cat", "expln=NA", "ans1=A", "ans2=B", "c1=1", "c2=0", "subcatid=NA", "subqtype=NA")
+        FtpUpload("User" & stradmin & "_" & strexam & "/jobq.pdf", PdfOf("Which gas do plants take in?"))
 
         Dim frmselect As New frmselecttopic
         frmselect.Show()
@@ -317,7 +317,7 @@ Public Class Mode2JobTests
         NewPaperAuthor()
         Dim frmconf As New frmpaperconf
         frmconf.Show()
-        frmconf.txtexamtitle.Text = "i10 Midterm"
+        frmconf.txtexamtitle.Text = "Job Midterm"
         frmconf.txtclasstitle.Text = "Grade 9"
         frmconf.txtsubjectname.Text = "Physics"
         frmconf.txtmaxscore.Text = "4"
@@ -337,7 +337,7 @@ Public Class Mode2JobTests
 
         Dim frmread As New frmpaperconf
         CloseDialogs(Sub() frmread.Show())
-        Assert.Equal({"i10 Midterm", "Grade 9", "Physics", "4", "90", "40", "Answer all questions."},
+        Assert.Equal({"Job Midterm", "Grade 9", "Physics", "4", "90", "40", "Answer all questions."},
                      {frmread.txtexamtitle.Text, frmread.txtclasstitle.Text, frmread.txtsubjectname.Text, frmread.txtmaxscore.Text,
                       frmread.txtmaxtime.Text, frmread.txtpasspercentage.Text, frmread.txtinstructions.Text})
         Assert.True(frmread.chkotp.Checked)
@@ -354,7 +354,7 @@ Public Class Mode2JobTests
         Dim strfolder As String = "User" & stradmin & "_" & strexam
         ' The three files frmpaperconf saves (Update & Close), as it writes them.
         FtpUpload(strfolder & "/exampaperconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><ExamDet><examname>" & strexam & "</examname>" &
-            "<classtitle>Grade 9</classtitle><examtitle>i10 Midterm</examtitle><maxmarks>4</maxmarks><maxtime>90</maxtime><mintime>0</mintime>" &
+            "<classtitle>Grade 9</classtitle><examtitle>Job Midterm</examtitle><maxmarks>4</maxmarks><maxtime>90</maxtime><mintime>0</mintime>" &
             "<passperc>40</passperc><noofsec>1</noofsec><instructions>Answer all questions.</instructions><subject>Physics</subject></ExamDet></DocumentElement>"))
         FtpUpload(strfolder & "/exampapersecconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><Sections><secind>1</secind><secname>A</secname>" &
             "<noofques>2</noofques><noofsec>1</noofsec><bitsenabled>no</bitsenabled></Sections></DocumentElement>"))
@@ -367,7 +367,7 @@ Public Class Mode2JobTests
         CloseDialogs(Sub() ModPPE.add_PPEconfto_file(strfolder))
 
         Dim strpaper As String = File.ReadAllText(Path.Combine(App_path(), strfolder, strexam & "_questpaper.html"))
-        Assert.Contains("<td align=""center"">i10 Midterm</td>", strpaper)
+        Assert.Contains("<td align=""center"">Job Midterm</td>", strpaper)
         Assert.Contains("Time : 1 hrs 30 Mins", strpaper)
         Assert.Contains("<b>Part A</b>", strpaper)
         Assert.Contains("1. State Newton's first law.", strpaper)

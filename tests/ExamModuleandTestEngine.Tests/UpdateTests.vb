@@ -33,13 +33,13 @@ Public Class UpdateTests
     <InlineData(GetType(frmauthoraddeditques), 0, False)>
     Public Sub CheckForUpdatesOffersOnlyANewerVersion(ByVal typhub As Type, ByVal intrevisionstep As Integer, ByVal blnoffered As Boolean)
         Dim v As Version = typhub.Assembly.GetName().Version
-        ServeAuthorXml(v.Major & "." & v.Minor & "." & v.Build & "." & (v.Revision + intrevisionstep), "http://www.examserver.test/laas/i9_setup.exe")
+        ServeAuthorXml(v.Major & "." & v.Minor & "." & v.Build & "." & (v.Revision + intrevisionstep), "http://www.examserver.test/laas/update_setup.exe")
         Modcon.DwLink = ""
         Using frmhub As Form = CType(Activator.CreateInstance(typhub), Form)
             Dim blnupdate = typhub.GetMethod("CheckExamEngineUpdates", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmhub, Nothing)
             Assert.Equal(blnoffered, blnupdate)
         End Using
-        Assert.Equal("http://www.examserver.test/laas/i9_setup.exe", Modcon.DwLink)
+        Assert.Equal("http://www.examserver.test/laas/update_setup.exe", Modcon.DwLink)
     End Sub
 
     ' As the hubs do: url from DwLink, ShowDialog on the default instance, then DwCancel and the hub's DownloadedFileLink.
@@ -48,12 +48,12 @@ Public Class UpdateTests
         Dim bytsetup(300000) As Byte
         Dim rnd As New Random(9)
         rnd.NextBytes(bytsetup)
-        File.WriteAllBytes(Path.Combine(strlaas, "i9_setup.exe"), bytsetup)
+        File.WriteAllBytes(Path.Combine(strlaas, "update_setup.exe"), bytsetup)
         Dim frmhub As New frmaddexam
         Try
             frmhub.Show()
             Dim frmdw = Global.ExamModuleandTestEngine.My.MyProject.Forms.frmDownload
-            frmdw.url = "http://www.examserver.test/laas/i9_setup.exe"
+            frmdw.url = "http://www.examserver.test/laas/update_setup.exe"
             frmdw.ShowDialog()
             Assert.False(frmdw.DwCancel)
             Assert.Equal(bytsetup, File.ReadAllBytes(frmhub.DownloadedFileLink))
@@ -65,7 +65,7 @@ Public Class UpdateTests
             Assert.Equal("", frmhub.DownloadedFileLink)
         Finally
             frmhub.Dispose()
-            File.Delete(Path.Combine(strlaas, "i9_setup.exe"))
+            File.Delete(Path.Combine(strlaas, "update_setup.exe"))
         End Try
     End Sub
 End Class
