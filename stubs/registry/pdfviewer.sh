@@ -5,10 +5,10 @@
 # No Windows reader is installed here and none is claimed: the program shows PDFs with its own viewer, the
 # PdfViewerControl of stubs/WinFormsControls (WinFormsControls.dll beside the program), and that is what is recorded.
 # Mono keeps the LocalMachine registry in files under $MONO_REGISTRY_PATH, else /etc/mono/registry (root writes it).
-# Usage: pdfviewer.sh [program output folder, default: 003's Debug build output]
+# Usage: pdfviewer.sh [program output folder, default: the program's Debug build output]
 set -e
 HERE=$(cd "$(dirname "$0")" && pwd)
-OUT=$(realpath -m "${1:-$HERE/../../003_ExamModuleandTestEngine/src/bin/Debug/net48}")
+OUT=$(realpath -m "${1:-$HERE/../../ExamModuleandTestEngine/src/bin/Debug/net48}")
 KEY="${MONO_REGISTRY_PATH:-/etc/mono/registry}/LocalMachine/software/microsoft/windows/currentversion/app paths/acrord32.exe"
 mkdir -p "$KEY"
 printf '<values>\n<value name=""\ntype="string">%s</value>\n</values>\n' "$OUT/WinFormsControls.dll" >"$KEY/values.xml"

@@ -3,7 +3,7 @@
 AuthorCandOperations.php, AuthorOpScript.php, AuthorExamOperations.php, AuthorExamPreview.php, PaperExamScripts.php,
 AuthorImportExport.php, AuthorCreatedbNotes.php, AuthorExport.php, AuthorExportQuestions.php,
 AuthorExportQuestionsAdmin.php, CheckQuestionsTable.php), written from the program's calls to it
-(003_ExamModuleandTestEngine/src). It keeps its data in SQLite, writes the XML and CSV files the program downloads
+(ExamModuleandTestEngine/src). It keeps its data in SQLite, writes the XML and CSV files the program downloads
 into the folder it serves at /laas (the folder the FTP server shares), and writes the mails it would send
 (account activation) to files under <root>/Emails.
 

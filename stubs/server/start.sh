@@ -22,7 +22,7 @@ ROOT=$(realpath -m "${1:-/tmp/examserver}")
 HERE=$(cd "$(dirname "$0")" && pwd)
 PY=/usr/bin/python3
 mkdir -p "$ROOT/public_html/laas"
-cp "$HERE"/../../003_ExamModuleandTestEngine/src/Sample*Excelfile.xls "$ROOT/public_html/laas/"   # the sample sheets the program offers
+cp "$HERE"/../../ExamModuleandTestEngine/src/Sample*Excelfile.xls "$ROOT/public_html/laas/"   # the sample sheets the program offers
 
 grep -qE '^127\.0\.0\.1[[:space:]].*[[:space:]]www\.examserver\.test([[:space:]]|$)' /etc/hosts ||
     echo '127.0.0.1 www.examserver.test examserver.test' >> /etc/hosts

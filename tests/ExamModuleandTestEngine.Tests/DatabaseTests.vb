@@ -1,7 +1,7 @@
 Imports System.Data.SQLite
 Imports System.IO.Compression
 
-' The exam databases through the program's own code (Modcon, modexportexam, part 001's converter), checked in the
+' The exam databases through the program's own code (Modcon, modexportexam, dllConvertDB's converter), checked in the
 ' SQLite files the OleDb stand-in keeps them in. Each test works in a new exam folder of its own under App_path().
 <Collection("Program globals")>
 Public Class DatabaseTests

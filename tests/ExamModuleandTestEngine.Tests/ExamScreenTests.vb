@@ -68,7 +68,7 @@ Public Class ExamScreenTests
         Assert.Equal(25L, Query("screentest Algebra", "select NofQues from AdminConfig"))
     End Sub
 
-    ' frmexportfiles (mode 1): the .auth holds the mobile copy of the database that part 001 writes. Then frmaddexam's
+    ' frmexportfiles (mode 1): the .auth holds the mobile copy of the database that dllConvertDB writes. Then frmaddexam's
     ' Import Exam: check_passfileexists decides whether frmpassword asks the export password, and the exam comes back.
     <Theory>
     <InlineData("examsecret", True)>

@@ -2,7 +2,7 @@ Imports System.Data.SQLite
 Imports System.Reflection
 Imports System.Windows.Forms
 
-' The local question bank: each editor's save path on an exam database, Frmauthor's preview in part 002, the
+' The local question bank: each editor's save path on an exam database, Frmauthor's preview in dllexampreview, the
 ' renumbering after a delete and frmhtmleditor's file. The forms run in this process on the Modcon globals, as
 ' the program runs them; the rows are read back from the exam's database file with SQLite.
 <Collection("Program globals")>
@@ -177,7 +177,7 @@ Public Class LocalBankTests
         Assert.Equal({"1|first a", "1|first b", "2|third a", "2|third b"}, Rows("select QId,Answer from Answers order by QId,[Index]"))
     End Sub
 
-    ' Preview opens part 002's frmexam on the exam: it shows the first question, and the exampreview.txt marker
+    ' Preview opens dllexampreview's frmexam on the exam: it shows the first question, and the exampreview.txt marker
     ' keeps a second preview from opening until the first one closes.
     <Fact>
     Public Sub PreviewShowsTheFirstQuestionInPart002()

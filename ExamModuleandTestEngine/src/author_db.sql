@@ -54,7 +54,7 @@ CREATE TABLE AdminDef ([Index] INT DEFAULT 0, ExamNameDef TEXT, EtypeDef TEXT, N
 INSERT INTO AdminConfig VALUES (1, '', '', '', 25, 70, 100, 60, 1, 1, 0, 1, 2, 3, 1, 1, 1, 0, 1, 0, 0, '1', '', 0, 0, 0, 0, 0, 0, 0, 0);
 INSERT INTO AdminDef VALUES (1, '', '', 25, 70, 100, 60, 1, 1, 0, 1, 2, 3, 1, 1, 1, 0, '', 1, 0, 0, '1', '', 0, 0, 0, 0, 0, 0, 0, 0);
 
--- examid last: the converter (001) reads examname as column 0.
+-- examid last: the converter (dllConvertDB) reads examname as column 0.
 CREATE TABLE examinfo (examname TEXT, examnumber TEXT, companyname TEXT, authorname TEXT, examfoldername TEXT, examfilepath TEXT,
   examid INT DEFAULT 0);
 CREATE TABLE Cand_Details (candid INT DEFAULT 0, candname TEXT, candemailid TEXT, candpassword TEXT, user_id TEXT, candprofpic TEXT,

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Data.OleDb
-' Public: part 002 compiles this file as its own Modcon, and Frmauthor's Preview sets that copy's globals.
+' Public: dllexampreview compiles this file as its own Modcon, and Frmauthor's Preview sets that copy's globals.
 Public Module Modcon
     ''' <summary>
     ''' con is the one shared connection. procto_accdatabase opens it, and the id shifts and the

@@ -130,7 +130,7 @@ Module modexportexam
 
     ' Export of the exam gfoldername (frmexportfiles) to <strdestpath>\<gfoldername>.auth. Mode 1 copies the local exam;
     ' mode 2 builds it from the server's bank (strexamtype "Online" or "PPE"; gstrexportmode "mt" or "st"). Then the
-    ' export password (User_login, which the import reads), the mobile copies of the database (part 001), and the zip.
+    ' export password (User_login, which the import reads), the mobile copies of the database (dllConvertDB), and the zip.
     Public Sub procto_export_exam(ByVal strexamtype As String, ByVal strdestpath As String)
         Dim strexpfolder As String = "User" & IIf(gstrmode = "1", gstrcandid, gstradminid) & "_" & gfoldername
         Dim strexppath As String = App_path() & "\" & strexpfolder

@@ -80,7 +80,7 @@ Public Class Frmauthor
     End Sub
 
     ''' <summary>
-    ''' Opens part 002's preview on the open exam. exampreview.txt marks a preview as open: the
+    ''' Opens dllexampreview's preview on the open exam. exampreview.txt marks a preview as open: the
     ''' preview deletes it when it closes, and frmaddexam when it starts. The preview compiles its
     ''' own copy of Modcon, so its connection, exam folder, picture path and question count are
     ''' set there.
