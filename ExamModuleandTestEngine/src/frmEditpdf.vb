@@ -127,8 +127,7 @@ Public Class frmEditpdf
         Dim strfiletobeuploaded As String = strfile
         Try
             System.Net.ServicePointManager.SecurityProtocol =
-                (System.Net.SecurityProtocolType.Tls12 Or
-                System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls12 Or
+                (System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls12 Or
                 System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Ssl3)
             Dim request As System.Net.FtpWebRequest = CType(System.Net.WebRequest.Create(strservername & "/" & strusername & "/examiner_uploads/" & strfilename), System.Net.FtpWebRequest)
 

@@ -148,7 +148,7 @@ Public Class frmeditdeleteauthor
         opcode = "24"
         Try
             If NetworkInterface.GetIsNetworkAvailable Then
-                ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
+                ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11
                 Dim byteStream As IO.Stream = Nothing
                 Dim mySP As Uri = New Uri(gserverurl & "/AuthorCandOperations.php")
                 Dim myHttp As HttpWebRequest = DirectCast(HttpWebRequest.Create(mySP), HttpWebRequest)
@@ -221,7 +221,7 @@ Public Class frmeditdeleteauthor
 
         Try
             If NetworkInterface.GetIsNetworkAvailable Then
-                ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls12
+                ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11
                 Dim byteStream As IO.Stream = Nothing
                 Dim mySP As Uri = New Uri(gserverurl & "/AuthorOperations.php")
                 Dim myHttp As HttpWebRequest = DirectCast(HttpWebRequest.Create(mySP), HttpWebRequest)
@@ -328,7 +328,7 @@ Public Class frmeditdeleteauthor
 
     End Sub
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
-        ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
+        ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11
         Dim httpReq As HttpWebRequest
         Dim httpResp As HttpWebResponse
         httpReq = DirectCast(WebRequest.Create(filename), HttpWebRequest)
