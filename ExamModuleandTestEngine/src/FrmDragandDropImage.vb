@@ -97,7 +97,9 @@ Public Class frmdraganddropimage
         Dim filename As String = App_path() & strimgpath
         Dim img1 As System.Drawing.Image
         Using fs As Stream = File.OpenRead(filename)
-            img1 = Image.FromStream(fs)
+            Using imgtmp As System.Drawing.Image = Image.FromStream(fs)
+                img1 = New Bitmap(imgtmp)
+            End Using
         End Using
         Me.PicboxQuestion.Image = img1
     End Sub
