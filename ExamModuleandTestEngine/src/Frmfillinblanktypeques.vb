@@ -93,7 +93,7 @@ Public Class Frmfillinblanktypeques
         For Each drow In dtquest.Rows
             rtxtquest.Text = drow("QName")
             ' Reverses the save-time mapping of each "**" blank to " ********".
-            rtxtquest.Text = Replace(rtxtquest.Text, "********", "**")
+            rtxtquest.Text = Replace(rtxtquest.Text, " ********", "**")
             ' Saving in edit mode reads the QId back from this Tag.
             rtxtquest.Tag = drow("Qid")
             txtexpln.Text = drow("Expln")
@@ -409,7 +409,7 @@ Public Class Frmfillinblanktypeques
         ' Each "**" blank is stored as " ********". PopulatequestionandAnswer maps the eight stars
         ' back to "**" on load.
         str = Replace(rtxtquest.Text, "**", " ********")
-        cmdQinsert = New OleDbCommand("INSERT into Questions (QId,QName,DiffLevel,QType,Grade,CatInd,Expln) values(" & gintqid & ",'" & Replace(str, "'", "''") & "','" & diffcty & "','" & gstrqtype & "'," & Val(txtScore.Text) & "," & catidx & ",'" & IIf(Trim(txtexpln.Text) = "", "NA", txtexpln.Text) & "')", con)
+        cmdQinsert = New OleDbCommand("INSERT into Questions (QId,QName,DiffLevel,QType,Grade,CatInd,Expln,ExhibitPath) values(" & gintqid & ",'" & Replace(str, "'", "''") & "','" & diffcty & "','" & gstrqtype & "'," & Val(txtScore.Text) & "," & catidx & ",'" & IIf(Trim(txtexpln.Text) = "", "NA", txtexpln.Text) & "','" & IIf(Trim(txtExhibitPath.Text) = "", "NA", Replace(txtExhibitPath.Text, "'", "''")) & "')", con)
         cmdQinsert.ExecuteNonQuery()
 
 
@@ -578,7 +578,7 @@ Public Class Frmfillinblanktypeques
             End If
         Next
         ' Relies on intcountspecialchar having just been set by validatedata.
-        For _specialchar As Integer = 0 To intcountspecialchar - 1
+        For _specialchar As Integer = 0 To Math.Min(intcountspecialchar, UBound(txtansopt)) - 1
             txtansopt(_specialchar).Visible = True
             txtansopt(_specialchar).Text = ""
             lblansopt(_specialchar).Visible = True
@@ -795,7 +795,7 @@ ListPreviousquest:
         End If
         IntPrevQuestionId = curqind
 
-        If curqind = 0 Then
+        If curqind = 0 OrElse questidscount() = 0 Then
             MsgBox("No Records")
             Return
         End If
@@ -823,7 +823,7 @@ ListPreviousquest:
     Private Sub butnext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butnext.Click
         Dim cmdnextquest As OleDbCommand
         Dim readernextquest As OleDbDataReader
-        If curqind = 0 Then
+        If curqind = 0 OrElse questidscount() = 0 Then
             MsgBox("No Records")
         Else
 ListNextquest:
@@ -891,7 +891,7 @@ ListNextquest:
 
             ' This only shows slots. Slots already visible beyond the blank count stay visible
             ' until validatedata finds the count mismatch and resets them.
-            For srtanscnt = 0 To intcountspecialchar - 1
+            For srtanscnt = 0 To Math.Min(intcountspecialchar, UBound(txtansopt)) - 1
                 txtansopt(srtanscnt).Visible = True
                 lblansopt(srtanscnt).Visible = True
                 lblansopt(srtanscnt).Text = srtanscnt + 1 & "."

@@ -154,6 +154,12 @@ Public Module Modcon
         cmdupdateqid = New OleDb.OleDbCommand("UPDATE FillNBlankType1 set QId = QId-1 where QId > " & gintqid, con)
         cmdupdateqid.ExecuteNonQuery()
     End Sub
+    Public Function questidscount() As Integer
+        Dim readercount As OleDbDataReader = New OleDbCommand("select count(*) from QuestIds", con).ExecuteReader
+        readercount.Read()
+        questidscount = readercount.Item(0)
+        readercount.Close()
+    End Function
     ''' <summary>
     ''' This returns the second column of the first row whose [Index] equals intcaind. It returns ""
     ''' when no row matches. If that column holds a null, assigning it to the String throws instead.
