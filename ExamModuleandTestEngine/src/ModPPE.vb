@@ -145,9 +145,12 @@ Module ModPPE
         System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
         Dim strrequest As Net.HttpWebRequest
         strrequest = Net.HttpWebRequest.Create(filename)
+        Dim strresponse As Net.HttpWebResponse = Nothing
+        Dim objstream As IO.Stream = Nothing
+        Dim stmlocalFile As IO.FileStream = Nothing
         Try
-            Dim strresponse As Net.HttpWebResponse = strrequest.GetResponse
-            Dim objstream As IO.Stream = strresponse.GetResponseStream
+            strresponse = strrequest.GetResponse
+            objstream = strresponse.GetResponseStream
             Dim buffer(20000000) As Byte 'make this 20MB
             Dim bytesReadLength As Integer
             Dim length As Integer
@@ -167,13 +170,17 @@ Module ModPPE
                 intbufferlength -= bytesReadLength
             End While
 
-            Dim stmlocalFile As IO.FileStream = New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+            stmlocalFile = New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
             stmlocalFile.Write(buffer, 0, length)
 
             ' Close the file and stream
             objstream.Close()
             stmlocalFile.Close()
         Catch ex As Exception
+        Finally
+            If stmlocalFile IsNot Nothing Then stmlocalFile.Close()
+            If objstream IsNot Nothing Then objstream.Close()
+            If strresponse IsNot Nothing Then strresponse.Close()
         End Try
     End Sub
     Private Sub add_examconfto_htmlfile()
@@ -513,9 +520,15 @@ Module ModPPE
                 Dim responseFromServer As String = responsereader.ReadToEnd()
                 If responseFromServer = "1" Then
                     MsgBox("Questions are not found")
+                    responsereader.Close()
+                    reqStream.Close()
+                    response.Close()
                     Exit Sub
                 ElseIf responseFromServer = "2" Then
                     MsgBox("No records found in answer table")
+                    responsereader.Close()
+                    reqStream.Close()
+                    response.Close()
                     Exit Sub
                 ElseIf responseFromServer = "4" Then
                     procto_download_quesdetfile()
@@ -528,6 +541,7 @@ Module ModPPE
                 MsgBox("You need internet connection to use this feature", vbOKOnly + vbInformation, "No internet connection")
             End If 'internet connection check
         Catch ex As Exception
+            dtques = New DataTable()
         End Try
 
     End Sub
@@ -778,6 +792,7 @@ Module ModPPE
 
         Try
             Dim response As System.Net.FtpWebResponse = CType(request.GetResponse(), System.Net.FtpWebResponse)
+            response.Close()
             retval = True
         Catch ex As System.Net.WebException
             Dim alnresponse As System.Net.FtpWebResponse = CType(ex.Response, System.Net.FtpWebResponse)
@@ -788,6 +803,7 @@ Module ModPPE
             ElseIf alnresponse.StatusCode = System.Net.FtpStatusCode.NotLoggedIn Then
                 retval = False
             End If
+            If alnresponse IsNot Nothing Then alnresponse.Close()
         End Try
         Return retval
     End Function
