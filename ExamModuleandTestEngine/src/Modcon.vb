@@ -258,13 +258,14 @@ Public Module Modcon
         ' file condest has just cleared.
         consrc = New OleDbConnection("provider=microsoft.jet.oledb.4.0;Data Source=" & condest_path & ";Persist Security Info=True;Jet OLEDB:Database Password=YOUR_DB_PASSWORD")
         condest = New OleDbConnection("provider=microsoft.jet.oledb.4.0;Data Source=" & srcdatabase & ";Persist Security Info=True;Jet OLEDB:Database Password=YOUR_DB_PASSWORD")
+        Try
+        consrc.Open()
         condest.Open()
 
         ' The rows are copied with their key values ([Index], QId and so on) unchanged. The target
-        ' tables are emptied first, before consrc opens, so the copied rows do not land next to or
+        ' tables are emptied first, once consrc is open, so the copied rows do not land next to or
         ' clash with rows already there.
         delete_table_fromdestdatabase(condest)
-        consrc.Open()
         ' Jet reads [path;PWD=...].Table as a table in another database file. This lets one
         ' statement read from the open database and write to the other, without a second command
         ' on condest.
@@ -306,8 +307,10 @@ Public Module Modcon
         cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].AdminDef([Index],ExamNameDef,EtypeDef,NofQuesDef,PassPercentageDef,MaxScoreDef,MaxTimeDef,LearnModeDef,ExamModeDef,SimulatorModeDef,BeginScoreDef,IntScoreDef,ExpScoreDef,PreviousDef,ReviewDef,ExamsDef,TrailVersionQuestsDef,ExamNum,BookmarkDef,Pausetimerdef,default_user) SELECT [Index],ExamNameDef,EtypeDef,NofQuesDef,PassPercentageDef,MaxScoreDef,MaxTimeDef,LearnModeDef,ExamModeDef,SimulatorModeDef,BeginScoreDef,IntScoreDef,ExpScoreDef,PreviousDef,ReviewDef,ExamsDef,TrailVersionQuestsDef,ExamNum,BookmarkDef,Pausetimerdef,default_user From AdminDef", consrc)
         cmd.ExecuteNonQuery()
         MsgBox("Inserted ")
+        Finally
         consrc.Close()
         condest.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' This clears the same set of tables that copy_datafrom_onedatabase_toanother fills. The
