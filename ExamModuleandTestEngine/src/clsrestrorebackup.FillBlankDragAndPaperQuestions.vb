@@ -447,14 +447,14 @@ Partial Public Class clsrestrorebackup
                 ouri = New System.Uri(gserverurl & "/AuthorExamOperations.php")
                 objrequest = DirectCast(System.Net.WebRequest.Create(ouri), System.Net.HttpWebRequest)
                 postdata = ""
-                postdata = "&op=" & aop & "&candidateid=" & gstrcandid & "&examname=" & strexname & "&qname=" & strqus _
-                & "&difflevel=" & strdifflvl & "&qtype=" & strqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade _
-                & "&catid=" & strcategory & "&expln=" & strexpln & "&ans1=" & stransone _
-                & "&ans2=" & stranstwo & "&ans3=" & stransthree & "&ans4=" & stransfour & "&ans5=" & stransfive & "&ans6=" & stranssix _
-                & "&c1=" & strno1 & "&c2=" & strno2 & "&c3=" & strno3 & "&c4=" & strno4 & "&c5=" & strno5 & "&c6=" & strno6 & "&ans7=" & stanssevn _
-                & "&ans8=" & stranseigth & "&ans9=" & stransnine _
-                & "&ans10=" & stransten & "&ans11=" & stranseleven & "&ans12=" & stranstwelv & "&c1=" & strno1 & "&c2=" & strno2 & "&c3=" & strno3 & "&c4=" & strno4 & "&c5=" & strno5 & "&c6=" & strno6 & "&c7=" & strno7 & "&c8=" & strno8 & "&c9=" & strno9 & "&c10=" & strno10 & "&c11=" & strno11 & "&c12=" & strno12 _
-                 & "&as=" & gstrmode & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype
+                postdata = "&op=" & aop & "&candidateid=" & gstrcandid & "&examname=" & System.Net.WebUtility.UrlEncode(strexname) & "&qname=" & System.Net.WebUtility.UrlEncode(strqus) _
+                & "&difflevel=" & strdifflvl & "&qtype=" & strqtype & "&exhibit=" & System.Net.WebUtility.UrlEncode(strexhibitpath) & "&grade=" & strgrade _
+                & "&catid=" & System.Net.WebUtility.UrlEncode(strcategory) & "&expln=" & System.Net.WebUtility.UrlEncode(strexpln) & "&ans1=" & System.Net.WebUtility.UrlEncode(stransone) _
+                & "&ans2=" & System.Net.WebUtility.UrlEncode(stranstwo) & "&ans3=" & System.Net.WebUtility.UrlEncode(stransthree) & "&ans4=" & System.Net.WebUtility.UrlEncode(stransfour) & "&ans5=" & System.Net.WebUtility.UrlEncode(stransfive) & "&ans6=" & System.Net.WebUtility.UrlEncode(stranssix) _
+                & "&c1=" & strno1 & "&c2=" & strno2 & "&c3=" & strno3 & "&c4=" & strno4 & "&c5=" & strno5 & "&c6=" & strno6 & "&ans7=" & System.Net.WebUtility.UrlEncode(stanssevn) _
+                & "&ans8=" & System.Net.WebUtility.UrlEncode(stranseigth) & "&ans9=" & System.Net.WebUtility.UrlEncode(stransnine) _
+                & "&ans10=" & System.Net.WebUtility.UrlEncode(stransten) & "&ans11=" & System.Net.WebUtility.UrlEncode(stranseleven) & "&ans12=" & System.Net.WebUtility.UrlEncode(stranstwelv) & "&c1=" & strno1 & "&c2=" & strno2 & "&c3=" & strno3 & "&c4=" & strno4 & "&c5=" & strno5 & "&c6=" & strno6 & "&c7=" & strno7 & "&c8=" & strno8 & "&c9=" & strno9 & "&c10=" & strno10 & "&c11=" & strno11 & "&c12=" & strno12 _
+                 & "&as=" & gstrmode & "&subcatid=" & System.Net.WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strsubqtype
                 ' Write uses the encoded byte count rather than the character count, which matters
                 ' when question text contains non-ASCII characters.
                 Dim byteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(postdata)
@@ -473,6 +473,9 @@ Partial Public Class clsrestrorebackup
                 objhttpreponsestream = New System.IO.StreamReader(objpostdata)
 
                 Dim mstrresults As String = objhttpreponsestream.ReadToEnd()
+                objhttpreponsestream.Close()
+                objpostdata.Close()
+                objresponse.Close()
                 ' Replies "1" and "2" return without uploading any files. Only "3" leads to the
                 ' media uploads, so files are sent only for a question the server has confirmed.
                 ' Any other reply falls through to closing the streams.
@@ -615,14 +618,14 @@ Partial Public Class clsrestrorebackup
                 ouri = New System.Uri(gserverurl & "/AuthorExamOperations.php")
                 objrequest = DirectCast(System.Net.WebRequest.Create(ouri), System.Net.HttpWebRequest)
                 postdata = ""
-                postdata = "&op=" & aop & "&candidateid=" & gstrcandid & "&examname=" & strexname & "&qname=" & strqus _
-                 & "&difflevel=" & strdifflvl & "&qtype=" & strqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade _
-                 & "&catid=" & strcategory & "&expln=" & strexpln _
-                 & "&as=" & gstrmode & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype _
-                 & "&ques1=" & strallquesone & "&ques2=" & strallquestwo & "&ques3=" & strallquestree & "&ques4=" & strallquesfour _
-                 & "&ques5=" & strallquesfive & "&ques6=" & strallquessix _
-                 & "&ans1=" & strallansone & "&ans2=" & strallanstwo & "&ans3=" & strallanstree & "&ans4=" & strallansfour _
-                 & "&ans5=" & strallansfive & "&ans6=" & strallanssix _
+                postdata = "&op=" & aop & "&candidateid=" & gstrcandid & "&examname=" & System.Net.WebUtility.UrlEncode(strexname) & "&qname=" & System.Net.WebUtility.UrlEncode(strqus) _
+                 & "&difflevel=" & strdifflvl & "&qtype=" & strqtype & "&exhibit=" & System.Net.WebUtility.UrlEncode(strexhibitpath) & "&grade=" & strgrade _
+                 & "&catid=" & System.Net.WebUtility.UrlEncode(strcategory) & "&expln=" & System.Net.WebUtility.UrlEncode(strexpln) _
+                 & "&as=" & gstrmode & "&subcatid=" & System.Net.WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strsubqtype _
+                 & "&ques1=" & System.Net.WebUtility.UrlEncode(strallquesone) & "&ques2=" & System.Net.WebUtility.UrlEncode(strallquestwo) & "&ques3=" & System.Net.WebUtility.UrlEncode(strallquestree) & "&ques4=" & System.Net.WebUtility.UrlEncode(strallquesfour) _
+                 & "&ques5=" & System.Net.WebUtility.UrlEncode(strallquesfive) & "&ques6=" & System.Net.WebUtility.UrlEncode(strallquessix) _
+                 & "&ans1=" & System.Net.WebUtility.UrlEncode(strallansone) & "&ans2=" & System.Net.WebUtility.UrlEncode(strallanstwo) & "&ans3=" & System.Net.WebUtility.UrlEncode(strallanstree) & "&ans4=" & System.Net.WebUtility.UrlEncode(strallansfour) _
+                 & "&ans5=" & System.Net.WebUtility.UrlEncode(strallansfive) & "&ans6=" & System.Net.WebUtility.UrlEncode(strallanssix) _
                  & "&qv1=" & strallansvone & "&qv2=" & strallansvtwo & "&qv3=" & strallansvthree & "&qv4=" & strallansvfour _
                  & "&qv5=" & strallansvfive & "&qv6=" & strallansvsix _
                  & "&av1=" & strallanspone & "&av2=" & strallanspstwo & "&av3=" & strallanspstree & "&av4=" & strallanspsfour _
@@ -639,6 +642,9 @@ Partial Public Class clsrestrorebackup
                 objpostdata = objresponse.GetResponseStream()
                 objhttpreponsestream = New System.IO.StreamReader(objpostdata)
                 Dim mstrresults As String = objhttpreponsestream.ReadToEnd()
+                objhttpreponsestream.Close()
+                objpostdata.Close()
+                objresponse.Close()
                 If mstrresults = "1" Then
                     Exit Sub
                 ElseIf mstrresults = "2" Then
@@ -747,7 +753,7 @@ Partial Public Class clsrestrorebackup
         intprocessedqus = inttotalqus
 
         For Each dr As DataRow In dtexdata.Rows
-            tmpquesid = IIf(IsDBNull(dr.Item("QId")) = True, "NA", dr.Item("QId"))
+            tmpquesid = IIf(IsDBNull(dr.Item("QId")) = True, "0", dr.Item("QId"))
             strqname = IIf(IsDBNull(dr.Item("QName")) = True, "NA", dr.Item("QName"))
             ' QType has to be read before QName and Expln are validated, because both validate
             ' calls take the question type.
