@@ -31,7 +31,7 @@ Partial Public Class clsrestrorebackup
                 address = New Uri(Modcon.gserverurl + "/PaperExamScripts.php")
                 request = DirectCast(System.Net.WebRequest.Create(address), System.Net.HttpWebRequest)
                 Dim strbuiltdata As String = ""
-                strbuiltdata = "as=" + Modcon.gstrmode + "&op=" + strop + "&candidateid=" + Modcon.gstrcandid + "&examname=" + strexname + "&qname=" + strqus + "&qtype=" + strqtype + "&exhibit=" + strexhibitpath + "&grade=" + strgrade + "&catid=" + strcategory + "&expln=" + strexpln + "&subcatid=" + strsubcategory + "&subqtype=" + strsubqtype + "&dlevel=" + strdifflvl
+                strbuiltdata = "as=" + Modcon.gstrmode + "&op=" + strop + "&candidateid=" + Modcon.gstrcandid + "&examname=" + WebUtility.UrlEncode(strexname) + "&qname=" + WebUtility.UrlEncode(strqus) + "&qtype=" + WebUtility.UrlEncode(strqtype) + "&exhibit=" + WebUtility.UrlEncode(strexhibitpath) + "&grade=" + WebUtility.UrlEncode(strgrade) + "&catid=" + WebUtility.UrlEncode(strcategory) + "&expln=" + WebUtility.UrlEncode(strexpln) + "&subcatid=" + WebUtility.UrlEncode(strsubcategory) + "&subqtype=" + WebUtility.UrlEncode(strsubqtype) + "&dlevel=" + WebUtility.UrlEncode(strdifflvl)
 
                 byteData = UTF8Encoding.UTF8.GetBytes(strbuiltdata)
 
@@ -48,6 +48,9 @@ Partial Public Class clsrestrorebackup
 
                 Dim s As String
                 s = reader.ReadToEnd()
+                reader.Close()
+                postReqStream.Close()
+                response.Close()
                 If s = "1" Then
                     Exit Sub
                 ElseIf s = "2" Then
@@ -112,7 +115,7 @@ Partial Public Class clsrestrorebackup
                 address = New Uri(Modcon.gserverurl + "/AuthorOpScript.php")
                 request = DirectCast(System.Net.WebRequest.Create(address), System.Net.HttpWebRequest)
                 Dim strbuiltdata As String = ""
-                strbuiltdata = "&op=" + strop + "&candidateid=" + Modcon.gstrcandid + "&groupname=" + strgrpname + "&sectionname=" + strsecname + "&as=" + Modcon.gstrmode + "&adminid=" + Modcon.gstradminid
+                strbuiltdata = "&op=" + strop + "&candidateid=" + Modcon.gstrcandid + "&groupname=" + WebUtility.UrlEncode(strgrpname) + "&sectionname=" + WebUtility.UrlEncode(strsecname) + "&as=" + Modcon.gstrmode + "&adminid=" + Modcon.gstradminid
 
                 byteData = UTF8Encoding.UTF8.GetBytes(strbuiltdata)
 
@@ -129,6 +132,9 @@ Partial Public Class clsrestrorebackup
 
                 Dim s As String
                 s = reader.ReadToEnd()
+                reader.Close()
+                postReqStream.Close()
+                response.Close()
 
                 If s = "1" Then
                     Exit Sub
@@ -146,7 +152,7 @@ Partial Public Class clsrestrorebackup
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub save_subgroupdetails_toserver(ByVal strgrpname As String, ByVal strsecname As String, ByVal strsubsec As String)
@@ -189,6 +195,9 @@ Partial Public Class clsrestrorebackup
 
                 Dim s As String
                 s = reader.ReadToEnd()
+                reader.Close()
+                postReqStream.Close()
+                response.Close()
                 If s = "1" Then
                     Exit Sub
                 ElseIf s = "2" Then
@@ -205,6 +214,7 @@ Partial Public Class clsrestrorebackup
                 Exit Sub
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -260,6 +270,7 @@ Partial Public Class clsrestrorebackup
                 Exit Function
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         Return strgrpname
     End Function
@@ -316,7 +327,7 @@ Partial Public Class clsrestrorebackup
                 Exit Function
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
         Return strsecname
     End Function
@@ -331,7 +342,7 @@ Partial Public Class clsrestrorebackup
             request = DirectCast(WebRequest.Create(ftpPath), FtpWebRequest)
             request.Method = WebRequestMethods.Ftp.ListDirectory
             request.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
-            request.GetResponse()
+            request.GetResponse().Close()
         Catch eNotConnected As WebException
             ' Not connected, report error
 
@@ -403,12 +414,13 @@ Partial Public Class clsrestrorebackup
                 request.Method = WebRequestMethods.Ftp.UploadFile
                 Dim ByteArrayHolder As Byte() = System.IO.File.ReadAllBytes(strsourcefilepath)
                 'open request stream
-                Dim WriteStream As IO.Stream = request.GetRequestStream()
-                'write bytes to WriteStream to send through FTP
-                WriteStream.Write(ByteArrayHolder, 0, ByteArrayHolder.Length)
-                'close stream
-                WriteStream.Close()
-                WriteStream.Dispose()
+                Using WriteStream As IO.Stream = request.GetRequestStream()
+                    'write bytes to WriteStream to send through FTP
+                    WriteStream.Write(ByteArrayHolder, 0, ByteArrayHolder.Length)
+                    'close stream
+                    WriteStream.Close()
+                    WriteStream.Dispose()
+                End Using
                 strresult = ""
             Catch eNotConnected As WebException
                 strresult = eNotConnected.Message
@@ -425,6 +437,8 @@ Partial Public Class clsrestrorebackup
                         gblnftplogincancel = False
                         Exit Sub
                     End If
+                Else
+                    MsgBox(strresult)
                 End If
             End Try
             Exit Do
