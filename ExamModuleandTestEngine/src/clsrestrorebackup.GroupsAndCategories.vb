@@ -47,7 +47,7 @@ Partial Public Class clsrestrorebackup
             strexmessage = ""
         Catch ex As Exception
             strexmessage = ex.Message
-            If strexmessage = "The remote server returned an Error (530) Not logged In." Then
+            If TypeOf ex Is WebException AndAlso TypeOf CType(ex, WebException).Response Is FtpWebResponse AndAlso CType(CType(ex, WebException).Response, FtpWebResponse).StatusCode = FtpStatusCode.NotLoggedIn Then
                 If i < 3 Then
                     blncredinvalid = True
                     GoTo 1
@@ -134,7 +134,7 @@ Partial Public Class clsrestrorebackup
                 request = WebRequest.Create(myurl)
 
                 Dim parsedContent As String = ""
-                parsedContent = "&op=" & op & "&candidateid=" & gstrcandid & "&groupname=" & strgrpname & "&as=" & gstrmode & "&adminid=" & gstradminid
+                parsedContent = "&op=" & op & "&candidateid=" & gstrcandid & "&groupname=" & Uri.EscapeDataString(strgrpname) & "&as=" & gstrmode & "&adminid=" & gstradminid
 
 
                 Dim bytes As Byte() = Encoding.UTF8.GetBytes(parsedContent)
@@ -174,6 +174,7 @@ Partial Public Class clsrestrorebackup
                 Exit Sub
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub procto_add_sectiondetailstoserver(destfilepath As String)
@@ -205,7 +206,7 @@ Partial Public Class clsrestrorebackup
             strsectionid = IIf(IsDBNull(row("sectionid")), "0", row("sectionid"))
             isectionid = CInt(strsectionid)
             strsection = functoretsecname(isectionid)
-            If strsection <> "NA" Then
+            If strsection <> "NA" AndAlso strsubsectionname <> "NA" Then
                 save_subgroupdetails_toserver(strtmpgrpname, strsection, strsubsectionname)
 
             End If
@@ -427,6 +428,9 @@ Partial Public Class clsrestrorebackup
                 requestStream = response.GetResponseStream()
                 Dim reader As StreamReader = New StreamReader(requestStream)
                 fileReader = reader.ReadToEnd
+                reader.Close()
+                requestStream.Close()
+                response.Close()
 
                 If fileReader = "1" Then
                     Exit Sub
@@ -438,15 +442,13 @@ Partial Public Class clsrestrorebackup
                 End If
 
 
-                reader.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection To use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub save_categorydetails_toserver(strcategoryname As String, strexname As String, intmaxscore As Integer, intpassscore As Integer, intmustpass As Integer)
@@ -491,6 +493,9 @@ Partial Public Class clsrestrorebackup
                 Dim reader As StreamReader = New StreamReader(requestStream)
                 fileReader = reader.ReadToEnd
                 strcategoryname = fileReader
+                reader.Close()
+                requestStream.Close()
+                response.Close()
 
                 If fileReader = "1" Then
                     Exit Sub
@@ -502,9 +507,6 @@ Partial Public Class clsrestrorebackup
                 End If
 
 
-                reader.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection To use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -575,6 +577,9 @@ Partial Public Class clsrestrorebackup
                 Dim reader As StreamReader = New StreamReader(requestStream)
                 fileReader = reader.ReadToEnd
                 strexams = fileReader
+                reader.Close()
+                requestStream.Close()
+                response.Close()
                 If fileReader = "1" Then
                     Exit Sub
                 ElseIf fileReader = "2" Then
@@ -582,9 +587,6 @@ Partial Public Class clsrestrorebackup
 
                     Exit Sub
                 End If
-                reader.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection To use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
