@@ -44,6 +44,9 @@ Partial Public Class clsrestrorebackup
                 putstream = putresponse.GetResponseStream()
                 Dim PutreaderPost As New System.IO.StreamReader(putstream)
                 Dim streturnedstring As String = PutreaderPost.ReadToEnd()
+                PutreaderPost.Close()
+                putstream.Close()
+                putresponse.Close()
                 ' Stored before the Select, so a reply of "1", "3" or anything else stays in
                 ' strexams as it came back; only "2" clears it.
                 strexams = streturnedstring
@@ -60,17 +63,14 @@ Partial Public Class clsrestrorebackup
                     Case "3"
                 End Select
 
-
-                PutreaderPost.Close()
-                putstream.Close()
-                putresponse.Close()
             Else
                 MsgBox("You need internet connection To use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
 
         Catch ex As Exception
-
+            strexams = ""
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -205,6 +205,7 @@ Partial Public Class clsrestrorebackup
             'under the administrator's name without an exam number.
             strtmpauthname = gstradminname
             strexnumber = "NA"
+            strdbname = strtmpexname
         End If
         ' strexamtype is a class field and is only set from the csv. With no file, it keeps
         ' whatever value an earlier call left. Types other than "Online" and "PPE" create nothing.
@@ -240,7 +241,7 @@ Partial Public Class clsrestrorebackup
                 putRequest = CType(System.Net.HttpWebRequest.Create(posturi), System.Net.HttpWebRequest)
 
                 putdata = ""
-                putdata = "&op=" & intop & "&candidateid=" & gstrcandid & "&examname=" & strtmpexname & "&examnumber=" & strexnumber & "&authname=" & strtmpauthname
+                putdata = "&op=" & intop & "&candidateid=" & gstrcandid & "&examname=" & Uri.EscapeDataString(strtmpexname) & "&examnumber=" & Uri.EscapeDataString(strexnumber) & "&authname=" & Uri.EscapeDataString(strtmpauthname)
                 Dim PostDataBytes() As Byte = System.Text.Encoding.UTF8.GetBytes(putdata)
                 putRequest.Method = "POST"
                 putRequest.ContentType = "application/x-www-form-urlencoded"
@@ -248,10 +249,16 @@ Partial Public Class clsrestrorebackup
                 putstream.Write(PostDataBytes, 0, PostDataBytes.Length)
                 putstream.Close()
                 Dim putresponse As System.Net.WebResponse = putRequest.GetResponse()
-                putstream = putresponse.GetResponseStream()
-                Dim PutreaderPost As New System.IO.StreamReader(putstream)
-                Dim streturnedstring As String = PutreaderPost.ReadToEnd()
-                ' Only "2" goes on to close the reader and response. Replies "3" to "5" leave
+                Dim streturnedstring As String = ""
+                Try
+                    putstream = putresponse.GetResponseStream()
+                    Dim PutreaderPost As New System.IO.StreamReader(putstream)
+                    streturnedstring = PutreaderPost.ReadToEnd()
+                    PutreaderPost.Close()
+                Finally
+                    putresponse.Close()
+                End Try
+                ' The reader and response are closed before the reply is checked. Replies "3" to "5" leave
                 ' without a message.
                 Select Case streturnedstring
                     'exam with same name exists
@@ -272,10 +279,6 @@ Partial Public Class clsrestrorebackup
                         Exit Sub
                 End Select
 
-
-                PutreaderPost.Close()
-                putstream.Close()
-                putresponse.Close()
             Else
                 MsgBox("You need internet connection To use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -319,6 +322,9 @@ Partial Public Class clsrestrorebackup
                 putstream = putresponse.GetResponseStream()
                 Dim PutreaderPost As New System.IO.StreamReader(putstream)
                 Dim streturnedstring As String = PutreaderPost.ReadToEnd()
+                PutreaderPost.Close()
+                putstream.Close()
+                putresponse.Close()
                 Select Case streturnedstring
                     'exam with same name exists
 
@@ -341,10 +347,6 @@ Partial Public Class clsrestrorebackup
                         Exit Sub
                 End Select
 
-
-                PutreaderPost.Close()
-                putstream.Close()
-                putresponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -380,7 +382,7 @@ Partial Public Class clsrestrorebackup
                 putdata = ""
                 ' This op takes the index under the key "category"; op 25 in functoretsubcatname
                 ' takes "categoryid".
-                putdata = "&op=" & intop & "&candidateid=" & gstrcandid & "&examname=" & strexname & "&category=" & intcatind & "&as=" & gstrmode
+                putdata = "&op=" & intop & "&candidateid=" & gstrcandid & "&examname=" & Uri.EscapeDataString(strexname) & "&category=" & intcatind & "&as=" & gstrmode
 
                 Dim PostDataBytes() As Byte = System.Text.Encoding.UTF8.GetBytes(putdata)
                 putRequest.Method = "POST"
@@ -413,7 +415,7 @@ Partial Public Class clsrestrorebackup
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Function
 
@@ -578,8 +580,11 @@ Partial Public Class clsrestrorebackup
                 correctansopt = functoret_coransweroptions(dtableans, qusid)
             End If
             Dim q_optcount As Integer
-            q_optcount = functoretanscount(dtableans, qusid)
-            ' Counts of 2, 4, 5 and 6 are handled. Slots beyond the count are sent as "NA", with a
+            q_optcount = 0
+            If qustype = "S" Or qustype = "M" Or qustype = "HT" Or qustype = "PDF" Then
+                q_optcount = functoretanscount(dtableans, qusid)
+            End If
+            ' Counts of 1 to 6 are handled. Slots beyond the count are sent as "NA", with a
             ' correct flag of "0".
             If q_optcount = 4 Then
 
@@ -654,6 +659,36 @@ Partial Public Class clsrestrorebackup
                 correctoption5 = "0"
                 correctoption6 = "0"
 
+            ElseIf q_optcount = 3 Then
+                qoption1 = quesansopt(0)
+                qoption1 = validate_ans(qoption1, qustype)
+                qoption2 = quesansopt(1)
+                qoption2 = validate_ans(qoption2, qustype)
+                qoption3 = quesansopt(2)
+                qoption3 = validate_ans(qoption3, qustype)
+                qoption4 = "NA"
+                qoption5 = "NA"
+                qoption6 = "NA"
+                correctoption1 = correctansopt(0)
+                correctoption2 = correctansopt(1)
+                correctoption3 = correctansopt(2)
+                correctoption4 = "0"
+                correctoption5 = "0"
+                correctoption6 = "0"
+            ElseIf q_optcount = 1 Then
+                qoption1 = quesansopt(0)
+                qoption1 = validate_ans(qoption1, qustype)
+                qoption2 = "NA"
+                qoption3 = "NA"
+                qoption4 = "NA"
+                qoption5 = "NA"
+                qoption6 = "NA"
+                correctoption1 = correctansopt(0)
+                correctoption2 = "0"
+                correctoption3 = "0"
+                correctoption4 = "0"
+                correctoption5 = "0"
+                correctoption6 = "0"
             End If
             ' This check sits after the option handling and before the save, so a row over the
             ' limit does its lookups but is never sent.
