@@ -224,6 +224,7 @@ Partial Public Class clsrestrorebackup
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            Exit Sub
         End Try
         procto_download_quescsvfiles(strexname)
         procto_download_anscsvfiles(strexname)
@@ -268,25 +269,32 @@ Partial Public Class clsrestrorebackup
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
         Dim fileRequest As HttpWebRequest = DirectCast(WebRequest.Create(filename), HttpWebRequest)
         Try
-            Dim fileResponse As HttpWebResponse = DirectCast(fileRequest.GetResponse(), HttpWebResponse)
-            Dim stream As Stream = fileResponse.GetResponseStream()
-            Dim fileData As Byte() = New Byte(5000000) {}
+            Using fileResponse As HttpWebResponse = DirectCast(fileRequest.GetResponse(), HttpWebResponse)
+                Using stream As Stream = fileResponse.GetResponseStream()
+                    Dim fileData As Byte() = New Byte(5000000) {}
 
-            Dim fileLength As Integer = fileData.Length
-            Dim offset As Integer = 0
+                    Dim fileLength As Integer = fileData.Length
+                    Dim offset As Integer = 0
 
-            While fileLength > 0
-                Dim readBytes As Integer = stream.Read(fileData, offset, fileLength)
-                If readBytes = 0 Then Exit While
-                offset += readBytes
-                fileLength -= readBytes
-            End While
+                    While fileLength > 0
+                        Dim readBytes As Integer = stream.Read(fileData, offset, fileLength)
+                        If readBytes = 0 Then Exit While
+                        offset += readBytes
+                        fileLength -= readBytes
+                        If fileLength = 0 Then
+                            ReDim Preserve fileData(fileData.Length * 2 - 1)
+                            fileLength = fileData.Length - offset
+                        End If
+                    End While
 
-            Dim fileStream As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
-            fileStream.Write(fileData, 0, offset)
+                    Using fileStream As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+                        fileStream.Write(fileData, 0, offset)
 
-            stream.Close()
-            fileStream.Close()
+                        stream.Close()
+                        fileStream.Close()
+                    End Using
+                End Using
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -397,6 +405,9 @@ Partial Public Class clsrestrorebackup
                 strfetchresult = strquesdet
                 If strquesdet = "2" Then
                     MsgBox("could not fetch any questions")
+                    reader.Close()
+                    postStream.Close()
+                    webResponse.Close()
                     Exit Sub
                 End If
                 reader.Close()
@@ -468,6 +479,9 @@ Partial Public Class clsrestrorebackup
                 fetch_qtypefor_qid = strfetchresult
                 If strqtype = "1" Then
                     MsgBox("Qid not found")
+                    reader.Close()
+                    postStream.Close()
+                    webResponse.Close()
                     Exit Function
                 End If
                 reader.Close()
@@ -478,6 +492,7 @@ Partial Public Class clsrestrorebackup
                 Exit Function
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Function
