@@ -40,19 +40,25 @@ Partial Public Class clsrestrorebackup
             strexname = IIf(IsDBNull(drresult.Item("ExamName")), "", drresult.Item("ExamName"))
             strexdate = IIf(IsDBNull(drresult.Item("ExDate")), "", drresult.Item("ExDate"))
             strextime = IIf(IsDBNull(drresult.Item("ExTime")), "", drresult.Item("ExTime"))
-            intscore = IIf(IsDBNull(drresult.Item("Score")), "", drresult.Item("Score"))
-            intpassscore = IIf(IsDBNull(drresult.Item("PassScore")), "", drresult.Item("PassScore"))
-            intmaxscore = IIf(IsDBNull(drresult.Item("MaxScore")), "", drresult.Item("MaxScore"))
-            intperc = IIf(IsDBNull(drresult.Item("Percentage")), "", drresult.Item("Percentage"))
+            intscore = IIf(IsDBNull(drresult.Item("Score")), 0, drresult.Item("Score"))
+            intpassscore = IIf(IsDBNull(drresult.Item("PassScore")), 0, drresult.Item("PassScore"))
+            intmaxscore = IIf(IsDBNull(drresult.Item("MaxScore")), 0, drresult.Item("MaxScore"))
+            intperc = IIf(IsDBNull(drresult.Item("Percentage")), 0, drresult.Item("Percentage"))
             strres = IIf(IsDBNull(drresult.Item("Result")), "", drresult.Item("Result"))
             strexamfilename = IIf(IsDBNull(drresult.Item("FileName")), "", drresult.Item("FileName"))
             strexamnum = IIf(IsDBNull(drresult.Item("ExamNum")), "", drresult.Item("ExamNum"))
             strexmode = IIf(IsDBNull(drresult.Item("Exammode")), "", drresult.Item("Exammode"))
             strsubtestname = IIf(IsDBNull(drresult.Item("SubTestName")), "", drresult.Item("SubTestName"))
 
-            save_resultdetailsto_server(strcandname, strusername, strexname, strexdate, strextime,
+            Try
+                save_resultdetailsto_server(strcandname, strusername, strexname, strexdate, strextime,
                                   intscore, intpassscore, intmaxscore, intperc, strres, strexamfilename,
                                   strexamnum, strexmode, strsubtestname)
+            Catch ex As Exception
+                MsgBox(ex.Message)
+                procto_increment_progress()
+                Continue For
+            End Try
             procto_upload_resultsfile_toserver(strexname, strexamfilename)
             procto_update_userexamstatus(strexname)
             procto_upload_uservideo(strexname)
@@ -73,10 +79,10 @@ Partial Public Class clsrestrorebackup
                 Dim uri As New Uri(Modcon.gserverurl & "/desktop_login.php")
                 Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
                 Dim value As String = ""
-                value = "&op=" & op & "&adminid=" & stradminid & "&exam=" & strexname & "&CandidateName=" & strcandname &
-                    "&UserName=" & struname & "&ExamName=" & strexname & "&ExDate=" & strexdate & "&ExTime=" & strextime & "&Score=" & intscore &
+                value = "&op=" & op & "&adminid=" & WebUtility.UrlEncode(stradminid) & "&exam=" & WebUtility.UrlEncode(strexname) & "&CandidateName=" & WebUtility.UrlEncode(strcandname) &
+                    "&UserName=" & WebUtility.UrlEncode(struname) & "&ExamName=" & WebUtility.UrlEncode(strexname) & "&ExDate=" & WebUtility.UrlEncode(strexdate) & "&ExTime=" & WebUtility.UrlEncode(strextime) & "&Score=" & intscore &
                     "&PassScore=" & intpassscore & "&MaxScore=" & intmaxscore & "&Percentage=" & intperc &
-                    "&Result=" & strres & "&FileName=" & strfname & "&ExamNum=" & strexamnum & "&Exammode=" & strexmode & "&SubTestName=" & strsubtestname
+                    "&Result=" & WebUtility.UrlEncode(strres) & "&FileName=" & WebUtility.UrlEncode(strfname) & "&ExamNum=" & WebUtility.UrlEncode(strexamnum) & "&Exammode=" & WebUtility.UrlEncode(strexmode) & "&SubTestName=" & WebUtility.UrlEncode(strsubtestname)
 
                 Dim finalr As Byte() = System.Text.Encoding.UTF8.GetBytes(value)
                 request.Method = "POST"
@@ -99,6 +105,7 @@ Partial Public Class clsrestrorebackup
                 Exit Sub
             End If
         Catch ex As Exception
+            Throw
 
         Finally
         End Try
@@ -148,6 +155,9 @@ Partial Public Class clsrestrorebackup
                 newStream = response.GetResponseStream()
                 Dim reader As New StreamReader(newStream)
                 Dim dd As String = reader.ReadToEnd()
+                reader.Close()
+                newStream.Close()
+                response.Close()
                 If dd = "1" Then
                     chkexists = False
                     Exit Try
@@ -155,9 +165,6 @@ Partial Public Class clsrestrorebackup
                     chkexists = False
                     Exit Try
                 End If
-                reader.Close()
-                newStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Try
@@ -199,6 +206,9 @@ Partial Public Class clsrestrorebackup
                 newStream = response.GetResponseStream()
                 Dim reader As New StreamReader(newStream)
                 Dim dd As String = reader.ReadToEnd()
+                reader.Close()
+                newStream.Close()
+                response.Close()
                 If dd = "1" Then
                     chkexists = False
                     Exit Try
@@ -206,9 +216,6 @@ Partial Public Class clsrestrorebackup
                     chkexists = False
                     Exit Try
                 End If
-                reader.Close()
-                newStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Try
@@ -266,6 +273,9 @@ Partial Public Class clsrestrorebackup
                 newStream = response.GetResponseStream()
                 Dim reader As New StreamReader(newStream)
                 Dim dd As String = reader.ReadToEnd()
+                reader.Close()
+                newStream.Close()
+                response.Close()
                 If dd = "1" Then
                     chkexists = False
                 Else
@@ -311,6 +321,9 @@ Partial Public Class clsrestrorebackup
                 newStream = response.GetResponseStream()
                 Dim reader As New StreamReader(newStream)
                 Dim dd As String = reader.ReadToEnd()
+                reader.Close()
+                newStream.Close()
+                response.Close()
                 If dd = "1" Then
                     chkexists = False
                 Else
@@ -490,7 +503,10 @@ Partial Public Class clsrestrorebackup
         Dim intslno As Integer
         strsubtestname = strsubtestname.Trim
 
-        intslno = Convert.ToInt32(dtlevel1conf.Compute("MAX(slno)", String.Empty)) ' column slno
+        intslno = 0
+        For Each drslno As DataRow In dtlevel1conf.Rows ' column slno
+            If Not IsDBNull(drslno("slno")) AndAlso CInt(drslno("slno")) > intslno Then intslno = CInt(drslno("slno"))
+        Next
         intslno = intslno + 1
         Dim rowsFound() As DataRow
         rowsFound = dtlevel1conf.Select("submodname='" & strsubtestname.Replace("'", "''") & "'")
