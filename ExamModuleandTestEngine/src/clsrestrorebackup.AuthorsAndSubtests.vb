@@ -109,9 +109,11 @@ Partial Public Class clsrestrorebackup
 
                 strauthorid = fetch_authid_from_server(strauthemailid)
 
-                strauthid = CInt(strauthorid)
+                If strauthorid IsNot Nothing Then
+                    strauthid = CInt(strauthorid)
 
-                save_author_examdetails_toserver(stradminid, strauthid, strexamname)
+                    save_author_examdetails_toserver(stradminid, strauthid, strexamname)
+                End If
 
             End If
             procto_increment_progress()
@@ -135,7 +137,7 @@ Partial Public Class clsrestrorebackup
                 requestDB = WebRequest.Create(uridb)
                 Dim requestDB_parameters As String = ""
 
-                requestDB_parameters = "&op=" & strop & "&candidateid=" & Modcon.gstrcandid & "&authid=" & intauthid & "&examname=" & strexamname
+                requestDB_parameters = "&op=" & strop & "&candidateid=" & Modcon.gstrcandid & "&authid=" & intauthid & "&examname=" & Uri.EscapeDataString(strexamname)
 
                 ' Encode the parameters as form data:
                 Dim formDataDB() As Byte
@@ -170,7 +172,7 @@ Partial Public Class clsrestrorebackup
 
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -264,9 +266,13 @@ Partial Public Class clsrestrorebackup
             request.Method = WebRequestMethods.Ftp.GetFileSize
             Try
                 Dim response As FtpWebResponse = CType(request.GetResponse(), FtpWebResponse)
+                response.Close()
                 Return True
             Catch webEx As WebException
                 Dim response As FtpWebResponse = CType(webEx.Response, FtpWebResponse)
+                If response Is Nothing Then
+                    Return False
+                End If
                 If response.StatusCode = System.Net.FtpStatusCode.ActionNotTakenFileUnavailable Then
                     Return False
                 ElseIf response.StatusCode = System.Net.FtpStatusCode.NotLoggedIn Then
@@ -414,7 +420,7 @@ Partial Public Class clsrestrorebackup
 
                 End If
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
         End If
 
@@ -439,7 +445,7 @@ Partial Public Class clsrestrorebackup
                 requestDB = WebRequest.Create(uridb)
                 Dim requestDB_parameters As String = ""
 
-                requestDB_parameters = "&op=" & strop & "&candidateid=" & stradminid & "&authfirstname=" & strfname & "&authlastname=" & strlname & "&authemailid=" & stremailid & "&authpasswd=" & strpwd & "&dlink=" & gserverurl & "&type=" & strtype & "&active=" & stractive & "&examiner=" & strexaminer
+                requestDB_parameters = "&op=" & strop & "&candidateid=" & stradminid & "&authfirstname=" & Uri.EscapeDataString(strfname) & "&authlastname=" & Uri.EscapeDataString(strlname) & "&authemailid=" & Uri.EscapeDataString(stremailid) & "&authpasswd=" & Uri.EscapeDataString(strpwd) & "&dlink=" & gserverurl & "&type=" & strtype & "&active=" & stractive & "&examiner=" & strexaminer
 
                 ' Encode the parameters as form data:
                 Dim formDataDB() As Byte
@@ -476,7 +482,7 @@ Partial Public Class clsrestrorebackup
 
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -524,7 +530,7 @@ Partial Public Class clsrestrorebackup
                 Exit Function
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
         Return strauthid
