@@ -51,7 +51,7 @@ Partial Public Class clsrestrorebackup
                 Dim wreq As HttpWebRequest
                 wreq = WebRequest.Create(uri)
                 Dim pdata As String = ""
-                pdata = "&op=" + strop + "&candidateid=" + gstrcandid + "&examname=" + strtmpexname + "&examnumber=" + strexnumber + "&authname=" + strauthor
+                pdata = "&op=" + strop + "&candidateid=" + gstrcandid + "&examname=" + WebUtility.UrlEncode(strtmpexname) + "&examnumber=" + strexnumber + "&authname=" + WebUtility.UrlEncode(strauthor)
                 Dim pbytes() As Byte = System.Text.Encoding.UTF8.GetBytes(pdata)
                 wreq.Method = "POST"
                 wreq.ContentType = "application/x-www-form-urlencoded"
@@ -65,6 +65,9 @@ Partial Public Class clsrestrorebackup
 
                 Dim strread As New StreamReader(newStream)
                 Dim strrawresponse As String = strread.ReadToEnd()
+                strread.Close()
+                newStream.Close()
+                objresponse.Close()
 
                 If (strrawresponse = "1") Then
                     MsgBox("Exam With this name already exists,give different name")
@@ -78,9 +81,6 @@ Partial Public Class clsrestrorebackup
                 ElseIf (strrawresponse = "5") Then
                     Exit Sub
                 End If
-                strread.Close()
-                newStream.Close()
-                objresponse.Close()
             Else
                 MsgBox("You need internet connection To use this feature", vbInformation, "No internet connection")
                 Exit Sub
@@ -215,18 +215,18 @@ Partial Public Class clsrestrorebackup
 
                 Dim strread As New StreamReader(newStream)
                 Dim strrawresponse As String = strread.ReadToEnd()
-                If (strrawresponse = "0") Then coutr = 0 : Return coutr
-                strres = strrawresponse
-
                 strread.Close()
                 newStream.Close()
                 objresponse.Close()
+                If (strrawresponse = "0") Then coutr = 0 : Return coutr
+                strres = strrawresponse
+
             Else
                 MsgBox("You need internet connection to use this feature", vbInformation, "No internet connection")
                 Exit Function
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
         If (strres <> "") Then
             strid = Split(strres, "#")
@@ -292,7 +292,7 @@ Partial Public Class clsrestrorebackup
                 Exit Function
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Function
     Private Sub procto_upload_resultsfile_toserver(ByVal strexname As String, ByVal strresfname As String)
@@ -323,7 +323,7 @@ Partial Public Class clsrestrorebackup
                 requestStream.Dispose()
 
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
         End If
     End Sub
@@ -371,7 +371,7 @@ Partial Public Class clsrestrorebackup
                 requestStream.Dispose()
 
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
         End If
     End Sub
