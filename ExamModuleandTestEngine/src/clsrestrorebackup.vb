@@ -318,6 +318,9 @@ Partial Public Class clsrestrorebackup
                 ' Reply "1" ends the call at once, reply "2" shows a message, and any other reply
                 ' is ignored.
                 If stresult = "1" Then
+                    rsltesqstream.Close()
+                    reqstream.Close()
+                    myHttpWebResponse.Close()
                     Exit Sub
                 ElseIf stresult = "2" Then
                     MsgBox("Could Not insert")
@@ -376,6 +379,10 @@ Partial Public Class clsrestrorebackup
                 Dim rsltesqstream As New System.IO.StreamReader(reqstream)
                 Dim stresult As String = rsltesqstream.ReadToEnd()
 
+                rsltesqstream.Close()
+                reqstream.Close()
+                myHttpWebResponse.Close()
+
                 ' The reply is converted before it is compared, so a non-numeric reply throws,
                 ' shows its message from the Catch and gives 0.
                 idval = CInt(stresult)
@@ -432,7 +439,7 @@ Partial Public Class clsrestrorebackup
     End Sub
 
     ''' <summary>
-    ''' This sends operation 14. Server replies and exceptions are ignored, and only a missing
+    ''' This sends operation 14. Server replies are ignored, and an exception or a missing
     ''' network shows a message.
     ''' </summary>
     Private Sub save_examgroupto_server(ByVal strtypeid As String, ByVal strexname As String, ByVal strgrpname As String, ByVal strsubtest As String, ByVal strsecname As String, ByVal strsubsecname As String)
@@ -484,7 +491,7 @@ Partial Public Class clsrestrorebackup
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
