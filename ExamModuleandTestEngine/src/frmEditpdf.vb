@@ -136,10 +136,13 @@ Public Class frmEditpdf
             Dim fileBuf() As Byte = IO.File.ReadAllBytes(strfiletobeuploaded)
 
             Dim stream As IO.Stream = request.GetRequestStream
-            stream.Write(fileBuf, 0, fileBuf.Length)
+            Try
+                stream.Write(fileBuf, 0, fileBuf.Length)
 
-            stream.Close()
-            stream.Dispose()
+            Finally
+                stream.Close()
+                stream.Dispose()
+            End Try
 
             Me.Cursor = Cursors.Default
 
