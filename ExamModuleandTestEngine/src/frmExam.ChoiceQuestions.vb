@@ -51,7 +51,7 @@ Partial Public Class frmExam
         ' already in place when the browser loads it.
         functoret_imagefile(strtmpcaption)
         strtmpcaption = replace_doublequotes(strtmpcaption)
-        Dim intCommandWidth As Short
+        Dim intCommandWidth As Integer
         intCommandWidth = Len(strtmpcaption)
         displayquesin_webbrowser(strtmpcaption)
 
@@ -344,7 +344,9 @@ Partial Public Class frmExam
         Dim ENIMAGEPATH As String = App_path() & "/" & strimgpath
         Dim bmp As Image
         Using frx As Stream = File.OpenRead(ENIMAGEPATH)
-            bmp = Image.FromStream(frx)
+            Using img As Image = Image.FromStream(frx)
+                bmp = New Bitmap(img)
+            End Using
         End Using
         pictestletques.Image = bmp
     End Sub
