@@ -122,8 +122,8 @@ Partial Public Class frmExam
             ' The file must be on disk before frmpdfflashcard opens it.
             proctodownload_examquesfiles(strflashcard)
             frmnewpdfflashcard = New frmpdfflashcard(strflashcard)
-            frmnewpdfflashcard.ShowDialog()
             frmnewpdfflashcard.Text = "Flash Card"
+            frmnewpdfflashcard.ShowDialog()
         End If
     End Sub
 
@@ -189,7 +189,7 @@ Partial Public Class frmExam
             butflashcard.BackColor = Color.FromKnownColor(KnownColor.Control)
         End If
 
-        streditedby = ""
+        strenteredby = ""
         streditedby = ""
 
     End Sub
@@ -685,11 +685,9 @@ Partial Public Class frmExam
         strRequest = System.Net.WebRequest.Create(filename)
         ' gets the object response
         Try
-            Dim strResponse As System.Net.HttpWebResponse
-            strResponse = strRequest.GetResponse()
+            Using strResponse As System.Net.HttpWebResponse = strRequest.GetResponse()
             ' reads the stream being sent back to you
-            Dim srStream As System.IO.Stream
-            srStream = strResponse.GetResponseStream()
+            Using srStream As System.IO.Stream = strResponse.GetResponseStream()
             ' name a byte array to receive the file
             Dim bytesIn(20000000) As Byte
             ' how many bytes can still be read into the array
@@ -715,12 +713,15 @@ Partial Public Class frmExam
             End While
             ' opens a stream to write to the hard drive
 
-            Dim stream As New System.IO.FileStream(newFile, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write)
+            Using stream As New System.IO.FileStream(newFile, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write)
             stream.Write(bytesIn, 0, totalBytesRead)
             ' closes streams
 
             srStream.Close()
             stream.Close()
+            End Using
+            End Using
+            End Using
             Return True
             ' in case of error
 
