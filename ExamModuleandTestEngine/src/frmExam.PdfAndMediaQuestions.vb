@@ -169,7 +169,7 @@ Partial Public Class frmExam
         ftp = gserverurl & "/" & strmediatype & "/" & strfname
         If Not isfilewithin_apppath(strfname) Then Exit Sub
         dest = App_path() & "\" & strfname
-        If checkfor_fileexists(dest) Then
+        If checkfor_fileexists(dest) AndAlso System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
             procto_delete_file(dest)
         End If
         If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
@@ -313,6 +313,7 @@ Partial Public Class frmExam
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection") : Exit Sub
             End If
         Catch ex As Exception
+            stradminname = "No Record Found"
         End Try
     End Sub
 
@@ -350,6 +351,7 @@ Partial Public Class frmExam
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection") : Exit Sub
             End If
         Catch ex As Exception
+            strauthname = "No Record Found"
         End Try
     End Sub
 
@@ -389,21 +391,26 @@ Partial Public Class frmExam
             request.Credentials = New System.Net.NetworkCredential(gstrserusername, gstrserpasswd)
             request.Method = Net.WebRequestMethods.Ftp.DownloadFile
 
-            ftpStream = request.GetResponse().GetResponseStream()
-            fileStream = New System.IO.FileStream(localDestinationFilePath, IO.FileMode.Create)
+            Using ftpResp As System.Net.WebResponse = request.GetResponse()
+                ftpStream = ftpResp.GetResponseStream()
+                fileStream = New System.IO.FileStream(localDestinationFilePath, IO.FileMode.Create)
+                Using fileStream
 
-            While (True)
-                read = ftpStream.Read(buffer, 0, buffer.Length)
-                If read = 0 Then Exit While
-                fileStream.Write(buffer, 0, read)
+                    While (True)
+                        read = ftpStream.Read(buffer, 0, buffer.Length)
+                        If read = 0 Then Exit While
+                        fileStream.Write(buffer, 0, read)
 
-            End While
-            fileStream.Close()
+                    End While
+                    fileStream.Close()
+                End Using
+                ftpStream.Close()
+            End Using
 
         Catch ex As System.Net.WebException
 
             Dim response As FtpWebResponse = CType(ex.Response, FtpWebResponse)
-            If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
+            If response Is Nothing OrElse FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
             ElseIf FtpStatusCode.NotLoggedIn = response.StatusCode Then
                 If cntr < 3 And gblnftplogincancel = False Then
                     MessageBox.Show(ex.Message)
@@ -492,7 +499,7 @@ Partial Public Class frmExam
             tmpstr = Mid(strques, 1, IIf(intCrLf = 0, Len(strques), intCrLf - 1))
             displaythestring(Trim(tmpstr), droll_answerno)
             If intCrLf > 0 Then
-                strques = Mid(strques, intCrLf + 1) : droll_answerno = droll_answerno + 1
+                strques = Mid(strques, intCrLf + 2) : droll_answerno = droll_answerno + 1
             Else
                 strques = ""
             End If
