@@ -175,6 +175,8 @@ Partial Public Class frmExam
         ' Line breaks are removed so the words are split only on spaces.
         strstp1 = strstp1.Replace(vbCr, "")
         strstp1 = strstp1.Replace(vbLf, "")
+        ' Each marker is set apart as its own word, so text around it becomes separate words.
+        strstp1 = strstp1.Replace("********", " ******** ")
 
         ' The two trailing spaces make Split return at least three elements, so the UBound check
         ' passes even for an empty or one-word line.
@@ -302,7 +304,7 @@ Partial Public Class frmExam
                     setlocationforexhibitfor_fillinblanktypeques()
 
                 Catch ex As Exception
-
+                    pictestletques.Visible = False
                 End Try
             End If
         Else
