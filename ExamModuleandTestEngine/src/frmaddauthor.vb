@@ -104,7 +104,7 @@ Public Class frmaddauthor
     End Sub
     ''' <summary>
     ''' Returns True only for server replies "3" and "5". Any other reply, no network, or an
-    ''' exception leaves the default False; exceptions show no message.
+    ''' exception leaves the default False; exceptions show their message.
     ''' </summary>
     Private Function save_authordetailsto_server() As Boolean
         Dim strlastname As String
@@ -152,6 +152,9 @@ Public Class frmaddauthor
                 Dim loginReader As New IO.StreamReader(loginStream)
                 Dim output As String
                 output = loginReader.ReadToEnd
+                loginReader.Close()
+                loginStream.Close()
+                response.Close()
 
                 If output = "1" Then
                     save_authordetailsto_server = False
@@ -191,6 +194,7 @@ Public Class frmaddauthor
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Function
     ''' <summary>
@@ -420,7 +424,7 @@ Public Class frmaddauthor
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Function
 
