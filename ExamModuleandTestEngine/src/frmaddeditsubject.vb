@@ -135,6 +135,9 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 If tmpstr = "0" Then
                     MsgBox("Could not insert", MsgBoxStyle.Information, "Add content levels")
                     Exit Sub
@@ -231,7 +234,7 @@ Public Class frmaddeditsubject
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
                 If tmpstr = "0" Then
-                    Exit Sub
+                    tmpstr = ""
                 End If
                 strsubjectnames = tmpstr
                 readStream.Close()
@@ -569,6 +572,9 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 If tmpstr = "0" Then
                     Exit Function
                 End If
@@ -1238,6 +1244,9 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 If tmpstr = "1" Then
                     MsgBox("Level1 Name not found", MsgBoxStyle.Information, "Edit Level1")
                     Exit Sub
@@ -1313,6 +1322,9 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 If tmpstr = "1" Then
                     MsgBox("Could not delete L3 values", MsgBoxStyle.Information, "delete Levels")
                     Exit Sub
@@ -1414,7 +1426,7 @@ Public Class frmaddeditsubject
                 If gstrmode = "1" Then ' comes from exam author
                     postData = "&op=" & strvalue & "&adminid=" & gstrcandid & "&as=" & gstrmode & "&Name=" & stredittopic & "&NameNew=" & strtopicnew & "&Type=" & strtemp & "&L1Id=" & strsubjectid
                 ElseIf gstrmode = "2" Then 'comes from admin 
-                    postData = "&op=" & strvalue & "&adminid=" & gstrcandid & "&authorid=" & gstrcandid & "&as=" & gstrmode & "&Name=" & stredittopic & "&NameNew=" & strtopicnew & "&Type=" & strtemp & "&L1Id=" & strsubjectid
+                    postData = "&op=" & strvalue & "&adminid=" & gstradminid & "&authorid=" & gstrcandid & "&as=" & gstrmode & "&Name=" & stredittopic & "&NameNew=" & strtopicnew & "&Type=" & strtemp & "&L1Id=" & strsubjectid
                 End If
                 postBytes = System.Text.Encoding.UTF8.GetBytes(postData)
                 httpWReq.Method = "POST"
@@ -1427,6 +1439,9 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 If tmpstr = "1" Then
                     MsgBox("Level Name not found", MsgBoxStyle.Information, "edit level")
                     Exit Sub
@@ -1620,7 +1635,7 @@ Public Class frmaddeditsubject
                 If gstrmode = "1" Then ' comes from exam author
                     postData = "&op=" & strvalue & "&adminid=" & gstrcandid & "&as=" & gstrmode & "&Name=" & stredittopic & "&NameNew=" & strtopicnew & "&Type=" & strtemp & "&L1Id=" & strsubjectid & "&L2Id=" & strtopicid
                 ElseIf gstrmode = "2" Then 'comes from admin 
-                    postData = "&op=" & strvalue & "&adminid=" & gstrcandid & "&authorid=" & gstrcandid & "&as=" & gstrmode & "&Name=" & stredittopic & "&NameNew=" & strtopicnew & "&Type=" & strtemp & "&L1Id=" & strsubjectid & "&L2Id=" & strtopicid
+                    postData = "&op=" & strvalue & "&adminid=" & gstradminid & "&authorid=" & gstrcandid & "&as=" & gstrmode & "&Name=" & stredittopic & "&NameNew=" & strtopicnew & "&Type=" & strtemp & "&L1Id=" & strsubjectid & "&L2Id=" & strtopicid
                 End If
                 postBytes = System.Text.Encoding.UTF8.GetBytes(postData)
                 httpWReq.Method = "POST"
