@@ -235,6 +235,7 @@ Public Class frmaddexam
             con.Open()
         Catch ex As Exception
             MsgBox("Connection failed")
+            Exit Sub
         End Try
         cmd = New OleDbCommand("select * from Cand_Details", con)
         reader = cmd.ExecuteReader()
@@ -438,6 +439,7 @@ Public Class frmaddexam
             con.Open()
         Catch ex As Exception
             MsgBox("Connection failed")
+            Return False
         End Try
         cmd = New OleDbCommand("select * from Tbl_Examgrouplink where typeid='cg'", con)
         reader = cmd.ExecuteReader()
@@ -540,6 +542,9 @@ Public Class frmaddexam
                     If (File.Exists(exampath)) Then
                         File.Delete(exampath)
                     End If
+                Else
+                    MsgBox("Unable to retrieve update information")
+                    Return False
                 End If
 
                 Dim newxml As String
@@ -551,10 +556,10 @@ Public Class frmaddexam
                 sversion = Split(Trim(xmlversion), ".")
                 Dim Xversion() As String
                 Xversion = Split(Trim(appversion), ".")
-                newxml = Trim(sversion(0)) + Trim(sversion(1)) + Trim(sversion(2)) + Trim(sversion(3))
-                xml1 = Trim(Xversion(0)) + Trim(Xversion(1)) + Trim(Xversion(2)) + Trim(Xversion(3))
+                newxml = Trim(sversion(0)) + "." + Trim(sversion(1)) + "." + Trim(sversion(2)) + "." + Trim(sversion(3))
+                xml1 = Trim(Xversion(0)) + "." + Trim(Xversion(1)) + "." + Trim(Xversion(2)) + "." + Trim(Xversion(3))
 
-                If newxml > xml1 Then
+                If New Version(newxml) > New Version(xml1) Then
                     updateavailable = True
                     Return updateavailable
 
@@ -579,9 +584,9 @@ Public Class frmaddexam
     End Function
     Function GetFile(filename As String, newFile As String) As Boolean
         Dim lRequest As HttpWebRequest
-        Dim lResponse As HttpWebResponse
-        Dim lResponseStream As Stream
-        Dim lFileStream As FileStream
+        Dim lResponse As HttpWebResponse = Nothing
+        Dim lResponseStream As Stream = Nothing
+        Dim lFileStream As FileStream = Nothing
         Dim lRetryCount As Integer
         Dim lBuffer() As Byte
         ReDim lBuffer(1000000)
@@ -619,6 +624,10 @@ Public Class frmaddexam
             Return False
             Exit Function
 
+        Finally
+            If lFileStream IsNot Nothing Then lFileStream.Close()
+            If lResponseStream IsNot Nothing Then lResponseStream.Close()
+            If lResponse IsNot Nothing Then lResponse.Close()
         End Try
 
     End Function
@@ -884,7 +893,7 @@ Public Class frmaddexam
             retbol = check_passfileexists(strfile)
             If retbol = False Then
                 Dim zstrfilename As String
-                zstrfilename = newfilename.Replace(".auth", ".zip")
+                zstrfilename = System.IO.Path.ChangeExtension(newfilename, ".zip")
                 File.Move(newfilename, zstrfilename)
                 Dim path As String = newfilename
                 Dim indexOfChar As Integer
@@ -943,7 +952,7 @@ Public Class frmaddexam
         newfilename = strfilename
 
         Dim zstrfilename As String
-        zstrfilename = newfilename.Replace(".auth", ".zip")
+        zstrfilename = System.IO.Path.ChangeExtension(newfilename, ".zip")
         File.Move(newfilename, zstrfilename)
         Dim path As String = newfilename
         Dim indexOfChar As Integer
@@ -998,6 +1007,7 @@ Public Class frmaddexam
             con.Open()
         Catch ex As Exception
             MsgBox("Connection failed")
+            Exit Sub
         End Try
 
         Restrictions(2) = "User_login"
@@ -1100,6 +1110,7 @@ Public Class frmaddexam
             con.Open()
         Catch ex As Exception
             MsgBox("Connection failed")
+            Exit Sub
         End Try
 
         Restrictions(2) = "FillNBlankType1"
