@@ -200,6 +200,8 @@ Public Class frmaddsubgroup
                 requestStream = responses.GetResponseStream()
                 Dim Reader As StreamReader = New StreamReader(requestStream)
                 Dim strresults As String = Reader.ReadToEnd()
+                Reader.Close()
+                responses.Close()
                 strgrpsname = strresults
                 If strresults = "1" Then
                     MsgBox("No classes found", MsgBoxStyle.Information, "Edit/Delete class")
@@ -220,7 +222,7 @@ Public Class frmaddsubgroup
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Information, "Add group")
         End Try
     End Sub
     Private Function check_groupname_alphanumeric() As Boolean
@@ -284,6 +286,8 @@ Public Class frmaddsubgroup
                 requestStream = responses.GetResponseStream()
                 Dim Reader As StreamReader = New StreamReader(requestStream)
                 Dim strresults As String = Reader.ReadToEnd()
+                Reader.Close()
+                responses.Close()
                 If strresults = "1" Then
                     MsgBox("Group name already present", MsgBoxStyle.Information, "Add group")
                     save_groupdetails_toserver = False
@@ -305,7 +309,7 @@ Public Class frmaddsubgroup
                 Exit Function
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Information, "Add group")
         End Try
     End Function
 
@@ -341,6 +345,8 @@ Public Class frmaddsubgroup
                 requestStream = responses.GetResponseStream()
                 Dim Reader As StreamReader = New StreamReader(requestStream)
                 Dim strresults As String = Reader.ReadToEnd()
+                Reader.Close()
+                responses.Close()
                 If strresults = "1" Then
                     MsgBox("New group name already exist", MsgBoxStyle.Information, "update group")
                     update_groupdetails_toserver = False
@@ -366,7 +372,7 @@ Public Class frmaddsubgroup
                 Exit Function
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Information, "update group")
         End Try
     End Function
     Private Function check_groupexists() As Boolean
@@ -488,6 +494,8 @@ Public Class frmaddsubgroup
                 requestStream = responses.GetResponseStream()
                 Dim Reader As StreamReader = New StreamReader(requestStream)
                 Dim strresults As String = Reader.ReadToEnd()
+                Reader.Close()
+                responses.Close()
                 strgrpsname = strresults
                 If strresults = "1" Then
                     MsgBox("No Sections found", MsgBoxStyle.Information, "Add groups")
@@ -502,7 +510,7 @@ Public Class frmaddsubgroup
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Information, "Add groups")
         End Try
     End Sub
 
