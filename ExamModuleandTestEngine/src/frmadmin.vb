@@ -140,9 +140,13 @@ Public Class frmadmin
 
                 Dim sr As StreamReader
                 Dim resp As System.Net.WebResponse = req.GetResponse()
-                postStream = resp.GetResponseStream()
-                sr = New StreamReader(postStream)
-                strresp = sr.ReadToEnd()
+                Try
+                    postStream = resp.GetResponseStream()
+                    sr = New StreamReader(postStream)
+                    strresp = sr.ReadToEnd()
+                Finally
+                    resp.Close()
+                End Try
 
                 ' The server replies with a bare code: "0" wrong password, "1" accepted, "2"
                 ' account not activated. Any other reply shows no message.
@@ -203,6 +207,7 @@ Public Class frmadmin
 
         ElseIf strmode = "2" Then
             gstrcandid = fetch_authid_from_server()
+            If gstrcandid Is Nothing Then Return
             Dim F20 As New frmauthoraddeditques
             F20.Show()
             Me.Dispose(False)
@@ -326,7 +331,8 @@ Public Class frmadmin
     End Sub
 
     ''' <summary>
-    ''' Same request and return rules as fetch_candidateid_from_server, with op 6.
+    ''' Same request and return rules as fetch_candidateid_from_server, with op 6, except that an
+    ''' exception is shown in a message box.
     ''' </summary>
     Private Function fetch_authid_from_server() As String
         Dim strres As String
@@ -377,7 +383,7 @@ Public Class frmadmin
             End If
 
         Catch ex As System.Exception
-
+            MsgBox(ex.Message)
         End Try
     End Function
 
@@ -646,9 +652,9 @@ Public Class frmadmin
             B.Close()
 
 
-            ' This only checks for at least one line, while reading index 4 needs five lines or
-            ' more.
-            If UBound(strexammodels) > 0 Then
+            ' Four lines or more are needed; with exactly four, index 4 is the empty slot left
+            ' after the last line.
+            If UBound(strexammodels) > 3 Then
 
                 gstrserusername = strexammodels(1)
                 gstrserpasswd = strexammodels(2)
