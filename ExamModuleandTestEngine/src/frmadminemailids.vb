@@ -171,9 +171,9 @@ Public Class frmadminemailids
                     Dim objfrmexmgrouplink As frmexamgrouplink
                     objfrmexmgrouplink = New frmexamgrouplink
                     objfrmexmgrouplink.Show()
-                    ' Dispose(False) passes disposing False to the override, so
-                    ' components.Dispose() is skipped.
-                    Me.Dispose(False)
+                    ' Dispose() passes disposing True to the override, so
+                    ' components.Dispose() also runs.
+                    Me.Dispose()
                 Else
                     MsgBox("No groups found", MsgBoxStyle.Information, "admin email-id")
                     gblnpreview = False
@@ -210,7 +210,7 @@ Public Class frmadminemailids
             Dim objfrmgrpdet As frmgroupdetails
             objfrmgrpdet = New frmgroupdetails("cr", "cr")
             objfrmgrpdet.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         End If
     End Sub
     ''' <summary>
@@ -226,7 +226,7 @@ Public Class frmadminemailids
             Dim objfrmeditdeletegrpdet As frmeditdeletegroupdetails
             objfrmeditdeletegrpdet = New frmeditdeletegroupdetails
             objfrmeditdeletegrpdet.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         Else
             MsgBox("No groups for editing", MsgBoxStyle.Information, "admin email-id")
             Me.Close()
@@ -245,7 +245,7 @@ Public Class frmadminemailids
             Dim objfrmeditdeletecanddet As frmeditdeletecandetails
             objfrmeditdeletecanddet = New frmeditdeletecandetails
             objfrmeditdeletecanddet.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         Else
             MsgBox("There is no candidate details", MsgBoxStyle.Information, "admin email-id")
             Me.Close()
@@ -264,7 +264,7 @@ Public Class frmadminemailids
             Dim objfrmcanddet As frmcandidatedetails
             objfrmcanddet = New frmcandidatedetails("cr", "cr")
             objfrmcanddet.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         Else
             MsgBox("Please add atleast one group before adding the candidates", MsgBoxStyle.Information, "admin email-id")
             Me.Close()
@@ -369,6 +369,9 @@ Public Class frmadminemailids
                 ' Nothing and the list stays empty.
                 If stringReader = "1" Then
                     MsgBox("Email-id not present", MsgBoxStyle.Information, "admin email-id")
+                    myStreamReader.Close()
+                    datastream.Close()
+                    webresp.Close()
                     Exit Function
                 End If
                 strmessages = stringReader
@@ -380,6 +383,7 @@ Public Class frmadminemailids
                 Exit Try
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, "admin email-id")
         End Try
         Return strmessages
     End Function
@@ -517,12 +521,16 @@ Public Class frmadminemailids
                 Else
                     blnexists = True
                 End If
+                myStreamReader.Close()
+                datastream.Close()
+                webresp.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Try
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, "admin email-id")
         End Try
         Return blnexists
     End Function
@@ -582,6 +590,9 @@ Public Class frmadminemailids
                 Dim stringReader As String
                 stringReader = myStreamReader.ReadToEnd()
                 If stringReader = "0" Then
+                    myStreamReader.Close()
+                    datastream.Close()
+                    webresp.Close()
                     Return False
                 Else
                     fetch_subjectdetails = True
