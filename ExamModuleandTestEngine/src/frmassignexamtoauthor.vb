@@ -30,6 +30,7 @@ Public Class frmassignexamtoauthor
             Exit Sub
         End If
         intcount = 0
+        butok.Enabled = True
         For intcount = 0 To dgauthordetails.Rows.Count - 1
             strgrpname = cboexamname.Text
             intgrpid = dgauthordetails.Rows(intcount).Cells(0).Tag
@@ -71,20 +72,22 @@ Public Class frmassignexamtoauthor
                 Dim strstatus As String
                 strstatus = objStreamReader.ReadToEnd()
                 strexamnames = strstatus
+                objStreamReader.Close()
+                objStream.Close()
+                httpResponse.Close()
                 If strstatus = "1" Then
                     MsgBox("Error in fetching Email-id", MsgBoxStyle.Information, "Email-id")
                     Exit Sub
                 ElseIf strstatus = "2" Then
                     Exit Sub
                 End If
-                objStreamReader.Close()
-                objStream.Close()
-                httpResponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As Exception
+            strexamnames = ""
+            MsgBox("Error in fetching exam names", MsgBoxStyle.Information, "Exam names")
         End Try
         procto_populate_exams_incombo()
     End Sub
@@ -203,23 +206,26 @@ Public Class frmassignexamtoauthor
         ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
         Dim req As HttpWebRequest = CType(WebRequest.Create(filename), HttpWebRequest)
         Try
-            Dim resp As HttpWebResponse = CType(req.GetResponse(), HttpWebResponse)
-            Dim s As IO.Stream = resp.GetResponseStream()
-            Dim arBuf(1000000) As Byte
-            Dim iSize As Integer = arBuf.Length
-            Dim iBytesRead As Integer = 0
-            While (iSize > 0)
-                Dim iRead As Integer = s.Read(arBuf, iBytesRead, iSize)
-                If (iRead = 0) Then
-                    Exit While
-                End If
-                iBytesRead += iRead
-                iSize -= iRead
-            End While
-            Dim fStream As IO.FileStream = New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
-            fStream.Write(arBuf, 0, iBytesRead)
-            s.Close()
-            fStream.Close()
+            Using resp As HttpWebResponse = CType(req.GetResponse(), HttpWebResponse)
+                Using s As IO.Stream = resp.GetResponseStream()
+                    Dim arBuf(1000000) As Byte
+                    Dim iSize As Integer = arBuf.Length
+                    Dim iBytesRead As Integer = 0
+                    While (iSize > 0)
+                        Dim iRead As Integer = s.Read(arBuf, iBytesRead, iSize)
+                        If (iRead = 0) Then
+                            Exit While
+                        End If
+                        iBytesRead += iRead
+                        iSize -= iRead
+                    End While
+                    Using fStream As IO.FileStream = New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+                        fStream.Write(arBuf, 0, iBytesRead)
+                        s.Close()
+                        fStream.Close()
+                    End Using
+                End Using
+            End Using
             Return True
         Catch ex As Exception
             Return False
@@ -304,6 +310,7 @@ Public Class frmassignexamtoauthor
                 Exit Sub
             End If
         Catch ex As Exception
+            MsgBox("Error in removing the exam from author", MsgBoxStyle.Information, "Author")
         End Try
     End Sub
     Private Function save_author_examdetails_toserver(ByVal intauthid As Integer) As Boolean
@@ -325,7 +332,7 @@ Public Class frmassignexamtoauthor
                 Dim uristring As Uri = New Uri(gserverurl & "/AuthorOperations.php")
                 Dim httpRequest As HttpWebRequest = DirectCast(WebRequest.Create(uristring), HttpWebRequest)
                 Dim PostData As String = ""
-                PostData = "&op=" & strop & "&candidateid=" & gstrcandid & "&authid=" & intauthid & "&examname=" & strexamname & "&examtype=" & strexamtype
+                PostData = "&op=" & strop & "&candidateid=" & gstrcandid & "&authid=" & intauthid & "&examname=" & Uri.EscapeDataString(strexamname) & "&examtype=" & strexamtype
                 Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(PostData)
                 httpRequest.Method = "POST"
                 httpRequest.ContentType = "application/x-www-form-urlencoded"
@@ -363,6 +370,7 @@ Public Class frmassignexamtoauthor
         If cboexamname.Text = "" Then
             Exit Sub
         End If
+        butok.Enabled = True
         For intcount = 0 To dgauthordetails.Rows.Count - 1
             strgrpname = cboexamname.Text
             intgrpid = dgauthordetails.Rows(intcount).Cells(0).Tag
@@ -414,6 +422,10 @@ Public Class frmassignexamtoauthor
                 Exit Function
             End If
         Catch ex As Exception
+            If butok.Enabled Then
+                MsgBox("Error in checking the authors assigned to the exam", MsgBoxStyle.Information, "Author")
+            End If
+            butok.Enabled = False
         End Try
     End Function
 
