@@ -116,11 +116,13 @@ Public Class frmassignlessonstoclass
                 If responseFromServer = "1" Then
                     MsgBox("No classes found", MsgBoxStyle.Information, "Edit/Delete class")
                     strgrpsname = ""
+                    response.Close()
                     Exit Sub
                 End If
                 If responseFromServer = "2" Then
                     MsgBox("No class associated with this account", MsgBoxStyle.Information, "Edit/Delete class")
                     strgrpsname = ""
+                    response.Close()
                     Exit Sub
                 End If
                 reader.Close()
@@ -131,6 +133,7 @@ Public Class frmassignlessonstoclass
                 Exit Sub
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -178,7 +181,7 @@ Public Class frmassignlessonstoclass
                 request = CType(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
                 Dim strdata As String = ""
 
-                strdata = "&op=" & strop & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&groupname=" & strclassname & "&adminid=" & gstradminid
+                strdata = "&op=" & strop & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&groupname=" & System.Uri.EscapeDataString(strclassname) & "&adminid=" & gstradminid
 
                 Dim ByteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(strdata)
                 request.Method = "POST"
@@ -193,6 +196,7 @@ Public Class frmassignlessonstoclass
                 strgrpsname = responseFromServer
                 If responseFromServer = "1" Then
                     strgrpsname = ""
+                    response.Close()
                     Exit Sub
                 End If
 
@@ -452,6 +456,7 @@ Public Class frmassignlessonstoclass
                 Exit Function
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         Return blnfound
     End Function
@@ -502,6 +507,8 @@ Public Class frmassignlessonstoclass
                 Exit Sub
             End If
         Catch ex As Exception
+        Finally
+            Me.Cursor = Cursors.Default
         End Try
     End Sub
 
@@ -589,6 +596,10 @@ Public Class frmassignlessonstoclass
 
                 offset += bytesRead
                 readCount -= bytesRead
+                If readCount = 0 Then
+                    Array.Resize(buffer, buffer.Length * 2)
+                    readCount = buffer.Length - offset
+                End If
             End While
 
             Dim fileStream As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
@@ -727,6 +738,7 @@ Public Class frmassignlessonstoclass
                 Exit Function
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Function
 
@@ -780,6 +792,7 @@ Public Class frmassignlessonstoclass
                 Exit Sub
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -828,6 +841,7 @@ Public Class frmassignlessonstoclass
                 Dim reader As New System.IO.StreamReader(dataStream)
                 Dim responseFromServer As String = reader.ReadToEnd()
                 If responseFromServer = "0" Then
+                    response.Close()
                     Exit Sub
                 End If
                 strsubjectnames = responseFromServer
@@ -949,9 +963,11 @@ Public Class frmassignlessonstoclass
             request.Method = System.Net.WebRequestMethods.Ftp.GetFileSize
             Try
                 Dim resp As System.Net.FtpWebResponse = DirectCast(request.GetResponse, System.Net.FtpWebResponse)
+                resp.Close()
                 Return True
             Catch ex As System.Net.WebException
                 Dim response As System.Net.FtpWebResponse = DirectCast(ex.Response, System.Net.FtpWebResponse)
+                If response Is Nothing Then Exit Function
                 If System.Net.FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
                     Return False
                 ElseIf (Net.FtpStatusCode.NotLoggedIn = response.StatusCode) Then
