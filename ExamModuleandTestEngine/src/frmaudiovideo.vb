@@ -29,7 +29,6 @@ Public Class frmaudiovideo
             Me.AxWindowsMediaPlayer1.close()
             Me.AxWindowsMediaPlayer1.Dispose()
             Me.AxWindowsMediaPlayer1 = Nothing
-            Dispose()
             e.Cancel = cancel
         End If
     End Sub
