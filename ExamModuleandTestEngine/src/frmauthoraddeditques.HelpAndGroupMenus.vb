@@ -86,6 +86,8 @@ Partial Public Class frmauthoraddeditques
                         File.Delete(outfile)
                     End If
 
+                Else
+                    Return False
                 End If
 
                 Dim xxx, yyy As String
@@ -97,7 +99,7 @@ Partial Public Class frmauthoraddeditques
                 curvers = Split(Trim(curversion), ".")
                 xxx = Trim(strarr(0)) & Trim(strarr(1)) & Trim(strarr(2)) & Trim(strarr(3))
                 yyy = Trim(curvers(0)) & Trim(curvers(1)) & Trim(curvers(2)) & Trim(curvers(3))
-                If xxx > yyy Then
+                If New Version(CInt(Trim(strarr(0))), CInt(Trim(strarr(1))), CInt(Trim(strarr(2))), CInt(Trim(strarr(3)))) > New Version(CInt(Trim(curvers(0))), CInt(Trim(curvers(1))), CInt(Trim(curvers(2))), CInt(Trim(curvers(3)))) Then
                     Return True
                 Else
                     Return False
@@ -122,10 +124,10 @@ Partial Public Class frmauthoraddeditques
 
         Try
 
-            Dim webResponse As System.Net.HttpWebResponse =
+            Using webResponse As System.Net.HttpWebResponse =
               CType(webRequest.GetResponse(), HttpWebResponse)
 
-            Dim strm As System.IO.Stream = webResponse.GetResponseStream()
+            Using strm As System.IO.Stream = webResponse.GetResponseStream()
 
             Dim bytes(20000000) As Byte
             Dim bytesSize As Integer = bytes.Length
@@ -142,15 +144,19 @@ Partial Public Class frmauthoraddeditques
 
             End While
 
-            Dim fstrm As New System.IO.FileStream(newFile,
+            Using fstrm As New System.IO.FileStream(newFile,
                 System.IO.FileMode.OpenOrCreate,
                 System.IO.FileAccess.Write)
             fstrm.Write(bytes, 0, cSize)
             strm.Close()
             fstrm.Close()
+            End Using
+            End Using
+            End Using
             Return True
 
         Catch ex As Exception
+            MsgBox(ex.Message)
             Return False
         End Try
 
@@ -249,12 +255,13 @@ Partial Public Class frmauthoraddeditques
                 Dim bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(postdata)
                 navigate.Method = "POST"
                 navigate.ContentType = "application/x-www-form-urlencoded"
-                Dim oStream As System.IO.Stream = navigate.GetRequestStream()
+                Using oStream As System.IO.Stream = navigate.GetRequestStream()
                 oStream.Write(bytes, 0, bytes.Length)
                 oStream.Close()
-                Dim s As WebResponse = navigate.GetResponse()
-                oStream = s.GetResponseStream()
-                Dim sr As New System.IO.StreamReader(oStream)
+                End Using
+                Using s As WebResponse = navigate.GetResponse()
+                rstream = s.GetResponseStream()
+                Using sr As New System.IO.StreamReader(rstream)
                 Dim sresp As String = sr.ReadToEnd()
                 cop = sresp
                 If sresp = "1" Then
@@ -265,8 +272,10 @@ Partial Public Class frmauthoraddeditques
                     cop = ""
                 End If
                 sr.Close()
-                oStream.Close()
+                rstream.Close()
                 s.Close()
+                End Using
+                End Using
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Return flag
