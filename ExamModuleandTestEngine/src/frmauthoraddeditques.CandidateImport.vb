@@ -8,12 +8,12 @@ Partial Public Class frmauthoraddeditques
     Inherits System.Windows.Forms.Form
 
     Private Sub procto_import_candidatedetails_fromexcel(ByVal strexcelfilename As String)
+        Dim connection As OleDbConnection = Nothing
         Try
             If strexcelfilename <> "" Then
                 Dim dataset1 As DataSet
                 Dim adapter1 As OleDbDataAdapter
                 Dim connstring2 As String
-                Dim connection As OleDbConnection
                 Dim table1 As DataTable
                 Dim table11 As DataTable = Nothing
                 Dim count As Integer
@@ -149,6 +149,10 @@ Partial Public Class frmauthoraddeditques
         Catch ex As Exception
             MsgBox(ex.Message)
             Me.Cursor = System.Windows.Forms.Cursors.Default
+        Finally
+            If connection IsNot Nothing Then
+                connection.Close()
+            End If
         End Try
     End Sub
 
@@ -202,6 +206,9 @@ Partial Public Class frmauthoraddeditques
                 rsreader = New StreamReader(rstream)
                 responsedata = rsreader.ReadToEnd()
                 If responsedata = "1" Then
+                    rsreader.Close()
+                    rstream.Close()
+                    wresponse.Close()
                     Exit Sub
                 ElseIf responsedata = "2" Then
                     Call proctoread_canddetfrom_xmlfile()
@@ -216,7 +223,7 @@ Partial Public Class frmauthoraddeditques
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
             End If
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
@@ -305,9 +312,9 @@ Partial Public Class frmauthoraddeditques
                     httpreq = WebRequest.Create(objuri)
                     postString = ""
                     postString = "&op=" + strop + "&candidateid=" + gstrcandid +
-                        "&candname=" + strcandname + "&candemailid=" + strcandemailid + "&candpasswd=" + strcandpasswd +
-                        "&as=" + gstrmode + "&adminid=" + gstradminid + "&userid=" + struserid +
-                        "&candprofpic=" + strprofpic
+                        "&candname=" + Uri.EscapeDataString(strcandname) + "&candemailid=" + Uri.EscapeDataString(strcandemailid) + "&candpasswd=" + Uri.EscapeDataString(strcandpasswd) +
+                        "&as=" + gstrmode + "&adminid=" + gstradminid + "&userid=" + Uri.EscapeDataString(struserid) +
+                        "&candprofpic=" + Uri.EscapeDataString(strprofpic)
                     Dim byteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(postString)
                     httpreq.Method = "POST"
                     httpreq.ContentType = "application/x-www-form-urlencoded"
@@ -399,6 +406,9 @@ Partial Public Class frmauthoraddeditques
                 rsreader = New StreamReader(rstream)
                 responsedata = rsreader.ReadToEnd()
                 If responsedata = "1" Then
+                    rsreader.Close()
+                    rstream.Close()
+                    wresponse.Close()
                     Exit Sub
                 ElseIf responsedata = "2" Then
                     MsgBox("Could not insert")
@@ -458,6 +468,9 @@ Partial Public Class frmauthoraddeditques
                 rstream = wresponse.GetResponseStream()
                 rsreader = New StreamReader(rstream)
                 responsedata = rsreader.ReadToEnd()
+                rsreader.Close()
+                rstream.Close()
+                wresponse.Close()
                 struserid = CInt(responsedata)
                 If responsedata = "0" Then
                     Exit Function
