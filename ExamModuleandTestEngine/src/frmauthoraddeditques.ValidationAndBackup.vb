@@ -260,9 +260,9 @@ Partial Public Class frmauthoraddeditques
                 Dim dataStream As Stream = httpRequ.GetRequestStream()
                 dataStream.Write(postBytes, 0, postBytes.Length)
                 dataStream.Close()
-                Dim response As WebResponse = httpRequ.GetResponse()
+                Using response As WebResponse = httpRequ.GetResponse()
                 dataStream = response.GetResponseStream()
-                Dim reader As New StreamReader(dataStream)
+                Using reader As New StreamReader(dataStream)
                 Dim datastring As String = reader.ReadToEnd()
                 If datastring = "No Exams are assigned to this author" Then
                     MsgBox("No exams are assigned to this author", MsgBoxStyle.Information, "backup server data")
@@ -276,6 +276,8 @@ Partial Public Class frmauthoraddeditques
                 reader.Close()
                 dataStream.Close()
                 response.Close()
+                End Using
+                End Using
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -327,7 +329,7 @@ Altered:
             intcnt = intcnt + 1
         End If
         System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Ssl3 Or System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
-        progcnt = progcnt + 20
+        progcnt = Math.Min(progcnt + 20, ProgressBar1.Maximum)
         ProgressBar1.Value = progcnt
         Try
             Dim request As FtpWebRequest = DirectCast(FtpWebRequest.Create(New Uri(ftpSourceFilePath)), FtpWebRequest)
@@ -337,8 +339,9 @@ Altered:
             request.KeepAlive = False
             request.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
             request.Method = WebRequestMethods.Ftp.DownloadFile
-            Dim reader As Stream = request.GetResponse().GetResponseStream()
-            Dim fs As New FileStream(localDestinationFilePath, FileMode.Create)
+            Using ftpresponse As FtpWebResponse = DirectCast(request.GetResponse(), FtpWebResponse)
+            Using reader As Stream = ftpresponse.GetResponseStream()
+            Using fs As New FileStream(localDestinationFilePath, FileMode.Create)
 
             While True
                 intbytesRead = reader.Read(buffer, 0, buffer.Length)
@@ -346,13 +349,18 @@ Altered:
                 fs.Write(buffer, 0, intbytesRead)
             End While
             fs.Close()
+            End Using
+            End Using
+            End Using
             ProgressBar1.Value = 100
             MsgBox("Backed up successfuly and backup file is stored in following path" + vbCrLf + (localDestinationFilePath), MsgBoxStyle.Information, "Backup data")
             ProgressBar1.Visible = False
         Catch e As System.Net.WebException
             Dim response As FtpWebResponse = DirectCast(e.Response, FtpWebResponse)
 
-            If response.StatusCode = System.Net.FtpStatusCode.ActionNotTakenFileUnavailable Then
+            If response Is Nothing OrElse response.StatusCode = System.Net.FtpStatusCode.ActionNotTakenFileUnavailable Then
+                MsgBox(e.Message, MsgBoxStyle.Information, "backup failure")
+                ProgressBar1.Visible = False
             ElseIf response.StatusCode = System.Net.FtpStatusCode.NotLoggedIn Then
                 If intcnt < 3 And gblnftplogincancel = False Then
                     MessageBox.Show(e.Message)
