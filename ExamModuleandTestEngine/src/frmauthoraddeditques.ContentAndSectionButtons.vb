@@ -22,19 +22,19 @@ Partial Public Class frmauthoraddeditques
         ReDim strcanduseridarr1(0)
 
 
+        ' Must run before the blank-row filter and any srow.Item("...") lookup below, because
+        ' both throw for a column the table doesn't have.
+        If validatecolumninfo(dtsheetone) = False Then
+            strreport = "Unable to import , invalid excel file format or sheet Is empty,please check" & System.Environment.NewLine
+            Return strreport & System.Environment.NewLine
+        End If
+
         ' Blank rows are dropped before the row count is checked, so a sheet with only blank rows
         ' reports "No Data Found."
         proctodelete_blankrowsfromdatatable(dtsheetone)
 
         If dtsheetone.Rows.Count = 0 Then
             strreport = "No Data Found."
-            Return strreport & System.Environment.NewLine
-        End If
-
-        ' Must run before any srow.Item("...") lookup below, because DataRow.Item throws
-        ' ArgumentException for a column the table doesn't have.
-        If validatecolumninfo(dtsheetone) = False Then
-            strreport = "Unable to import , invalid excel file format or sheet Is empty,please check" & System.Environment.NewLine
             Return strreport & System.Environment.NewLine
         End If
 
@@ -202,10 +202,14 @@ Partial Public Class frmauthoraddeditques
                 strcurradminid = fetch_adminid_forauthor()
                 procto_extractadmin_details(strcurradminid)
 
-                ' When the device is offline or the request throws, fetch_subjectdetails returns
-                ' Nothing. The "= False" comparison treats that like False, so this message also
-                ' appears in those cases.
-                If fetch_subjectdetails() = False Then
+                ' When the device is offline or the request throws, fetch_subjectdetails shows its
+                ' own message and returns Nothing, so the export stops here without this message.
+                Dim objsubjects As Object = fetch_subjectdetails()
+                If objsubjects Is Nothing Then
+                    Me.Cursor = Cursors.Default
+                    Exit Sub
+                End If
+                If objsubjects = False Then
                     MsgBox("No notes associated with this account", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Export content")
                     Me.Cursor = Cursors.Default
                     Exit Sub
@@ -237,7 +241,12 @@ Partial Public Class frmauthoraddeditques
                 Me.Cursor = Cursors.WaitCursor
                 strcurradminid = fetch_adminid_forauthor()
                 procto_extractadmin_details(strcurradminid)
-                If fetch_subjectdetails() = False Then
+                Dim objsubjects As Object = fetch_subjectdetails()
+                If objsubjects Is Nothing Then
+                    Me.Cursor = Cursors.Default
+                    Exit Sub
+                End If
+                If objsubjects = False Then
                     MsgBox("No notes associated with this account", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "export content")
                     Me.Cursor = Cursors.Default
                     Exit Sub
@@ -332,8 +341,8 @@ Partial Public Class frmauthoraddeditques
 
     ''' <summary>
     ''' Declared without a return type, so it returns Object. The result is True for any reply other
-    ''' than "0", and False for "0". It is Nothing when offline or when an exception occurs, because
-    ''' the Catch swallows the error silently.
+    ''' than "0", and False for "0". It is Nothing when offline or when an exception occurs, and a
+    ''' message is shown in both cases.
     ''' </summary>
     Private Function fetch_subjectdetails()
         Dim currentadminid As String
@@ -384,7 +393,7 @@ Partial Public Class frmauthoraddeditques
                 lstr = reader.ReadToEnd()
 
                 If lstr = "0" Then
-                    Return False
+                    fetch_subjectdetails = False
                 Else
                     fetch_subjectdetails = True
                 End If
@@ -397,7 +406,7 @@ Partial Public Class frmauthoraddeditques
                 Exit Function
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Function
 
