@@ -57,6 +57,7 @@ Partial Public Class frmauthoraddeditques
                 ' ShowDialog blocks this form until the log viewer closes, so no flag is set on
                 ' this path.
                 logfileobj.ShowDialog()
+                logfileobj.Dispose()
             End If
         End If
     End Sub
@@ -185,6 +186,7 @@ Partial Public Class frmauthoraddeditques
                 procto_extractadmin_details(strtogetadmid)
                 Dim logfileobj As New frmviewlogfile("candlog")
                 logfileobj.ShowDialog()
+                logfileobj.Dispose()
             End If
         End If
     End Sub
