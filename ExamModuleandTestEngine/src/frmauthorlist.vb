@@ -44,7 +44,7 @@ Public Class frmauthorlist
 
     Private Sub populate_authordetails()
         Dim strnooftypes As String = "2"
-        ' Every exception, including one raised while reading the XML, is swallowed here. The list
+        ' Every exception, including one raised while reading the XML, is reported here. The list
         ' keeps whatever authors were added before it.
         Try
             If NetworkInterface.GetIsNetworkAvailable = True Then
@@ -80,7 +80,7 @@ Public Class frmauthorlist
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Information, "Author List")
         End Try
     End Sub
     Private Sub proctoread_authordetfrom_xmlfile()
@@ -137,9 +137,12 @@ Public Class frmauthorlist
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
         Dim res As Boolean
         Dim Request As HttpWebRequest = DirectCast(WebRequest.Create(filename), HttpWebRequest)
+        Dim Response As HttpWebResponse = Nothing
+        Dim stream As Stream = Nothing
+        Dim fs As FileStream = Nothing
         Try
-            Dim Response As HttpWebResponse = DirectCast(Request.GetResponse, HttpWebResponse)
-            Dim stream As Stream = Response.GetResponseStream()
+            Response = DirectCast(Request.GetResponse, HttpWebResponse)
+            stream = Response.GetResponseStream()
             ' VB sizes arrays by upper bound, so the buffer holds 1,000,001 bytes. Anything past
             ' that is neither read nor saved.
             Dim BufferSize As Integer = 1000000
@@ -147,7 +150,6 @@ Public Class frmauthorlist
             Dim Bytes As Integer = buffer.Length
             Dim Completed As Integer = 0
             Dim read As Integer
-            Dim fs As FileStream
             While Bytes > 0
                 ' Read may return fewer bytes than asked. The loop keeps filling from offset
                 ' Completed until end of stream (0) or a full buffer.
@@ -168,6 +170,10 @@ Public Class frmauthorlist
             ' Any failure in the download or the write returns False.
             res = False
 
+        Finally
+            If fs IsNot Nothing Then fs.Close()
+            If stream IsNot Nothing Then stream.Close()
+            If Response IsNot Nothing Then Response.Close()
         End Try
         Return res
 
@@ -193,7 +199,7 @@ Public Class frmauthorlist
                 Dim uri As Uri = New Uri(gserverurl + "/AuthorOperations.php")
                 Dim request As HttpWebRequest = DirectCast(WebRequest.Create(uri), HttpWebRequest)
                 Dim PostParam As String = ""
-                PostParam = "&op=" & stroptype & "&candidateid=" & gstrcandid & "&authid=" & intauthid & "&examname=" & strtmpexname
+                PostParam = "&op=" & stroptype & "&candidateid=" & gstrcandid & "&authid=" & intauthid & "&examname=" & Uri.EscapeDataString(strtmpexname)
 
                 Dim data As Byte() = Encoding.UTF8.GetBytes(PostParam)
                 request.Method = "POST"
@@ -205,8 +211,8 @@ Public Class frmauthorlist
                 respStream = response.GetResponseStream
                 Dim sr As StreamReader = New StreamReader(respStream)
                 Dim s As String = sr.ReadToEnd
-                ' Only reply "1" counts as assigned. Replies "2" and "3", any other reply, no
-                ' network, or an exception all return the default False.
+                ' Only reply "1" counts as assigned. Replies "2" and "3", any other reply, or no
+                ' network return the default False. An exception goes to the caller.
                 If s = "1" Then
                     check_author_assigneto_exam = True
                 ElseIf s = "2" Then
@@ -222,6 +228,7 @@ Public Class frmauthorlist
                 Exit Function
             End If
         Catch ex As Exception
+            Throw
         End Try
     End Function
 
