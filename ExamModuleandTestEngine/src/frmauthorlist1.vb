@@ -73,24 +73,26 @@ Public Class frmauthorlist1
                 st = req.GetRequestStream()
                 st.Write(byte1, 0, byte1.Length)
                 st.Close()
-                Dim respStream As WebResponse = req.GetResponse()
-                st = respStream.GetResponseStream()
-                Dim objsr As New StreamReader(st)
-                Dim str As String = objsr.ReadToEnd()
-                If str = "1" Then
-                    MsgBox("No record found", MsgBoxStyle.Information, "No authors found")
-                ElseIf str = "2" Then
-                    proctoread_authordetfrom_xmlfile()
-                End If
-                objsr.Close()
-                st.Close()
-                respStream.Close()
+                Using respStream As WebResponse = req.GetResponse()
+                    st = respStream.GetResponseStream()
+                    Using objsr As New StreamReader(st)
+                        Dim str As String = objsr.ReadToEnd()
+                        If str = "1" Then
+                            MsgBox("No record found", MsgBoxStyle.Information, "No authors found")
+                        ElseIf str = "2" Then
+                            proctoread_authordetfrom_xmlfile()
+                        End If
+                        objsr.Close()
+                    End Using
+                    st.Close()
+                    respStream.Close()
+                End Using
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Author List")
         End Try
     End Sub
 
@@ -154,7 +156,7 @@ Public Class frmauthorlist1
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
         ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
         Dim webReq As HttpWebRequest
-        Dim webResp As HttpWebResponse
+        Dim webResp As HttpWebResponse = Nothing
         Dim s As Stream
         webReq = CType(WebRequest.Create(filename), HttpWebRequest)
         Try
@@ -176,13 +178,18 @@ Public Class frmauthorlist1
                 bytesSize1 += down_load1
                 i1 -= down_load1
             End While
-            Dim newdownloadedFile As New System.IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
-            newdownloadedFile.Write(response1, 0, bytesSize1)
-            stream1.Close()
-            newdownloadedFile.Close()
+            Using newdownloadedFile As New System.IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+                newdownloadedFile.Write(response1, 0, bytesSize1)
+                stream1.Close()
+                newdownloadedFile.Close()
+            End Using
             Return True
         Catch
             Return False
+        Finally
+            If webResp IsNot Nothing Then
+                webResp.Close()
+            End If
         End Try
     End Function
     'proc to check if file exists on since of not
