@@ -79,7 +79,7 @@ Partial Public Class frmauthorpenpaper
                 httpRequest = WebRequest.Create(requestUri)
                 Dim postparam As String = ""
 
-                postparam = "&op=" + stropertaion + "&candidateid=" + gstrcandid + "&examname=" + gfoldername + "&as=" + gstrmode
+                postparam = "&op=" + stropertaion + "&candidateid=" + gstrcandid + "&examname=" + Uri.EscapeDataString(gfoldername) + "&as=" + gstrmode
 
 
                 Dim bytedata As Byte() = Encoding.UTF8.GetBytes(postparam)
@@ -347,11 +347,16 @@ Partial Public Class frmauthorpenpaper
         End If
         procto_create_exportdirectory()
         procto_createfile()
-        procto_read_from_exaamconffile()
-        procto_read_from_paperconffile()
-        add_examconfto_htmlfile()
-        add_qusto_htmlfile()
-        display_pdf()
+        Try
+            procto_read_from_exaamconffile()
+            procto_read_from_paperconffile()
+            add_examconfto_htmlfile()
+            add_qusto_htmlfile()
+            display_pdf()
+        Catch
+            objwriter.Close()
+            Throw
+        End Try
 
     End Sub
 
@@ -544,9 +549,8 @@ Partial Public Class frmauthorpenpaper
 
             objwriter.WriteLine(strinst)
 
-            ' Only CRLF breaks are turned into line breaks, so a bare LF stays as it is in the
-            ' HTML.
-            strinstr = strinstr.Replace(Environment.NewLine, "<br />")
+            ' CRLF and bare LF breaks are both turned into line breaks in the HTML.
+            strinstr = strinstr.Replace(Environment.NewLine, "<br />").Replace(vbLf, "<br />")
 
             strinst = "<tr>" & vbNewLine _
                  & "<td align=""left"">" & strinstr & "</td>" & vbNewLine _
@@ -605,6 +609,7 @@ Partial Public Class frmauthorpenpaper
             ' Both counters restart for each section, so numbering begins at 1 in every part.
             intqslno = 1
             intqslno1 = 1
+            intcheck = 0
             strsectionrecords = ""
             strsecname = row1("secname")
             strcolresult = row1("bitsenabled")
