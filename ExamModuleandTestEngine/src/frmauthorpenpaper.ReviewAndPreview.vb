@@ -39,11 +39,11 @@ Partial Public Class frmauthorpenpaper
         Dim strresult As String = ""
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
-                System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Ssl3 Or System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
+                System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
                 myUri = New Uri(gserverurl + "/AuthorExamOperations.php")
                 myHttpWebRequest = CType(WebRequest.Create(myUri), HttpWebRequest)
                 strpostdata = ""
-                strpostdata = "&op=" + sstmtype + "&candidateid=" + gstrcandid + "&examname=" + gfoldername + "&as=" + gstrmode
+                strpostdata = "&op=" + sstmtype + "&candidateid=" + gstrcandid + "&examname=" + Uri.EscapeDataString(gfoldername) + "&as=" + gstrmode
                 myByteArray = Encoding.UTF8.GetBytes(strpostdata)
                 myHttpWebRequest.Method = "POST"
                 myHttpWebRequest.ContentType = "application/x-www-form-urlencoded"
@@ -55,13 +55,13 @@ Partial Public Class frmauthorpenpaper
                 Dim sr As New StreamReader(newStream)
                 Dim strresponse As String = sr.ReadToEnd
                 strresult = strresponse
+                sr.Close()
+                newStream.Close()
+                myWebResponse.Close()
                 If strresponse = "2" Then
                     MsgBox("could not fetch any questions", MsgBoxStyle.Information, "questions not found")
                     Exit Sub
                 End If
-                sr.Close()
-                newStream.Close()
-                myWebResponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -97,6 +97,7 @@ Partial Public Class frmauthorpenpaper
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         Me.Cursor = Cursors.Default
     End Sub
@@ -193,7 +194,7 @@ Partial Public Class frmauthorpenpaper
         Dim sstmtype As String = "5"
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
-                System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Ssl3 Or System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
+                System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
                 myUri = New Uri(gserverurl + "/PaperExamScripts.php")
                 myHttpWebRequest = CType(WebRequest.Create(myUri), HttpWebRequest)
                 strpostdata = ""
@@ -230,7 +231,11 @@ Partial Public Class frmauthorpenpaper
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            dtques = New DataTable
+        Finally
+            If newStream IsNot Nothing Then newStream.Close()
+            If myWebResponse IsNot Nothing Then myWebResponse.Close()
         End Try
     End Sub
     Private Sub procto_download_quesdetfile()
@@ -258,15 +263,16 @@ Partial Public Class frmauthorpenpaper
     End Sub
 
     Private Sub GetFile(ByVal filename As String, ByVal newFile As String)
-        System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Ssl3 Or System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
+        System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
         Dim myWebRequest As HttpWebRequest = CType(WebRequest.Create(filename), HttpWebRequest)
         Try
-            Dim myWebResponse As HttpWebResponse = CType(myWebRequest.GetResponse, HttpWebResponse)
-            Dim myStreamReader As Stream = myWebResponse.GetResponseStream
+            Using myWebResponse As HttpWebResponse = CType(myWebRequest.GetResponse, HttpWebResponse)
+            Using myStreamReader As Stream = myWebResponse.GetResponseStream
             Dim bytBuffer(20000000) As Byte
             Dim intBytesToRead As Integer = bytBuffer.Length
             Dim intBytesRead As Integer = 0
             Dim intBytesReadIteration As Integer
+            Using myStreamWriter As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             Do While (intBytesToRead > 0)
                 intBytesReadIteration = myStreamReader.Read(bytBuffer, intBytesRead, intBytesToRead)
                 If (intBytesReadIteration = 0) Then
@@ -274,12 +280,20 @@ Partial Public Class frmauthorpenpaper
                 End If
                 intBytesRead = intBytesRead + intBytesReadIteration
                 intBytesToRead = intBytesToRead - intBytesReadIteration
+                If intBytesToRead = 0 Then
+                    myStreamWriter.Write(bytBuffer, 0, intBytesRead)
+                    intBytesRead = 0
+                    intBytesToRead = bytBuffer.Length
+                End If
             Loop
-            Dim myStreamWriter As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             myStreamWriter.Write(bytBuffer, 0, intBytesRead)
             myStreamReader.Close()
             myStreamWriter.Close()
+            End Using
+            End Using
+            End Using
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub procto_read_from_questionxmlfile()
@@ -504,7 +518,7 @@ Partial Public Class frmauthorpenpaper
 
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
-                System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Ssl3 Or System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
+                System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
                 Dim request As FtpWebRequest = WebRequest.Create(ftpPath + "/" + tempfilename)
 
                 request.Credentials = New Net.NetworkCredential(gstrserusername.Normalize(), gstrserpasswd.Normalize())
@@ -519,6 +533,7 @@ Partial Public Class frmauthorpenpaper
                 Me.Cursor = Cursors.Default
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
+                Me.Cursor = Cursors.Default
                 Exit Sub
             End If
         Catch ex As Exception
