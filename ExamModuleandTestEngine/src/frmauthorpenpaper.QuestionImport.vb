@@ -43,13 +43,13 @@ Partial Public Class frmauthorpenpaper
             If strquestmode = "PDF" Then
                 If strques <> "" Then
                     If isinimportfolders(strfilepath, strques) AndAlso File.Exists(strfilepath & "\" & strques) = True Then
-                        File.Copy(strfilepath & "\" & strques, App_path() & "\import_questions\" & strques)
+                        File.Copy(strfilepath & "\" & strques, App_path() & "\import_questions\" & strques, True)
                     End If
                 End If
 
                 If strexpln <> "NA" Then
                     If isinimportfolders(strfilepath, strexpln) AndAlso File.Exists(strfilepath & "\" & strexpln) = True Then
-                        File.Copy(strfilepath & "\" & strexpln, App_path() & "\import_questions\" & strexpln)
+                        File.Copy(strfilepath & "\" & strexpln, App_path() & "\import_questions\" & strexpln, True)
                     End If
                 End If
             End If
@@ -67,7 +67,7 @@ Partial Public Class frmauthorpenpaper
             strexhibit = CStr(IIf(IsDBNull(myrowDS("ExhibitPath")), "NA", myrowDS("ExhibitPath")))
             If strexhibit <> "NA" Then
                 If isinimportfolders(strfilepath, strexhibit) AndAlso File.Exists(strfilepath & "\" & strexhibit) = True Then
-                    File.Copy(strfilepath & "\" & strexhibit, App_path() & "\import_questions\" & strexhibit)
+                    File.Copy(strfilepath & "\" & strexhibit, App_path() & "\import_questions\" & strexhibit, True)
                 End If
             End If
 
@@ -395,7 +395,7 @@ Partial Public Class frmauthorpenpaper
 
                 Dim data1 As String = ""
 
-                data1 = "as=" & gstrmode & "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & strques & "&qtype=" & strquesttype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & "&catid=" & strcat & "&expln=" & strexpln & "&subcatid=" & strsubcategory & "&subqtype=" & stranstatus & "&dlevel=" & strdeflevelid
+                data1 = "as=" & WebUtility.UrlEncode(gstrmode) & "&op=" & WebUtility.UrlEncode(strop) & "&candidateid=" & WebUtility.UrlEncode(gstrcandid) & "&examname=" & WebUtility.UrlEncode(gfoldername) & "&qname=" & WebUtility.UrlEncode(strques) & "&qtype=" & WebUtility.UrlEncode(strquesttype) & "&exhibit=" & WebUtility.UrlEncode(strexhibitpath) & "&grade=" & WebUtility.UrlEncode(strgrade) & "&catid=" & WebUtility.UrlEncode(strcat) & "&expln=" & WebUtility.UrlEncode(strexpln) & "&subcatid=" & WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & WebUtility.UrlEncode(stranstatus) & "&dlevel=" & WebUtility.UrlEncode(strdeflevelid)
                 Dim byteData As Byte() = Encoding.UTF8.GetBytes(data1)
 
                 webRequest1.Method = "POST"
@@ -411,6 +411,9 @@ Partial Public Class frmauthorpenpaper
                 Dim reader As New StreamReader(stream)
 
                 Dim strmessagetext1 As String = reader.ReadToEnd()
+                reader.Close()
+                stream.Close()
+                webResponse1.Close()
 
                 If strmessagetext1 = "1" Then
                     MsgBox("Could not enter question", MsgBoxStyle.Information, "insert questions")
@@ -541,6 +544,9 @@ go_ftp:
                     gblnftplogincancel = False
                     Cursor = Cursors.Default
                 End If
+            Else
+                MsgBox(strexmessage, MsgBoxStyle.Information, "upload file failure")
+                Cursor = Cursors.Default
             End If
         End Try
     End Sub
