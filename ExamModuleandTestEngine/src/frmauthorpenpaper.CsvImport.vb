@@ -416,7 +416,7 @@ Partial Public Class frmauthorpenpaper
                 intdifflevel = 0
                 intnew = 0
                 intsetqid = 0
-                strquesttype = IIf(IsDBNull(row("QType")), "", row("QType"))
+                strquesttype = UCase(IIf(IsDBNull(row("QType")), "", row("QType")))
                 struserqid = IIf(IsDBNull(row("Slno")), "", row("Slno"))
                 If gblndefserv = True Then
                     If Not inttotqus >= 1000 Then

@@ -266,7 +266,7 @@ Partial Public Class frmauthorpenpaper
                         intn = 0
                         intsubpart = 0
 
-                        strquesttype = CStr(IIf(IsDBNull(myrowDS("QType")), "", myrowDS("QType")))
+                        strquesttype = UCase(CStr(IIf(IsDBNull(myrowDS("QType")), "", myrowDS("QType"))))
                         strseqnum = CStr(IIf(IsDBNull(myrowDS("Slno")), "", myrowDS("Slno")))
 
 

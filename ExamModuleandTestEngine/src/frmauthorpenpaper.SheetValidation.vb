@@ -53,8 +53,8 @@ Partial Public Class frmauthorpenpaper
                 errormsg = errormsg & "Srl No.: " & strtmpslno & " " & "Qtype cannot be blank" & System.Environment.NewLine
             End If
 
-            ' The type check ignores case, so "ht" is accepted here. The branches below compare
-            ' with "=".
+            ' The type check ignores case, so "ht" is accepted here. The branches below ignore
+            ' case as well.
             If validate_Qtype(strtmpqtype) = False Then
                 errormsg = errormsg & "Srl No.: " & strtmpslno & " " & "Invalid QType, Qtype must be S or M or HT or PDF" & System.Environment.NewLine
             End If
@@ -87,7 +87,7 @@ Partial Public Class frmauthorpenpaper
             End If
 
             If Not strtmpqtype = "" Then
-                If strtmpqtype = "HT" Then
+                If UCase(strtmpqtype) = "HT" Then
                     strtmpques = IIf(IsDBNull(dr("Question")) = True, "NA", dr("Question"))
 
                     If validate_htmltypeques(strtmpques) = False Then
@@ -105,7 +105,7 @@ Partial Public Class frmauthorpenpaper
                             errormsg = errormsg & "Srl No.: " & strtmpslno & " " & "Invalid image path of the HTML ans option1 or image doesn't exist " & System.Environment.NewLine
                         End If
                     End If
-                ElseIf strtmpqtype = "PDF" Then
+                ElseIf UCase(strtmpqtype) = "PDF" Then
                     strtmpques = IIf(IsDBNull(dr("Question")) = True, "NA", dr("Question"))
                     If validate_pdftypeques(strtmpques) = False Then
 
@@ -164,7 +164,7 @@ Partial Public Class frmauthorpenpaper
 
     End Function
     ''' <summary>
-    ''' Passes only when the path ends in ".pdf", the file exists, and its name passes
+    ''' Passes only when the path ends in ".pdf" in any case, the file exists, and its name passes
     ''' Modcon.validate_imagefile.
     ''' </summary>
     Private Function validate_pdftypeques(ByVal strques As String) As Boolean
@@ -175,7 +175,7 @@ Partial Public Class frmauthorpenpaper
 
         fileextension = System.IO.Path.GetExtension(strques)
 
-        If fileextension = ".pdf" Then
+        If LCase(fileextension) = ".pdf" Then
             strfilepath = strques
             If Not System.IO.File.Exists(strques) Then
                 flag = False
@@ -570,6 +570,9 @@ Partial Public Class frmauthorpenpaper
 
                 ' Read the whole contents and return as a string
                 stroutput = reader.ReadToEnd()
+                reader.Close()
+                dataStream.Close()
+                response.Close()
                 strcategory = stroutput
                 If stroutput = "1" Then
                     flag = True
@@ -583,9 +586,6 @@ Partial Public Class frmauthorpenpaper
                     Return flag
                 End If
 
-                reader.Close()
-                dataStream.Close()
-                response.Close()
             Else
                 flag = False
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
@@ -661,6 +661,9 @@ Partial Public Class frmauthorpenpaper
 
                 ' Read the whole contents and return as a string
                 stroutput = reader.ReadToEnd()
+                reader.Close()
+                dataStream.Close()
+                response.Close()
                 strcategory = stroutput
                 If stroutput = "1" Then
                     Exit Sub
@@ -671,9 +674,6 @@ Partial Public Class frmauthorpenpaper
                     Exit Sub
 
                 End If
-                reader.Close()
-                dataStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -690,7 +690,7 @@ Partial Public Class frmauthorpenpaper
         Dim revised As String
         Dim strdoublequotes_searchstr As String = ControlChars.Quote
         Dim strdoublequotes_replacestr As String = """"""
-        If strqtype = "S" Or strqtype = "M" Then
+        If UCase(strqtype) = "S" Or UCase(strqtype) = "M" Then
             ' Quotes are doubled for storage. For example, It's "x" becomes It''s ""x"".
             strques = Replace(strques, "'", "''")
             strques = Replace(strques, strdoublequotes_searchstr, strdoublequotes_replacestr)
@@ -700,9 +700,9 @@ Partial Public Class frmauthorpenpaper
                 Return strques
             End If
             Return strques
-        ElseIf strqtype = "PDF" Then
+        ElseIf UCase(strqtype) = "PDF" Then
             fileextension = System.IO.Path.GetExtension(strques)
-            If Not fileextension = ".pdf" Then
+            If Not LCase(fileextension) = ".pdf" Then
                 strques = ""
                 Return strques
             End If
@@ -721,7 +721,7 @@ Partial Public Class frmauthorpenpaper
             strques = Replace(strques, "'", "''")
             strques = Replace(strques, strdoublequotes_searchstr, strdoublequotes_replacestr)
             Return strques
-        ElseIf strqtype = "HT" Then
+        ElseIf UCase(strqtype) = "HT" Then
             strques = save_editorcontent_inaddmode1(strques)
             functoret_imagfile(strques)
 
