@@ -33,7 +33,7 @@ Partial Public Class frmauthorpenpaper
             If Not strexpln = "NA" Then
                 Dim strext As String = ""
                 strext = Path.GetExtension(strexpln)
-                If Not strext = ".pdf" Then
+                If Not strext.Equals(".pdf", StringComparison.OrdinalIgnoreCase) Then
                     strexpln = ""
                     strinputexpln = strexpln
                     Return strinputexpln
@@ -138,7 +138,7 @@ Partial Public Class frmauthorpenpaper
             spostion2 = strinput.IndexOf(Chr(34) & ">", spostion1) + 2
             spostion2 = spostion2 - spostion1
             If spostion2 > 0 Then
-                If spostion2 > spostion1 Then
+                If spostion2 > 1 Then
                     strspanremove = strinput.Substring(spostion1, spostion2)
                     strinput = strinput.Replace(strspanremove, "").Replace("</SPAN>", "")
                 End If
@@ -186,7 +186,7 @@ Partial Public Class frmauthorpenpaper
                 If Not htmlstring = "" Then
                     For Each m As Match In Regex.Matches(htmlstring, imgpattern, RegexOptions.IgnoreCase)
                         If (m.Index > 0) Then
-                            strtmpstring = htmlstring
+                            strtmpstring = htmlstring.Substring(m.Index)
                             strtmpstring = Trim(strtmpstring)
                             strsingleqpos1 = InStr(strtmpstring, "SRC", CompareMethod.Text)
                             If strsingleqpos1 > 0 Then
@@ -281,9 +281,9 @@ Partial Public Class frmauthorpenpaper
         Dim strresult As String
         Dim strinput As String
         Dim bytearr() As Byte
-        Dim writestrm As Stream
-        Dim stresponse As WebResponse
-        Dim strreadstrm As StreamReader
+        Dim writestrm As Stream = Nothing
+        Dim stresponse As WebResponse = Nothing
+        Dim strreadstrm As StreamReader = Nothing
         Dim strop As String = "9"
         Dim strsubqtype As String = "NA"
         Dim strdlevel As String = "NA"
@@ -298,11 +298,11 @@ Partial Public Class frmauthorpenpaper
                 strinput = ""
 
                 strinput = "as=" & gstrmode + "&op=" & strop & "&candidateid=" & gstrcandid & _
-                    "&examname=" & gfoldername & "&qname=" & strques & _
-                    "&qtype=" & strquesttype & "&exhibit=" & strexhibitpath & _
-                    "&grade=" & strgrade & "&catid=" & strcat & _
-                    "&expln=" & strexpln & "&startqid=" & inttmpqid & _
-                    "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype & _
+                    "&examname=" & WebUtility.UrlEncode(gfoldername) & "&qname=" & WebUtility.UrlEncode(strques) & _
+                    "&qtype=" & strquesttype & "&exhibit=" & WebUtility.UrlEncode(strexhibitpath) & _
+                    "&grade=" & WebUtility.UrlEncode(strgrade) & "&catid=" & WebUtility.UrlEncode(strcat) & _
+                    "&expln=" & WebUtility.UrlEncode(strexpln) & "&startqid=" & inttmpqid & _
+                    "&subcatid=" & WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strsubqtype & _
                     "&dlevel=" & strdlevel
                 bytearr = System.Text.Encoding.UTF8.GetBytes(strinput)
                 request.Method = "POST"
@@ -351,6 +351,10 @@ Partial Public Class frmauthorpenpaper
         Catch ex As Exception
             MsgBox(ex.Message)
             Cursor = Cursors.Default
+        Finally
+            If strreadstrm IsNot Nothing Then strreadstrm.Close()
+            If writestrm IsNot Nothing Then writestrm.Close()
+            If stresponse IsNot Nothing Then stresponse.Close()
         End Try
     End Sub
     Private Function importqus_database_csv(ByVal strexcelfilename As String) As Boolean
