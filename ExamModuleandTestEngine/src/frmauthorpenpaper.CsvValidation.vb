@@ -142,9 +142,9 @@ Partial Public Class frmauthorpenpaper
         Dim ret_val As Boolean = True
         Dim strExtnPath As String
         strExtnPath = System.IO.Path.GetExtension(strques)
-        ' The comparison is exact, so "Q1.PDF" yields ".PDF" and is rejected. A value with no
-        ' extension gives "" and is rejected too.
-        If strExtnPath <> ".pdf" Then
+        ' The comparison ignores case, so "Q1.PDF" yields ".PDF" and is accepted. A value with no
+        ' extension gives "" and is rejected.
+        If Not String.Equals(strExtnPath, ".pdf", StringComparison.OrdinalIgnoreCase) Then
             strques = ""
             ret_val = False
             Return ret_val
