@@ -86,6 +86,7 @@ Public Class frmcalculatescore
         For srow = 0 To dgqidmarks.Rows.Count - 1
             intqid = dgqidmarks.Rows(srow).Cells(2).Value
 
+            intgrade = 0
             proto_sendqid_toserver(CShort(intqid))
             dgqidmarks.Rows(srow).Cells(4).Value = intgrade
         Next
@@ -223,6 +224,7 @@ Public Class frmcalculatescore
             Select Case p_eCloseReason
                 Case CloseReason.UserClosing
                     If validate_score() = False Then
+                        e.Cancel = True
                         Return
                     End If
 
@@ -230,6 +232,7 @@ Public Class frmcalculatescore
                     intnoquessel = check_ques_selected()
                     If intnoquessel = 0 Then
                         MsgBox("Please include the marks for the section by checking include checkbox", MsgBoxStyle.Information, "Calculate score")
+                        If dgqidmarks.Rows.Count > 0 Then e.Cancel = True
                         Return
                     End If
 
@@ -502,7 +505,7 @@ Public Class frmcalculatescore
                 ftprequest = CType(WebRequest.Create(requesturi), HttpWebRequest)
 
                 strsendcombimarks = ""
-                strsendcombimarks = "&op=" + strreqmode + "&candidateid=" + gstrcandid + "&examname=" + strtempexname + "&startqid=" & shcurqid & "&as=" + gstrmode
+                strsendcombimarks = "&op=" + strreqmode + "&candidateid=" + gstrcandid + "&examname=" + Uri.EscapeDataString(strtempexname) + "&startqid=" & shcurqid & "&as=" + gstrmode
 
                 Dim postByte As Byte() = Encoding.UTF8.GetBytes(strsendcombimarks)
                 ftprequest.Method = "POST"
@@ -515,6 +518,8 @@ Public Class frmcalculatescore
                 Dim reader As StreamReader = New StreamReader(streamResponse)
                 strres = reader.ReadToEnd()
                 strquesdet = strres
+                reader.Close()
+                response.Close()
 
                 If strres = "1" Then
                     MsgBox("QId not found", MsgBoxStyle.Information, "Calculate score")
@@ -546,6 +551,7 @@ Public Class frmcalculatescore
 
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -610,28 +616,31 @@ Public Class frmcalculatescore
         Try
 
 
-            Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
+            Using response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
 
-            Dim streamToRead As Stream = response.GetResponseStream()
+                Using streamToRead As Stream = response.GetResponseStream()
 
 
-            Dim buffer As Byte() = New Byte(20000000) {}
-            Dim bytesSize As Integer = buffer.Length
-            Dim totalData As Integer = 0
-            Do While bytesSize > 0
-                Dim numBytesRead As Integer = streamToRead.Read(buffer, totalData, bytesSize)
-                If numBytesRead = 0 Then
-                    Exit Do
-                End If
-                totalData += numBytesRead
-                bytesSize -= numBytesRead
-            Loop
+                    Dim buffer As Byte() = New Byte(20000000) {}
+                    Dim bytesSize As Integer = buffer.Length
+                    Dim totalData As Integer = 0
+                    Do While bytesSize > 0
+                        Dim numBytesRead As Integer = streamToRead.Read(buffer, totalData, bytesSize)
+                        If numBytesRead = 0 Then
+                            Exit Do
+                        End If
+                        totalData += numBytesRead
+                        bytesSize -= numBytesRead
+                    Loop
 
-            'Once file has been downloaded, write the file
-            Dim output As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
-            output.Write(buffer, 0, totalData)
-            streamToRead.Close()
-            output.Close()
+                    'Once file has been downloaded, write the file
+                    Using output As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+                        output.Write(buffer, 0, totalData)
+                        streamToRead.Close()
+                        output.Close()
+                    End Using
+                End Using
+            End Using
             Return True
         Catch ex As Exception
 
@@ -655,6 +664,7 @@ Public Class frmcalculatescore
     End Function
 
     Private Sub dgqidmarks_EditingControlShowing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgqidmarks.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf dgqidmarks_KeyPress
         AddHandler e.Control.KeyPress, AddressOf dgqidmarks_KeyPress
 
     End Sub
@@ -788,6 +798,7 @@ Public Class frmcalculatescore
             requestStream.Write(fileContents, 0, fileContents.Length)
             requestStream.Close()
             requestStream.Dispose()
+            request.GetResponse().Close()
             Me.Cursor = Cursors.Default
 
 
