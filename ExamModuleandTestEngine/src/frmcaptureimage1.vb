@@ -131,7 +131,9 @@ Public Class frmcaptureimage1
         Dim strpath As String = App_path() & "\" & strtempfoldername & "\" & strexhibitpath
         Dim img As Image
         Using fs As System.IO.Stream = IO.File.OpenRead(strpath)
-            img = Image.FromStream(fs)
+            Using tmpimg As Image = Image.FromStream(fs)
+                img = New Bitmap(tmpimg)
+            End Using
         End Using
         picques.Image = img
     End Sub
@@ -198,7 +200,8 @@ Public Class frmcaptureimage1
         Dim strans5 As String
         Dim strans6 As String
         strtmp = functoret_dargdropquscnt("q")
-        ' strtmp(5) exists only when at least five rows match intqid.
+        ' strtmp is padded so that strtmp(5) exists even when fewer than five rows match intqid.
+        If UBound(strtmp) < 5 Then ReDim Preserve strtmp(5)
         strans1 = strtmp(0)
         strans2 = strtmp(1)
         strans3 = strtmp(2)
@@ -291,7 +294,7 @@ Public Class frmcaptureimage1
     Private Function checkforcaption(ByRef strcaption As String) As Boolean
         Dim iques As Short
         Dim strtext As String = lbldragtype2qus(0).Text
-        checkforcaption = False
+        checkforcaption = (strcaption = "NA")
         For iques = 0 To UBound(lbldragtype2qus) - 1
             If Trim(lbldragtype2qus(iques).Text) = strcaption Then
                 checkforcaption = True
@@ -346,6 +349,10 @@ Public Class frmcaptureimage1
         Dim strans5 As String
         Dim strans6 As String
         strtmp = functoret_dargdropquscnt("a")
+        If UBound(strtmp) < 5 Then ReDim Preserve strtmp(5)
+        For i As Integer = 0 To 5
+            If strtmp(i) = "" Then strtmp(i) = "NA"
+        Next
         strans1 = strtmp(0)
         strans2 = strtmp(1)
         strans3 = strtmp(2)
