@@ -11,6 +11,7 @@ Public Class frmcategorytotalpass
 
 
     Private strcategory As String
+    Private blnuploadok As Boolean
 
     Private Sub frmcategorytotalpass_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Order matters. The grid rows must exist before fetch_subcategory_fromserver loops over
@@ -203,6 +204,8 @@ Public Class frmcategorytotalpass
         Dim strtmp As String
         Dim i, iretval As Integer
 
+        strcategory = ""
+
         Try
 
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
@@ -214,7 +217,7 @@ Public Class frmcategorytotalpass
                 Dim hreq As HttpWebRequest = DirectCast(WebRequest.Create(uriString), System.Net.HttpWebRequest)
 
                 Dim strrequest As String = ""
-                strrequest = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&as=" & gstrmode & "&category=" & strcname
+                strrequest = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&as=" & gstrmode & "&category=" & WebUtility.UrlEncode(strcname)
 
                 Dim sdata As Byte() = Encoding.UTF8.GetBytes(strrequest)
                 hreq.Method = "POST"
@@ -224,6 +227,7 @@ Public Class frmcategorytotalpass
                 newStream1.Close()
 
                 Dim hres As HttpWebResponse = hreq.GetResponse()
+                Using hres
 
                 Dim serstream As IO.Stream = hres.GetResponseStream()
                 Dim serreader As New StreamReader(serstream)
@@ -239,6 +243,7 @@ Public Class frmcategorytotalpass
                 serreader.Close()
                 serstream.Close()
                 hres.Close()
+                End Using
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Function
@@ -471,10 +476,10 @@ Public Class frmcategorytotalpass
         iwriter = New System.IO.StreamWriter(strfullfilename)
         iwriter.WriteLine("<?xml version=""1.0"" encoding=""utf-8"" standalone=""yes""?>")
         iwriter.WriteLine("<categorylist>")
-        iwriter.WriteLine("<examname>" & gfoldername & "</examname>")
+        iwriter.WriteLine("<examname>" & System.Security.SecurityElement.Escape(gfoldername) & "</examname>")
         ' Element order is fixed by the reader, which takes children 1 and 2 by position.
         iwriter.WriteLine("<categorypass>" & iscatpass & "</categorypass>")
-        iwriter.WriteLine("<subcategorypass>" & strcatpass & "</subcategorypass>")
+        iwriter.WriteLine("<subcategorypass>" & System.Security.SecurityElement.Escape(strcatpass) & "</subcategorypass>")
         iwriter.WriteLine("</categorylist>")
 
         iwriter.Close()
@@ -484,8 +489,10 @@ Public Class frmcategorytotalpass
         ' copy.
         procto_upload_catconfigfile(strfullfilename)
 
-        MsgBox("Category/sub category scores updated", MsgBoxStyle.Information, "Category/sub category score")
-        Me.Close()
+        If blnuploadok Then
+            MsgBox("Category/sub category scores updated", MsgBoxStyle.Information, "Category/sub category score")
+            Me.Close()
+        End If
     End Sub
     Private Function functo_ret_subcategorylist() As String
         Dim strtext, strsubcategory As String
@@ -519,6 +526,7 @@ Public Class frmcategorytotalpass
 
         ilognochance = 0
         blnerr = False
+        blnuploadok = False
         errmsg = ""
         checkfor_ftploginfile()
 
@@ -570,12 +578,13 @@ Repeatloop:
             stream.Close()
             stream.Dispose()
             errmsg = ""
+            blnuploadok = True
             Me.Cursor = Cursors.Default
         Catch ex As WebException
 
             errmsg = ex.Message.ToString
-            ' Only this exact message text leads to the login prompt. Any other WebException just
-            ' records errmsg.
+            ' Only this exact message text leads to the login prompt. Any other WebException is
+            ' shown to the user.
             If errmsg = "The remote server returned an error: (530) Not logged in." Then
                 ' ilognochance counts login prompts, so at most three are shown before giving up.
                 ' A cancel in the login form, signalled by gblnftplogincancel, stops retrying at
@@ -591,6 +600,9 @@ Repeatloop:
                     Me.Cursor = Cursors.Default
                 End If
 
+            Else
+                MsgBox(errmsg, MsgBoxStyle.Information, "Upload failure")
+                Me.Cursor = Cursors.Default
             End If
 
         End Try
