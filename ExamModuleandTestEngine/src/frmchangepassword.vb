@@ -248,7 +248,7 @@ Public Class frmchangepassword
                 request = WebRequest.Create(uri)
 
                 Dim postdata As String = ""
-                postdata = "&op=" & m1 & "&uemail=" & logid & "&pwd=" & pwd & "&pwdnew=" & pwdnew
+                postdata = "&op=" & m1 & "&uemail=" & Uri.EscapeDataString(logid) & "&pwd=" & Uri.EscapeDataString(pwd) & "&pwdnew=" & Uri.EscapeDataString(pwdnew)
                 Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postdata)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
@@ -258,6 +258,7 @@ Public Class frmchangepassword
 
                 Dim response As System.Net.WebResponse
                 response = request.GetResponse()
+                Try
 
                 oStream = response.GetResponseStream()
                 Dim reader As StreamReader = New StreamReader(oStream)
@@ -280,6 +281,9 @@ Public Class frmchangepassword
                 reader.Close()
                 oStream.Close()
                 response.Close()
+                Finally
+                    response.Close()
+                End Try
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
