@@ -83,6 +83,9 @@ Public Class frmcreatenotescontent
                 ' Read the response
                 Dim reader As New System.IO.StreamReader(writeStream)
                 Dim str As String = reader.ReadToEnd()
+                reader.Close()
+                writeStream.Close()
+                webResp.Close()
                 ' The server's reply is compared as a whole string: only an exact "0" means no
                 ' levels, and any other text, including an empty reply, counts as levels present.
                 If str = "0" Then
@@ -90,9 +93,6 @@ Public Class frmcreatenotescontent
                 Else
                     fetch_subjectdetails = True
                 End If
-                reader.Close()
-                writeStream.Close()
-                webResp.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
             End If
@@ -287,10 +287,11 @@ Public Class frmcreatenotescontent
     Private Function check_adobe_other() As Boolean
         Dim bolhklm As Boolean = False
         Dim key As Microsoft.Win32.RegistryKey
-        ' Each OpenSubKey in the chain returns Nothing when that key is absent.
-        key = Registry.LocalMachine.OpenSubKey("Software").OpenSubKey("Microsoft").OpenSubKey("Windows").OpenSubKey("CurrentVersion").OpenSubKey("App Paths").OpenSubKey("AcroRd32.exe")
+        ' OpenSubKey returns Nothing when the key is absent.
+        key = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\App Paths\AcroRd32.exe")
         If key IsNot Nothing Then
             Dim comObj As Object = key.GetValue("")
+            key.Close()
             If comObj IsNot Nothing Then
                 bolhklm = True
             End If
@@ -399,7 +400,7 @@ Public Class frmcreatenotescontent
         dtlevel1conf.Rows.Clear()
         If System.IO.File.Exists(App_path() & "\" & "SubNotes.xml") Then
             ds.ReadXml(App_path() & "\" & "SubNotes.xml")
-            dtlevel1conf = ds.Tables(0)
+            If ds.Tables.Count > 0 Then dtlevel1conf = ds.Tables(0)
         End If
         ' Restores the cursor that the calling button set to a wait cursor.
         Me.Cursor = Cursors.Default
@@ -442,11 +443,12 @@ Public Class frmcreatenotescontent
         request.Method = System.Net.WebRequestMethods.Ftp.GetFileSize
         Try
             Dim response As System.Net.FtpWebResponse = CType(request.GetResponse(), System.Net.FtpWebResponse)
+            response.Close()
         Catch ex As System.Net.WebException
             Dim myresponse As FtpWebResponse = ex.Response
-            ' Only "file unavailable" counts as missing. A successful reply or any other FTP error
-            ' status returns True.
-            If FtpStatusCode.ActionNotTakenFileUnavailable = myresponse.StatusCode Then
+            ' Only "file unavailable" counts as missing. A successful reply, no reply, or any other
+            ' FTP error status returns True.
+            If myresponse IsNot Nothing AndAlso FtpStatusCode.ActionNotTakenFileUnavailable = myresponse.StatusCode Then
                 Return False
             End If
         End Try
