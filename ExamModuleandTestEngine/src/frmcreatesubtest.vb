@@ -84,6 +84,9 @@ Public Class frmcreatesubtest
                 streader = New StreamReader(Stream)
                 postData = streader.ReadToEnd()
                 strexams = postData
+                streader.Close()
+                Stream.Close()
+                WebResponse_Renamed.Close()
                 If postData = "1" Then
                     MsgBox("Error in fetching Email-id", MsgBoxStyle.Information, "Create test module")
                     Exit Sub
@@ -91,14 +94,13 @@ Public Class frmcreatesubtest
                     MsgBox("No exams associated with this account", MsgBoxStyle.Information, "Create test module")
                     Exit Sub
                 End If
-                streader.Close()
-                Stream.Close()
-                WebResponse_Renamed.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As Exception
+            strexams = ""
+            MsgBox(ex.Message, MsgBoxStyle.Information, "Create test module")
         End Try
         procto_populate_exams_incombo()
     End Sub
@@ -263,6 +265,7 @@ Public Class frmcreatesubtest
         If strtype = "cr" Then
             If cbotesttype.Text = "Default" Then
                 If cboquesselection.Text = "Random" Then
+                    clear_datagrid()
                     If txtnumofques.Text = "" Then
                         MsgBox("Enter number of questions to be selected randomly", MsgBoxStyle.Information, "Create test module")
                         txtnumofques.Focus()
@@ -358,7 +361,7 @@ Public Class frmcreatesubtest
         Dim introwcnt As Integer
         Dim intqidarr(0) As Integer
         Dim intnumofques As Integer
-        intnumofques = txtnumofques.Text
+        intnumofques = CInt(Val(txtnumofques.Text))
         intrecnum = datagrdcustomize.Rows.Count
 check_again:
         Randomize()
@@ -485,7 +488,7 @@ check_again:
             procto_delete_filefromlocalpath(strtmpfilename)
 
         Catch ex As Exception
-            MsgBox(ex.Message)
+            Throw
         End Try
     End Sub
 
@@ -508,6 +511,7 @@ once_again:
         ftpRequest.Method = System.Net.WebRequestMethods.Ftp.GetFileSize
         Try
             Dim ftpResponse As FtpWebResponse = CType(ftpRequest.GetResponse(), FtpWebResponse)
+            ftpResponse.Close()
             blnstatus = True
         Catch ex As WebException
             Dim ftpResp As FtpWebResponse = ex.Response
@@ -825,6 +829,7 @@ once_again:
                     datagrdcategory.Rows(intloopcnt).Cells(1).Value = strarr(intloopcnt)
                 Next
             ElseIf UBound(strarr) = 0 Then
+                datagrdcategory.Rows.Add()
                 datagrdcategory.Rows(intloopcnt).Cells(0).Value = intloopcnt + 1
                 datagrdcategory.Rows(intloopcnt).Cells(1).Value = strarr(0)
             End If
