@@ -914,7 +914,9 @@ Public Class frmviewques
 
         filepath = Modcon.App_path & "/" & strimgpath
         Using stream As System.IO.Stream = IO.File.OpenRead(filepath)
-            img = System.Drawing.Image.FromStream(stream)
+            Using imgtmp As System.Drawing.Image = System.Drawing.Image.FromStream(stream)
+                img = New System.Drawing.Bitmap(imgtmp)
+            End Using
         End Using
         picques.Image = img
     End Sub

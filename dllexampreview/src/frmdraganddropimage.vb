@@ -114,7 +114,9 @@ Public Class frmdraganddropimage
         ' after it.
         strimgfilpath = gstrpath & strimgpath
         Using fs As Stream = File.OpenRead(strimgfilpath)
-            img = Image.FromStream(fs)
+            Using imgtmp As Image = Image.FromStream(fs)
+                img = New Bitmap(imgtmp)
+            End Using
         End Using
         PicboxQuestion.Image = img
     End Sub

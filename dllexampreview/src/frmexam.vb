@@ -801,7 +801,9 @@ CheckContinue:
         ' File.OpenRead throws when the file does not exist; only the two exhibit fetchers catch
         ' it.
         Using stram As Stream = File.OpenRead(strbalancepath)
-            imgexhibitimage = Image.FromStream(stram)
+            Using imgtmp As Image = Image.FromStream(stram)
+                imgexhibitimage = New Bitmap(imgtmp)
+            End Using
         End Using
         pictestletques.Image = imgexhibitimage
     End Sub
