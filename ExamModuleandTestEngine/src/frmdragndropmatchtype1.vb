@@ -918,7 +918,7 @@ Public Class frmdragndropmatchtype1
         Dim dtrprevques As OleDb.OleDbDataReader
         ' A curqind of 0 means QuestIds was never loaded for this form, since real Index values
         ' start at 1.
-        If curqind = 0 Then
+        If curqind = 0 OrElse questidscount() = 0 Then
             MsgBox("No Records")
             Exit Sub
         End If
@@ -965,7 +965,7 @@ Public Class frmdragndropmatchtype1
     Private Sub butnext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butnext.Click
         Dim cmdnextques As OleDb.OleDbCommand
         Dim dtrnextques As OleDb.OleDbDataReader
-        If curqind = 0 Then
+        If curqind = 0 OrElse questidscount() = 0 Then
             MsgBox("No Records")
             Exit Sub
         End If

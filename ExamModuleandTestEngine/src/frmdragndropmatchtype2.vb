@@ -651,7 +651,7 @@ Public Class frmdragndropmatchtype2
     Private Sub butnext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butnext.Click
         ' curqind stays 0 until an Index is loaded. QuestIds indexes start at 1, so 0 means
         ' nothing to browse.
-        If curqind = 0 Then
+        If curqind = 0 OrElse questidscount() = 0 Then
             MsgBox("No Records")
             Exit Sub
         End If
@@ -688,7 +688,7 @@ Public Class frmdragndropmatchtype2
         rs.Close()
     End Sub
     Private Sub butprevious_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butprevious.Click
-        If curqind = 0 Then
+        If curqind = 0 OrElse questidscount() = 0 Then
             MsgBox("No Records")
             Exit Sub
         End If

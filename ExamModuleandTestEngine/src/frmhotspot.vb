@@ -717,9 +717,9 @@ Public Class frmhotspot
     Private Sub butprev_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butprev.Click
         Dim sqlcmd As OleDb.OleDbCommand
         Dim sqlrdr As OleDb.OleDbDataReader
-        ' curqind is 0 only when QuestIds had no row, or in the "I" and "r" modes, where it is
-        ' never filled.
-        If curqind = 0 Then
+        ' curqind is 0 when QuestIds had no row, or in the "I" and "r" modes, where it is
+        ' never filled. Deleting the last question empties QuestIds but leaves curqind set.
+        If curqind = 0 OrElse questidscount() = 0 Then
             MsgBox("No records")
             Exit Sub
         End If
@@ -758,7 +758,7 @@ Public Class frmhotspot
     Private Sub butnext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butnext.Click
         Dim sqlcmd As OleDb.OleDbCommand
         Dim sqlrdr As OleDb.OleDbDataReader
-        If curqind = 0 Then
+        If curqind = 0 OrElse questidscount() = 0 Then
             MsgBox("No records")
             Exit Sub
         End If

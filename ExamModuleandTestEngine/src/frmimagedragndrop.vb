@@ -854,7 +854,7 @@ Public Class frmimagedragndrop
     Private Sub butnext_Click(sender As Object, e As EventArgs) Handles butnext.Click
         Dim objcmd As OleDbCommand
         Dim reader As OleDbDataReader
-        If curqind = 0 Then
+        If curqind = 0 OrElse questidscount() = 0 Then
             MsgBox("No records")
             Exit Sub
         End If
@@ -889,7 +889,7 @@ Public Class frmimagedragndrop
     Private Sub butprevious_Click(sender As Object, e As EventArgs) Handles butprevious.Click
         Dim objcmd As OleDbCommand
         Dim reader As OleDbDataReader
-        If curqind = 0 Then
+        If curqind = 0 OrElse questidscount() = 0 Then
             MsgBox("No records")
             Exit Sub
         End If

@@ -1403,7 +1403,7 @@ Public Class frmtestlet
             End If
 
             IntPrevQuestionId = curqind
-            If curqind = 0 Then
+            If curqind = 0 OrElse questidscount() = 0 Then
                 MsgBox("No Records")
                 Exit Sub
             End If
