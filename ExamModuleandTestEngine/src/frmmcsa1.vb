@@ -352,7 +352,7 @@ Public Class frmmcsa1
                 Exit Sub
             End If
         Catch ex As Exception
-
+            stradminname = "No Record Found"
         End Try
     End Sub
     Private Sub fetch_authnameforid(ByVal intauthid As Integer)
@@ -393,7 +393,7 @@ Public Class frmmcsa1
                 Exit Sub
             End If
         Catch ex As Exception
-
+            strauthname = "No Record Found"
         End Try
     End Sub
     Private Sub proto_sendqid_toserver(ByVal shcurqid As Short)

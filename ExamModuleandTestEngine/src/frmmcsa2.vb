@@ -417,7 +417,7 @@ Public Class frmmcsa2
             End If
 
         Catch exp As Exception
-
+            stradminname = "No Record Found"
         End Try
 
     End Sub
@@ -460,7 +460,7 @@ Public Class frmmcsa2
             End If
 
         Catch exp As Exception
-
+            strauthname = "No Record Found"
         End Try
 
     End Sub

@@ -483,7 +483,7 @@ Public Class frmpdf1
                 Exit Sub
             End If
         Catch ex As Exception
-
+            stradminname = "No Record Found"
         End Try
 
     End Sub
@@ -519,7 +519,7 @@ Public Class frmpdf1
                 Exit Sub
             End If
         Catch ex As Exception
-
+            strauthname = "No Record Found"
         End Try
 
     End Sub
