@@ -369,14 +369,14 @@ Partial Public Class frmExam
             End If
             pictestletques.Visible = True
             ' The file is fetched before it is loaded from the application folder. Any load or
-            ' layout error is swallowed, so the question text still shows.
+            ' layout error hides the picture box, so the question text still shows.
             proctodownload_examquesfiles(strexhibitpath)
             Try
                 add_imgeto_picbox(strexhibitpath)
                 pictestletques.SizeMode = PictureBoxSizeMode.AutoSize
                 setlocationforexhibit()
             Catch ex As Exception
-
+                pictestletques.Visible = False
             End Try
 
         Else

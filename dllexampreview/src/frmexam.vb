@@ -1370,13 +1370,13 @@ top:
                 butsimulator.Visible = True
             Else
                 pictestletques.Visible = True
-                ' A missing or unreadable image is ignored; the picture box stays visible without
-                ' an image.
+                ' A missing or unreadable image hides the picture box.
                 Try
                     add_imgeto_picbox(strexhibitpath)
                     pictestletques.SizeMode = PictureBoxSizeMode.AutoSize
                     setlocationforexhibit()
                 Catch ex As Exception
+                    pictestletques.Visible = False
                 End Try
             End If
         Else
@@ -1425,6 +1425,7 @@ top:
                     pictestletques.SizeMode = PictureBoxSizeMode.AutoSize
                     setlocationforexhibitfor_fillinblanktypeques()
                 Catch ex As Exception
+                    pictestletques.Visible = False
                 End Try
             End If
         Else
