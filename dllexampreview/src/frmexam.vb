@@ -1923,9 +1923,10 @@ top:
         Dim mastertxt As String = strline
         mastertxt = mastertxt.Replace(vbCr, "")
         mastertxt = mastertxt.Replace(vbLf, "")
+        ' Each marker is set apart as its own word, so text around it becomes separate words.
+        mastertxt = mastertxt.Replace("********", " ******** ")
         ' The two trailing spaces make Split return at least three parts, so UBound > 0 holds even
-        ' for an empty line or a single word. Example: "Name ********" splits into "Name",
-        ' "********", "", "".
+        ' for an empty line or a single word. Example: "Name" splits into "Name", "", "".
         mastertxt = mastertxt & Space(2)
         Dim arrayStrings() As String
         arrayStrings = Split(mastertxt, " ")
