@@ -1896,7 +1896,7 @@ regetloc:
                     For Each foundmatch As Match In Regex.Matches(imagetext, strcont, RegexOptions.IgnoreCase)
                         If foundmatch.Index > 0 Then
 
-                            strstrmain = imagetext
+                            strstrmain = imagetext.Substring(foundmatch.Index)
                             strstrmain = Trim(strstrmain)
                             indmain = InStr(strstrmain, "SRC", CompareMethod.Text)
                             If indmain > 0 Then
