@@ -291,27 +291,30 @@ Public Class frmcalculatescore
         Try
 
 
-            Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
+            Using response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
 
-            Dim streamToRead As Stream = response.GetResponseStream()
+                Using streamToRead As Stream = response.GetResponseStream()
 
-            Dim buffer As Byte() = New Byte(20000000) {}
-            Dim bytesSize As Integer = buffer.Length
-            Dim totalData As Integer = 0
-            Do While bytesSize > 0
-                Dim numBytesRead As Integer = streamToRead.Read(buffer, totalData, bytesSize)
-                If numBytesRead = 0 Then
-                    Exit Do
-                End If
-                totalData += numBytesRead
-                bytesSize -= numBytesRead
-            Loop
+                    Dim buffer As Byte() = New Byte(20000000) {}
+                    Dim bytesSize As Integer = buffer.Length
+                    Dim totalData As Integer = 0
+                    Do While bytesSize > 0
+                        Dim numBytesRead As Integer = streamToRead.Read(buffer, totalData, bytesSize)
+                        If numBytesRead = 0 Then
+                            Exit Do
+                        End If
+                        totalData += numBytesRead
+                        bytesSize -= numBytesRead
+                    Loop
 
-            'Once file has been downloaded, write the file
-            Dim output As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
-            output.Write(buffer, 0, totalData)
-            streamToRead.Close()
-            output.Close()
+                    'Once file has been downloaded, write the file
+                    Using output As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+                        output.Write(buffer, 0, totalData)
+                        streamToRead.Close()
+                        output.Close()
+                    End Using
+                End Using
+            End Using
         Catch ex As Exception
         End Try
 
