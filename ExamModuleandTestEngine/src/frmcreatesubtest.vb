@@ -136,19 +136,21 @@ Public Class frmcreatesubtest
                 streader = New StreamReader(Stream)
                 postData = streader.ReadToEnd()
                 strexams = postData
+                streader.Close()
+                Stream.Close()
+                WebResponse_Renamed.Close()
                 If postData = "1" Then
                     MsgBox("No records found", MsgBoxStyle.Information, "Create test module")
                     Exit Sub
                 ElseIf postData = "2" Then
                 End If
-                streader.Close()
-                Stream.Close()
-                WebResponse_Renamed.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As Exception
+            strexams = ""
+            MsgBox(ex.Message, MsgBoxStyle.Information, "Create test module")
         End Try
         procto_populate_exams_incombo()
     End Sub
@@ -802,12 +804,12 @@ once_again:
                 Stream = WebResponse_Renamed.GetResponseStream
                 Dim streader As StreamReader = New StreamReader(Stream)
                 postData = streader.ReadToEnd()
-                If postData = "1" Then
-                    Exit Sub
-                End If
                 streader.Close()
                 Stream.Close()
                 WebResponse_Renamed.Close()
+                If postData = "1" Then
+                    Exit Sub
+                End If
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
