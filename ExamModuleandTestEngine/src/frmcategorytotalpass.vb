@@ -57,6 +57,7 @@ Public Class frmcategorytotalpass
                 newStream1.Close()
 
                 Dim hres As HttpWebResponse = hreq.GetResponse()
+                Using hres
 
                 Dim serstream As IO.Stream = hres.GetResponseStream()
                 Dim serreader As New StreamReader(serstream)
@@ -72,6 +73,7 @@ Public Class frmcategorytotalpass
                 serreader.Close()
                 serstream.Close()
                 hres.Close()
+                End Using
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
