@@ -70,6 +70,9 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 If tmpstr = "0" Then
                     tmpsubjectcount = 0
                     functoretlevel1 = tmpsubjectcount
@@ -77,9 +80,6 @@ Public Class frmaddeditsubject
                 End If
 
                 strsubjectnames = tmpstr
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Function
@@ -510,6 +510,9 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 strsubjectnames = tmpstr
                 If tmpstr = "0" Then
                     tmpsubjectcount = 0
@@ -517,9 +520,6 @@ Public Class frmaddeditsubject
                     Exit Function
                 End If
                 strsubjectnames = tmpstr
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Function
@@ -673,6 +673,9 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 If tmpstr = "0" Then
                     MsgBox("Could not insert", MsgBoxStyle.OkOnly)
                     Exit Sub
@@ -693,9 +696,6 @@ Public Class frmaddeditsubject
                     MsgBox("Level2 Name already exist", MsgBoxStyle.Information, "add content level2")
                     Exit Sub
                 End If
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -773,6 +773,9 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 strsubjectnames = tmpstr
                 If tmpstr = "0" Then
                     tmpsubjectcount = 0
@@ -780,9 +783,6 @@ Public Class frmaddeditsubject
                     Exit Function
                 End If
                 strsubjectnames = tmpstr
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Function
@@ -835,6 +835,9 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 If tmpstr = "0" Then
                     MsgBox("Could not insert", MsgBoxStyle.OkOnly)
                     Exit Sub
@@ -855,9 +858,6 @@ Public Class frmaddeditsubject
                     MsgBox("Level2 Name already exist", MsgBoxStyle.Information, "Level2")
                     Exit Sub
                 End If
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -927,13 +927,13 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 If tmpstr = "0" Then
                     Exit Function
                 End If
                 fetchtopicidforsubtopic = tmpstr
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Function
@@ -987,15 +987,15 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 strsubjectnames = tmpstr
                 If tmpstr = "0" Then 'no subjects in the subject table
                     Call clear_topicdetailscombo(strcbotopicname)
                     Exit Sub
                 End If
                 strsubjectnames = tmpstr
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -1115,15 +1115,15 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 strsubjectnames = tmpstr
                 If tmpstr = "0" Then 'no subjects in the subject table
                     Call clear_subtopiccombo(strcbotopicname)
                     Exit Sub
                 End If
                 strsubjectnames = tmpstr
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -1528,6 +1528,9 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 If tmpstr = "1" Then
                     MsgBox("Could not delete L3 values", MsgBoxStyle.Information, "delete Topic")
                     Exit Sub
@@ -1540,9 +1543,6 @@ Public Class frmaddeditsubject
                     cboedittopic1.Text = "[SELECT]"
                     Exit Sub
                 End If
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -1648,6 +1648,9 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 If tmpstr = "1" Then
                     MsgBox("Level name not found", MsgBoxStyle.Information, "edit sub Topic")
                     Exit Sub
@@ -1665,9 +1668,6 @@ Public Class frmaddeditsubject
                     MsgBox("New name already present", MsgBoxStyle.Information, "edit sub Topic")
                     Exit Sub
                 End If
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -1739,6 +1739,9 @@ Public Class frmaddeditsubject
                 Dim readStream As New StreamReader(requestStream)
                 Dim tmpstr As String
                 tmpstr = readStream.ReadToEnd
+                readStream.Close()
+                requestStream.Close()
+                response.Close()
                 If tmpstr = "1" Then
                     MsgBox("Could not delete", MsgBoxStyle.Information, "delete sub Topic")
                     Exit Sub
@@ -1748,9 +1751,6 @@ Public Class frmaddeditsubject
                     cboeditsubtopic.Text = "[SELECT]"
                     Exit Sub
                 End If
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
