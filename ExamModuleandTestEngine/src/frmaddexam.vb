@@ -273,6 +273,7 @@ Public Class frmaddexam
             con.Open()
         Catch ex As Exception
             MsgBox("Connection failed")
+            Exit Sub
         End Try
         cmd = New OleDbCommand("select * from group_details", con)
         reader = cmd.ExecuteReader()
@@ -387,6 +388,7 @@ Public Class frmaddexam
                 con.Open()
             Catch ex As Exception
                 MsgBox("Connection failed")
+                Exit Sub
             End Try
             cmd = New OleDbCommand("select * from Cand_Details", con)
             reader = cmd.ExecuteReader()
@@ -747,6 +749,7 @@ Public Class frmaddexam
             con.Open()
         Catch ex As Exception
             MsgBox("Connection failed")
+            Exit Sub
         End Try
         cmd = New OleDbCommand("select * from Cand_Details", con)
         reader = cmd.ExecuteReader()
@@ -779,6 +782,7 @@ Public Class frmaddexam
             con.Open()
         Catch ex As Exception
             MsgBox("Connection failed")
+            Exit Sub
         End Try
         cmd = New OleDbCommand("select * from group_details", con)
         reader = cmd.ExecuteReader()
@@ -813,6 +817,7 @@ Public Class frmaddexam
                 con.Open()
             Catch ex As Exception
                 MsgBox("Connection failed")
+                Exit Sub
             End Try
             cmd = New OleDbCommand("select * from Cand_Details", con)
             reader = cmd.ExecuteReader()

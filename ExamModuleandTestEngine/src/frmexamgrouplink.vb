@@ -177,6 +177,7 @@ Public Class frmexamgrouplink
 
         Catch ex As Exception
             MsgBox("Connection failed")
+            Exit Sub
         End Try
 
         selcomm1 = New OleDbCommand("SELECT * from Cand_Details order by candid", dbcon1)
@@ -380,6 +381,7 @@ Public Class frmexamgrouplink
 
         Catch ex As Exception
             MsgBox("Connection failed")
+            Exit Sub
         End Try
 
         selcomm1 = New OleDbCommand("SELECT * from group_details order by groupid", dbcon1)
@@ -556,6 +558,7 @@ exitloop:
 
         Catch ex As Exception
             MsgBox("Connection failed")
+            Return int_arrcandid
         End Try
 
         thisselcComm = New OleDbCommand("SELECT * from Tbl_Examgrouplink where typeid='" & strtyp & "' and groupname=?", dbcon)
