@@ -33,7 +33,7 @@ Public Class frmpassword
     ' The import of frmaddexam.procto_importexam: the .auth (a zip) is extracted to App_path\<its name>, replacing an
     ' exam of that name if the author agrees. False when nothing was imported.
     Friend Function procto_importexam() As Boolean
-        Dim zstrfilename As String = strfilename.Replace(".auth", ".zip")
+        Dim zstrfilename As String = Path.ChangeExtension(strfilename, ".zip")
         Dim extractPath As String = App_path() & "\" & Split(Path.GetFileName(strfilename), ".")(0)
         File.Move(strfilename, zstrfilename)
         If Directory.Exists(extractPath) Then
