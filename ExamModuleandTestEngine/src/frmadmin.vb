@@ -192,9 +192,9 @@ Public Class frmadmin
         gstrmode = strmode
 
         If strmode = "1" Then
-            ' Nothing comes back when offline or when the request fails, since those errors are
-            ' swallowed.
+            ' Nothing comes back when offline or when the request fails; the form then stays open.
             gstrcandid = fetch_candidateid_from_server()
+            If gstrcandid Is Nothing Then Return
 
             Dim stradmindetails As String
             stradmindetails = fetch_adminid(stremailid, strorderid)
@@ -230,8 +230,8 @@ Public Class frmadmin
     End Sub
 
     ''' <summary>
-    ''' Returns the raw reply body, untrimmed. Offline or on any exception it returns Nothing, with
-    ''' no message.
+    ''' Returns the raw reply body, untrimmed. Offline it returns Nothing with no message; on any
+    ''' exception it shows the message and returns Nothing.
     ''' </summary>
     Private Function fetch_candidateid_from_server() As String
         Dim strres As String
@@ -284,7 +284,7 @@ Public Class frmadmin
             End If
 
         Catch ex As System.Exception
-
+            MsgBox(ex.Message)
         End Try
     End Function
 
@@ -331,8 +331,7 @@ Public Class frmadmin
     End Sub
 
     ''' <summary>
-    ''' Same request and return rules as fetch_candidateid_from_server, with op 6, except that an
-    ''' exception is shown in a message box.
+    ''' Same request and return rules as fetch_candidateid_from_server, with op 6.
     ''' </summary>
     Private Function fetch_authid_from_server() As String
         Dim strres As String
