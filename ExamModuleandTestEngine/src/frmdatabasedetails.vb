@@ -335,7 +335,7 @@ Public Class frmdatabasedetails
                 ReDim Preserve strarray(UBound(strarray, 1) + 1)
             End While
             srfile.Close()
-            If UBound(strarray, 1) > 0 Then
+            If UBound(strarray, 1) > 3 Then
                 strdbnames = strarray(3)
                 domainname = strarray(4)
                 domainname = functo_display_domainname()
@@ -499,7 +499,7 @@ Public Class frmdatabasedetails
                 ReDim Preserve strarray(UBound(strarray, 1) + 1)
             End While
             srfile.Close()
-            If UBound(strarray, 1) > 0 Then
+            If UBound(strarray, 1) > 3 Then
                 strserverurl = strarray(4)
             End If
         Else
@@ -728,7 +728,7 @@ Public Class frmdatabasedetails
                 ReDim Preserve strarray(UBound(strarray, 1) + 1)
             End While
             srfile.Close()
-            If UBound(strarray, 1) > 0 Then
+            If UBound(strarray, 1) > 1 Then
                 strfld = strarray(1)
                 strfpwd = strarray(2)
             End If
