@@ -96,7 +96,9 @@ Public Class frmadminemailids
         objsubject = fetch_subjectdetails()
         ' A failure here keeps the dialog open, so another account can be picked. The other
         ' operations dispose or close the dialog on failure.
-        If objsubject = False Then
+        If objsubject Is Nothing Then
+            gblnpreview = False
+        ElseIf objsubject = False Then
             MsgBox("No notes associated with this account", MsgBoxStyle.Information, "admin email-id")
             gblnpreview = False
             Me.Cursor = Cursors.Default
@@ -481,6 +483,7 @@ Public Class frmadminemailids
                 Exit Try
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, "admin email-id")
         End Try
         Return blncandexists
     End Function
@@ -605,7 +608,7 @@ Public Class frmadminemailids
                 Exit Try
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Information, "admin email-id")
         End Try
     End Function
 End Class
