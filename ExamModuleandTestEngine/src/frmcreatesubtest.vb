@@ -517,7 +517,8 @@ once_again:
             blnstatus = True
         Catch ex As WebException
             Dim ftpResp As FtpWebResponse = ex.Response
-            If FtpStatusCode.ActionNotTakenFileUnavailable = ftpResp.StatusCode Then
+            If ftpResp IsNot Nothing Then ftpResp.Close()
+            If ftpResp Is Nothing OrElse FtpStatusCode.ActionNotTakenFileUnavailable = ftpResp.StatusCode Then
                 blnstatus = False
             ElseIf FtpStatusCode.NotLoggedIn = ftpResp.StatusCode Then
                 If intcnt < 3 And gblnftplogincancel = False Then

@@ -106,11 +106,13 @@ Public Class frmeditdeletecontmodule
         request.Method = WebRequestMethods.Ftp.GetFileSize
         Try
             Dim respons As FtpWebResponse = CType(request.GetResponse(), FtpWebResponse)
+            respons.Close()
         Catch ex As WebException
             Dim ftpResponse As FtpWebResponse = DirectCast(ex.Response, FtpWebResponse)
-            ' Only the FTP file-unavailable reply counts as absent; a successful size reply or any
-            ' other FTP error returns True.
-            If FtpStatusCode.ActionNotTakenFileUnavailable = ftpResponse.StatusCode Then
+            If ftpResponse IsNot Nothing Then ftpResponse.Close()
+            ' Only the FTP file-unavailable reply, or no reply at all, counts as absent; a successful
+            ' size reply or any other FTP error returns True.
+            If ftpResponse Is Nothing OrElse FtpStatusCode.ActionNotTakenFileUnavailable = ftpResponse.StatusCode Then
                 Return False
             End If
         End Try

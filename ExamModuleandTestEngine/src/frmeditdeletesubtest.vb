@@ -480,9 +480,11 @@ Public Class frmeditdeletesubtest
         ftpRequest.Method = WebRequestMethods.Ftp.GetFileSize
         Try
             Dim resp As FtpWebResponse = CType(ftpRequest.GetResponse(), FtpWebResponse)
+            resp.Close()
         Catch ex As WebException
             Dim theResponse As FtpWebResponse = CType(ex.Response, FtpWebResponse)
-            If FtpStatusCode.ActionNotTakenFileUnavailable = theResponse.StatusCode Then
+            If theResponse IsNot Nothing Then theResponse.Close()
+            If theResponse Is Nothing OrElse FtpStatusCode.ActionNotTakenFileUnavailable = theResponse.StatusCode Then
                 Return False
             End If
         End Try

@@ -398,11 +398,13 @@ repeate:
         request.Method = WebRequestMethods.Ftp.GetFileSize
         Try
             Dim resp As FtpWebResponse = DirectCast(request.GetResponse(), FtpWebResponse)
+            resp.Close()
             blnresp = True
         Catch ex As WebException
             Dim response As FtpWebResponse = DirectCast(ex.Response, FtpWebResponse)
+            If response IsNot Nothing Then response.Close()
 
-            If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
+            If response Is Nothing OrElse FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
                 blnresp = False
             ElseIf FtpStatusCode.NotLoggedIn = response.StatusCode Then
                 ' Attempts 0, 1 and 2 may retry, so there are at most three login dialogs and four

@@ -996,9 +996,11 @@ Public Class frmppecorrection
         request.Method = System.Net.WebRequestMethods.Ftp.GetFileSize
         Try
             Dim response As System.Net.FtpWebResponse = request.GetResponse()
+            response.Close()
         Catch ex As System.Net.WebException
             Dim response As System.Net.FtpWebResponse = ex.Response
-            If System.Net.FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
+            If response IsNot Nothing Then response.Close()
+            If response Is Nothing OrElse System.Net.FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
                 Return False
             End If
         End Try

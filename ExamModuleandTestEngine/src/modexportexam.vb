@@ -1468,10 +1468,12 @@ Module modexportexam
 
         Try
             Dim response As FtpWebResponse = DirectCast(request.GetResponse(), FtpWebResponse)
+            response.Close()
             Return True
         Catch webEx As WebException
             Dim response As FtpWebResponse = DirectCast(webEx.Response, FtpWebResponse)
-            If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
+            If response IsNot Nothing Then response.Close()
+            If response Is Nothing OrElse FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
                 Return False
             End If
         End Try
