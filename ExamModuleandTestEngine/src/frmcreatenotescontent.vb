@@ -411,8 +411,8 @@ Public Class frmcreatenotescontent
         Try
             Dim httpResp As HttpWebResponse = CType(httpReq.GetResponse(), HttpWebResponse)
             Dim rs As System.IO.Stream = httpResp.GetResponseStream()
-            ' The bound 5000000 gives 5,000,001 bytes. At most that many are written to disk, and
-            ' the loop stops early when the stream ends.
+            ' The buffer starts at 5,000,001 bytes and doubles whenever it fills, so the whole
+            ' stream is written to disk.
             Dim buf As Byte() = New Byte(5000000) {}
             Dim len As Integer = buf.Length
             Dim totBytes As Integer = 0
@@ -424,6 +424,10 @@ Public Class frmcreatenotescontent
                 If (bytesRead = 0) Then Exit While
                 totBytes += bytesRead
                 len -= bytesRead
+                If len = 0 Then
+                    ReDim Preserve buf(buf.Length * 2 - 1)
+                    len = buf.Length - totBytes
+                End If
             End While
             Dim fs As System.IO.FileStream = New System.IO.FileStream(newFile, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write)
             fs.Write(buf, 0, totBytes)

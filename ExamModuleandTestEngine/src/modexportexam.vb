@@ -1622,6 +1622,10 @@ Module modexportexam
                 End If
                 bytesIn += rd
                 promptLength -= rd
+                If promptLength = 0 Then
+                    ReDim Preserve bytes(bytes.Length * 2 - 1)
+                    promptLength = bytes.Length - bytesIn
+                End If
             End While
 
 
