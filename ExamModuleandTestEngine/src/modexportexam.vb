@@ -3131,8 +3131,8 @@ Module modexportexam
             Dim response As FtpWebResponse
             response = DirectCast(ex.Response, FtpWebResponse)
 
-            If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
-                'Does not exist
+            If response Is Nothing OrElse FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
+                'Does not exist, or no reply from the server
             ElseIf response.StatusCode = FtpStatusCode.NotLoggedIn Then
                 If brndcntr < 3 And gblnftplogincancel <> True Then
                     MessageBox.Show(ex.Message)
