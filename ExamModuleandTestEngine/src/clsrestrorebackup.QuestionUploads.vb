@@ -171,14 +171,14 @@ Partial Public Class clsrestrorebackup
                 Dim httpreq As HttpWebRequest = DirectCast(WebRequest.Create(externalUri), HttpWebRequest)
                 Dim postData As String = ""
                 postData = "&op=" & stroperation & "&candidateid=" & gstrcandid
-                postData += "&examname=" & strexname & "&qname=" & strqus & "&difflevel=" & strdifflvl
-                postData += "&qtype=" & strqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade
-                postData += "&catid=" & strcategory & "&expln=" & strexpln & "&ans1=" & strans1
-                postData += "&ans2=" & strans2 & "&ans3=" & strans3 & "&ans4=" & strans4
-                postData += "&ans5=" & strans5 & "&ans6=" & strans6 & "&c1=" & strcor1
+                postData += "&examname=" & WebUtility.UrlEncode(strexname) & "&qname=" & WebUtility.UrlEncode(strqus) & "&difflevel=" & WebUtility.UrlEncode(strdifflvl)
+                postData += "&qtype=" & strqtype & "&exhibit=" & WebUtility.UrlEncode(strexhibitpath) & "&grade=" & strgrade
+                postData += "&catid=" & WebUtility.UrlEncode(strcategory) & "&expln=" & WebUtility.UrlEncode(strexpln) & "&ans1=" & WebUtility.UrlEncode(strans1)
+                postData += "&ans2=" & WebUtility.UrlEncode(strans2) & "&ans3=" & WebUtility.UrlEncode(strans3) & "&ans4=" & WebUtility.UrlEncode(strans4)
+                postData += "&ans5=" & WebUtility.UrlEncode(strans5) & "&ans6=" & WebUtility.UrlEncode(strans6) & "&c1=" & strcor1
                 postData += "&c2=" & strcor2 & "&c3=" & strcor3 & "&c4=" & strcor4
                 postData += "&c5=" & strcor5 & "&c6=" & strcor6 & "&as=" & gstrmode
-                postData += "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype
+                postData += "&subcatid=" & WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strsubqtype
 
                 Dim postBuffer As Byte() = Encoding.UTF8.GetBytes(postData)
                 httpreq.Method = "POST"
@@ -190,6 +190,9 @@ Partial Public Class clsrestrorebackup
                 stmWriter = objresp.GetResponseStream()
                 strmreader = New StreamReader(stmWriter)
                 Dim tmpstrmstr As String = strmreader.ReadToEnd
+                strmreader.Close()
+                stmWriter.Close()
+                objresp.Close()
                 If tmpstrmstr = "1" Then
                     Exit Sub
                 ElseIf tmpstrmstr = "2" Then
