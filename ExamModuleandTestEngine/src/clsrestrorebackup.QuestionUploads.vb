@@ -12,7 +12,7 @@ Partial Public Class clsrestrorebackup
             If strexpln <> "NA" Then
                 Dim strext As String = ""
                 strext = Path.GetExtension(strexpln)
-                If strext <> ".pdf" Then
+                If Not strext.Equals(".pdf", StringComparison.OrdinalIgnoreCase) Then
                     strexpln = ""
                     Return strexpln
                 End If
@@ -279,7 +279,7 @@ Partial Public Class clsrestrorebackup
                         If mymatch.Index > 0 Then
 
 
-                            Dim tmpstr As String = tmpstrs
+                            Dim tmpstr As String = tmpstrs.Substring(mymatch.Index)
 
                             tmpstr = Trim(tmpstr)
                             inttmpstart = InStr(tmpstr, "SRC", CompareMethod.Text)
