@@ -409,7 +409,7 @@ Partial Public Class clsrestrorebackup
                 request = WebRequest.Create(myurl)
 
                 Dim parsedContent As String = ""
-                parsedContent = "&op=" & op & "&candidateid=" & gstrcandid & "&examname=" & strexname & "&category=" & strmaincatname & "&as=" & gstrmode & "&subcategory=" & strsubcategoryname & "&subcategorymin=" & intmaxscore & "&subcategorypass=" & intpassscore & "&subcategorymust=" & intmustpass
+                parsedContent = "&op=" & op & "&candidateid=" & gstrcandid & "&examname=" & WebUtility.UrlEncode(strexname) & "&category=" & WebUtility.UrlEncode(strmaincatname) & "&as=" & gstrmode & "&subcategory=" & WebUtility.UrlEncode(strsubcategoryname) & "&subcategorymin=" & intmaxscore & "&subcategorypass=" & intpassscore & "&subcategorymust=" & intmustpass
 
                 Dim bytes As Byte() = Encoding.UTF8.GetBytes(parsedContent)
                 request.Method = "POST"
@@ -473,7 +473,7 @@ Partial Public Class clsrestrorebackup
                 request = WebRequest.Create(myurl)
 
                 Dim parsedContent As String = ""
-                parsedContent = "&op=" & op & "&candidateid=" & gstrcandid & "&examname=" & strexname & "&category=" & strcategoryname & "&as=" & gstrmode & "&categorymin=" & intmaxscore & "&categorypass=" & intpassscore & "&categorymust=" & intmustpass
+                parsedContent = "&op=" & op & "&candidateid=" & gstrcandid & "&examname=" & WebUtility.UrlEncode(strexname) & "&category=" & WebUtility.UrlEncode(strcategoryname) & "&as=" & gstrmode & "&categorymin=" & intmaxscore & "&categorypass=" & intpassscore & "&categorymust=" & intmustpass
 
                 Dim bytes As Byte() = Encoding.UTF8.GetBytes(parsedContent)
                 request.Method = "POST"
