@@ -592,6 +592,8 @@ Partial Public Class clsrestrorebackup
                 Exit Sub
             End If
         Catch ex As Exception
+            strexams = ""
+            MsgBox(ex.Message)
         End Try
     End Sub
 End Class
