@@ -178,7 +178,7 @@ Partial Public Class clsrestrorebackup
                 address = New Uri(Modcon.gserverurl + "/AuthorOpScript.php")
                 request = DirectCast(System.Net.WebRequest.Create(address), System.Net.HttpWebRequest)
                 Dim strbuiltdata As String = ""
-                strbuiltdata = "&op=" + strop + "&candidateid=" + Modcon.gstrcandid + "&groupname=" + strgrpname + "&as=" + Modcon.gstrmode + "&sectionname=" + strsecname + "&subsectionname=" + strsubsec + "&adminid=" + Modcon.gstradminid
+                strbuiltdata = "&op=" + strop + "&candidateid=" + Modcon.gstrcandid + "&groupname=" + WebUtility.UrlEncode(strgrpname) + "&as=" + Modcon.gstrmode + "&sectionname=" + WebUtility.UrlEncode(strsecname) + "&subsectionname=" + WebUtility.UrlEncode(strsubsec) + "&adminid=" + Modcon.gstradminid
 
                 byteData = UTF8Encoding.UTF8.GetBytes(strbuiltdata)
 
