@@ -311,7 +311,7 @@ Partial Public Class clsrestrorebackup
                 putRequest = CType(System.Net.HttpWebRequest.Create(posturi), System.Net.HttpWebRequest)
 
                 putdata = ""
-                putdata = "&op=" & intop & "&candidateid=" & gstrcandid & "&examname=" & strtmpexname & "&examnumber=" & strexnumber & "&authname=" & strtmpauthname
+                putdata = "&op=" & intop & "&candidateid=" & gstrcandid & "&examname=" & Uri.EscapeDataString(strtmpexname) & "&examnumber=" & Uri.EscapeDataString(strexnumber) & "&authname=" & Uri.EscapeDataString(strtmpauthname)
                 Dim PostDataBytes() As Byte = System.Text.Encoding.UTF8.GetBytes(putdata)
                 putRequest.Method = "POST"
                 putRequest.ContentType = "application/x-www-form-urlencoded"
@@ -442,7 +442,7 @@ Partial Public Class clsrestrorebackup
                 putRequest = CType(System.Net.HttpWebRequest.Create(posturi), System.Net.HttpWebRequest)
 
                 putdata = ""
-                putdata = "&op=" & intop & "&candidateid=" & gstrcandid & "&examname=" & strexname & "&categoryid=" & intcatind & "&as=" & gstrmode & "&subcategoryid=" & intsubcatind
+                putdata = "&op=" & intop & "&candidateid=" & gstrcandid & "&examname=" & Uri.EscapeDataString(strexname) & "&categoryid=" & intcatind & "&as=" & gstrmode & "&subcategoryid=" & intsubcatind
                 Dim PostDataBytes() As Byte = System.Text.Encoding.UTF8.GetBytes(putdata)
                 putRequest.Method = "POST"
                 putRequest.ContentType = "application/x-www-form-urlencoded"
