@@ -474,7 +474,7 @@ Partial Public Class clsrestrorebackup
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Function
     ''' <summary>
