@@ -548,7 +548,7 @@ Partial Public Class clsrestrorebackup
         ' and exits. The 10 uploaded questions stay on the server.
         i = totalquestions
         For Each dr As DataRow In dtable.Rows
-            qusid = IIf(IsDBNull(dr("QId")) = True, "NA", dr("QId"))
+            qusid = IIf(IsDBNull(dr("QId")) = True, "0", dr("QId"))
             qusname = IIf(IsDBNull(dr("QName")) = True, "NA", dr("QName"))
             qustype = IIf(IsDBNull(dr("QType")) = True, "NA", dr("QType"))
             ' qusname is validated only after QType has been read, because the validation depends
