@@ -339,7 +339,7 @@ Partial Public Class clsrestrorebackup
                 request = DirectCast(WebRequest.Create(uri2), HttpWebRequest)
 
                 Dim value As String = ""
-                value = "&op=" + fetchqus_op + "&candidateid=" + Modcon.gstrcandid + "&examname=" + strexname + "&as=" + Modcon.gstrmode
+                value = "&op=" + fetchqus_op + "&candidateid=" + Modcon.gstrcandid + "&examname=" + WebUtility.UrlEncode(strexname) + "&as=" + Modcon.gstrmode
 
                 Dim byteData As Byte() = System.Text.Encoding.UTF8.GetBytes(value)
                 request.Method = "POST"
