@@ -148,9 +148,9 @@ Partial Public Class clsrestrorebackup
 
                 Dim postData As String = ""
                 If gstrmode = "1" Then
-                    postData = "&op=" & stroptype & "&as=" & gstrmode & "&adminid=" & gstrcandid & "&Name=" & strlvlname & "&Type=" & strlvltype
+                    postData = "&op=" & stroptype & "&as=" & gstrmode & "&adminid=" & gstrcandid & "&Name=" & WebUtility.UrlEncode(strlvlname) & "&Type=" & strlvltype
                 ElseIf gstrmode = "2" Then
-                    postData = "&op=" & stroptype & "&as=" & gstrmode & "&adminid=" & gstradminid & "&authorid=" & gstrcandid & "&Name=" & strlvlname & "&Type=" & strlvltype
+                    postData = "&op=" & stroptype & "&as=" & gstrmode & "&adminid=" & gstradminid & "&authorid=" & gstrcandid & "&Name=" & WebUtility.UrlEncode(strlvlname) & "&Type=" & strlvltype
                 End If
                 ' Convert the string into an array of bytes.
                 Dim byteArray As Byte() = UTF8.GetBytes(postData)
@@ -212,9 +212,9 @@ Partial Public Class clsrestrorebackup
 
                 Dim postData As String = ""
                 If gstrmode = "1" Then
-                    postData = "&op=" & stroptype & "&adminid=" & gstrcandid & "&as=" & gstrmode & "&Name=" & strlvlname & "&Type=" & strlvltype & "&L1=" & strl1id
+                    postData = "&op=" & stroptype & "&adminid=" & gstrcandid & "&as=" & gstrmode & "&Name=" & WebUtility.UrlEncode(strlvlname) & "&Type=" & strlvltype & "&L1=" & strl1id
                 ElseIf gstrmode = "2" Then
-                    postData = "&op=" & stroptype & "&adminid=" & gstradminid & "&authorid=" & gstrcandid & "&as=" & gstrmode & "&Name=" & strlvlname & "&Type=" & strlvltype & "&L1=" & strl1id
+                    postData = "&op=" & stroptype & "&adminid=" & gstradminid & "&authorid=" & gstrcandid & "&as=" & gstrmode & "&Name=" & WebUtility.UrlEncode(strlvlname) & "&Type=" & strlvltype & "&L1=" & strl1id
                 End If
                 ' Convert the string into an array of bytes.
                 Dim byteArray As Byte() = UTF8.GetBytes(postData)
@@ -277,9 +277,9 @@ Partial Public Class clsrestrorebackup
 
                 Dim postData As String = ""
                 If gstrmode = "1" Then
-                    postData = "&op=" & stroptype & "&adminid=" & gstrcandid & "&as=" & gstrmode & "&Name=" & strlvlname & "&Type=" & strlvltype & "&L1=" & strl1id & "&L2=" & strl2id
+                    postData = "&op=" & stroptype & "&adminid=" & gstrcandid & "&as=" & gstrmode & "&Name=" & WebUtility.UrlEncode(strlvlname) & "&Type=" & strlvltype & "&L1=" & strl1id & "&L2=" & strl2id
                 ElseIf gstrmode = "2" Then
-                    postData = "&op=" & stroptype & "&adminid=" & gstradminid & "&authorid=" & gstrcandid & "&as=" & gstrmode & "&Name=" & strlvlname & "&Type=" & strlvltype & "&L1=" & strl1id & "&L2=" & strl2id
+                    postData = "&op=" & stroptype & "&adminid=" & gstradminid & "&authorid=" & gstrcandid & "&as=" & gstrmode & "&Name=" & WebUtility.UrlEncode(strlvlname) & "&Type=" & strlvltype & "&L1=" & strl1id & "&L2=" & strl2id
                 End If
                 ' Convert the string into an array of bytes.
                 Dim byteArray As Byte() = UTF8.GetBytes(postData)
@@ -386,9 +386,9 @@ Partial Public Class clsrestrorebackup
 
                 Dim postData As String = ""
                 If gstrmode = "1" Then
-                    postData = "&op=" & stroptype & "&adminid=" & gstrcandid & "&as=" & gstrmode & "&Notes=" & strnotes & "&Type=" & strnotestype & "&L1Id=" & strl1id & "&L2Id=" & strl2id & "&L3Id=" & strl3id & "&Title=" & strtitle
+                    postData = "&op=" & stroptype & "&adminid=" & gstrcandid & "&as=" & gstrmode & "&Notes=" & WebUtility.UrlEncode(strnotes) & "&Type=" & strnotestype & "&L1Id=" & strl1id & "&L2Id=" & strl2id & "&L3Id=" & strl3id & "&Title=" & WebUtility.UrlEncode(strtitle)
                 ElseIf gstrmode = "2" Then
-                    postData = "&op=" & stroptype & "&adminid=" & gstradminid & "&authorid=" & gstrcandid & "&as=" & gstrmode & "&Notes=" & strnotes & "&Type=" & strnotestype & "&L1Id=" & strl1id & "&L2Id=" & strl2id & "&L3Id=" & strl3id & "&Title=" & strtitle
+                    postData = "&op=" & stroptype & "&adminid=" & gstradminid & "&authorid=" & gstrcandid & "&as=" & gstrmode & "&Notes=" & WebUtility.UrlEncode(strnotes) & "&Type=" & strnotestype & "&L1Id=" & strl1id & "&L2Id=" & strl2id & "&L3Id=" & strl3id & "&Title=" & WebUtility.UrlEncode(strtitle)
                 End If
                 ' Convert the string into an array of bytes.
                 Dim byteArray As Byte() = UTF8.GetBytes(postData)
