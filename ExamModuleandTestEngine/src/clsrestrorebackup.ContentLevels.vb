@@ -623,6 +623,10 @@ Partial Public Class clsrestrorebackup
                 responseStream = response.GetResponseStream()
                 Dim objreader As StreamReader = New StreamReader(responseStream)
                 Dim res As String = objreader.ReadToEnd
+                ' Close the Readers.
+                objreader.Close()
+                responseStream.Close()
+                response.Close()
 
                 If res = "1" Then
                     Exit Sub
@@ -636,10 +640,6 @@ Partial Public Class clsrestrorebackup
                     Exit Sub
                 End If
 
-                ' Close the Readers.
-                objreader.Close()
-                responseStream.Close()
-                response.Close()
             Else
 
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
