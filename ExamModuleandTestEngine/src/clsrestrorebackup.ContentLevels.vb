@@ -601,7 +601,7 @@ Partial Public Class clsrestrorebackup
                 Dim myWebRequest As HttpWebRequest = WebRequest.Create(uri)
 
                 Dim postData As String = ""
-                postData = "&op=" & stroptype & "&candidateid=" & gstrcandid & "&authfirstname=" & strauthfname & "&authlastname=" & strauthlname & "&authemailid=" & strauthemailid & "&authpasswd=" & strauthpasswd & "&dlink=" & gserverurl & "&type=" & strtype & "&active=" & stractive & "&examiner=" & strexaminer
+                postData = "&op=" & stroptype & "&candidateid=" & gstrcandid & "&authfirstname=" & WebUtility.UrlEncode(strauthfname) & "&authlastname=" & WebUtility.UrlEncode(strauthlname) & "&authemailid=" & WebUtility.UrlEncode(strauthemailid) & "&authpasswd=" & WebUtility.UrlEncode(strauthpasswd) & "&dlink=" & gserverurl & "&type=" & strtype & "&active=" & stractive & "&examiner=" & strexaminer
 
                 ' Convert the string into an array of bytes.
                 Dim byteArray As Byte() = UTF8.GetBytes(postData)
