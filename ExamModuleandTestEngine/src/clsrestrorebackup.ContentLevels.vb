@@ -539,7 +539,7 @@ Partial Public Class clsrestrorebackup
 
                     For Each sMatch As Match In Regex.Matches(strantihtmlstring, strtagname, RegexOptions.IgnoreCase)
                         If sMatch.Index > 0 Then
-                            srcpos = InStr(strantihtmlstring, "SRC", CompareMethod.Text)
+                            srcpos = InStr(sMatch.Index + 1, strantihtmlstring, "SRC", CompareMethod.Text)
 
                             If srcpos > 0 Then
 
