@@ -502,7 +502,7 @@ Partial Public Class clsrestrorebackup
                 requestDB = WebRequest.Create(uridb)
                 Dim requestDB_parameters As String = ""
 
-                requestDB_parameters = "&op=" & strop & "&uemail=" & strauthemaild
+                requestDB_parameters = "&op=" & strop & "&uemail=" & Uri.EscapeDataString(strauthemaild)
 
                 ' Encode the parameters as form data:
                 Dim formDataDB() As Byte
