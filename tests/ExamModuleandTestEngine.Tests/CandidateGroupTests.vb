@@ -196,9 +196,17 @@ Public Class CandidateGroupTests
         ' The password comes back decrypted from the server.
         Assert.Equal("candsecret", frmedit.txtpassword.Text)
         frmedit.txtcandname.Text = "Test Renamed"
+        frmedit.txtpassword.Text = "new&secret"
         frmedit.butok.PerformClick()
         frmlist = OpenForm(Of frmeditdeletecandetails)()
         Assert.Equal("Test Renamed", frmlist.dgeditreuseract.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(2).Value) = stremail).Cells(1).Value)
+        ' Opened again, it shows the new password as the server keeps it.
+        SelectRow(frmlist.dgeditreuseract, 2, stremail)
+        frmlist.butedit.PerformClick()
+        frmedit = OpenForm(Of frmcandidatedetails)()
+        Assert.Equal("new&secret", frmedit.txtpassword.Text)
+        frmedit.butcancel.PerformClick()
+        frmlist = OpenForm(Of frmeditdeletecandetails)()
 
         ' A class that has candidates is not deleted.
         Dim frmgroups As New frmeditdeletegroupdetails

@@ -62,6 +62,12 @@ Public Class LocalBankTests
         End Using
         Assert.Equal({"1|FB1|Paris is in  ********."}, Rows("select QId,QType,QName from Questions"))
         Assert.Equal({"1|France|1"}, Rows("select AnsSrNo,Answer,QID from FillNBlankType1 where AnsCtlVisible=1"))
+        ' Opened again to edit, the question shows its blanks as they were typed.
+        Modcon.gstrevent = "e"
+        Using frm As New Frmfillinblanktypeques
+            frm.Show()
+            Assert.Equal("Paris is in **.", frm.rtxtquest.Text)
+        End Using
     End Sub
 
     <Fact>

@@ -95,7 +95,8 @@ Public Class Mode2JobTests
     End Function
 
     ' The hub's Backup (the server zips the author's exams, the program fetches the zip by FTP), then Restore of that
-    ' zip into an account that has the exam but nothing in it, as after losing the server's data.
+    ' zip into an account that has the exam but nothing in it, as after losing the server's data. A result whose
+    ' PassScore and Percentage are empty is restored with 0 there, as a second Backup shows.
     <Fact>
     Public Sub BackupThenRestoreBringsBackQuestionsCandidatesAndClasses()
         Dim strsrcadmin As String = NewAuthor("Online")
@@ -104,6 +105,7 @@ Public Class Mode2JobTests
         Post("AuthorCandOperations.php", "op=9", "candidateid=" & Modcon.gstrcandid, "as=2", "adminid=" & strsrcadmin, "groupname=Job Class")
         Post("AuthorCandOperations.php", "op=1", "candidateid=" & Modcon.gstrcandid, "as=2", "adminid=" & strsrcadmin, "candname=Job Cand",
              "candemailid=jobcand@example.com", "candpasswd=secret1", "userid=c1", "candprofpic=NA")
+        Post("desktop_login.php", "op=6", "adminid=" & strsrcadmin, "CandidateName=Job Cand", "UserName=c1", "ExamName=" & strexam, "Score=3", "MaxScore=4", "Result=Pass")
         Modcon.gstradminid = ""   ' as at the program's start: Backup is the first button pressed
         CloseDialogs(Sub() CallPrivate(New frmauthoraddeditques, "butbackup_Click", Nothing, EventArgs.Empty))
         Dim strzip As String = Directory.GetFiles(App_path(), "User" & strsrcadmin & "_*Backup.zip").Single()
@@ -118,6 +120,10 @@ Public Class Mode2JobTests
         Assert.Equal("1", Post("AuthorExamPreview.php", "op=2", "candidateid=" & stradmin, "examname=" & strexam, "as=1"))
         Assert.Equal(1, Modcon.functoretcandidate_count())
         Assert.Equal(1, Modcon.functoret_groupcount())
+        CloseDialogs(Sub() CallPrivate(New frmauthoraddeditques, "butbackup_Click", Nothing, EventArgs.Empty))
+        Using zip = Compression.ZipFile.OpenRead(Directory.GetFiles(App_path(), "User" & stradmin & "_*Backup.zip").Single())
+            Assert.Contains("Job Cand,c1," & strexam & ",,,3,0,4,0,Pass", New StreamReader(zip.GetEntry("User" & stradmin & "/results.csv").Open()).ReadToEnd())
+        End Using
     End Sub
 
     ' Import Candidate(s) from a CSV sheet: a bad row stops the import and is named in the error log; the good rows of
@@ -146,14 +152,14 @@ Public Class Mode2JobTests
     End Sub
 
     ' Import questions from a .csv sheet in a folder of its own, picked in frmauthorpenpaper's file dialog: both of its
-    ' questions go into the server's bank.
+    ' questions go into the server's bank, the one typed "s" as type S.
     <Fact>
     Public Sub CsvSheetOfQuestionsImportsIntoTheServerBank()
         Dim stradmin As String = NewAuthor("PPE")
         Dim strsheet As String = Path.Combine(Path.GetTempPath(), "jobimport" & strtag, "questions.csv")
         Directory.CreateDirectory(Path.GetDirectoryName(strsheet))
         File.WriteAllLines(strsheet, {"Slno,Question,QType,ExhibitPath,Grade,Category,SubCategory,Expln",
-            "1,State Newton's first law.,S,NA,2,Job Cat,NA,NA", "2,Name the three states of matter.,S,NA,2,Job Cat,NA,NA"})
+            "1,State Newton's first law.,S,NA,2,Job Cat,NA,NA", "2,Name the three states of matter.,s,NA,2,Job Cat,NA,NA"})
         Using answerer As New DialogAnswerer
             Dim frmhub As New frmauthorpenpaper
             frmhub.Show()
@@ -163,6 +169,7 @@ Public Class Mode2JobTests
         End Using
         Directory.Delete(Path.GetDirectoryName(strsheet), True)
         Assert.Equal("2", Post("AuthorExamPreview.php", "op=2", "candidateid=" & stradmin, "examname=" & strexam, "as=1"))
+        Assert.Equal("1#2#", Post("AuthorExamOperations.php", "op=9", "candidateid=" & stradmin, "examname=" & strexam, "as=1", "qtype=S"))
     End Sub
 
     ' The server bank editors' Find of a question the editor's type does not hold says so and leaves the shown question

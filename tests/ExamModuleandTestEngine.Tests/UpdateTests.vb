@@ -25,15 +25,17 @@ Public Class UpdateTests
     End Sub
 
     ' The served version is the program's own (its vbproj's Version, which the hubs read from My.Application.Info), or the next one up
-    ' in its last part.
+    ' in its last part, or ten up in its first (a two-digit major part, compared as a number).
     <Theory>
     <InlineData(GetType(frmaddexam), 1, True)>
     <InlineData(GetType(frmaddexam), 0, False)>
+    <InlineData(GetType(frmaddexam), 0, True, 10)>
     <InlineData(GetType(frmauthoraddeditques), 1, True)>
     <InlineData(GetType(frmauthoraddeditques), 0, False)>
-    Public Sub CheckForUpdatesOffersOnlyANewerVersion(ByVal typhub As Type, ByVal intrevisionstep As Integer, ByVal blnoffered As Boolean)
+    <InlineData(GetType(frmauthoraddeditques), 0, True, 10)>
+    Public Sub CheckForUpdatesOffersOnlyANewerVersion(ByVal typhub As Type, ByVal intrevisionstep As Integer, ByVal blnoffered As Boolean, Optional ByVal intmajorstep As Integer = 0)
         Dim v As Version = typhub.Assembly.GetName().Version
-        ServeAuthorXml(v.Major & "." & v.Minor & "." & v.Build & "." & (v.Revision + intrevisionstep), "http://www.examserver.test/laas/update_setup.exe")
+        ServeAuthorXml((v.Major + intmajorstep) & "." & v.Minor & "." & v.Build & "." & (v.Revision + intrevisionstep), "http://www.examserver.test/laas/update_setup.exe")
         Modcon.DwLink = ""
         Using frmhub As Form = CType(Activator.CreateInstance(typhub), Form)
             Dim blnupdate = typhub.GetMethod("CheckExamEngineUpdates", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmhub, Nothing)
