@@ -315,13 +315,13 @@ Partial Public Class frmauthoraddeditques
                     Dim strdata1 As String
                     strdata1 = ""
                     strdata1 = "&op=" & strUploadcode & "&candidateid=" & gstrcandid _
-                        & "&candname=" & strcandname _
-                        & "&candemailid=" & strcandemailid _
-                        & "&candpasswd=" & strcandpasswd _
+                        & "&candname=" & Uri.EscapeDataString(strcandname) _
+                        & "&candemailid=" & Uri.EscapeDataString(strcandemailid) _
+                        & "&candpasswd=" & Uri.EscapeDataString(strcandpasswd) _
                         & "&as=" & gstrmode _
                         & "&adminid=" & gstradminid _
-                        & "&userid=" & struserid _
-                        & "&candprofpic=" & strprofpic
+                        & "&userid=" & Uri.EscapeDataString(struserid) _
+                        & "&candprofpic=" & Uri.EscapeDataString(strprofpic)
 
                     data = System.Text.Encoding.UTF8.GetBytes(strdata1)
 
