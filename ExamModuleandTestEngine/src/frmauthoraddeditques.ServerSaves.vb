@@ -540,6 +540,10 @@ Partial Public Class frmauthoraddeditques
         ReDim strcandemailidarr1(0)
         ReDim strcanduseridarr1(0)
         currentwrksheetname = Strings.Left(currentwrksheetname, Len(currentwrksheetname) - 1)
+        If validatecolumninfo(dtsheetone) = False Then
+            strfinalvalidatemessage = "Unable to import from " & currentwrksheetname & "invalid excel file format or sheet Is empty.,please check" & Environment.NewLine
+            Return currentwrksheetname & Environment.NewLine & strfinalvalidatemessage
+        End If
         proctodelete_blankrowsfromdatatable(dtsheetone)
         Dim strslno As String
         Dim strcandname As String
@@ -556,10 +560,6 @@ Partial Public Class frmauthoraddeditques
             Return currentwrksheetname & Environment.NewLine & strfinalvalidatemessage
         End If
 
-        If validatecolumninfo(dtsheetone) = False Then
-            strfinalvalidatemessage = "Unable to import from " & currentwrksheetname & "invalid excel file format or sheet Is empty.,please check" & Environment.NewLine
-            Return currentwrksheetname & Environment.NewLine & strfinalvalidatemessage
-        End If
         For Each item1 As DataRow In dtsheetone.Rows
             strcanduserid = IIf(IsDBNull(item1("UserId")), "", item1("UserId"))
             If strcanduserid <> "" Then

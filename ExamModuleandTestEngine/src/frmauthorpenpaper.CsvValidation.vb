@@ -18,19 +18,18 @@ Partial Public Class frmauthorpenpaper
         Dim str_exhibitpath As String
         Dim str_slno As String
         Dim str_totgrades As String
+        ' The blank-row filter and the loop read cells by column name, and both throw for a column
+        ' the table lacks, so the layout must be accepted first.
+        If validatecolumninfo(dtsheetone) = False Then
+            msg = "Unable to import invalid excel file format or sheet Is empty." + Environment.NewLine
+            result = msg + Environment.NewLine
+            Return result
+        End If
         ' Blank rows are removed before the count, so a sheet holding only blank rows reports "No
         ' Data Found." instead of per-row errors.
         proctodelete_blankrowsfromdatatable(dtsheetone)
         If dtsheetone.Rows.Count = 0 Then
             msg = "No Data Found."
-            result = msg + Environment.NewLine
-            Return result
-        End If
-
-        ' The loop reads cells by column name. A DataRow throws ArgumentException for a column the
-        ' table lacks, so the layout must be accepted first.
-        If validatecolumninfo(dtsheetone) = False Then
-            msg = "Unable to import invalid excel file format or sheet Is empty." + Environment.NewLine
             result = msg + Environment.NewLine
             Return result
         End If

@@ -10,6 +10,13 @@ Partial Public Class frmauthorpenpaper
         ' Messages use the sheet name without its last character. For example, a 7-character name
         ' is shown as 6.
         currentwrksheetname = Microsoft.VisualBasic.Left(currentwrksheetname, Len(currentwrksheetname) - 1)
+        ' All eight columns listed in validatecolumninfo must be present, or the sheet is rejected
+        ' before any row is read.
+        If Not validatecolumninfo(dtsheetone) Then
+            errormsg = "Unable to import from " & currentwrksheetname & "invalid excel file format or sheet Is empty." & System.Environment.NewLine
+            strres = currentwrksheetname & System.Environment.NewLine & errormsg
+            Return strres
+        End If
         ' Blank rows must go before the count check, so a sheet holding only blank rows reports
         ' "No Data Found."
         proctodelete_blankrowsfromdatatable(dtsheetone)
@@ -20,13 +27,6 @@ Partial Public Class frmauthorpenpaper
             Return strres
         End If
 
-        ' All eight columns listed in validatecolumninfo must be present, or the sheet is rejected
-        ' before any row is read.
-        If Not validatecolumninfo(dtsheetone) Then
-            errormsg = "Unable to import from " & currentwrksheetname & "invalid excel file format or sheet Is empty." & System.Environment.NewLine
-            strres = currentwrksheetname & System.Environment.NewLine & errormsg
-            Return strres
-        End If
         Dim strtmpgrade, strtmpresult As String
         strtmpgrade = ""
         strtmpresult = ""
