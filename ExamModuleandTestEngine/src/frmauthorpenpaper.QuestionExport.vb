@@ -345,7 +345,7 @@ Partial Public Class frmauthorpenpaper
 
             Catch ex As WebException
                 Dim wr As FtpWebResponse = CType(ex.Response, FtpWebResponse)
-                If FtpStatusCode.ActionNotTakenFileUnavailable = wr.StatusCode Then
+                If wr Is Nothing OrElse FtpStatusCode.ActionNotTakenFileUnavailable = wr.StatusCode Then
                 ElseIf FtpStatusCode.NotLoggedIn = wr.StatusCode Then
                     ' Login Failed
                     If cnt < 3 And gblnftplogincancel = False Then

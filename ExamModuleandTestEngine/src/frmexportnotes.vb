@@ -91,7 +91,7 @@ Public Class frmexportnotes
                 exists = True
             Catch ex As WebException
                 Dim response1 = CType(ex.Response, FtpWebResponse)
-                If response1.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
+                If response1 Is Nothing OrElse response1.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
 
                     exists = False
                 ElseIf response1.StatusCode = FtpStatusCode.NotLoggedIn Then
@@ -1761,7 +1761,7 @@ Public Class frmexportnotes
             fileStream.Close()
         Catch ex As WebException
             Dim response As FtpWebResponse = CType(ex.Response, FtpWebResponse)
-            If response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
+            If response Is Nothing OrElse response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
             ElseIf response.StatusCode = FtpStatusCode.NotLoggedIn Then
 
                 If retry < 3 And gblnftplogincancel = False Then

@@ -227,8 +227,8 @@ Public Class frmselecttopic
             Dim ftpResponse As FtpWebResponse
             ftpResponse = DirectCast(exception.Response, FtpWebResponse)
 
-            If FtpStatusCode.ActionNotTakenFileUnavailable = ftpResponse.StatusCode Then
-                ' File does not exist
+            If ftpResponse Is Nothing OrElse FtpStatusCode.ActionNotTakenFileUnavailable = ftpResponse.StatusCode Then
+                ' File does not exist, or no reply from the server
                 Return False
             End If
         End Try
