@@ -1983,7 +1983,7 @@ Public Class frmexportnotes
             End If
         Catch ex As Net.WebException
             Dim response As FtpWebResponse = CType(ex.Response, FtpWebResponse)
-            If response.StatusCode = FtpStatusCode.NotLoggedIn Then
+            If response IsNot Nothing AndAlso response.StatusCode = FtpStatusCode.NotLoggedIn Then
                 MessageBox.Show("FTP login failed,please enter FTP login details", "FTP login failure")
             Else
                 MsgBox("Unable upload user export file,please check your internet connection", vbInformation, "FTP login failure")

@@ -1357,8 +1357,8 @@ Public Class frmselecttopic
         Catch ex As WebException
             Dim ftpResponse As FtpWebResponse
             ftpResponse = DirectCast(ex.Response, FtpWebResponse)
-            If FtpStatusCode.ActionNotTakenFileUnavailable = ftpResponse.StatusCode Then
-                ' File does not exist
+            If ftpResponse Is Nothing OrElse FtpStatusCode.ActionNotTakenFileUnavailable = ftpResponse.StatusCode Then
+                ' File does not exist, or no reply from the server
                 Exit Sub
             ElseIf FtpStatusCode.NotLoggedIn = ftpResponse.StatusCode Then
                 ' Ask for valid login
