@@ -1683,7 +1683,7 @@ Public Class frmexportnotes
                     For Each Match In Regex.Matches(strtmpstring, strmatch, RegexOptions.IgnoreCase)
                         If Match.Index > 0 Then
 
-                            Dim value As String = strtmpstring
+                            Dim value As String = strtmpstring.Substring(Match.Index)
                             intimgpos = InStr(value, "SRC", CompareMethod.Text)
 
                             If intimgpos > 0 Then

@@ -1210,7 +1210,7 @@ Public Class frmselecttopic
                     For Each matche In matches
 
                         If matche.Index > 0 Then
-                            Dim temps As String = strsearch
+                            Dim temps As String = strsearch.Substring(matche.Index)
                             temps = Trim(temps)
                             Dim blank As Integer
                             Dim fstsrc = InStr(temps, "SRC", CompareMethod.Text)
