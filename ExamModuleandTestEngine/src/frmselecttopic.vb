@@ -1124,7 +1124,7 @@ Public Class frmselecttopic
             If strexpln <> "NA" Then
                 Dim strextension As String = ""
                 strextension = IO.Path.GetExtension(strexpln)
-                If strextension <> ".pdf" Then
+                If LCase(strextension) <> ".pdf" Then
                     strexpln = ""
                     Return strexpln
                 Else
