@@ -13,11 +13,16 @@ Module ModPPE
     Public Sub add_PPEconfto_file(ByVal strfoldername As String)
         strtempfoldername = strfoldername
         procto_createfile()
-        procto_read_from_exaamconffile()
-        procto_read_from_paperconffile()
-        add_examconfto_htmlfile()
-        add_qusto_htmlfile()
-        display_pdf()
+        Try
+            procto_read_from_exaamconffile()
+            procto_read_from_paperconffile()
+            add_examconfto_htmlfile()
+            add_qusto_htmlfile()
+            display_pdf()
+        Catch
+            objwriter.Close()
+            Throw
+        End Try
     End Sub
     Public Sub procto_convert_topdf()
         Dim strfname As String = gfoldername & "_questpaper"
@@ -227,7 +232,7 @@ Module ModPPE
                 "<td align=""left"">Instructions:</td>" & vbCrLf &
                 "</tr>"
             objwriter.WriteLine(strtablerowadd)
-            strinstrs = strinstrs.Replace(Environment.NewLine, "<br />")
+            strinstrs = strinstrs.Replace(Environment.NewLine, "<br />").Replace(vbLf, "<br />")
             strtablerowadd = "<tr>" & vbCrLf &
                 "<td align=""left"">" & strinstrs & "</td>" & vbCrLf &
                 "</tr>" & vbCrLf &
