@@ -160,6 +160,7 @@ Module ModPPE
             Dim bytesReadLength As Integer
             Dim length As Integer
             Dim intbufferlength = buffer.Length
+            stmlocalFile = New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
 
             'Read buffer length chunks
             While intbufferlength > 0
@@ -173,9 +174,13 @@ Module ModPPE
                 'increment to next chunk
                 length += bytesReadLength
                 intbufferlength -= bytesReadLength
+                If intbufferlength = 0 Then
+                    stmlocalFile.Write(buffer, 0, length)
+                    length = 0
+                    intbufferlength = buffer.Length
+                End If
             End While
 
-            stmlocalFile = New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
             stmlocalFile.Write(buffer, 0, length)
 
             ' Close the file and stream
