@@ -814,6 +814,7 @@ Public Class frmexportnotes
             Dim iBytesRead As Integer
             Dim iBytesToRead As Integer = byBuffer.Length
             Dim iTotalBytesRead As Integer = 0
+            Using FS As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             While iBytesToRead > 0
                 Dim iBytesReadThisRead As Integer = iphoststream.Read(byBuffer, iTotalBytesRead, iBytesToRead)
                 If iBytesReadThisRead = 0 Then
@@ -822,12 +823,17 @@ Public Class frmexportnotes
 
                 iTotalBytesRead += iBytesReadThisRead
                 iBytesToRead -= iBytesReadThisRead
+                If iBytesToRead = 0 Then
+                    FS.Write(byBuffer, 0, iTotalBytesRead)
+                    iTotalBytesRead = 0
+                    iBytesToRead = byBuffer.Length
+                End If
             End While
 
-            Dim FS As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             FS.Write(byBuffer, 0, iTotalBytesRead)
             iphoststream.Close()
             FS.Close()
+            End Using
         Catch ex As Exception
 
         End Try

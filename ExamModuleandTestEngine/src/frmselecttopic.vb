@@ -196,16 +196,22 @@ Public Class frmselecttopic
             Dim buffer(20000000) As Byte
             Dim length As Integer = buffer.Length
             Dim bytesRead As Integer = 0
+            Using writer As New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
             Do While length > 0
                 Dim read As Integer = resStream.Read(buffer, bytesRead, length)
                 If read = 0 Then Exit Do
                 bytesRead += read
                 length -= read
+                If length = 0 Then
+                    writer.Write(buffer, 0, bytesRead)
+                    bytesRead = 0
+                    length = buffer.Length
+                End If
             Loop
-            Dim writer As New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
             writer.Write(buffer, 0, bytesRead)
             resStream.Close()
             writer.Close()
+            End Using
             Return True
         Catch exp As Exception
             Return False
@@ -1778,16 +1784,22 @@ Public Class frmselecttopic
             Dim buffer(1000000) As Byte
             Dim length As Integer = buffer.Length
             Dim bytesRead As Integer = 0
+            Using writer As New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
             Do While length > 0
                 Dim read As Integer = resStream.Read(buffer, bytesRead, length)
                 If read = 0 Then Exit Do
                 bytesRead += read
                 length -= read
+                If length = 0 Then
+                    writer.Write(buffer, 0, bytesRead)
+                    bytesRead = 0
+                    length = buffer.Length
+                End If
             Loop
-            Dim writer As New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
             writer.Write(buffer, 0, bytesRead)
             resStream.Close()
             writer.Close()
+            End Using
             Return True
         Catch exp As Exception
             Return False
