@@ -81,7 +81,7 @@ Partial Public Class frmauthorpenpaper
 
     Private Shared Function isinsidefolder(strfolder As String, strname As String) As Boolean
         Try
-            Dim strbase As String = Path.GetFullPath(strfolder).TrimEnd("\"c) & "\"
+            Dim strbase As String = Path.GetFullPath(strfolder).TrimEnd(Path.DirectorySeparatorChar, Path.AltDirectorySeparatorChar) & Path.DirectorySeparatorChar
             Dim strfull As String = Path.GetFullPath(strbase & strname)
             Return strfull.StartsWith(strbase, StringComparison.OrdinalIgnoreCase)
         Catch ex As Exception

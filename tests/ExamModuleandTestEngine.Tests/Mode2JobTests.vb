@@ -152,14 +152,17 @@ Public Class Mode2JobTests
     End Sub
 
     ' Import questions from a .csv sheet in a folder of its own, picked in frmauthorpenpaper's file dialog: both of its
-    ' questions go into the server's bank, the one typed "s" as type S.
+    ' questions go into the server's bank, the one typed "s" as type S, and the exhibit file beside the sheet goes up with them.
     <Fact>
     Public Sub CsvSheetOfQuestionsImportsIntoTheServerBank()
         Dim stradmin As String = NewAuthor("PPE")
         Dim strsheet As String = Path.Combine(Path.GetTempPath(), "jobimport" & strtag, "questions.csv")
         Directory.CreateDirectory(Path.GetDirectoryName(strsheet))
         File.WriteAllLines(strsheet, {"Slno,Question,QType,ExhibitPath,Grade,Category,SubCategory,Expln",
-            "1,State Newton's first law.,S,NA,2,Job Cat,NA,NA", "2,Name the three states of matter.,s,NA,2,Job Cat,NA,NA"})
+            "1,State Newton's first law.,S,jobexhibit.png,2,Job Cat,NA,NA", "2,Name the three states of matter.,s,NA,2,Job Cat,NA,NA"})
+        Using bmp As New Drawing.Bitmap(4, 4)
+            bmp.Save(Path.Combine(Path.GetDirectoryName(strsheet), "jobexhibit.png"))
+        End Using
         Using answerer As New DialogAnswerer
             Dim frmhub As New frmauthorpenpaper
             frmhub.Show()
@@ -170,6 +173,9 @@ Public Class Mode2JobTests
         Directory.Delete(Path.GetDirectoryName(strsheet), True)
         Assert.Equal("2", Post("AuthorExamPreview.php", "op=2", "candidateid=" & stradmin, "examname=" & strexam, "as=1"))
         Assert.Equal("1#2#", Post("AuthorExamOperations.php", "op=9", "candidateid=" & stradmin, "examname=" & strexam, "as=1", "qtype=S"))
+        Using client As New WebClient()
+            Assert.NotEmpty(client.DownloadData(Modcon.gserverurl & "/User" & stradmin & "_" & strexam & "/jobexhibit.png"))
+        End Using
     End Sub
 
     ' The server bank editors' Find of a question the editor's type does not hold says so and leaves the shown question
