@@ -478,7 +478,7 @@ Partial Public Class clsrestrorebackup
                 objresponse.Close()
                 ' Replies "1" and "2" return without uploading any files. Only "3" leads to the
                 ' media uploads, so files are sent only for a question the server has confirmed.
-                ' Any other reply falls through to closing the streams.
+                ' Any other reply uploads nothing.
                 If mstrresults = "1" Then
                     Exit Sub
                 ElseIf mstrresults = "2" Then
@@ -508,9 +508,6 @@ Partial Public Class clsrestrorebackup
                         Exit Sub
                     End If
                 End If
-                objhttpreponsestream.Close()
-                objpostdata.Close()
-                objresponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -668,9 +665,6 @@ Partial Public Class clsrestrorebackup
                         Exit Sub
                     End If
                 End If
-                objhttpreponsestream.Close()
-                objpostdata.Close()
-                objresponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub

@@ -80,9 +80,6 @@ Partial Public Class clsrestrorebackup
                     End If
                 End If
 
-                reader.Close()
-                postReqStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -144,9 +141,6 @@ Partial Public Class clsrestrorebackup
                     Exit Sub
                 End If
 
-                reader.Close()
-                postReqStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -206,9 +200,6 @@ Partial Public Class clsrestrorebackup
                     Exit Sub
                 End If
 
-                reader.Close()
-                postReqStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub

@@ -219,9 +219,6 @@ Partial Public Class clsrestrorebackup
                     End If
                 End If
 
-                strmreader.Close()
-                stmWriter.Close()
-                objresp.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")

@@ -185,9 +185,6 @@ Public Class frmaddauthor
                     intauthcnt = intauthcnt + 1
                     Exit Function
                 End If
-                loginReader.Close()
-                loginStream.Close()
-                response.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")

@@ -159,9 +159,6 @@ Public Class frmaddeditsubject
                     MsgBox("Level1 Name already exist", MsgBoxStyle.Information, "Add content levels")
                     Exit Sub
                 End If
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -579,9 +576,6 @@ Public Class frmaddeditsubject
                     Exit Function
                 End If
                 fetch_subjectidfortopic = tmpstr
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Function
@@ -1262,9 +1256,6 @@ Public Class frmaddeditsubject
                     MsgBox("New name given already exists", MsgBoxStyle.Information, "Edit Level1")
                     Exit Sub
                 End If
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -1339,9 +1330,6 @@ Public Class frmaddeditsubject
                     Call fetch_subjectdetails()
                     Exit Sub
                 End If
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -1459,9 +1447,6 @@ Public Class frmaddeditsubject
                     MsgBox("New name already present", MsgBoxStyle.Information, "edit level")
                     Exit Sub
                 End If
-                readStream.Close()
-                requestStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub

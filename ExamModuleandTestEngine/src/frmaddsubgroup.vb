@@ -214,9 +214,7 @@ Public Class frmaddsubgroup
                 End If
 
 
-                Reader.Close()
                 requestStream.Close()
-                responses.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -301,9 +299,7 @@ Public Class frmaddsubgroup
                     save_groupdetails_toserver = True
                     Exit Function
                 End If
-                Reader.Close()
                 requestStream.Close()
-                responses.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Function
@@ -364,9 +360,7 @@ Public Class frmaddsubgroup
                     update_groupdetails_toserver = False
                     Exit Function
                 End If
-                Reader.Close()
                 requestStream.Close()
-                responses.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Function
@@ -502,9 +496,7 @@ Public Class frmaddsubgroup
                     strgrpsname = ""
                     Exit Sub
                 End If
-                Reader.Close()
                 requestStream.Close()
-                responses.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub

@@ -167,7 +167,6 @@ Public Class frmadmin
 
                 sr.Close()
                 postStream.Close()
-                resp.Close()
             Else
 
                 Cursor = Cursors.Default

@@ -442,9 +442,6 @@ Partial Public Class frmauthorpenpaper
                     End If
                 End If
 
-                reader.Close()
-                stream.Close()
-                webResponse1.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub

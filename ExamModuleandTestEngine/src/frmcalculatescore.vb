@@ -540,9 +540,7 @@ Public Class frmcalculatescore
 
                 End If
 
-                reader.Close()
                 streamResponse.Close()
-                response.Close()
 
             Else
 
