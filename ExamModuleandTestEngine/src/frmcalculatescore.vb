@@ -284,40 +284,7 @@ Public Class frmcalculatescore
     End Sub
 
     Private Sub GetexamconfFile(ByVal filename As String, ByVal newFile As String)
-
-        ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-
-        Dim request As HttpWebRequest = DirectCast(WebRequest.Create(filename), HttpWebRequest)
-        Try
-
-
-            Using response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
-
-                Using streamToRead As Stream = response.GetResponseStream()
-
-                    Dim buffer As Byte() = New Byte(20000000) {}
-                    Dim bytesSize As Integer = buffer.Length
-                    Dim totalData As Integer = 0
-                    Do While bytesSize > 0
-                        Dim numBytesRead As Integer = streamToRead.Read(buffer, totalData, bytesSize)
-                        If numBytesRead = 0 Then
-                            Exit Do
-                        End If
-                        totalData += numBytesRead
-                        bytesSize -= numBytesRead
-                    Loop
-
-                    'Once file has been downloaded, write the file
-                    Using output As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
-                        output.Write(buffer, 0, totalData)
-                        streamToRead.Close()
-                        output.Close()
-                    End Using
-                End Using
-            End Using
-        Catch ex As Exception
-        End Try
-
+        GetFile(filename, newFile)
     End Sub
 
     Private Function checkfor_fileexists(ByVal strfname As String) As Boolean
