@@ -11,11 +11,16 @@ Public Class frmdatabasedetails
     Dim strfname As String
     Dim strlname As String
     Dim strserverurl As String
+    Dim blnupdconffail As Boolean
     Private Sub butsubmit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butsubmit.Click
         If validate_fields() = False Then
             Exit Sub
         End If
+        blnupdconffail = False
         proctoupdateconfigfile()
+        If blnupdconffail = True Then
+            Exit Sub
+        End If
         proctoupdateconfigfile1()
         procto_checkconn()
         If check_test_mail() = False Then
@@ -99,7 +104,7 @@ Public Class frmdatabasedetails
                 Dim requrl = New Uri(strserver & "/updateconfig.php")
                 Dim myHttpWebrequest As HttpWebRequest = WebRequest.Create(requrl)
                 Dim params As String = ""
-                params = "&dth=" & strdbhost & "&dtu=" & strdbuser & "&dtp=" & strdbpasswd & "&dtb=" & strdbname & "&dte=" & stremailid
+                params = "&dth=" & WebUtility.UrlEncode(strdbhost) & "&dtu=" & WebUtility.UrlEncode(strdbuser) & "&dtp=" & WebUtility.UrlEncode(strdbpasswd) & "&dtb=" & WebUtility.UrlEncode(strdbname) & "&dte=" & WebUtility.UrlEncode(stremailid)
                 Dim encoding As New UTF8Encoding
                 Dim bytebuffer As Byte() = encoding.GetBytes(params)
                 myHttpWebrequest.Method = "POST"
@@ -119,6 +124,7 @@ Public Class frmdatabasedetails
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            blnupdconffail = True
         End Try
     End Sub
     Private Sub proctoupdateconfigfile1()
@@ -138,7 +144,7 @@ Public Class frmdatabasedetails
                 Dim requrl = New Uri(strserver & "/updateconfig1.php")
                 Dim myHttpWebrequest As HttpWebRequest = WebRequest.Create(requrl)
                 Dim params As String = ""
-                params = "&dth=" & strdbhost & "&dtu=" & strdbuser & "&dtp=" & strdbpasswd & "&dtb=" & strdbname & "&dte=" & stremailid
+                params = "&dth=" & WebUtility.UrlEncode(strdbhost) & "&dtu=" & WebUtility.UrlEncode(strdbuser) & "&dtp=" & WebUtility.UrlEncode(strdbpasswd) & "&dtb=" & WebUtility.UrlEncode(strdbname) & "&dte=" & WebUtility.UrlEncode(stremailid)
                 Dim encoding As New UTF8Encoding
                 Dim bytebuffer As Byte() = encoding.GetBytes(params)
                 myHttpWebrequest.Method = "POST"
@@ -353,6 +359,7 @@ Public Class frmdatabasedetails
         Dim strorgurl As String = strurl
         If strorgurl.Contains("//") Then
             Dim urlparts As String() = strorgurl.Split("/")
+            strdomanain = urlparts(2)
             Dim dotptr As Integer = urlparts(2).LastIndexOf("."c)
             Dim startptr As Integer = dotptr - 1
             For i As Integer = startptr To 0 Step -1
@@ -388,6 +395,9 @@ Public Class frmdatabasedetails
                 newstream = response.GetResponseStream()
                 Dim reader As New System.IO.StreamReader(newstream)
                 Dim responseread As String = reader.ReadToEnd()
+                reader.Close()
+                newstream.Close()
+                response.Close()
                 Return responseread
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
@@ -467,9 +477,15 @@ Public Class frmdatabasedetails
                     MsgBox("You Email ID is now registered.Please activate your account by clicking link in Email is sent to your Registered Email ID.", MsgBoxStyle.Information, "activate account")
                 ElseIf responseread = "4" Then
                     MsgBox("Could not register administrator account, please try again", MsgBoxStyle.Information, "could not register admin")
+                    reader.Close()
+                    newstream.Close()
+                    response.Close()
                     Exit Sub
                 ElseIf responseread = "5" Then
                     MsgBox("Admin is registered, but could not send activation Email, please ask your server admin to check Emails folder on server", MsgBoxStyle.Information, "admin registered")
+                    reader.Close()
+                    newstream.Close()
+                    response.Close()
                     Exit Sub
 
                 End If
@@ -596,6 +612,9 @@ Public Class frmdatabasedetails
                     Dim intval As Integer
                     intval = MsgBox("We were unable to send a test email, please ensure that the mail program" & ChrW(160) &
                                             "is running on the server. Do you want to try again?", MsgBoxStyle.YesNo, "test email")
+                    reader.Close()
+                    newstream.Close()
+                    response.Close()
                     If intval = MsgBoxResult.Yes Then
 
                         check_test_mail = False
@@ -630,12 +649,16 @@ Public Class frmdatabasedetails
     Private Sub update_adminconf_newserver()
         Dim strfilename As String = "config.inc"
         Dim strfile As String = App_programdatapath() & "\" & strfilename
-        Dim strdataincfile As String = System.IO.File.ReadAllText(strfile)
+        Dim strdataincfile As String = ""
         Dim strOp As String = "1"
         Dim strserverurl As String = Me.strserverurl
         Dim stradminid As String
         stradminid = fetch_adminid_from_server()
+        If stradminid Is Nothing Then
+            Exit Sub
+        End If
         Try
+            strdataincfile = System.IO.File.ReadAllText(strfile)
             If NetworkInterface.GetIsNetworkAvailable() Then
                 '--------This is generic code that needs to be placed before any webrequet call--------'
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
@@ -644,7 +667,7 @@ Public Class frmdatabasedetails
                 Dim requrl = New Uri("https://www.testvendor.example/Laas/autoconfig.php")
                 Dim myHttpWebrequest As HttpWebRequest = WebRequest.Create(requrl)
                 Dim params As String = ""
-                params = "&op=" & strOp & "&dth=" & strdataincfile & "&adminid=" & stradminid
+                params = "&op=" & strOp & "&dth=" & WebUtility.UrlEncode(strdataincfile) & "&adminid=" & stradminid
                 Dim encoding As New UTF8Encoding
                 Dim bytebuffer As Byte() = encoding.GetBytes(params)
                 myHttpWebrequest.Method = "POST"
@@ -704,7 +727,7 @@ Public Class frmdatabasedetails
                 Exit Function
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Function
 
