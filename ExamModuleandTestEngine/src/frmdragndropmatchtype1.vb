@@ -316,14 +316,16 @@ Public Class frmdragndropmatchtype1
         dtrfetchans = cmdfetchans.ExecuteReader
         Do While dtrfetchans.Read
             ' Flags are read by column position: 5 is question visible, 6 is answer visible, 8 is
-            ' correct. Rows come in AnsSrno order. i, j and k each advance only on their own flag,
-            ' so the n-th row with a flag set fills the n-th control of that kind.
+            ' correct. Rows come in AnsSrno order. i and j advance only on their own flag, so the
+            ' n-th row with a flag set fills the n-th box of that kind; k advances on every row, so
+            ' a tick stays on its own row.
             bool1 = dtrfetchans(5)
             bool2 = dtrfetchans(6)
             bool3 = dtrfetchans(8)
             If bool1 = True Then
                 txtques(i).Visible = True
                 txtques(i).Text = dtrfetchans(1)
+                chkanscor(i).Visible = True
                 i = i + 1
             End If
             If bool2 = True Then
@@ -334,8 +336,8 @@ Public Class frmdragndropmatchtype1
             If bool3 = True Then
                 chkanscor(k).Visible = True
                 chkanscor(k).CheckState = CheckState.Checked
-                k = k + 1
             End If
+            k = k + 1
         Loop
         dtrfetchans.Close()
     End Sub
@@ -507,14 +509,14 @@ Public Class frmdragndropmatchtype1
 
         ' Tick boxes follow the question count, not the answer count. There is one correct-answer
         ' box per question row.
-        For i = 0 To NoQuesControls - 1
+        For i = 0 To Math.Min(NoQuesControls, UBound(txtques)) - 1
             chkanscor(i).Visible = True
             txtques(i).Visible = True
             txtques(0).Focus()
         Next
 
         lblcorans.Visible = True
-        For j = 0 To NoAnswControls - 1
+        For j = 0 To Math.Min(NoAnswControls, UBound(txtans)) - 1
             txtans(j).Visible = True
         Next
 
@@ -570,6 +572,7 @@ Public Class frmdragndropmatchtype1
     End Sub
 
     Private Sub butinsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butinsert.Click
+        Dim strprevevent As String = gstrevent
         gstrevent = "I"
         Dim result As String
         Dim frm As frminsert
@@ -597,6 +600,7 @@ Public Class frmdragndropmatchtype1
             frm.Show()
             Me.Dispose()
         ElseIf result = vbCancel Then
+            gstrevent = strprevevent
             Exit Sub
         End If
     End Sub
@@ -896,12 +900,14 @@ Public Class frmdragndropmatchtype1
                     gintqid = dtr9(1)
                     PopulatequestionandAnswer()
                 Else
+                    dtr9.Close()
                     cmdqstmt = New OleDb.OleDbCommand("select * from QuestIds where Index = " & curqind & " ORDER BY Index ", con)
                     dtr9 = cmdqstmt.ExecuteReader
                     If dtr9.HasRows Then
                         dtr9.Read()
                         curqind = dtr9(0)
                         intqid = dtr9(1)
+                        gintqid = dtr9(1)
                         PopulatequestionandAnswer()
                     End If
                 End If
