@@ -42,9 +42,9 @@ Public Class frmdragndropmatchtype2
                 ElseIf strval = " " Then
                     MsgBox("Enter valid input")
                 Else
-                    If strval < 2 Then
+                    If Val(strval) < 2 Then
                         MsgBox("Minimum number of controls required to enter questions is 2 ")
-                    ElseIf strval > 12 Then
+                    ElseIf Val(strval) > 12 Then
                         MsgBox("Maximum number of controls required to enter questions is 12")
                     End If
                 End If
@@ -62,9 +62,9 @@ Public Class frmdragndropmatchtype2
                 ElseIf strval1 = " " Then
                     MsgBox("Enter valid input")
                 Else
-                    If strval1 < 2 Then
+                    If Val(strval1) < 2 Then
                         MsgBox("Minimum number of controls required to enter answer is 2 ")
-                    ElseIf strval1 > 12 Then
+                    ElseIf Val(strval1) > 12 Then
                         MsgBox("Maximum number of controls required to enter answer is 12")
                     End If
                 End If
@@ -73,14 +73,14 @@ Public Class frmdragndropmatchtype2
         'strval1 is the total number of answer controls
         Dim intnoofcont1 As Short = Val(strval1) + intcnt1
         'display of question textboxes
-        For i = 0 To intnoofcont - 1
+        For i = 0 To Math.Min(intnoofcont, UBound(txtques)) - 1
             txtques(i).Visible = True
             txtques(0).Focus()
         Next
         lblquestions.Visible = True
 
         'display of answer textboxes
-        For i = 0 To intnoofcont1 - 1
+        For i = 0 To Math.Min(intnoofcont1, UBound(txtans)) - 1
             txtans(i).Visible = True
         Next
         lblanswers.Visible = True
@@ -357,7 +357,6 @@ Public Class frmdragndropmatchtype2
             txtquestion.Tag = drow("Qid")
             txtExhibitPath.Text = CStr(drow("ExhibitPath"))
             txtexpln.Text = CStr(drow("Expln"))
-            txtScore.Text = CStr(drow("Grade"))
             ' These are the codes fetchdifflevel writes.
             Select Case drow("DiffLevel")
                 Case "B"
@@ -367,6 +366,7 @@ Public Class frmdragndropmatchtype2
                 Case "E"
                     cboLevel.Text = "Expert"
             End Select
+            txtScore.Text = CStr(drow("Grade"))
             cboCategory.Text = fetch_categoryname(drow("catInd"))
             lblqid.Text = CStr(drow("Qid"))
             If txtExhibitPath.Text = "NA" Then
@@ -463,12 +463,14 @@ Public Class frmdragndropmatchtype2
                     gintqid = rs(1)
                     PopulatequestionandAnswer()
                 Else
+                    rs.Close()
                     cmd = New OleDbCommand("select * from QuestIds where Index = " & curqind & " ORDER BY Index ", con)
                     rs = cmd.ExecuteReader
                     If rs.HasRows Then
                         rs.Read()
                         curqind = rs(0)
                         tmpintqid = rs(1)
+                        gintqid = rs(1)
                         PopulatequestionandAnswer()
                     End If
                 End If
@@ -527,11 +529,11 @@ Public Class frmdragndropmatchtype2
         gintqid = CShort(lblqid.Text)
         updatetableafterinsert()
         difflevel = fetchdifflevel()
-        txtexpln.Text = Replace(txtexpln.Text, "'", "''")
+        Dim strexpln As String = Replace(txtexpln.Text, "'", "''")
         catind = fetch_categoryindex(cboCategory.SelectedItem)
         ' Quotes are doubled and blanks become "NA" as in InsertUpdatetables. The 12 slot rows
         ' below follow the same AnsInd 1 to 12 layout.
-        cmd = New OleDbCommand("Insert into Questions values (" & intqid & ",'" & Replace(txtquestion.Text, "'", "''") & "','" & difflevel & "','" & Replace(gstrqtype, "'", "''") & "','" & IIf(Trim(txtExhibitPath.Text) = "", "NA", Replace(txtExhibitPath.Text, "'", "''")) & "'," & Val(txtScore.Text) & "," & catind & ",'" & IIf(Trim(txtexpln.Text) = "", "NA", txtexpln.Text) & "')", con)
+        cmd = New OleDbCommand("Insert into Questions values (" & intqid & ",'" & Replace(txtquestion.Text, "'", "''") & "','" & difflevel & "','" & Replace(gstrqtype, "'", "''") & "','" & IIf(Trim(txtExhibitPath.Text) = "", "NA", Replace(txtExhibitPath.Text, "'", "''")) & "'," & Val(txtScore.Text) & "," & catind & ",'" & IIf(Trim(strexpln) = "", "NA", strexpln) & "')", con)
         cmd.ExecuteNonQuery()
         For i = 0 To UBound(txtques) - 1
             strtext = IIf(Trim(txtques(i).Text) = "", "NA", txtques(i).Text)
@@ -766,6 +768,7 @@ Public Class frmdragndropmatchtype2
                     cmd.ExecuteNonQuery()
                 Next
                 MsgBox("Added successfully", MsgBoxStyle.Information, "Simulator")
+                insertqidtable()
                 clearcontrols()
                 cboLevel.Items.Clear()
                 cboCategory.Items.Clear()
