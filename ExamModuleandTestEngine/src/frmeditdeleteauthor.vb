@@ -10,6 +10,7 @@ Imports System.Xml
 Imports System.Net
 
 Public Class frmeditdeleteauthor
+    Private blnauthdeleted As Boolean
     Private Sub butedit_Click(sender As Object, e As EventArgs) Handles butedit.Click
         Dim strauthemailid, strnewmsg, strauthname, strcompmagrid, strauthid, strexaminer1, strcandrecord As String
         strcandrecord = ""
@@ -121,9 +122,13 @@ Public Class frmeditdeleteauthor
 
                     strauthid = CStr(CInt(result1(0)))
 
-                    dgeditreuseract.Rows.Remove(dgeditreuseract.CurrentRow)
+                    blnauthdeleted = False
 
                     delete_authorprofile(strauthemailid, strauthid)
+
+                    If blnauthdeleted Then
+                        dgeditreuseract.Rows.Remove(dgeditreuseract.Rows(j))
+                    End If
 
                     Exit For
                 End If
@@ -155,8 +160,8 @@ Public Class frmeditdeleteauthor
                 Dim myParameters As String = ""
 
 
-                myParameters = "&op=" & opcode & "&candidateid=" & gstrcandid & "&oldauthemail=" & stremailid & "&oldauthid=" & strauthid1 & "&newauthemail=" & _
-                    gstrauthemailid & "&newauthid=" & gstrauthid & "&type=" & struserorexam & "&as=" & gstrmode
+                myParameters = "&op=" & opcode & "&candidateid=" & gstrcandid & "&oldauthemail=" & Uri.EscapeDataString(stremailid) & "&oldauthid=" & strauthid1 & "&newauthemail=" & _
+                    Uri.EscapeDataString(gstrauthemailid) & "&newauthid=" & gstrauthid & "&type=" & struserorexam & "&as=" & gstrmode
 
 
                 Dim encoding As New System.Text.UTF8Encoding()
@@ -164,29 +169,37 @@ Public Class frmeditdeleteauthor
                 Dim data As Byte() = encoding.GetBytes(myParameters)
                 myHttp.Method = "POST"
                 myHttp.ContentType = "application/x-www-form-urlencoded"
-                Dim newStream As IO.Stream = myHttp.GetRequestStream()
-                newStream.Write(data, 0, data.Length)
-                newStream.Close()
-                Dim myWebResponse As WebResponse = myHttp.GetResponse()
-                newStream = myWebResponse.GetResponseStream()
-                Dim Reader As New IO.StreamReader(newStream)
+                Dim newStream As IO.Stream = Nothing
+                Dim myWebResponse As WebResponse = Nothing
+                Dim Reader As IO.StreamReader = Nothing
+                Try
+                    newStream = myHttp.GetRequestStream()
+                    newStream.Write(data, 0, data.Length)
+                    newStream.Close()
+                    newStream = Nothing
+                    myWebResponse = myHttp.GetResponse()
+                    newStream = myWebResponse.GetResponseStream()
+                    Reader = New IO.StreamReader(newStream)
 
-                Dim str1 As String = Reader.ReadToEnd()
-                If (str1 = "0") Then
-                    MsgBox("Author not found", 64, "delete author profile")
-                ElseIf (str1 = "1") Then
-                    MsgBox("Could not reassign author", 64, "delete author profile")
-                ElseIf (str1 = "2") Then
-                    MsgBox("could not delete the author", 64, "delete author profile")
+                    Dim str1 As String = Reader.ReadToEnd()
+                    If (str1 = "0") Then
+                        MsgBox("Author not found", 64, "delete author profile")
+                    ElseIf (str1 = "1") Then
+                        MsgBox("Could not reassign author", 64, "delete author profile")
+                    ElseIf (str1 = "2") Then
+                        MsgBox("could not delete the author", 64, "delete author profile")
 
-                ElseIf (str1 = "5") Then
-                    MsgBox("Reassigned and deleted", 64, "delete author profile")
+                    ElseIf (str1 = "5") Then
+                        blnauthdeleted = True
+                        MsgBox("Reassigned and deleted", 64, "delete author profile")
 
-                End If
+                    End If
 
-                Reader.Close()
-                newStream.Close()
-                myWebResponse.Close()
+                Finally
+                    If Reader IsNot Nothing Then Reader.Close()
+                    If newStream IsNot Nothing Then newStream.Close()
+                    If myWebResponse IsNot Nothing Then myWebResponse.Close()
+                End Try
             Else
                 MsgBox("You need internet connection to use this feature", 64, "No internet connection")
                 Return
@@ -194,6 +207,7 @@ Public Class frmeditdeleteauthor
             End If
 
         Catch ex As Exception
+            MsgBox("could not delete the author: " & ex.Message, 64, "delete author profile")
         End Try
     End Sub
 
@@ -260,6 +274,7 @@ Public Class frmeditdeleteauthor
             End If
 
         Catch ex As Exception
+            MsgBox("Could not load author profiles: " & ex.Message, 64, "author profile")
         End Try
 
     End Sub
@@ -330,33 +345,34 @@ Public Class frmeditdeleteauthor
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11
         Dim httpReq As HttpWebRequest
-        Dim httpResp As HttpWebResponse
+        Dim httpResp As HttpWebResponse = Nothing
+        Dim httpStream As IO.Stream = Nothing
+        Dim writeStream As IO.FileStream = Nothing
         httpReq = DirectCast(WebRequest.Create(filename), HttpWebRequest)
 
         Try
             httpResp = DirectCast(httpReq.GetResponse(), HttpWebResponse)
-            Dim httpStream As IO.Stream = httpResp.GetResponseStream()
+            httpStream = httpResp.GetResponseStream()
             Dim buffer(1000000) As Byte
             Dim bytesRead As Integer = buffer.Length
             Dim count As Integer = 0
+            writeStream = New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
             While bytesRead > 0
-                bytesRead = httpStream.Read(buffer, count, bytesRead)
+                bytesRead = httpStream.Read(buffer, 0, buffer.Length)
                 If bytesRead = 0 Then
                     Exit While
                 End If
+                writeStream.Write(buffer, 0, bytesRead)
                 count += bytesRead
-                bytesRead = buffer.Length - count
             End While
-
-            Dim writeStream As New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
-            writeStream.Write(buffer, 0, count)
-
-            httpStream.Close()
-            writeStream.Close()
 
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If writeStream IsNot Nothing Then writeStream.Close()
+            If httpStream IsNot Nothing Then httpStream.Close()
+            If httpResp IsNot Nothing Then httpResp.Close()
         End Try
 
     End Function
