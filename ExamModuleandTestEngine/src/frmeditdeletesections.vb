@@ -3,6 +3,7 @@ Imports System.Net
 
 Public Class frmeditdeletesections
     Dim strgrpsname As String
+    Dim blnsecdeleted As Boolean
 
     Private Sub frmeditdeletesections_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Me.Close from butclose also arrives as UserClosing, so both paths return to the calling
@@ -88,9 +89,9 @@ Public Class frmeditdeletesections
                 uri = New Uri(gserverurl + "/AuthorOpScript.php")
                 request = WebRequest.Create(uri)
                 Dim postdata As String = ""
-                ' Values are joined without URL encoding, so a name containing "&", "=" or "+"
-                ' changes the posted fields.
-                postdata = "&op=" + stropcode + "&candidateid=" + gstrcandid + "&as=" + gstrmode + "&groupname=" + strclassname + "&adminid=" + gstradminid
+                ' The group name is URL encoded, so a name containing "&", "=" or "+" keeps the
+                ' posted fields intact.
+                postdata = "&op=" + stropcode + "&candidateid=" + gstrcandid + "&as=" + gstrmode + "&groupname=" + Uri.EscapeDataString(strclassname) + "&adminid=" + gstradminid
                 Dim encoding = System.Text.Encoding.UTF8
                 Dim bytes As Byte() = encoding.GetBytes(postdata)
                 request.Method = "POST"
@@ -103,6 +104,9 @@ Public Class frmeditdeletesections
                 Dim reader As New System.IO.StreamReader(responsedata)
                 Dim strfile As String = reader.ReadToEnd()
                 strgrpsname = strfile
+                reader.Close()
+                responsedata.Close()
+                webresponse.Close()
                 ' "1" and "2" both mean there are no sections to list. The buffer is cleared, so
                 ' the grid is left empty.
                 If strfile = "1" Then
@@ -112,9 +116,6 @@ Public Class frmeditdeletesections
                     strgrpsname = ""
                     Exit Sub
                 End If
-                reader.Close()
-                responsedata.Close()
-                webresponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -188,11 +189,11 @@ Public Class frmeditdeletesections
                                 Exit Sub
                             End If
                         End If
-                        ' The grid row is removed before the server call, so it disappears even
-                        ' when the server refuses the delete or the request fails. Reloading the
-                        ' class brings it back.
-                        dgeditreuseract.Rows.Remove(dgeditreuseract.CurrentRow)
+                        ' The grid row is removed only after the server confirms the delete.
                         delete_sectiondetails(strsectioname)
+                        If blnsecdeleted Then
+                            dgeditreuseract.Rows.Remove(dgeditreuseract.Rows(icntr))
+                        End If
                         Exit For
                     End If
                 Next
@@ -241,6 +242,9 @@ Public Class frmeditdeletesections
                 responsedata = webresponse.GetResponseStream()
                 Dim reader As New System.IO.StreamReader(responsedata)
                 Dim strfile As String = reader.ReadToEnd()
+                reader.Close()
+                responsedata.Close()
+                webresponse.Close()
                 ' "1" means candidates are still assigned. Every other reply, an exception or no
                 ' network returns False, so only the plain delete prompt is shown then.
                 If strfile = "1" Then
@@ -250,9 +254,6 @@ Public Class frmeditdeletesections
                     MsgBox("Error in fetching email-id", MsgBoxStyle.Information, "Edit/Delete group")
                     Return blnchkval
                 End If
-                reader.Close()
-                os.Close()
-                webresponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Return blnchkval
@@ -270,6 +271,7 @@ Public Class frmeditdeletesections
         Dim strclassname As String
         strclassname = cboclassname.Text
         stropcode = "8"
+        blnsecdeleted = False
         Try
             If Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
@@ -281,7 +283,7 @@ Public Class frmeditdeletesections
                 Dim postdata As String = ""
                 ' The class is read from the combo at delete time. It is sent as groupname, and
                 ' the section goes as sectionname.
-                postdata = "&op=" + stropcode + "&candidateid=" + gstrcandid + "&groupname=" + strclassname + "&as=" + gstrmode + "&sectionname=" + strsecname + "&adminid=" + gstradminid
+                postdata = "&op=" + stropcode + "&candidateid=" + gstrcandid + "&groupname=" + Uri.EscapeDataString(strclassname) + "&as=" + gstrmode + "&sectionname=" + Uri.EscapeDataString(strsecname) + "&adminid=" + gstradminid
                 Dim encoding = System.Text.Encoding.UTF8
                 Dim bytes As Byte() = encoding.GetBytes(postdata)
                 request.Method = "POST"
@@ -294,6 +296,9 @@ Public Class frmeditdeletesections
                 responsedata = webresponse.GetResponseStream()
                 Dim reader As New System.IO.StreamReader(responsedata)
                 Dim strfile As String = reader.ReadToEnd()
+                reader.Close()
+                responsedata.Close()
+                webresponse.Close()
                 ' Reply codes: "1" means the sub section delete failed, "2" means the section
                 ' delete failed, and "3" means success. Any other reply shows nothing.
                 If strfile = "1" Then
@@ -303,12 +308,10 @@ Public Class frmeditdeletesections
                     MsgBox("Could not delete section", MsgBoxStyle.Information, "Delete section")
                     Exit Sub
                 ElseIf strfile = "3" Then
+                    blnsecdeleted = True
                     MsgBox("Section name deleted sucessfully", MsgBoxStyle.Information, "Delete section")
                     Exit Sub
                 End If
-                reader.Close()
-                os.Close()
-                webresponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
