@@ -92,7 +92,7 @@ Public Class frmexamconf
             validate_data = False
             txtmaxtime.Text = ""
             txtmaxtime.Focus()
-        ElseIf txtmaxtime.Text <= 0 Then
+        ElseIf Val(txtmaxtime.Text) <= 0 Then
             MsgBox("Maximum time cannot be less than or equal to zero", MsgBoxStyle.Information, "Exam Time")
             validate_data = False
             txtmaxtime.Text = ""
@@ -124,9 +124,8 @@ Public Class frmexamconf
             validate_data = False
             txtexpscore.Text = ""
             txtexpscore.Focus()
-        Else
-            dr.Close()
         End If
+        dr.Close()
     End Function
     Private Sub save_adminconf()
         Dim tmplearnmode, tmpexammode, tmpprev, tmpreview, tmpbookmark, tmppausemode, tmpdefuser As Boolean
