@@ -15,15 +15,14 @@ Public Class frmforgotpass
             Exit Sub
         End If
         tmpname = txtnewpassword.Text
-        update_userlogin()
         Dim uri As Uri
         Dim postdata As String
         Dim postarray As Byte()
         Dim myrequeststream As IO.Stream
         Dim myhttprequest As HttpWebRequest
-        Dim webresponse As WebResponse
-        Dim responsestream As IO.Stream
-        Dim streamReader As IO.StreamReader
+        Dim webresponse As WebResponse = Nothing
+        Dim responsestream As IO.Stream = Nothing
+        Dim streamReader As IO.StreamReader = Nothing
         Try
             If (System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()) Then
                 Dim response As String
@@ -42,15 +41,19 @@ Public Class frmforgotpass
                 responsestream = webresponse.GetResponseStream
                 streamReader = New IO.StreamReader(responsestream)
                 response = streamReader.ReadToEnd()
+                update_userlogin()
                 MsgBox("Password has been send to your email id")
-                streamReader.Close()
-                responsestream.Close()
-                webresponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As Exception
+            MsgBox("Password could not be sent to your email id. Please try again.", MsgBoxStyle.Exclamation, "Password not sent")
+            Exit Sub
+        Finally
+            If streamReader IsNot Nothing Then streamReader.Close()
+            If responsestream IsNot Nothing Then responsestream.Close()
+            If webresponse IsNot Nothing Then webresponse.Close()
         End Try
         Me.Close()
     End Sub
