@@ -89,7 +89,7 @@ Public Class frmforgotpassword
                 requestStream.Write(sentData, 0, sentData.Length)
                 requestStream.Close()
 
-                Dim response As WebResponse = curlWebRequest.GetResponse()
+                Using response As WebResponse = curlWebRequest.GetResponse()
                 requestStream = response.GetResponseStream()
                 Dim sr As StreamReader = New StreamReader(requestStream)
                 Dim data As String = sr.ReadToEnd()
@@ -106,12 +106,13 @@ Public Class frmforgotpassword
 
                 sr.Close()
                 requestStream.Close()
-                response.Close()
+                End Using
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As System.Exception
+            MsgBox("The request could not be completed: " + ex.Message, MsgBoxStyle.Exclamation, "Forgot Password")
         End Try
         ' Reached after any reply or exception, so the dialog closes even when no message was
         ' shown. The offline path exits above and keeps it open for another try.
@@ -159,6 +160,7 @@ Public Class frmforgotpassword
             End If
 
         Catch ex As System.Exception
+            MsgBox("The request could not be completed: " + ex.Message, MsgBoxStyle.Exclamation, "Forgot Password")
         End Try
         Me.Close()
     End Sub
