@@ -72,7 +72,7 @@ Public Class frmimagedragndrop
                 End If
             End If
         Loop
-        no_controls = CInt(newval)
+        no_controls = CInt(Val(newval))
         ' This only turns labels on; clearcontrols is what hides them again.
         For i As Integer = 0 To no_controls - 1
             lblimgtyp(i).Visible = True
@@ -98,7 +98,7 @@ Public Class frmimagedragndrop
                 End If
             End If
         Loop
-        no_controls = CInt(answeroptions)
+        no_controls = CInt(Val(answeroptions))
         For i As Integer = 0 To no_controls - 1
             txtans(i).Visible = True
         Next
@@ -499,7 +499,7 @@ Public Class frmimagedragndrop
     ''' </summary>
     Private Sub ansoptioncontrolsonimage()
         Dim i As Integer = 0
-        Dim objcmd As OleDbCommand = New OleDbCommand("select * from Coordinates where Qid=" & gintqid & " and CtlType='Label ' And CtlVisible = Yes", con)
+        Dim objcmd As OleDbCommand = New OleDbCommand("select * from Coordinates where Qid=" & gintqid & " and CtlType='Label' And CtlVisible = Yes", con)
         Dim reader As OleDbDataReader = objcmd.ExecuteReader
         While reader.Read
             lblimgtyp(i).Visible = True
