@@ -9,42 +9,42 @@ Public Class frminsert
             gstrqtype = "S"
             Dim frm As New frmmcsa()
             frm.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         ElseIf rdomcma.Checked = True Then
             gstrqtype = "M"
             Dim frm As New frmmcsa()
             frm.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         ElseIf rdodndtype1.Checked = True Then
             gstrqtype = "DT1"
             Dim frm As New frmimagedragndrop()
             frm.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         ElseIf rdodndtype2.Checked = True Then
             gstrqtype = "DT2"
             Dim frm As New frmdragndropmatchtype1()
             frm.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         ElseIf rdodndtype3.Checked = True Then
             gstrqtype = "DT3"
             Dim frm As New frmdragndropmatchtype2()
             frm.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         ElseIf rdotestlet.Checked = True Then
             gstrqtype = "TL"
             Dim frm As New frmtestlet()
             frm.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         ElseIf rdohotspot.Checked = True Then
             gstrqtype = "HS"
             Dim frm As New frmhotspot()
-            frmhotspot.Show()
-            Me.Dispose(False)
+            frm.Show()
+            Me.Dispose()
         ElseIf rdofillinblanktype1.Checked = True Then
             gstrqtype = "FB1"
             Dim frm As New Frmfillinblanktypeques()
             frm.Show()
-            Me.Dispose(False)
+            Me.Dispose()
 
         Else : MsgBox("Plese select the question type")
 
