@@ -71,8 +71,10 @@ Public Class frmmcsa1
             PopulatequestionandAnswer()
         End If
         visibilityofcontrols()
-        cbocategory.SelectedIndex = 0
-        cboscore.SelectedIndex = 0
+        If gstrevent <> "e" And gstrevent <> "r" Then
+            cbocategory.SelectedIndex = 0
+            cboscore.SelectedIndex = 0
+        End If
     End Sub
     Private Sub read_from_xmlfile()
     End Sub
@@ -398,6 +400,7 @@ Public Class frmmcsa1
     End Sub
     Private Sub proto_sendqid_toserver(ByVal shcurqid As Short)
         Dim stroperation As String = "8" 'protocol to fetch the q&a  and protocol to fetch from qid,traverse the answers tableanddownloadquestionnimage file
+        dtques = New DataTable
         Try
             If NetworkInterface.GetIsNetworkAvailable Then
                 ' Your code for execute if connected
@@ -425,6 +428,8 @@ Public Class frmmcsa1
                 Dim data As String = reader.ReadToEnd()
 
                 strquesdet = data
+                reader.Close()
+                res.Close()
                 If data = "1" Then 'questionid not found
                     MsgBox("QId not found", MsgBoxStyle.Information, "Qid not found")
                     Exit Sub
@@ -438,16 +443,12 @@ Public Class frmmcsa1
                     procto_download_quesdetfile()
                     Exit Sub
                 End If
-
-                reader.Close()
-                writeStream.Close()
-                res.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub insertqidtable()
@@ -895,7 +896,7 @@ Public Class frmmcsa1
                 Dim uri As New Uri(gserverurl + "/PaperExamScripts.php")
                 Dim request As HttpWebRequest = WebRequest.Create(uri)
                 Dim StrYPosted As String = ""
-                StrYPosted = "as=" + gstrmode + "&op=" + operation + "&candidateid=" + gstrcandid + "&examname=" + gfoldername + "&qname=" + strques + "&qtype=" + gstrqtype + "&subqtype=" + strsubqtype + "&dlevel=" + dlevel + "&exhibit=" + strexhibitpath + "&grade=" + strmarks + "&catid=" + strcat + "&expln=" + strexpln + "&subcatid=" + strsubcategory
+                StrYPosted = "as=" + gstrmode + "&op=" + operation + "&candidateid=" + gstrcandid + "&examname=" + gfoldername + "&qname=" + WebUtility.UrlEncode(strques) + "&qtype=" + gstrqtype + "&subqtype=" + strsubqtype + "&dlevel=" + dlevel + "&exhibit=" + strexhibitpath + "&grade=" + strmarks + "&catid=" + WebUtility.UrlEncode(strcat) + "&expln=" + WebUtility.UrlEncode(strexpln) + "&subcatid=" + WebUtility.UrlEncode(strsubcategory)
 
                 Dim encoding As New System.Text.UTF8Encoding
                 Dim bytes As Byte() = encoding.GetBytes(StrYPosted)
@@ -911,6 +912,8 @@ Public Class frmmcsa1
                 writeStream = res.GetResponseStream()
                 Dim reader As New StreamReader(writeStream)
                 Dim data As String = reader.ReadToEnd()
+                reader.Close()
+                res.Close()
                 If data = "1" Then
                     MsgBox("Could not enter question", MsgBoxStyle.Information, "insert question")
                     Exit Sub
@@ -934,10 +937,6 @@ Public Class frmmcsa1
 
 
                 End If
-
-                reader.Close()
-                writeStream.Close()
-                res.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -1011,7 +1010,7 @@ regetloc:
 
         Catch ex As System.Net.WebException
             strexmessage = ex.Message
-            If strexmessage = "The remote server returned an error: (530) Not logged in." Then
+            If TypeOf ex.Response Is FtpWebResponse AndAlso CType(ex.Response, FtpWebResponse).StatusCode = FtpStatusCode.NotLoggedIn Then
                 If intcnt < 3 And gblnftplogincancel = False Then
                     blnattempt = True
 
@@ -1391,9 +1390,9 @@ regetloc:
         Dim intqid As Integer
         For x = 0 To UBound(gstrqids) - 1
             strvals = Strings.Split(gstrqids(x), "#")
-            curqind = strvals(0)
             intqid = strvals(1)
             If intqid = gintqid Then
+                curqind = strvals(0)
                 chexists = True
                 Exit For
             End If
@@ -1690,7 +1689,7 @@ regetloc:
             MsgBox("Please enter the question id ", MsgBoxStyle.Information, "enter qid")
             txtfind.Focus()
 
-        ElseIf IsNumeric(txtfind.Text) = False Then
+        ElseIf IsNumeric(txtfind.Text) = False OrElse Short.TryParse(txtfind.Text, intqid) = False Then
             MsgBox("Enter the valid input", MsgBoxStyle.Information, "invalid input")
             txtfind.Text = ""
             txtfind.Focus()
