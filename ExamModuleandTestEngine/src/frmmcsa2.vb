@@ -251,6 +251,7 @@ Public Class frmmcsa2
         Dim intscore As Integer
         Dim intqid As Integer
         intqid = gintqid
+        dtques = Nothing
         proto_sendqid_toserver(intqid)
         clearcontrols()
 
@@ -509,6 +510,9 @@ Public Class frmmcsa2
                 Dim reader As StreamReader = New StreamReader(objResponseStream)
                 Dim res As String = reader.ReadToEnd()
                 strquesdet = res
+                reader.Close()
+                objResponseStream.Close()
+                webres.Close()
                 If res = "1" Then
                     MsgBox("QId not found", vbInformation, "No Qid")
                     Exit Sub
@@ -522,9 +526,6 @@ Public Class frmmcsa2
                     procto_download_quesdetfile()
                     Exit Sub
                 End If
-                reader.Close()
-                objResponseStream.Close()
-                webres.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -660,8 +661,10 @@ Public Class frmmcsa2
 
         System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Ssl3 Or System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
         Dim req As HttpWebRequest = HttpWebRequest.Create(filename)
+        Dim res As HttpWebResponse = Nothing
+        Dim file As FileStream = Nothing
         Try
-            Dim res As HttpWebResponse = req.GetResponse()
+            res = req.GetResponse()
             Dim stream As Stream = res.GetResponseStream()
             Dim chunk(20000000) As Byte
             Dim length As Integer = chunk.Length
@@ -673,14 +676,16 @@ Public Class frmmcsa2
                 length -= read
             Loop
 
-            Dim file As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+            file = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             file.Write(chunk, 0, offset)
 
             stream.Close()
-            file.Close()
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If file IsNot Nothing Then file.Close()
+            If res IsNot Nothing Then res.Close()
         End Try
     End Function
 
@@ -839,10 +844,10 @@ Public Class frmmcsa2
             Dim strtmpstrarr() As String
             strtmpstrarr = Split(gstrqids(intctr), "#")
             Dim intind As Integer
-            curqind = strtmpstrarr(0)
             intind = strtmpstrarr(1)
 
             If intind = gintqid Then
+                curqind = strtmpstrarr(0)
                 blnret = True
                 Exit For
             End If
@@ -930,6 +935,9 @@ Public Class frmmcsa2
 
                 Dim reader As StreamReader = New StreamReader(objResponseStream)
                 Dim res As String = reader.ReadToEnd()
+                reader.Close()
+                objResponseStream.Close()
+                webres.Close()
                 If res = "1" Then
                     MsgBox("Could not delete data from Questions table", vbInformation, "Delete questions")
                     Exit Sub
@@ -946,9 +954,6 @@ Public Class frmmcsa2
                     MsgBox("Question deleted successfully", vbInformation, "Delete questions")
                     Exit Sub
                 End If
-                reader.Close()
-                objResponseStream.Close()
-                webres.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -1050,9 +1055,9 @@ Public Class frmmcsa2
                 WebReq = CType(HttpWebRequest.Create(uriString), HttpWebRequest)
                 Dim strdata As String = ""
                 strdata = "as=" & gstrmode & "&op=" & straction & "&candidateid=" & gstrcandid & "&startqid=" & gintqid _
-                & "&examname=" & gfoldername & "&qname=" & strques _
+                & "&examname=" & gfoldername & "&qname=" & Uri.EscapeDataString(strques) _
                 & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & intscore & "&catid=" & strcat _
-                & "&expln=" & strexpln & "&subcatid=" & strsubcategory & "&subqtype=" & strsubquestype & "&dlevel=" & strdiflevel
+                & "&expln=" & Uri.EscapeDataString(strexpln) & "&subcatid=" & strsubcategory & "&subqtype=" & strsubquestype & "&dlevel=" & strdiflevel
 
                 Dim arrdata() As Byte = System.Text.Encoding.UTF8.GetBytes(strdata)
 
@@ -1572,9 +1577,9 @@ Public Class frmmcsa2
                 WebReq = CType(HttpWebRequest.Create(uriString), HttpWebRequest)
                 Dim strdata As String = ""
                 strdata = "as=" & gstrmode & "&op=" & straction & "&candidateid=" & gstrcandid _
-                & "&examname=" & gfoldername & "&qname=" & strques _
+                & "&examname=" & gfoldername & "&qname=" & Uri.EscapeDataString(strques) _
                 & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & intscore & "&catid=" & strcat _
-                & "&expln=" & strexpln & "&subcatid=" & strsubcategory & "&subqtype=" & strsubquestype & "&dlevel=" & strdiflevel
+                & "&expln=" & Uri.EscapeDataString(strexpln) & "&subcatid=" & strsubcategory & "&subqtype=" & strsubquestype & "&dlevel=" & strdiflevel
                 Dim arrdata() As Byte = System.Text.Encoding.UTF8.GetBytes(strdata)
 
                 WebReq.Method = "POST"
@@ -1589,6 +1594,9 @@ Public Class frmmcsa2
 
                 Dim reader As StreamReader = New StreamReader(objResponseStream)
                 Dim res As String = reader.ReadToEnd()
+                reader.Close()
+                objResponseStream.Close()
+                webres.Close()
                 If res = "1" Then
                     MsgBox("Could not enter question", vbInformation, "insert question")
 
@@ -1610,9 +1618,6 @@ Public Class frmmcsa2
                         Exit Sub
                     End If
                 End If
-                reader.Close()
-                objResponseStream.Close()
-                webres.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -1676,8 +1681,8 @@ Public Class frmmcsa2
                 WebReq = CType(HttpWebRequest.Create(uriString), HttpWebRequest)
                 Dim strdata As String = ""
                 strdata = "as=" & gstrmode & "&op=" & straction & "&candidateid=" & gstrcandid & "&examname=" & gfoldername _
-                & "&qname=" & strques & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & intscore _
-                & "&catid=" & strcat & "&expln=" & strexpln & "&startqid=" & gintqid _
+                & "&qname=" & Uri.EscapeDataString(strques) & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & intscore _
+                & "&catid=" & strcat & "&expln=" & Uri.EscapeDataString(strexpln) & "&startqid=" & gintqid _
                 & "&subcatid=" & strsubcategory & "&subqtype=" & strsubquestype & "&dlevel=" & strdiflevel
                 Dim arrdata() As Byte = System.Text.Encoding.UTF8.GetBytes(strdata)
 
@@ -1693,6 +1698,9 @@ Public Class frmmcsa2
 
                 Dim reader As StreamReader = New StreamReader(objResponseStream)
                 Dim res As String = reader.ReadToEnd()
+                reader.Close()
+                objResponseStream.Close()
+                webres.Close()
                 If res = "1" Then
                     MsgBox("Could not update question", vbInformation, "update question")
 
@@ -1717,9 +1725,6 @@ Public Class frmmcsa2
                     MsgBox("Category not found", vbInformation, "no categories")
                     Exit Sub
                 End If
-                reader.Close()
-                objResponseStream.Close()
-                webres.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
