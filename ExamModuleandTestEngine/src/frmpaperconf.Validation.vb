@@ -75,7 +75,7 @@ Partial Public Class frmpaperconf
             txtmaxtime.Text = ""
             txtmaxtime.Focus()
             Return iflag
-        ElseIf txtmaxtime.Text <= 0 Then
+        ElseIf Val(txtmaxtime.Text) <= 0 Then
             MsgBox("Maximum time cannot be less than or equal to zero", vbInformation, "Exam Time")
             iflag = False
             txtmaxtime.Text = ""
@@ -87,7 +87,7 @@ Partial Public Class frmpaperconf
         ' known to be above 0 and at most 999. The text is converted to a number for the
         ' comparison. An empty minimum time reads as 0 and passes both checks, so the forced time
         ' may be left blank; a minimum equal to the maximum also passes.
-        If Val(txtmintime.Text) > txtmaxtime.Text Then
+        If Val(txtmintime.Text) > Val(txtmaxtime.Text) Then
             MsgBox("Please Specify the Time Less than or equal to maximum time", vbInformation, "Exam Time")
             iflag = False
             txtmintime.Text = ""
