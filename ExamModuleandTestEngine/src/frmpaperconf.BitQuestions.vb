@@ -115,12 +115,12 @@ Partial Public Class frmpaperconf
 
 
             'Add the control to the form:
-            panelnoofsec.Controls.Add(txtsec(i))
-            panelnoofsec.Controls.Add(lblsec(i))
-            panelnoofsec.Controls.Add(lblnumques(i))
-            panelnoofsec.Controls.Add(txtnumques(i))
-            panelnoofsec.Controls.Add(butselqus(i))
-            panelnoofsec.Controls.Add(chkbitsenabled(i))
+            panelsectitle.Controls.Add(txtsec(i))
+            panelsectitle.Controls.Add(lblsec(i))
+            panelsectitle.Controls.Add(lblnumques(i))
+            panelsectitle.Controls.Add(txtnumques(i))
+            panelsectitle.Controls.Add(butselqus(i))
+            panelsectitle.Controls.Add(chkbitsenabled(i))
 
 
             ' increase the length of array by 1
@@ -257,6 +257,7 @@ Partial Public Class frmpaperconf
                 ' therefore attached for column 1 and detached for column 2, so its filtering does
                 ' not carry over from one column to the other.
                 If (dgbitqus.CurrentCell.ColumnIndex = 1) Then
+                    RemoveHandler CType(e.Control, TextBox).KeyPress, AddressOf TextBox_keyPress
                     AddHandler CType(e.Control, TextBox).KeyPress, AddressOf TextBox_keyPress
                 ElseIf (dgbitqus.CurrentCell.ColumnIndex = 2) Then
                     RemoveHandler CType(e.Control, TextBox).KeyPress, AddressOf TextBox_keyPress
