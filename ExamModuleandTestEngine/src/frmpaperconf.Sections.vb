@@ -3,6 +3,7 @@ Imports System.IO
 Imports System.Net
 Partial Public Class frmpaperconf
     Inherits System.Windows.Forms.Form
+    Private blnuploadfailed As Boolean = False
 
     Private Function check_question_exists_inbittable1(ByVal inttempqid As Integer, ByVal strsectitle As String) As String
         Dim strsecname As String = ""
@@ -402,9 +403,12 @@ Partial Public Class frmpaperconf
 
         Dim stritem As String
         stritem = "exampaperconf.xml"
+        blnuploadfailed = False
         Call procto_upload_xmlfile(stritem)
         Call proctupdate_secconffile()
-        MsgBox("Exam configuration updated")
+        If blnuploadfailed = False Then
+            MsgBox("Exam configuration updated")
+        End If
 
     End Sub
 
@@ -485,7 +489,7 @@ Partial Public Class frmpaperconf
             intcntrecexits = 0
             ' It also needs at least one bit row that has a question id assigned.
             For Each objrow As DataRow In dtsecbit.Rows
-                intqid = objrow.Item("qid")
+                intqid = IIf(IsDBNull(objrow.Item("qid")), 0, objrow.Item("qid"))
                 If intqid <> 0 Then
                     intcntrecexits = intcntrecexits + 1
                 End If
@@ -510,6 +514,7 @@ Partial Public Class frmpaperconf
                 objrow.Delete()
             End If
         Next
+        dtsecbit.AcceptChanges()
     End Sub
 
 
@@ -586,8 +591,8 @@ Partial Public Class frmpaperconf
             Catch ex As System.Net.WebException
                 strstatus = ex.Message
                 ' Only a 530 reply, matched on its exact message text, brings up the FTP login
-                ' dialog. Any other WebException ends the loop after one attempt, and no message
-                ' is shown.
+                ' dialog. Any other WebException ends the loop after one attempt and shows its
+                ' message.
                 If strstatus = "The remote server returned an error: (530) Not logged in." Then
                     ' The dialog is offered while fewer than three logins have been tried and the
                     ' user has not cancelled. After that the cancel flag is reset so the next
@@ -597,11 +602,16 @@ Partial Public Class frmpaperconf
                         Continue Do
                     Else
                         MsgBox("Login failed or canceled")
+                        blnuploadfailed = True
                         boollogin = False
                         gblnftplogincancel = False
                         Me.Cursor = Cursors.Default
                         Exit Do
                     End If
+                Else
+                    MsgBox(strstatus)
+                    blnuploadfailed = True
+                    Me.Cursor = Cursors.Default
                 End If
             End Try
             Exit Do
