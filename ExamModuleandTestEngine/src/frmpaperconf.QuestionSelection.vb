@@ -579,6 +579,7 @@ Partial Public Class frmpaperconf
     Private Sub fetch_quesdetfor_review()
         Dim stroption As String = "12"
         Dim strres As String = ""
+        Dim objResponse As WebResponse = Nothing
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
                 ' This sets the protocol for every later request in the process, not only this
@@ -599,7 +600,7 @@ Partial Public Class frmpaperconf
                 reqStream.Write(data, 0, data.Length)
                 reqStream.Close()
 
-                Dim objResponse As WebResponse = subReq.GetResponse()
+                objResponse = subReq.GetResponse()
                 reqStream = objResponse.GetResponseStream()
 
                 Dim reader As New IO.StreamReader(reqStream)
@@ -608,22 +609,24 @@ Partial Public Class frmpaperconf
                 Dim strresponse As String
                 strresponse = reader.ReadToEnd()
                 strres = strresponse
+                reader.Close()
+                reqStream.Close()
+                objResponse.Close()
                 ' A reply of "2" means the server found no questions for this exam.
                 If strresponse = "2" Then
                     MsgBox("could not fetch any questions", MsgBoxStyle.Information, "no question")
                     Exit Sub
                 End If
 
-                reader.Close()
-                reqStream.Close()
-                objResponse.Close()
-
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As Exception
-
+            If objResponse IsNot Nothing Then objResponse.Close()
+            Dim wex As WebException = TryCast(ex, WebException)
+            If wex IsNot Nothing AndAlso wex.Response IsNot Nothing Then wex.Response.Close()
+            MsgBox("could not fetch questions: " & ex.Message, MsgBoxStyle.Exclamation, "fetch question")
         End Try
     End Sub
 End Class
