@@ -526,6 +526,7 @@ Public Class frmpdf1
 
     Private Sub proto_sendqid_toserver(ByVal shcurqid As Short)
         Dim strop As String = "8"
+        dtques = New DataTable
         Try
             If My.Computer.Network.IsAvailable = True Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls
@@ -874,9 +875,9 @@ Public Class frmpdf1
         Dim intcounter As Integer
         For intcounter = 0 To UBound(gstrqids) - 1
             Dim strtemp() As String = Split(gstrqids(intcounter), "#")
-            curqind = CShort(strtemp(0))
             Dim actualqid As Integer = strtemp(1)
             If actualqid = gintqid Then
+                curqind = CShort(strtemp(0))
                 blnfoundinserverarray = True
                 Exit For
             End If
@@ -944,6 +945,9 @@ Public Class frmpdf1
                 ServerStream = objresponse.GetResponseStream()
                 objStreamReader = New System.IO.StreamReader(ServerStream)
                 Dim strserverresponse As String = objStreamReader.ReadToEnd()
+                objStreamReader.Close()
+                ServerStream.Close()
+                objresponse.Close()
                 If strserverresponse = "1" Then
                     MsgBox("Could not delete data from Questions table", vbInformation, "Delete questions")
                     Exit Sub
@@ -960,9 +964,6 @@ Public Class frmpdf1
                     MsgBox("Question deleted successfully", vbInformation, "Delete questions")
                     Exit Sub
                 End If
-                objStreamReader.Close()
-                ServerStream.Close()
-                objresponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", vbInformation, "No internet connection")
                 Exit Sub
@@ -984,7 +985,7 @@ Public Class frmpdf1
             MsgBox("Please enter the question id ", vbInformation, "enter qid")
             txtfind.Focus()
         Else
-            If Not IsNumeric(txtfind.Text) Then
+            If Not IsNumeric(txtfind.Text) OrElse Math.Abs(Math.Round(CDbl(txtfind.Text))) > Short.MaxValue Then
                 MsgBox("Enter the valid input", vbInformation, "Invalid input")
                 txtfind.Text = ""
                 txtfind.Focus()
@@ -1081,6 +1082,9 @@ Public Class frmpdf1
                 ServerStream = objresponse.GetResponseStream()
                 objStreamReader = New System.IO.StreamReader(ServerStream)
                 Dim strserverresponse As String = objStreamReader.ReadToEnd()
+                objStreamReader.Close()
+                ServerStream.Close()
+                objresponse.Close()
                 If strserverresponse = "1" Then
                     MsgBox("Could not enter question", vbInformation, "inser questions")
                     Exit Sub
@@ -1088,7 +1092,7 @@ Public Class frmpdf1
                     MsgBox("Could not enter one of the answer option", vbInformation, "inser questions")
                     Exit Sub
                 ElseIf strserverresponse = "3" Then
-                    proctoupload_qus_explnpdffile(strques, strexpln)
+                    proctoupload_qus_explnpdffile(Replace(replace_doublequotes1(strques), "''", "'"), Replace(replace_doublequotes1(strexpln), "''", "'"))
                     If strexmessage = "" Then
                         MsgBox("Inserted successfully")
                         Cursor = Cursors.Default
@@ -1106,9 +1110,6 @@ Public Class frmpdf1
                 End If
 
 
-                objStreamReader.Close()
-                ServerStream.Close()
-                objresponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", vbInformation, "No internet connection")
                 Exit Sub
@@ -1403,6 +1404,9 @@ asd:
                 ServerStream = objresponse.GetResponseStream()
                 objStreamReader = New System.IO.StreamReader(ServerStream)
                 Dim strserverresponse As String = objStreamReader.ReadToEnd()
+                objStreamReader.Close()
+                ServerStream.Close()
+                objresponse.Close()
                 If strserverresponse = "1" Then
                     MsgBox("Could not enter question", vbInformation, "add questions")
                     Exit Sub
@@ -1410,7 +1414,7 @@ asd:
                     MsgBox("Could not enter one of the answer option", vbInformation, "add questions")
                     Exit Sub
                 ElseIf strserverresponse = "3" Then
-                    proctoupload_qus_explnpdffile(strques, strexpln)
+                    proctoupload_qus_explnpdffile(Replace(replace_doublequotes1(strques), "''", "'"), Replace(replace_doublequotes1(strexpln), "''", "'"))
                     If strexmessage = "" Then
                         MsgBox("Question added successfully", vbInformation, "add questions")
                         Cursor = Cursors.Default
@@ -1424,9 +1428,6 @@ asd:
                 End If
 
 
-                objStreamReader.Close()
-                ServerStream.Close()
-                objresponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", vbInformation, "No internet connection")
                 Exit Sub
@@ -1497,6 +1498,9 @@ asd:
                 ServerStream = objresponse.GetResponseStream()
                 objStreamReader = New System.IO.StreamReader(ServerStream)
                 Dim strserverresponse As String = objStreamReader.ReadToEnd()
+                objStreamReader.Close()
+                ServerStream.Close()
+                objresponse.Close()
                 If strserverresponse = "1" Then
                     MsgBox("Could not update question", vbInformation, "update questions")
                     Exit Sub
@@ -1504,7 +1508,7 @@ asd:
                     MsgBox("Could not enter one of the answer option", vbInformation, "update questions")
                     Exit Sub
                 ElseIf strserverresponse = "3" Then
-                    proctoupload_qus_explnpdffile(strques, strexpln)
+                    proctoupload_qus_explnpdffile(Replace(replace_doublequotes1(strques), "''", "'"), Replace(replace_doublequotes1(strexpln), "''", "'"))
                     If strexmessage = "" Then
                         MsgBox("Updated successfully", vbInformation, "update questions")
                         Exit Sub
@@ -1519,9 +1523,6 @@ asd:
                     Exit Sub
                 End If
 
-                objStreamReader.Close()
-                ServerStream.Close()
-                objresponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", vbInformation, "No internet connection")
                 Exit Sub
@@ -1560,12 +1561,12 @@ asd:
                     MsgBox("File size cannot be more than 20MB", vbInformation, "File size")
                     Exit Sub
                 End If
-                txtExpln.Text = dlgOpen.FileName
-                txtExpln.Text = Path.GetFileName(strfinalfile)
                 If validate_imagefile(filename) = False Then
                     MsgBox("Invalid PDF explanation file name,only alphanumeric character,space,hyphen and underscore is allowed in file name", vbInformation, "Invalid file")
                     Exit Sub
                 End If
+                txtExpln.Text = dlgOpen.FileName
+                txtExpln.Text = Path.GetFileName(strfinalfile)
                 copy_thefiles(strfinalfile, filename)
             Else
                 Exit Sub
@@ -1592,6 +1593,8 @@ asd:
         Dim strdestination As String = App_path() & "\" & strfilename1
         If File.Exists(App_path() & "\" & strfilename1) = False Then
             File.Copy(strfilename, strdestination)
+        ElseIf String.Compare(Path.GetFullPath(strfilename), Path.GetFullPath(strdestination), True) <> 0 Then
+            File.Copy(strfilename, strdestination, True)
         End If
     End Sub
 
@@ -1632,6 +1635,14 @@ asd:
             dlgOpen.InitialDirectory = App_path()
             If dlgOpen.ShowDialog = Windows.Forms.DialogResult.OK Then
                 strfinalfile = dlgOpen.FileName
+                If checkfor_filesize(strfinalfile) = False Then
+                    MsgBox("File size cannot be more than 20MB", vbInformation, "file size")
+                    Exit Sub
+                End If
+                If validate_imagefile(Path.GetFileName(strfinalfile)) = False Then
+                    MsgBox("Invalid PDF question file name,only alphanumeric character,space,hyphen and underscore is allowed in file name", vbInformation, "invalid file")
+                    Exit Sub
+                End If
                 txtquestion.Text = dlgOpen.FileName
                 txtquestion.Text = Path.GetFileName(strfinalfile)
                 filename = Path.GetFileName(strfinalfile)
