@@ -197,8 +197,11 @@ Public Class frmregister
                 objhttprequest.Method = "POST"
                 objhttprequest.ContentType = "application/x-www-form-urlencoded"
                 objstream = objhttprequest.GetRequestStream()
-                objstream.Write(byfrom, 0, byfrom.Length)
-                objstream.Close()
+                Try
+                    objstream.Write(byfrom, 0, byfrom.Length)
+                Finally
+                    objstream.Close()
+                End Try
                 Dim objwebresponst As WebResponse = objhttprequest.GetResponse()
                 objstream = objwebresponst.GetResponseStream()
                 Dim objstreamread As New StreamReader(objstream)
@@ -211,7 +214,7 @@ Public Class frmregister
                     MsgBox("Email-id already registered", MsgBoxStyle.Information, "Register")
                     Dim frm As New frmadmin
                     frm.Show()
-                    Me.Dispose(False)
+                    Me.Dispose()
                     objstreamread.Close()
                     objstream.Close()
                     objwebresponst.Close()
@@ -220,7 +223,7 @@ Public Class frmregister
                     MsgBox("Email-id already registered", MsgBoxStyle.Information, "Registered")
                     Dim frm As New frmadmin
                     frm.Show()
-                    Me.Dispose(False)
+                    Me.Dispose()
                     objstreamread.Close()
                     objstream.Close()
                     objwebresponst.Close()
@@ -229,7 +232,7 @@ Public Class frmregister
                     MsgBox("Your account is not activated.Please activate your account by clicking link in Email is sent to your Registered Email ID.", MsgBoxStyle.Information, "Activate account")
                     Dim frm As New frmadmin
                     frm.Show()
-                    Me.Dispose(False)
+                    Me.Dispose()
                     objstreamread.Close()
                     objstream.Close()
                     objwebresponst.Close()
@@ -238,7 +241,7 @@ Public Class frmregister
                     MsgBox("You Email ID is now registered.Please activate your account by clicking link in Email is sent to your Registered Email ID.", MsgBoxStyle.Information, "Activate account")
                     Dim frm As New frmadmin
                     frm.Show()
-                    Me.Dispose(False)
+                    Me.Dispose()
                     objstreamread.Close()
                     objstream.Close()
                     objwebresponst.Close()
