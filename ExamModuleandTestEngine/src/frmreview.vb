@@ -330,6 +330,9 @@ Public Class frmreview
             cmd = New OleDbCommand("delete * from FillNBlankType1", con)
             cmd.ExecuteNonQuery()
 
+            cmd = New OleDbCommand("delete * from tblhtmlfilepath", con)
+            cmd.ExecuteNonQuery()
+
             dgreview.Rows.Clear()
             butdeleteall.Enabled = False
         Else
@@ -343,6 +346,9 @@ Public Class frmreview
         Dim strreview_qtype As String
 
         If strreviewtype = "PPE" Then Exit Sub
+        If dgreview.CurrentRow Is Nothing Then
+            Exit Sub
+        End If
         intqid = dgreview.CurrentRow.Cells(0).Value
         ' Getting the question type
         cmdtogettypeques = New OleDbCommand("SELECT QType FROM Questions where QId = " & intqid, con)
