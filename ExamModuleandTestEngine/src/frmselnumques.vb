@@ -48,12 +48,12 @@ Public Class frmselnumques
                 If strexamtype = "online" Then
                     Dim fm As New frmExam
                     fm.Show()
-                    Me.Dispose(False)
+                    Me.Dispose()
                 Else
                     If strexamtype = "PPE" Then
                         Dim fm As New frmexampaperpen
                         fm.Show()
-                        Me.Dispose(False)
+                        Me.Dispose()
                     End If
 
                 End If
@@ -115,7 +115,9 @@ Public Class frmselnumques
         Dim readerpresent As Boolean = False
         checkforadobereader_toopenthemanual = False
 
-        Dim reg_keyaar As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software").OpenSubKey("Adobe")
+        Dim sw_key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software")
+        Dim reg_keyaar As Microsoft.Win32.RegistryKey = sw_key.OpenSubKey("Adobe")
+        sw_key.Close()
         If Not reg_keyaar Is Nothing Then
             'subkey found
             Dim reader_keyname As Microsoft.Win32.RegistryKey = reg_keyaar.OpenSubKey("Adobe Acrobat")
@@ -138,6 +140,7 @@ Public Class frmselnumques
                 reg_keyaar.Close()
             Else
                 readerpresent = False
+                reg_keyaar.Close()
 
             End If
         Else
@@ -163,9 +166,10 @@ Public Class frmselnumques
     Private Function check_adobe_other() As Boolean
         check_adobe_other = False
 
-        Dim reg_keyaar As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software").OpenSubKey("Microsoft").OpenSubKey("Windows").OpenSubKey("CurrentVersion").OpenSubKey("App Paths").OpenSubKey("AcroRd32.exe")
+        Dim reg_keyaar As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\App Paths\AcroRd32.exe")
         If Not reg_keyaar Is Nothing Then
             Dim strpath As Object = reg_keyaar.GetValue("")
+            reg_keyaar.Close()
             ' The default value of the App Paths key must exist for the reader to count as
             ' installed.
             If Not strpath Is Nothing Then
@@ -212,6 +216,7 @@ Public Class frmselnumques
                 ns.Close()
                 ' Get response 
                 httpResp = httpReq.GetResponse()
+                Try
                 ' Get the response stream and read it
                 ns = httpResp.GetResponseStream()
 
@@ -223,7 +228,9 @@ Public Class frmselnumques
                 intTotalQuest = CShort(result)
                 urlText.Close()
                 ns.Close()
-                httpResp.Close()
+                Finally
+                    httpResp.Close()
+                End Try
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
@@ -232,7 +239,7 @@ Public Class frmselnumques
                 Exit Sub
             End If
         Catch exp As Exception
-
+            MsgBox("Unable to get the question details from the server: " & exp.Message, MsgBoxStyle.Information, "Connection error")
         End Try
         txtstartfrom.Text = 1
         lbltotques.Text = intTotalQuest.ToString
@@ -268,13 +275,13 @@ Public Class frmselnumques
             If intTotalQuest Then
                 ' lbltotques mirrors intTotalQuest, so these zero checks apply only when questions
                 ' exist.
-                If CDbl(txtnoofques.Text) = 0 And CDbl(lbltotques.Text) <> 0 Then
+                If Not IsNumeric(txtnoofques.Text) OrElse CDbl(txtnoofques.Text) = 0 And CDbl(lbltotques.Text) <> 0 Then
                     MsgBox("Number of Questions selected cannot be zero", MsgBoxStyle.Information, "Number of Questions")
                     validate_data = False
                     txtnoofques.Text = ""
                     txtnoofques.Focus()
                     Exit Function
-                ElseIf CDbl(txtstartfrom.Text) = 0 And CDbl(lbltotques.Text) <> 0 Then
+                ElseIf Not IsNumeric(txtstartfrom.Text) OrElse CDbl(txtstartfrom.Text) = 0 And CDbl(lbltotques.Text) <> 0 Then
                     MsgBox("Starting Question Number cannot be zero", MsgBoxStyle.Information, "Starting Question No.")
                     validate_data = False
                     txtstartfrom.Text = ""
