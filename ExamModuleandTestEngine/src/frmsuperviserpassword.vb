@@ -221,8 +221,8 @@ Public Class frmsuperviserpassword
             Exit Sub
         End If
 
-        ' save_supervisordetailsto_server has already reported the server's reply, except when an
-        ' exception occurred or the reply was not recognised.
+        ' save_supervisordetailsto_server has already reported the server's reply or the exception,
+        ' except when the reply was not recognised.
         If save_supervisordetailsto_server() = False Then
             Me.Cursor = Cursors.Default
             Exit Sub
@@ -232,6 +232,8 @@ Public Class frmsuperviserpassword
             ' Once five supervisors have been added on the default server, no further prompt is
             ' offered after a success.
             If intsupcnt >= 5 Then
+                clear_supervisordetails()
+                Me.Cursor = Cursors.Default
                 Exit Sub
             End If
 
@@ -274,7 +276,7 @@ Public Class frmsuperviserpassword
 
     Private Function save_supervisordetailsto_server() As Boolean
         ' A Boolean set to Nothing is False. Any exception, including a failed request, is caught
-        ' with no message, so the method returns False.
+        ' and shown in a message, so the method returns False.
         save_supervisordetailsto_server = Nothing
 
         Dim strlname As String = txtlastname.Text
@@ -333,9 +335,9 @@ Public Class frmsuperviserpassword
                 objrequeststream.Close()
 
                 'step-5 create the response object and execute the method
-                Dim objresponse As WebResponse = objphprequest.GetResponse()
+                Using objresponse As WebResponse = objphprequest.GetResponse()
                 objrequeststream = objresponse.GetResponseStream()
-                Dim objreader As New StreamReader(objrequeststream)
+                Using objreader As New StreamReader(objrequeststream)
                 'step-6 process the response from server
                 Dim strkstuser As String = String.Empty
                 strkstuser = objreader.ReadToEnd()
@@ -377,14 +379,14 @@ Public Class frmsuperviserpassword
                     Exit Function
 
                 End If
-                objreader.Close()
-                objrequeststream.Close()
-                objresponse.Close()
+                End Using
+                End Using
             Else
                 MsgBox("You need internet connection to use this feature", vbInformation, "No internet connection")
                 Exit Function
             End If
         Catch ex As Exception
+            MsgBox("Could not add supervisor: " & ex.Message, vbInformation, "Supervisor")
         End Try
 
     End Function
