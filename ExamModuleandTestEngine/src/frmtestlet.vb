@@ -102,6 +102,14 @@ Public Class frmtestlet
                 Getmaxno = 1
             End If
             maxdreader.Close()
+        Else
+            maxcmd = New OleDb.OleDbCommand("select max(AnsId) from Testlet_ScAns where Qid = ?", con)
+            maxcmd.Parameters.AddWithValue("@Qid", tmpintqid)
+            maxdreader = maxcmd.ExecuteReader()
+            maxdreader.Read()
+            xint = IIf(IsDBNull(maxdreader(0)) = True, 0, maxdreader.Item(0))
+            Getmaxno = xint + 1
+            maxdreader.Close()
         End If
     End Function
 
@@ -168,7 +176,6 @@ Public Class frmtestlet
             txtscqus.Tag = questiontbdreader.Item("Qid")
             txtexhibit.Text = questiontbdreader.Item("ExhibitPath")
             txtexpln.Text = questiontbdreader.Item("Expln")
-            txtScore.Text = questiontbdreader.Item("Grade")
             Select Case questiontbdreader.Item("DiffLevel")
                 Case "B"
                     cboLevel.Text = "Beginner"
@@ -177,6 +184,7 @@ Public Class frmtestlet
                 Case "E"
                     cboLevel.Text = "Expert"
             End Select
+            txtScore.Text = questiontbdreader.Item("Grade")
             strcat = fetch_categoryname(questiontbdreader.Item("catInd"))
             cboCategory.Text = strcat
 
@@ -541,6 +549,9 @@ Public Class frmtestlet
                     If Not validatedata() Then Exit Sub
 
                     InsertUpdatetables()
+                    If Val(txtnosubqus.Text) <> 0 Then
+                        SaveScmainqusdet1()
+                    End If
                     Me.Close()
                 End If
             Else
@@ -655,6 +666,7 @@ Public Class frmtestlet
 
                 clearsubquecontrols()
                 lblqid.Text = ""
+                cboCategory.Items.Clear()
                 fillcombo()
 
                 ' Higher SubQids are shifted down by one so the ids stay 1..n. For example,
@@ -682,6 +694,7 @@ Public Class frmtestlet
                 clearcontrols()
                 lblqid.Text = ""
 
+                cboCategory.Items.Clear()
                 fillcombo()
                 updatetableafterdelete()
             End If
@@ -697,12 +710,14 @@ Public Class frmtestlet
                 qid = deldreader(1)
                 PopulatequestionandAnswer()
             Else
+                deldreader.Close()
                 delcmd = New OleDb.OleDbCommand("select * from QuestIds where Index = " & curqind & " ORDER BY Index ", con)
                 deldreader = delcmd.ExecuteReader()
                 If deldreader.HasRows = True Then
                     deldreader.Read()
                     curqind = deldreader(0)
                     qid = deldreader(1)
+                    gintqid = qid
                     PopulatequestionandAnswer()
                 End If
             End If
@@ -1204,6 +1219,7 @@ Public Class frmtestlet
                         updinsstringans = {"Insert into Testlet_ScAns(AnsId,Answer,CorrectAns,SubQid,Qid)values(", maxcode, ",'", Replace(txtans(idx).Text, "'", "''"), "',", strans, ",", forsubqident, ",", inssubqident, ")"}
                         inscmd = New OleDb.OleDbCommand(String.Concat(updinsstringans), con)
                         inscmd.ExecuteNonQuery()
+                        txtans(idx).Tag = maxcode
                     Else
                         ' The update matches on Qid, SubQid and the AnsId kept in the Tag.
                         updinsstringans = {"update Testlet_ScAns set Answer='" & Replace(txtans(idx).Text, "'", "''") & "',CorrectAns=", strans, " where Qid=", inssubqident, " and AnsId=", Val(txtans(idx).Tag), " and SubQid=", forsubqident}
@@ -1268,6 +1284,7 @@ Public Class frmtestlet
         savescinsQcmd.ExecuteNonQuery()
 
         MsgBox("Scenario main question added successfully", MsgBoxStyle.OkOnly)
+        strexpln = ""
         txtscqus.Text = ""
         txtnosubqus.Text = ""
         txtexhibit.Text = ""
@@ -1376,7 +1393,13 @@ Public Class frmtestlet
                     ' At the end, curqind steps back one and the loop runs again, so the last
                     ' question is reloaded. For example, with 5 questions and curqind 5, no row is
                     ' found, curqind becomes 4, and the next pass loads Index 5.
+                    nextdreader.Close()
                     curqind = IntPrevQuestionId - 1
+                    If curqind = 0 Then
+                        curqind = IntPrevQuestionId
+                        PopulatequestionandAnswer()
+                        Exit Sub
+                    End If
 
                 End If
             End If
@@ -1421,6 +1444,7 @@ Public Class frmtestlet
                 MsgBox("You are at the first question", MsgBoxStyle.Information)
                 ' At the start, curqind steps forward one and the loop repeats, so Index < 2
                 ' reloads the first question.
+                prevdreader.Close()
                 curqind = curqind + 1
             End If
         Loop
