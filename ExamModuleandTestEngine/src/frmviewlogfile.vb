@@ -174,10 +174,13 @@ Public Class frmviewlogfile
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
         ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
         Dim request As HttpWebRequest = HttpWebRequest.Create(filename)
+        Dim response As HttpWebResponse = Nothing
+        Dim responseStream As Stream = Nothing
+        Dim fs As FileStream = Nothing
         Try
 
-            Dim response As HttpWebResponse = request.GetResponse
-            Dim responseStream As Stream = response.GetResponseStream
+            response = request.GetResponse
+            responseStream = response.GetResponseStream
 
             Dim bBuffer(1000000) As Byte
             Dim iSize As Integer = bBuffer.Length
@@ -197,17 +200,17 @@ Public Class frmviewlogfile
 
             ' OpenOrCreate does not truncate an existing file. The earlier delete of the local
             ' copy keeps a longer previous log from leaving its tail behind the new content.
-            Dim fs As FileStream = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+            fs = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
 
             fs.Write(bBuffer, 0, iBytesRead)
-
-            responseStream.Close()
-
-            fs.Close()
 
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If fs IsNot Nothing Then fs.Close()
+            If responseStream IsNot Nothing Then responseStream.Close()
+            If response IsNot Nothing Then response.Close()
         End Try
     End Function
     Private Function checkfor_fileexists(ByVal strfname As String) As Boolean
