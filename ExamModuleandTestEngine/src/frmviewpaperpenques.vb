@@ -287,14 +287,14 @@ Public Class frmviewpaperpenques
 
     Private Sub proto_sendqid_toserver(ByVal shcurqid As Short)
 
-        Dim reader As StreamReader
+        Dim reader As StreamReader = Nothing
         Dim postData As String
         Dim strresult As String
         Dim op As String = "8"
+        Dim myHttpWebResponse As WebResponse = Nothing
 
         Try
             Dim myHttpWebRequest As HttpWebRequest
-            Dim myHttpWebResponse As WebResponse
             Dim requestWriter As Stream = Nothing
             If NetworkInformation.NetworkInterface.GetIsNetworkAvailable = True Then
 
@@ -342,10 +342,6 @@ Public Class frmviewpaperpenques
                     procto_download_quesdetfile()
                 End If
 
-                reader.Close()
-                requestWriter.Close()
-                myHttpWebResponse.Close()
-
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
 
@@ -357,6 +353,9 @@ Public Class frmviewpaperpenques
             MsgBox(ex.Message)
             Exit Try
 
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            If myHttpWebResponse IsNot Nothing Then myHttpWebResponse.Close()
         End Try
     End Sub
 
@@ -431,12 +430,15 @@ Public Class frmviewpaperpenques
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
 
         Dim hr As HttpWebRequest = WebRequest.Create(filename)
+        Dim hs As HttpWebResponse = Nothing
+        Dim responseStream As Stream = Nothing
+        Dim file As System.IO.FileStream = Nothing
         Try
 
-            Dim hs As HttpWebResponse = hr.GetResponse
+            hs = hr.GetResponse
 
 
-            Dim responseStream As Stream = hs.GetResponseStream()
+            responseStream = hs.GetResponseStream()
 
             Dim byteBuffer(20000000) As Byte
             Dim length As Integer = byteBuffer.Length
@@ -459,17 +461,19 @@ Public Class frmviewpaperpenques
             End While
 
 
-            Dim file As New System.IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+            file = New System.IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
 
 
             file.Write(byteBuffer, 0, totalBytesRead)
-            responseStream.Close()
-            file.Close()
             Return True
 
 
         Catch ex As Exception
             Return False
+        Finally
+            If file IsNot Nothing Then file.Close()
+            If responseStream IsNot Nothing Then responseStream.Close()
+            If hs IsNot Nothing Then hs.Close()
         End Try
     End Function
 
