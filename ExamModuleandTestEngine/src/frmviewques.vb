@@ -193,7 +193,7 @@ Public Class frmviewques
                 uri = New Uri(gserverurl & "/AuthorExamOperations.php")
                 request = WebRequest.Create(uri)
                 posdata = ""
-                posdata = "&op=" & pre & "&candidateid=" & gstrcandid & "&examname=" & strtempexamname & "&startqid=" & shcurqid & "&as=" & gstrmode
+                posdata = "&op=" & pre & "&candidateid=" & gstrcandid & "&examname=" & Uri.EscapeDataString(strtempexamname) & "&startqid=" & shcurqid & "&as=" & gstrmode
                 postBytes = System.Text.Encoding.UTF8.GetBytes(posdata)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
@@ -428,9 +428,9 @@ Public Class frmviewques
     End Function
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
         Dim request As System.Net.HttpWebRequest
-        Dim response As System.Net.HttpWebResponse
-        Dim stream As Stream
-        Dim fs As FileStream
+        Dim response As System.Net.HttpWebResponse = Nothing
+        Dim stream As Stream = Nothing
+        Dim fs As FileStream = Nothing
         System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
         request = System.Net.HttpWebRequest.Create(filename)
         Try
@@ -450,11 +450,13 @@ Public Class frmviewques
             End While
             fs = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             fs.Write(buf, 0, finalLength)
-            stream.Close()
-            fs.Close()
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If fs IsNot Nothing Then fs.Close()
+            If stream IsNot Nothing Then stream.Close()
+            If response IsNot Nothing Then response.Close()
         End Try
     End Function
     Private Sub procto_displayques()
@@ -801,6 +803,9 @@ Public Class frmviewques
                 Select Case loginstatus
                     Case "1"
                         MsgBox("Qid not found", MsgBoxStyle.Information, "Qid not found")
+                        reader.Close()
+                        dataStream.Close()
+                        myResponse.Close()
 
                         Exit Function
                 End Select
@@ -865,6 +870,10 @@ Public Class frmviewques
         ReDim strtmpans(0)
         ReDim strtmpques(0)
         proto_sendqid_toserver(intcurqid)
+        If dtques Is Nothing Then
+            strqtype = ""
+            Exit Sub
+        End If
         For Each drrow As DataRow In dtques.Rows
             strqname = drrow.Item("QName")
             strtmpexpln = drrow.Item("Expln")
