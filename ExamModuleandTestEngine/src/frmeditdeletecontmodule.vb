@@ -24,10 +24,12 @@ Public Class frmeditdeletecontmodule
                         If MsgBox("Do you want to delete this content module ?", MsgBoxStyle.YesNo, "delete content module") = MsgBoxResult.No Then
                             Exit Sub
                         End If
-                        ' The grid row is removed before the server call, so it disappears even
-                        ' when no file exists on the server.
-                        dgeditreuseract.Rows.Remove(dgeditreuseract.CurrentRow)
-                        proctodelete_filefrom_server(strexamname)
+                        ' The selected row goes once the server file is deleted, or when none
+                        ' exists on the server.
+                        If proctodelete_filefrom_server(strexamname) Then
+                            dgeditreuseract.Rows.RemoveAt(introwindex)
+                            delete_rowfrom_datatable(strexamname)
+                        End If
                         Exit For
                     End If
                 Next
@@ -41,7 +43,7 @@ Public Class frmeditdeletecontmodule
             MsgBox("Exams are not found", MsgBoxStyle.Information, "Delete test modules")
         End If
     End Sub
-    Private Sub proctodelete_filefrom_server(ByVal strsubexamname As String)
+    Private Function proctodelete_filefrom_server(ByVal strsubexamname As String) As Boolean
         Dim straddpath As String
         Dim strsubjectname As String
         strsubjectname = cbosubject.Text
@@ -64,13 +66,18 @@ Public Class frmeditdeletecontmodule
             Dim request As FtpWebRequest = CType(WebRequest.Create(straddpath & "/" & filename), FtpWebRequest)
             request.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
             request.Method = WebRequestMethods.Ftp.DeleteFile
-            Dim response As FtpWebResponse = CType(request.GetResponse(), FtpWebResponse)
-            MsgBox("The course module " & strsubexamname & " is deleted")
-            response.Close()
+            Try
+                Dim response As FtpWebResponse = CType(request.GetResponse(), FtpWebResponse)
+                MsgBox("The course module " & strsubexamname & " is deleted")
+                response.Close()
+            Catch ex As WebException
+                MsgBox("The course module " & strsubexamname & " could not be deleted: " & ex.Message, MsgBoxStyle.Information, "Delete content module")
+                Return False
+            End Try
 
         End If
-
-    End Sub
+        Return True
+    End Function
 
     Private Sub frmeditdeletecontmodule_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim strftpserverpath As String
@@ -207,6 +214,9 @@ Public Class frmeditdeletecontmodule
                 ' A reply of "0" means no subjects and returns before fill_subjectdetails, leaving
                 ' the designer's "[SELECT]" text in the combo.
                 If Output = "0" Then
+                    reader.Close()
+                    myRequestStream.Close()
+                    myResponse.Close()
                     Exit Sub
                 Else
                     strsubjectnames = Output
@@ -220,6 +230,7 @@ Public Class frmeditdeletecontmodule
                 Exit Sub
             End If
         Catch ex As Exception
+            MsgBox("Subjects could not be fetched: " & ex.Message, MsgBoxStyle.Information, "Edit/Delete content")
         End Try
         fill_subjectdetails()
     End Sub
@@ -298,12 +309,12 @@ Public Class frmeditdeletecontmodule
     Private Sub delete_rowfrom_datatable(strmodname As String)
         Dim foundrow As DataRow()
         ' Single quotes are doubled for the filter expression, so O'Brien becomes 'O''Brien'.
-        foundrow = dtlevel1conf.Select("submodname='" & Replace(strmodname, "'", "''") & "'")
+        foundrow = dtlevel1conf.Select("level1name='" & Replace(cbosubject.Text, "'", "''") & "' AND subnotesname='" & Replace(strmodname, "'", "''") & "'")
         For Each row As DataRow In foundrow
             dtlevel1conf.Rows.Remove(row)
         Next
         dtlevel1conf.AcceptChanges()
-        dtlevel1conf.WriteXml(App_path() & "\level1cont.xml")
+        dtlevel1conf.WriteXml(App_path() & "\SubNotes.xml")
 
     End Sub
 
