@@ -70,23 +70,26 @@ Public Class frmeditdeletesubtest
                 netStream.Write(byteArray, 0, byteArray.Length)
                 netStream.Close()
                 netResponse = netRequest.GetResponse()
-                netResponseStream = netResponse.GetResponseStream()
-                netReader = New System.IO.StreamReader(netResponseStream)
-                strResponse = netReader.ReadToEnd()
+                Try
+                    netResponseStream = netResponse.GetResponseStream()
+                    netReader = New System.IO.StreamReader(netResponseStream)
+                    strResponse = netReader.ReadToEnd()
+                Finally
+                    netResponse.Close()
+                End Try
                 strexams = strResponse
                 If strResponse = "1" Then
                     MsgBox("No records found", MsgBoxStyle.Information, "Edit/Delete test modules")
                     Exit Sub
                 ElseIf strResponse = "2" Then
                 End If
-                netReader.Close()
-                netResponseStream.Close()
-                netResponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As Exception
+            strexams = ""
+            MsgBox("Error in fetching exams: " & ex.Message, MsgBoxStyle.Information, "Edit/Delete test modules")
         End Try
         procto_populate_exams_incombo()
     End Sub
@@ -210,9 +213,13 @@ Public Class frmeditdeletesubtest
                 netStream.Write(byteArray, 0, byteArray.Length)
                 netStream.Close()
                 netResponse = netRequest.GetResponse()
-                netResponseStream = netResponse.GetResponseStream()
-                netReader = New System.IO.StreamReader(netResponseStream)
-                strResponse = netReader.ReadToEnd()
+                Try
+                    netResponseStream = netResponse.GetResponseStream()
+                    netReader = New System.IO.StreamReader(netResponseStream)
+                    strResponse = netReader.ReadToEnd()
+                Finally
+                    netResponse.Close()
+                End Try
                 strexams = strResponse
                 If strResponse = "1" Then
                     MsgBox("Error in fetching Email-id", MsgBoxStyle.Information, "Edit/Delete test modules")
@@ -221,15 +228,13 @@ Public Class frmeditdeletesubtest
                     MsgBox("No exams associated with this account", MsgBoxStyle.Information, "Edit/Delete test modules")
                     Exit Sub
                 End If
-                netReader.Close()
-                netResponseStream.Close()
-                netResponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As Exception
-
+            strexams = ""
+            MsgBox("Error in fetching exams: " & ex.Message, MsgBoxStyle.Information, "Edit/Delete test modules")
         End Try
 
         procto_populate_exams_incombo()
@@ -297,7 +302,7 @@ Public Class frmeditdeletesubtest
                 theUrl = New Uri(gserverurl & "/AuthorExamOperations.php")
                 netRequest = CType(WebRequest.Create(theUrl), HttpWebRequest)
                 Dim ReqData As String = ""
-                ReqData = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & strtmpexamname & "&as=" & gstrmode
+                ReqData = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & WebUtility.UrlEncode(strtmpexamname) & "&as=" & gstrmode
                 Dim byteArray() As Byte = Encoding.UTF8.GetBytes(ReqData)
                 netRequest.Method = "POST"
                 netRequest.ContentType = "application/x-www-form-urlencoded"
@@ -317,7 +322,7 @@ Public Class frmeditdeletesubtest
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MsgBox("Error in fetching sub tests: " & ex.Message, MsgBoxStyle.Information, "Edit/Delete test modules")
         End Try
     End Sub
     Private Sub procto_download_quesdetfile(ByVal strtmpexamname As String)
@@ -356,6 +361,8 @@ Public Class frmeditdeletesubtest
                             ReDim Preserve strtmpsubtests(UBound(strtmpsubtests) + 1)
                         Next
                     Next
+                Else
+                    MsgBox("Error in downloading sub tests", MsgBoxStyle.Information, "Edit/Delete test modules")
                 End If
             End If
             populate_subtests_ingrid()
@@ -374,8 +381,9 @@ Public Class frmeditdeletesubtest
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
         Dim theRequest As HttpWebRequest
-        Dim theResponse As HttpWebResponse
-        Dim theResponseStream As IO.Stream
+        Dim theResponse As HttpWebResponse = Nothing
+        Dim theResponseStream As IO.Stream = Nothing
+        Dim localFile As FileStream = Nothing
         Dim length As Integer
         Dim readSoFar As Integer
         theRequest = CType(WebRequest.Create(filename), HttpWebRequest)
@@ -394,14 +402,16 @@ Public Class frmeditdeletesubtest
                 length -= n
             Loop
 
-            Dim localFile As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+            localFile = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             localFile.Write(buf, 0, readSoFar)
-            theResponseStream.Close()
-            localFile.Close()
 
             Return True
         Catch ex As System.Exception
             Return False
+        Finally
+            If localFile IsNot Nothing Then localFile.Close()
+            If theResponseStream IsNot Nothing Then theResponseStream.Close()
+            If theResponse IsNot Nothing Then theResponse.Close()
         End Try
     End Function
     Private Function checkfor_fileexists(ByVal strfname As String) As Boolean
@@ -426,14 +436,18 @@ Public Class frmeditdeletesubtest
             Else
                 For intx = 0 To dgeditreuseract.Rows.Count - 1
                     If dgeditreuseract.Rows(intx).Selected = True Then
-                        intremrowindex = dgeditreuseract.CurrentRow.Index
+                        intremrowindex = intx
                         introwindex = intx
                         strsubex = dgeditreuseract.Rows(intx).Cells(1).Value
                         If MsgBox("Do you want to delete this Sub test ?", MsgBoxStyle.YesNo, "delete test module") = MsgBoxResult.No Then
                             Exit Sub
                         Else
-                            dgeditreuseract.Rows.Remove(dgeditreuseract.CurrentRow)
-                            proctodelete_filefrom_server(strsubex)
+                            Try
+                                proctodelete_filefrom_server(strsubex)
+                                dgeditreuseract.Rows.RemoveAt(intremrowindex)
+                            Catch ex As Exception
+                                MsgBox("The subTest " & strsubex & " could not be deleted: " & ex.Message, MsgBoxStyle.Information, "Delete test modules")
+                            End Try
                         End If
                         Exit For
                     End If
@@ -498,16 +512,24 @@ Public Class frmeditdeletesubtest
     Private Sub rdooffline_Click(sender As Object, e As EventArgs) Handles rdooffline.Click
         If rdooffline.Checked = True Then
             strexamtype = "PPE"
-            procto_fetch_examdetails_fromserver()
-            procto_populate_exams_incombo()
+            If gstrmode = "2" Then
+                procto_fetch_examdetails_fromserver_forauthor()
+            Else
+                procto_fetch_examdetails_fromserver()
+                procto_populate_exams_incombo()
+            End If
         End If
     End Sub
 
     Private Sub rdoonline_Click(sender As Object, e As EventArgs) Handles rdoonline.Click
         If rdoonline.Checked = True Then
             strexamtype = "Online"
-            procto_fetch_examdetails_fromserver()
-            procto_populate_exams_incombo()
+            If gstrmode = "2" Then
+                procto_fetch_examdetails_fromserver_forauthor()
+            Else
+                procto_fetch_examdetails_fromserver()
+                procto_populate_exams_incombo()
+            End If
         End If
     End Sub
 End Class
