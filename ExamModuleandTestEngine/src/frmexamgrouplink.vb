@@ -184,6 +184,7 @@ Public Class frmexamgrouplink
 
         selread1 = selcomm1.ExecuteReader
 
+        Try
         While selread1.Read
 
 
@@ -205,6 +206,7 @@ Public Class frmexamgrouplink
             introw = introw + 1
         End While
 
+        Finally
         selread1.Close()
         selread1 = Nothing
 
@@ -214,6 +216,7 @@ Public Class frmexamgrouplink
 
             dbcon1 = Nothing
         End If
+        End Try
 
     End Sub
     ''' <summary>
