@@ -514,7 +514,7 @@ Public Class frmppecorrection
                 objuri = New System.Uri(gserverurl & "/PaperExamScripts.php")
                 objhttp = CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest)
                 Dim strparameters As String = ""
-                strparameters = "&op=" + struserdet1 + "&ExamName=" + strexamname + "&AnswerFileName=" + stranssheetfname + "&FileUploadDate=" + struploaddate + "&FileUploadTime=" + struploadtime + "&CorrectionDone=" & intcorrectiondone & "&adminid=" + stradminid + "&candidateid=" + gstrcandid + "&as=" + gstrmode + "&subtest=" + strsubtestname
+                strparameters = "&op=" + struserdet1 + "&ExamName=" + strexamname + "&AnswerFileName=" + System.Net.WebUtility.UrlEncode(stranssheetfname) + "&FileUploadDate=" + struploaddate + "&FileUploadTime=" + struploadtime + "&CorrectionDone=" & intcorrectiondone & "&adminid=" + stradminid + "&candidateid=" + gstrcandid + "&as=" + gstrmode + "&subtest=" + strsubtestname
                 Dim byteparam() As Byte = System.Text.Encoding.UTF8.GetBytes(strparameters)
                 objhttp.Method = "POST"
                 objhttp.ContentType = "application/x-www-form-urlencoded"
@@ -692,7 +692,7 @@ Public Class frmppecorrection
                 objuri = New System.Uri(gserverurl & "/PaperExamScripts.php")
                 objhttp = CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest)
                 Dim strparameters As String = ""
-                strparameters = "&op=" + struserdet1 + "&examname=" + strexname + "&AnswerFileName=" + stranssheetfname + "&candidateid=" + gstrcandid + "&as=" + gstrmode
+                strparameters = "&op=" + struserdet1 + "&examname=" + strexname + "&AnswerFileName=" + System.Net.WebUtility.UrlEncode(stranssheetfname) + "&candidateid=" + gstrcandid + "&as=" + gstrmode
                 Dim byteparam() As Byte = System.Text.Encoding.UTF8.GetBytes(strparameters)
                 objhttp.Method = "POST"
                 objhttp.ContentType = "application/x-www-form-urlencoded"
