@@ -99,13 +99,14 @@ Public Class frmeditdeletegroupdetails
                 Exit Sub
             End If
 
-            dgeditreuseract.Rows.RemoveAt(row)
             If gstrmode = "1" Then
                 functoret_authordbrows("delete from group_details where groupname=?", strgroupname)
                 MsgBox("Group name deleted sucessfully", MsgBoxStyle.Information, "Delete group")
             Else
                 objsubgroup.delete_tblgroup(strgroupname)
+                If Not objsubgroup.blngrpdeleted Then Exit Sub
             End If
+            dgeditreuseract.Rows.RemoveAt(row)
         End Using
     End Sub
 

@@ -4,6 +4,7 @@ Imports System.Text
 
 Public Class frmeditdeletesubgroup
     Dim strgrpsname As String
+    Friend blngrpdeleted As Boolean
 
     Private Sub frmeditdeletesubgroup_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim reason As CloseReason
@@ -188,8 +189,10 @@ Public Class frmeditdeletesubgroup
                     End If
 
 
-                    dgeditreuseract.Rows.Remove(dgeditreuseract.CurrentRow)
                     delete_groupdetails(strgroupname)
+                    If blngrpdeleted Then
+                        dgeditreuseract.Rows.RemoveAt(intcounter)
+                    End If
                     Exit For
                 End If
             Next
@@ -215,6 +218,7 @@ Public Class frmeditdeletesubgroup
         strclassname = cboclassname.Text
         strsectionname = cbosectioname.Text
         groupstrresult = "7"
+        blngrpdeleted = False
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
                 System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
@@ -240,6 +244,7 @@ Public Class frmeditdeletesubgroup
                     MsgBox("Could not delete", MsgBoxStyle.Information, "Delete group")
                     Exit Sub
                 ElseIf res3 = "2" Then
+                    blngrpdeleted = True
                     MsgBox("Group name Deleted sucessfully", MsgBoxStyle.Information, "Delete group")
                     Exit Sub
                 End If
@@ -264,6 +269,7 @@ Public Class frmeditdeletesubgroup
 
         strtypeid = "cg"
         strgrptableresult = "13"
+        blngrpdeleted = False
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
                 System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
@@ -289,6 +295,7 @@ Public Class frmeditdeletesubgroup
                     MsgBox("Candidate with this name already exists,give different name", MsgBoxStyle.Information, "Edit/Delete group")
                     Exit Sub
                 ElseIf res3 = "2" Then
+                    blngrpdeleted = True
                     MsgBox("Group Name deleted sucessfully", MsgBoxStyle.Information, "Edit/Delete group")
                 ElseIf res3 = "3" Then
                     MsgBox("Error in fetching email id", MsgBoxStyle.Information, "Edit/Delete group")
