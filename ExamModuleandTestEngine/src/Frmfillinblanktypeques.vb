@@ -97,7 +97,6 @@ Public Class Frmfillinblanktypeques
             ' Saving in edit mode reads the QId back from this Tag.
             rtxtquest.Tag = drow("Qid")
             txtexpln.Text = drow("Expln")
-            txtScore.Text = drow("Grade")
             txtExhibitPath.Text = drow("ExhibitPath")
 
             Select Case drow("DiffLevel")
@@ -108,6 +107,7 @@ Public Class Frmfillinblanktypeques
                 Case "E"
                     cboLevel.Text = "Expert"
             End Select
+            txtScore.Text = drow("Grade")
             strcatid = fetch_categoryname(drow("catInd"))
             cboCategory.Text = strcatid
             lblqid.Text = gintqid
@@ -923,9 +923,9 @@ ListNextquest:
     End Sub
 
     ''' <summary>
-    ''' The score always comes from the AdminDef defaults for the chosen level, since txtScore is
-    ''' read-only. If AdminDef has no rows, the score becomes 0. fillLevel's SelectedIndex = 0
-    ''' triggers this and sets the Beginner default.
+    ''' The score comes from the AdminDef defaults for the chosen level, since txtScore is read-only;
+    ''' a loaded question's Grade is set after its level. If AdminDef has no rows, the score becomes
+    ''' 0. fillLevel's SelectedIndex = 0 triggers this and sets the Beginner default.
     ''' </summary>
     Private Sub cboLevel_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboLevel.SelectedIndexChanged
         Dim curbeginscore As Short

@@ -278,7 +278,6 @@ Public Class frmdragndropmatchtype1
             txtquestion.Tag = arow("Qid")
             txtExhibitPath.Text = arow("ExhibitPath")
             txtexpln.Text = arow("Expln")
-            txtScore.Text = arow("Grade")
             Select Case arow("DiffLevel")
                 Case "B"
                     cboLevel.Text = "Beginner"
@@ -287,6 +286,7 @@ Public Class frmdragndropmatchtype1
                 Case "E"
                     cboLevel.Text = "Expert"
             End Select
+            txtScore.Text = arow("Grade")
             strcatname = fetch_categoryname(arow("catInd"))
             cboCategory.Text = strcatname
             lblqid.Text = gintqid
@@ -1064,7 +1064,7 @@ Public Class frmdragndropmatchtype1
     ''' <summary>
     ''' This reads only the first AdminDef row. If the table is empty, all three scores stay 0, and
     ''' validatedata then refuses to save with "Score cannot be zero". txtScore is ReadOnly, so this
-    ''' handler and clearcontrols are the only places that set it.
+    ''' handler, clearcontrols and the stored Grade of a loaded question are all that set it.
     ''' </summary>
     Private Sub cboLevel_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboLevel.SelectedIndexChanged
         Dim cmdfetbegscore As OleDb.OleDbCommand

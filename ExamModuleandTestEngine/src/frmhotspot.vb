@@ -210,7 +210,6 @@ Public Class frmhotspot
             txtquestion.Text = drquestion("QName")
             txtquestion.Tag = drquestion("Qid")
             txtexpln.Text = drquestion("Expln")
-            txtScore.Text = drquestion("Grade")
 
             Select Case drquestion("DiffLevel")
                 Case "B"
@@ -220,6 +219,7 @@ Public Class frmhotspot
                 Case "E"
                     cboLevel.Text = "Expert"
             End Select
+            txtScore.Text = drquestion("Grade")
             Dim catname As String = fetch_categoryname(drquestion("catInd"))
             cboCategory.Text = catname
             lblqid.Text = gintqid

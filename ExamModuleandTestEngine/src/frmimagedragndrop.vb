@@ -451,10 +451,9 @@ Public Class frmimagedragndrop
             txtquestion.Tag = rw("Qid")
             txtExhibitPath.Text = rw("ExhibitPath")
             txtexpln.Text = rw("Expln")
-            txtScore.Text = rw("Grade")
             ' Setting cboLevel.Text can change the selected index and raise
-            ' cboLevel_SelectedIndexChanged. That handler rewrites txtScore from AdminDef after
-            ' the Grade value set above.
+            ' cboLevel_SelectedIndexChanged, which writes the AdminDef default into txtScore, so
+            ' the stored Grade is set after it.
             Select Case rw("DiffLevel")
                 Case "B"
                     cboLevel.Text = "Beginner"
@@ -463,6 +462,7 @@ Public Class frmimagedragndrop
                 Case "E"
                     cboLevel.Text = "Expert"
             End Select
+            txtScore.Text = rw("Grade")
             cat_name = fetch_categoryname(rw("catInd"))
             cboCategory.Text = cat_name
             lblqid.Text = gintqid
