@@ -698,6 +698,7 @@ Public Class frmhotspot
                     gintqid = rdrad.Item(1)
                     PopulatequestionandAnswer()
                 Else
+                    rdrad.Close()
                     sqlcmd = New OleDb.OleDbCommand("select * from QuestIds where Index = " & curqind & " ORDER BY Index ", con)
                     rdrad = sqlcmd.ExecuteReader
                     If rdrad.HasRows = True Then
@@ -706,7 +707,6 @@ Public Class frmhotspot
                         gintqid = rdrad.Item(1)
                         PopulatequestionandAnswer()
                     End If
-                    rdrad.Close()
                 End If
                 rdrad.Close()
             End If

@@ -587,6 +587,7 @@ Public Class frmimagedragndrop
                     ' Finds the question that now holds the deleted one's Index. For example,
                     ' (1,4),(2,7),(3,9) with QId 7 deleted becomes (1,4),(2,9), so QId 9 is shown.
                     ' If the last one was deleted, no row matches and the form stays cleared.
+                    reader.Close()
                     objcmd = New OleDbCommand("select * from QuestIds where Index = " & CInt(curqind) & " ORDER BY Index ", con)
                     reader = objcmd.ExecuteReader()
                     If reader.HasRows Then
@@ -595,7 +596,6 @@ Public Class frmimagedragndrop
                         gintqid = reader.Item(1)
                         PopulatequestionandAnswer()
                     End If
-                    reader.Close()
                 End If
                 reader.Close()
             End If
