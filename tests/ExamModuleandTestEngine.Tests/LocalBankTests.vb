@@ -136,6 +136,59 @@ Public Class LocalBankTests
         Assert.Equal({"1|one|1", "2|two|2", "3|NA|NA"}, Rows("select AnsInd,Question,Answer from DragNDrop1 where QId=1 and AnsInd<=3 order by AnsInd"))
     End Sub
 
+    ' Opened again from the review list and saved, a matching question keeps its tick on the row that had it.
+    <Fact>
+    Public Sub MatchingEditorKeepsTheTickedRowOnEdit()
+        Using frm As frmdragndropmatchtype1 = OpenEditor(Of frmdragndropmatchtype1)("DT2")
+            frm.txtquestion.Text = "Match"
+            answerer.Inputs.Enqueue("2")
+            answerer.Inputs.Enqueue("2")
+            frm.butenter.PerformClick()
+            Choices(frm, "txtques", "chkanscor", {"cat", "dog"}, {1})
+            Choices(frm, "txtans", Nothing, {"meow", "woof"}, {})
+            frm.butsave.PerformClick()
+        End Using
+        Modcon.gstrevent = "r"
+        Modcon.gintqid = 1
+        Using frm As New frmdragndropmatchtype1
+            frm.Show()
+            frm.butsave.PerformClick()
+        End Using
+        Assert.Equal({"1|cat|False", "2|dog|True"}, Rows("select AnsSrno,Question,AnsCor from DragNDrop where Qid=1 and Quesctlvisible=1 order by AnsSrno"))
+    End Sub
+
+    ' A question whose Grade is not its level's default (the defaults changed after it was saved) keeps that
+    ' Grade when it is opened again and saved.
+    <Fact>
+    Public Sub OrderingEditorKeepsTheStoredGradeOnEdit()
+        Execute("insert into Questions(QId,QName,DiffLevel,QType,ExhibitPath,Grade,CatInd,Expln) values(1,'Order','E','DT3','NA',9,1,'NA')")
+        Modcon.gstrevent = "r"
+        Modcon.gstrqtype = "DT3"
+        Modcon.gintqid = 1
+        Using frm As New frmdragndropmatchtype2
+            frm.Show()
+            frm.butsave.PerformClick()
+        End Using
+        Assert.Equal({"9"}, Rows("select Grade from Questions where QId=1"))
+    End Sub
+
+    ' After a delete the editor shows the next question of its type, also when the deleted QId now belongs to a
+    ' question of another type.
+    <Fact>
+    Public Sub OrderingEditorShowsTheNextQuestionAfterADelete()
+        For Each strrow In {"1,'first','DT3'", "2,'other','S'", "3,'next','DT3'"}
+            Execute("insert into Questions(QId,QName,QType,DiffLevel,ExhibitPath,Grade,CatInd,Expln) values(" & strrow & ",'B','NA',1,1,'NA')")
+        Next
+        Modcon.gstrevent = "e"
+        Modcon.gstrqtype = "DT3"
+        Using frm As New frmdragndropmatchtype2
+            frm.Show()
+            frm.butdelete.PerformClick()
+            Assert.Equal("next", frm.txtquestion.Text)
+        End Using
+        Assert.Equal({"1|other", "2|next"}, Rows("select QId,QName from Questions order by QId"))
+    End Sub
+
     ' The picture is picked through the editor's file dialog from another folder: it is copied into the exam folder,
     ' and the saved question shows it again when Edit/Delete opens it.
     <Fact>
