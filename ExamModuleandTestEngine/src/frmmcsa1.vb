@@ -1085,7 +1085,7 @@ regetloc:
                 Dim uri As New Uri(gserverurl + "/PaperExamScripts.php")
                 Dim request As HttpWebRequest = WebRequest.Create(uri)
                 Dim StrYPosted As String = ""
-                StrYPosted = "as=" + gstrmode + "&op=" + operation + "&candidateid=" + gstrcandid + "&examname=" + gfoldername + "&qname=" + strques + "&qtype=" + gstrqtype + "&subqtype=" + strsubqtype + "&dlevel=" + dlevel + "&exhibit=" + strexhibitpath + "&grade=" + strmarks + "&catid=" + strcat + "&expln=" + strexpln + "&startqid=" & gintqid & "&subcatid=" + strsubcategory
+                StrYPosted = "as=" + gstrmode + "&op=" + operation + "&candidateid=" + gstrcandid + "&examname=" + gfoldername + "&qname=" + WebUtility.UrlEncode(strques) + "&qtype=" + gstrqtype + "&subqtype=" + strsubqtype + "&dlevel=" + dlevel + "&exhibit=" + strexhibitpath + "&grade=" + strmarks + "&catid=" + WebUtility.UrlEncode(strcat) + "&expln=" + WebUtility.UrlEncode(strexpln) + "&startqid=" & gintqid & "&subcatid=" + WebUtility.UrlEncode(strsubcategory)
 
                 Dim encoding As New System.Text.UTF8Encoding
                 Dim bytes As Byte() = encoding.GetBytes(StrYPosted)
@@ -1157,7 +1157,7 @@ regetloc:
                 Dim uri As New Uri(gserverurl + "/AuthorExamOperations.php")
                 Dim request As HttpWebRequest = WebRequest.Create(uri)
                 Dim StrYPosted As String = ""
-                StrYPosted = "as=" + gstrmode + "&op=" + stroperation + "&candidateid=" + gstrcandid + "&startqid=" & gintqid & "&examname=" + gfoldername + "&qname=" + strques + "&qtype=" + gstrqtype + "&exhibit=" + strexhibitpath + "&grade=" + dblgrade + "&catid=" + strcat + "&expln=" + strexpln + "&subcatid=" + strsubcategory + "&subqtype=" + strsubqtype + "&dlevel=" + strdlevel
+                StrYPosted = "as=" + gstrmode + "&op=" + stroperation + "&candidateid=" + gstrcandid + "&startqid=" & gintqid & "&examname=" + gfoldername + "&qname=" + WebUtility.UrlEncode(strques) + "&qtype=" + gstrqtype + "&exhibit=" + strexhibitpath + "&grade=" + dblgrade + "&catid=" + WebUtility.UrlEncode(strcat) + "&expln=" + WebUtility.UrlEncode(strexpln) + "&subcatid=" + WebUtility.UrlEncode(strsubcategory) + "&subqtype=" + strsubqtype + "&dlevel=" + strdlevel
 
                 Dim encoding As New System.Text.UTF8Encoding
                 Dim bytes As Byte() = encoding.GetBytes(StrYPosted)

@@ -1069,8 +1069,8 @@ Public Class frmpdf1
                 Dim uri = New Uri(gserverurl & "/AuthorExamOperations.php")
                 Dim request = DirectCast(HttpWebRequest.Create(uri), HttpWebRequest)
                 Dim strresult As String = ""
-                strresult = "as=" & gstrmode & "&op=" & strop & "&candidateid=" & gstrcandid & "&startqid=" & gintqid & "&examname=" & gfoldername & "&qname=" & strques & "&qtype=" & _
-                    gstrqtype & "&exhibit=" & strexhibit & "&grade=" & strscore & "&catid=" & strcat & "&expln=" & strexpln & "&subcatid=" & strsubcategory & _
+                strresult = "as=" & gstrmode & "&op=" & strop & "&candidateid=" & gstrcandid & "&startqid=" & gintqid & "&examname=" & gfoldername & "&qname=" & WebUtility.UrlEncode(strques) & "&qtype=" & _
+                    gstrqtype & "&exhibit=" & strexhibit & "&grade=" & strscore & "&catid=" & strcat & "&expln=" & WebUtility.UrlEncode(strexpln) & "&subcatid=" & strsubcategory & _
                     "&subqtype=" & strsubqtype & "&dlevel=" & strDiffLevel
                 Dim postData As Byte() = System.Text.Encoding.UTF8.GetBytes(strresult)
                 request.Method = "POST"
@@ -1392,8 +1392,8 @@ asd:
                 Dim uri = New Uri(gserverurl & "/PaperExamScripts.php")
                 Dim request = DirectCast(HttpWebRequest.Create(uri), HttpWebRequest)
                 Dim strresult As String = ""
-                strresult = "as=" & gstrmode & "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & strques & "&qtype=" & gstrqtype & _
-                    "&exhibit=" & strexhibit & "&grade=" & strscore & "&catid=" & strcat & "&expln=" & strexpln & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype & "&dlevel=" & strDiffLevel
+                strresult = "as=" & gstrmode & "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & WebUtility.UrlEncode(strques) & "&qtype=" & gstrqtype & _
+                    "&exhibit=" & strexhibit & "&grade=" & strscore & "&catid=" & strcat & "&expln=" & WebUtility.UrlEncode(strexpln) & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype & "&dlevel=" & strDiffLevel
                 Dim postData As Byte() = System.Text.Encoding.UTF8.GetBytes(strresult)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
@@ -1485,8 +1485,8 @@ asd:
                 Dim uri = New Uri(gserverurl & "/PaperExamScripts.php")
                 Dim request = DirectCast(HttpWebRequest.Create(uri), HttpWebRequest)
                 Dim strresult As String = ""
-                strresult = "as=" & gstrmode & "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & strques & "&qtype=" & gstrqtype & _
-                    "&exhibit=" & strexhibit & "&grade=" & strscore & "&catid=" & strcat & "&expln=" & strexpln & "&startqid=" & gintqid & _
+                strresult = "as=" & gstrmode & "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & WebUtility.UrlEncode(strques) & "&qtype=" & gstrqtype & _
+                    "&exhibit=" & strexhibit & "&grade=" & strscore & "&catid=" & strcat & "&expln=" & WebUtility.UrlEncode(strexpln) & "&startqid=" & gintqid & _
                     "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype & "&dlevel=" & strDiffLevel
                 Dim postData As Byte() = System.Text.Encoding.UTF8.GetBytes(strresult)
                 request.Method = "POST"
