@@ -974,7 +974,7 @@ Public Class frmmcsa2
 
             txtfind.Focus()
         Else
-            If Not IsNumeric(txtfind.Text) Then
+            If Not IsNumeric(txtfind.Text) OrElse Math.Abs(Math.Round(CDbl(txtfind.Text))) > Short.MaxValue Then
                 MsgBox("Enter the valid input", vbInformation, "invalid input")
 
                 txtfind.Text = ""
