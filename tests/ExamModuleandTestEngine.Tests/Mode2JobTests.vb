@@ -211,6 +211,32 @@ Public Class Mode2JobTests
         End Using
     End Sub
 
+    ' A question added in the server bank editors whose text holds '&', '+' and '=' (as the editor's HTML entities do)
+    ' is stored whole, not cut at the '&' with its '+' turned into a space.
+    <Theory>
+    <InlineData(GetType(frmmcsa2), "S")>
+    <InlineData(GetType(frmmcsa1), "HT")>
+    Public Sub AddedQuestionWithAmpersandAndPlusIsStoredWhole(ByVal typeditor As Type, ByVal strqtype As String)
+        Dim stradmin As String = NewAuthor("Online")
+        Dim strques As String = "Is 1+1=2 &amp; 2+2=4?"
+        Modcon.gstrevent = "a"
+        Modcon.gstrqtype = strqtype
+        Using answerer As New DialogAnswerer
+            Dim frm As Form = CType(Activator.CreateInstance(typeditor), Form)
+            Dim ctl = Function(strname As String) CType(typeditor.GetProperty(strname, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), Control)
+            frm.Show()
+            ctl("txtquestion").Text = strques
+            CType(ctl("butsave"), Button).PerformClick()
+            Assert.Contains("Question added successfully", answerer.Messages)
+            frm.Dispose()
+        End Using
+        Post("AuthorExamOperations.php", "op=12", "candidateid=" & stradmin, "as=1", "examname=" & strexam)
+        Using client As New WebClient()
+            Dim strreview As String = client.DownloadString(Modcon.gserverurl & "/User" & stradmin & "_" & strexam & "/Review.xml")
+            Assert.Equal({strques}, XDocument.Parse(strreview).Descendants("QName").Select(Function(x) x.Value))
+        End Using
+    End Sub
+
     ' Correct PPE Exam: Upload Corrected Answer sends a sheet that frmEditpdf corrected (its files, as it leaves them)
     ' and ticks the sheet's row Uploaded.
     <Fact>
