@@ -110,13 +110,13 @@ Partial Public Class frmpaperconf
                 os = respons.GetResponseStream()
                 Dim stmrdr As New StreamReader(os)
                 Dim reader2 As String = stmrdr.ReadToEnd()
+                stmrdr.Close()
+                os.Close()
+                respons.Close()
                 ' The response body is converted implicitly to Integer. A non-numeric reply
                 ' throws, the empty Catch swallows it, and the function returns 0.
                 intnumques = reader2
                 fetch_totalques = intnumques
-                stmrdr.Close()
-                os.Close()
-                respons.Close()
             Else
                 MsgBox("You need internet connection to use this feature", vbInformation, "No internet connection")
                 Exit Function
@@ -208,6 +208,9 @@ Partial Public Class frmpaperconf
                 os = respons.GetResponseStream()
                 Dim stmrdr As New StreamReader(os)
                 Dim reader2 As String = stmrdr.ReadToEnd()
+                stmrdr.Close()
+                os.Close()
+                respons.Close()
                 ' Only replies "0" and "1" produce a message. Any other reply returns without one.
                 If reader2 = "0" Then
                     MsgBox("Not updated", vbInformation, "Save configuration")
@@ -216,15 +219,12 @@ Partial Public Class frmpaperconf
                     MsgBox("Updated successfuly", vbInformation, "Update configuration")
                     Exit Function
                 End If
-
-                stmrdr.Close()
-                os.Close()
-                respons.Close()
             Else
                 MsgBox("You need internet connection to use this feature", vbInformation, "No internet connection")
                 Exit Function
             End If
         Catch ex As Exception
+            MsgBox("Configuration could not be saved: " & ex.Message, vbInformation, "Save configuration")
         End Try
     End Function
     ''' <summary>
@@ -427,12 +427,14 @@ repeate:
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
         ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
         Dim request As HttpWebRequest = DirectCast(WebRequest.Create(filename), HttpWebRequest)
+        Dim responseStream As Stream = Nothing
+        Dim fileStream As FileStream = Nothing
         Try
             Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
-            Dim responseStream As Stream = response.GetResponseStream()
+            responseStream = response.GetResponseStream()
             ' VB array bounds are inclusive, so this buffer holds 1,000,001 bytes. The loop stops
-            ' when the buffer is full or the stream ends, so only the first 1,000,001 bytes of a
-            ' larger file are written.
+            ' when the buffer is full or the stream ends. Any bytes of a larger file beyond the
+            ' buffer are copied to the file after it.
             Dim readBytes As Byte() = New Byte(1000000) {}
             Dim bytesToRead As Integer = readBytes.Length
             Dim offset As Integer = 0
@@ -446,13 +448,16 @@ repeate:
             End While
             ' OpenOrCreate does not truncate, so a longer existing file would keep its old tail
             ' bytes. The callers delete the local copy before downloading for this reason.
-            Dim fileStream As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+            fileStream = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             fileStream.Write(readBytes, 0, offset)
+            responseStream.CopyTo(fileStream)
 
             responseStream.Close()
             fileStream.Close()
             Return True
         Catch e As Exception
+            If fileStream IsNot Nothing Then fileStream.Close()
+            If responseStream IsNot Nothing Then responseStream.Close()
             Return False
         End Try
     End Function
