@@ -346,7 +346,7 @@ Partial Public Class frmpaperconf
                 If ctrl.Name = sdgname Then
                     dgtmp = CType(ctrl, DataGridView)
 
-                    intvalue = CInt(dgtmp.Rows(intrindex).Cells(intcellno).Value)
+                    intvalue = Val(dgtmp.Rows(intrindex).Cells(intcellno).Value)
                     Exit For
                 End If
             End If
