@@ -385,6 +385,44 @@ Public Class Mode2JobTests
                      frmread.dgqusselected.Rows.Cast(Of DataGridViewRow)().Select(Function(row) CStr(row.Cells(1).Value)).ToArray())
     End Sub
 
+    ' Paper Exam configuration: a row of the saved sub-question file with no question chosen yet (no qid) counts as
+    ' empty, and Update & Close saves the configuration.
+    <Fact>
+    Public Sub PaperExamConfigurationSavesBesideARowWithNoQuestionYet()
+        Dim strfolder As String = "User" & NewPaperAuthor() & "_" & strexam
+        UploadPaperConf(strfolder, "<Secbits><bitind>1</bitind><secname>A</secname><secslno>1</secslno><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>")
+        Dim frmconf As New frmpaperconf
+        CloseDialogs(Sub() frmconf.Show())
+        Assert.Contains("Exam configuration updated", CloseDialogs(Sub() frmconf.butupdateandclose.PerformClick()))
+    End Sub
+
+    ' Paper Exam configuration: a maximum time pasted with its unit (a paste passes the digit-only key filter) is
+    ' taken as its number by Update & Close.
+    <Fact>
+    Public Sub PaperExamConfigurationTakesAPastedMaximumTimeWithItsUnit()
+        Dim strfolder As String = "User" & NewPaperAuthor() & "_" & strexam
+        UploadPaperConf(strfolder, "")
+        Dim frmconf As New frmpaperconf
+        CloseDialogs(Sub() frmconf.Show())
+        frmconf.txtmaxtime.Text = "90 min"
+        Assert.Contains("Exam configuration updated", CloseDialogs(Sub() frmconf.butupdateandclose.PerformClick()))
+        Using client As New WebClient()
+            Assert.Contains("<maxtime>90</maxtime>", client.DownloadString(Modcon.gserverurl & "/" & strfolder & "/exampaperconf.xml"))
+        End Using
+    End Sub
+
+    ' The three files frmpaperconf saves, for one section A holding question 1, and strbitrows besides.
+    Private Sub UploadPaperConf(ByVal strfolder As String, ByVal strbitrows As String)
+        FtpUpload(strfolder & "/exampaperconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><ExamDet><examname>" & strexam & "</examname>" &
+            "<classtitle>Grade 9</classtitle><examtitle>Job Midterm</examtitle><maxmarks>4</maxmarks><maxtime>60</maxtime><mintime>0</mintime>" &
+            "<passperc>40</passperc><noofsec>1</noofsec><instructions>Answer all questions.</instructions><subject>Physics</subject></ExamDet></DocumentElement>"))
+        FtpUpload(strfolder & "/exampapersecconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><Sections><secind>1</secind><secname>A</secname>" &
+            "<noofques>2</noofques><noofsec>1</noofsec><bitsenabled>no</bitsenabled></Sections></DocumentElement>"))
+        FtpUpload(strfolder & "/exampapersecbitconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement>" & strbitrows &
+            "<Secbits><bitind>2</bitind><secname>A</secname><secslno>2</secslno><qid>1</qid><qname>State Newton's first law.</qname><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>" &
+            "</DocumentElement>"))
+    End Sub
+
     ' Generate Question Paper (ModPPE, as the paper exam's export runs it): the configured paper with the server's
     ' questions as <exam>_questpaper.html, and frmgenquespdf turns it into <exam>_questpaper.pdf.
     <Fact>
