@@ -202,14 +202,14 @@ Public Class frmadmin
 
             Dim F21 As New frmaddexam
             F21.Show()
-            Me.Dispose(False)
+            Me.Dispose()
 
         ElseIf strmode = "2" Then
             gstrcandid = fetch_authid_from_server()
             If gstrcandid Is Nothing Then Return
             Dim F20 As New frmauthoraddeditques
             F20.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         End If
 
     End Sub
@@ -394,7 +394,7 @@ Public Class frmadmin
         If gblnpreview = False Then
             Dim F27 As New frmregister
             F27.Show()
-            Me.Dispose(False)
+            Me.Dispose()
 
         Else
             MsgBox("Please close any opened window")
@@ -601,7 +601,7 @@ Public Class frmadmin
         If gblnpreview = False Then
             Dim F27 As New frmregister
             F27.Show()
-            Me.Dispose(False)
+            Me.Dispose()
 
         Else
             MsgBox("Please close any opened window")
