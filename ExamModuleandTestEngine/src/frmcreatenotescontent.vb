@@ -209,7 +209,9 @@ Public Class frmcreatenotescontent
         Dim regok As Boolean = False
         Dim regok1 As Boolean = False
         checkforadobereader_toopenthemanual = False
-        objmyregistry1 = Registry.LocalMachine.OpenSubKey("Software").OpenSubKey("Adobe")
+        Dim objsoftware As RegistryKey = Registry.LocalMachine.OpenSubKey("Software")
+        objmyregistry1 = objsoftware.OpenSubKey("Adobe")
+        objsoftware.Close()
         If objmyregistry1 IsNot Nothing Then
             objmyregistry = objmyregistry1.OpenSubKey("Adobe Acrobat")
             If objmyregistry IsNot Nothing Then
@@ -230,6 +232,7 @@ Public Class frmcreatenotescontent
                 objmyregistry1.Close()
             Else
                 regok1 = False
+                objmyregistry1.Close()
             End If
         Else
             regok1 = False
@@ -255,7 +258,9 @@ Public Class frmcreatenotescontent
         Dim temp As String = ""
         Dim regok As Boolean = False
         checkforadobereader = False
-        objmyregistry1 = Registry.LocalMachine.OpenSubKey("Software").OpenSubKey("Adobe")
+        Dim objsoftware As RegistryKey = Registry.LocalMachine.OpenSubKey("Software")
+        objmyregistry1 = objsoftware.OpenSubKey("Adobe")
+        objsoftware.Close()
         If objmyregistry1 IsNot Nothing Then
             objmyregistry = objmyregistry1.OpenSubKey("Acrobat Reader")
             If objmyregistry IsNot Nothing Then
@@ -274,6 +279,7 @@ Public Class frmcreatenotescontent
                 objmyregistry1.Close()
             Else
                 regok = False
+                objmyregistry1.Close()
             End If
         Else
             regok = False

@@ -69,7 +69,9 @@ Public Class frmselnumques
         Dim readerpresent As Boolean = False
         checkforadobereader = False
 
-        Dim reg_keyaar As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software").OpenSubKey("Adobe")
+        Dim sw_key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software")
+        Dim reg_keyaar As Microsoft.Win32.RegistryKey = sw_key.OpenSubKey("Adobe")
+        sw_key.Close()
         If Not reg_keyaar Is Nothing Then
             'subkey found
             Dim reader_keyname As Microsoft.Win32.RegistryKey = reg_keyaar.OpenSubKey("Acrobat Reader")
@@ -90,6 +92,7 @@ Public Class frmselnumques
                 reg_keyaar.Close()
             Else
                 readerpresent = False
+                reg_keyaar.Close()
 
             End If
         Else
