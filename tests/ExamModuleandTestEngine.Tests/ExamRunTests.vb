@@ -65,6 +65,8 @@ Public Class ExamRunTests
         frmselect.Show()
         Assert.Equal("6", frmselect.txtnoofques.Text)
         CloseDialogs(Sub() frmselect.butnext.PerformClick())
+        ' The exam opened, so the dialog is closed, not left on screen beside it.
+        Assert.False(frmselect.Visible)
         Dim frmrun As frmExam = functoret_openform(Of frmExam)()
         Try
             Assert.Equal("1 of 6", frmrun.lblqidslno.Text)
