@@ -34,7 +34,6 @@ Public Class frmppecorrection
         Dim strres As String
         blnsaveexit = False
         procto_create_directory()
-        procto_fetch_examdetails_fromserver()
         If (gstrmode = "2") Then
             strres = fetch_adminid_forauthor()
             procto_extractadmin_details(strres)
@@ -44,6 +43,7 @@ Public Class frmppecorrection
         ElseIf (gstrmode = "2") Then
             stradminid = gstradminid
         End If
+        procto_fetch_examdetails_fromserver()
     End Sub
     Private Sub procto_create_directory()
         'create Directory for holding files downloaded from server
@@ -87,9 +87,13 @@ Public Class frmppecorrection
                 strexams = strresult
                 If strresult = "1" Then
                     MsgBox("Error in fetching Email-id", MsgBoxStyle.Information, "PPE correction")
+                    objstreamreader.Close()
+                    objwebresp.Close()
                     Exit Sub
                 ElseIf strresult = "2" Then
                     MsgBox("No exams associated with this account", MsgBoxStyle.Information, "PPE correction")
+                    objstreamreader.Close()
+                    objwebresp.Close()
                     Exit Sub
                 End If
                 objstreamreader.Close()
@@ -100,7 +104,7 @@ Public Class frmppecorrection
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
         procto_populate_exams_incombo()
     End Sub
@@ -179,7 +183,7 @@ Public Class frmppecorrection
                 objuri = New System.Uri(gserverurl & "/PaperExamScripts.php")
                 objhttp = CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest)
                 Dim strparameters As String = ""
-                strparameters = "&op=" + struserdet1 + "&candidateid=" + gstrcandid + "&examname=" + strexamname + "&as=" + gstrmode + "&subtest=" + strsubtestname
+                strparameters = "&op=" + struserdet1 + "&candidateid=" + System.Net.WebUtility.UrlEncode(gstrcandid) + "&examname=" + System.Net.WebUtility.UrlEncode(strexamname) + "&as=" + gstrmode + "&subtest=" + System.Net.WebUtility.UrlEncode(strsubtestname)
                 Dim byteparam() As Byte = System.Text.Encoding.UTF8.GetBytes(strparameters)
                 objhttp.Method = "POST"
                 objhttp.ContentType = "application/x-www-form-urlencoded"
@@ -196,6 +200,8 @@ Public Class frmppecorrection
                 If strresult = "1" Then
                     dganspaper.Rows.Clear()
                     Cursor = Cursors.Default
+                    objstreamreader.Close()
+                    objwebresp.Close()
                     Exit Sub
                 ElseIf strresult = "4" Then
                     procto_readfromxmlfile(strexamname)
@@ -673,9 +679,22 @@ Public Class frmppecorrection
         End If
     End Sub
     Private Sub save_results_toserver(stranssheetfname As String)
+        strcname = ""
+        stremailid = ""
+        strexdate = ""
+        strextime = ""
+        intmaxscore = 0
+        intpassscore = 0
+        intperobt = 0
+        intscoreobt = 0
+        strres = ""
         fetch_candetails(stranssheetfname)
         procto_read_score_textfile(stranssheetfname)
-        save_resto_server(stranssheetfname)
+        If (strcname <> "" OrElse stremailid <> "") AndAlso strres <> "" Then
+            save_resto_server(stranssheetfname)
+        Else
+            MsgBox("Results not saved for " & stranssheetfname, MsgBoxStyle.Information, "save results")
+        End If
     End Sub
     Private Sub fetch_candetails(stranssheetfname As String)
         Dim struserdet1 As String
@@ -767,6 +786,7 @@ Public Class frmppecorrection
                 Exit Sub
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub procto_read_score_textfile(stranssheetname As String)
@@ -931,7 +951,10 @@ Public Class frmppecorrection
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            cbosubtest.Items.Clear()
+            cbosubtest.Visible = False
+            lblsubtest.Visible = False
         End Try
     End Sub
     Private Sub procto_download_subtests(strtmpexamname As String)
