@@ -62,8 +62,8 @@ Public Class frmselecttopic
         Me.Cursor = Cursors.WaitCursor
         If cboexamname.Text <> "" Then
             fetch_subexams(cboexamname.Text)
-            Me.Cursor = Cursors.Default
         End If
+        Me.Cursor = Cursors.Default
 
     End Sub
 
@@ -80,7 +80,7 @@ Public Class frmselecttopic
                 uri = New Uri(gserverurl & "/AuthorExamOperations.php")
                 request = WebRequest.Create(uri)
                 Dim postData As String = ""
-                postData = "&op=" + strop + "&candidateid=" + gstrcandid + "&examname=" + strtmpexamname + "&as=" + gstrmode
+                postData = "&op=" + strop + "&candidateid=" + gstrcandid + "&examname=" + WebUtility.UrlEncode(strtmpexamname) + "&as=" + gstrmode
 
                 Dim byteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(postData)
 
@@ -112,7 +112,10 @@ Public Class frmselecttopic
                 Exit Sub
             End If
         Catch ex As Exception
-
+            cbosubtest.Items.Clear()
+            cbosubtest.Visible = False
+            lblsubtest.Visible = False
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -229,6 +232,7 @@ Public Class frmselecttopic
         Try
             Dim response As FtpWebResponse
             response = DirectCast(request.GetResponse(), FtpWebResponse)
+            response.Close()
         Catch exception As WebException
             Dim ftpResponse As FtpWebResponse
             ftpResponse = DirectCast(exception.Response, FtpWebResponse)
@@ -320,6 +324,8 @@ Public Class frmselecttopic
                 strexams = strResponse
                 If strResponse = "1" Then
                     cboexamname.Items.Clear()
+                    resstream.Close()
+                    response.Close()
                     Exit Sub
                 ElseIf strResponse = "2" Then
                 End If
@@ -331,7 +337,8 @@ Public Class frmselecttopic
                 Exit Sub
             End If
         Catch ex As Exception
-
+            strexams = ""
+            MsgBox(ex.Message)
         End Try
         procto_populate_exams_incombo()
     End Sub
@@ -380,9 +387,13 @@ Public Class frmselecttopic
                 strexams = strResponse
                 If strResponse = "1" Then
                     MsgBox("Error in fetching Email-id", MsgBoxStyle.Information, "Email-id")
+                    resstream.Close()
+                    response.Close()
                     Exit Sub
                 ElseIf strResponse = "2" Then
                     cboexamname.Items.Clear()
+                    resstream.Close()
+                    response.Close()
                     Exit Sub
                 End If
                 resstream.Close()
@@ -393,7 +404,8 @@ Public Class frmselecttopic
                 Exit Sub
             End If
         Catch ex As Exception
-
+            strexams = ""
+            MsgBox(ex.Message)
         End Try
         procto_populate_exams_incombo()
     End Sub
@@ -1521,6 +1533,9 @@ Public Class frmselecttopic
 
                 Dim reader As New StreamReader(responseStream)
                 strResponse = reader.ReadToEnd
+                reader.Close()
+                responseStream.Close()
+                response.Close()
 
                 If strResponse = "1" Then
                     MsgBox("QId not found", MsgBoxStyle.Information, "Qid not found")
@@ -1535,10 +1550,6 @@ Public Class frmselecttopic
                     procto_download_quesdetfile(intqid)
                     Exit Sub
                 End If
-
-                reader.Close()
-                responseStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
