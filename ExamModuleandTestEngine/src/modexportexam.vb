@@ -778,9 +778,9 @@ Module modexportexam
         dr = cmd.ExecuteReader
         While dr.Read
             strtmpquestimgname = ""
-            strexhibit = dr.Item("ExhibitPath")
+            strexhibit = IIf(IsDBNull(dr.Item("ExhibitPath")), "NA", dr.Item("ExhibitPath"))
             strquest = dr.Item("QName")
-            strexpln = dr.Item("Expln")
+            strexpln = IIf(IsDBNull(dr.Item("Expln")), "NA", dr.Item("Expln"))
             strdifflevel = IIf(IsDBNull(dr.Item("DiffLevel")), "NA", dr.Item("DiffLevel"))
 
 
@@ -935,6 +935,7 @@ Module modexportexam
             con.Open()
         Catch ex As Exception
             MsgBox("Connection failed")
+            Throw
         End Try
     End Sub
     Private Sub procto_download_imagefile(ByVal strexhibitpath As String, ByVal strfoldername As String)
@@ -1060,7 +1061,7 @@ Module modexportexam
 
         If gstrexportmode = "st" Then
 
-            If intnofques1 > intexams Then
+            If intnofques1 > intexams Or intnofques1 = 0 Then
                 If intexams >= 30 Then
                     intnumexams = 3
                     intnofques = Math.Floor(intexams / 3)
@@ -1766,6 +1767,8 @@ Module modexportexam
                 reader = New StreamReader(dataStream)
 
                 responseFromServer = reader.ReadToEnd()
+                reader.Close()
+                response.Close()
                 If responseFromServer = "1" Then
                     check_author_multipleadmin = False
                     Exit Function
@@ -1775,9 +1778,6 @@ Module modexportexam
                     check_author_multipleadmin = False
                     Exit Function
                 End If
-                reader.Close()
-                dataStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
                 Exit Function
@@ -2114,6 +2114,8 @@ Module modexportexam
                 reader = New StreamReader(dataStream)
 
                 responseFromServer = reader.ReadToEnd()
+                reader.Close()
+                response.Close()
                 If responseFromServer = "1" Then
                     MsgBox("QId not found")
                     Exit Sub
@@ -2127,10 +2129,6 @@ Module modexportexam
                     procto_download_quesdetfile(intqid)
                     Exit Sub
                 End If
-
-                reader.Close()
-                dataStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
                 Exit Sub
@@ -2797,10 +2795,10 @@ Module modexportexam
     End Sub
     Function HTMLToText(ByVal HTMLCode As String) As String
         HTMLCode = HTMLCode.Replace("""", "")
-        HTMLCode = HTMLCode.Replace("\n", " ")
-        HTMLCode = HTMLCode.Replace("\t", " ")
+        HTMLCode = HTMLCode.Replace(vbLf, " ")
+        HTMLCode = HTMLCode.Replace(vbTab, " ")
 
-        HTMLCode = Regex.Replace(HTMLCode, "\\s+", "  ")
+        HTMLCode = Regex.Replace(HTMLCode, "\s+", " ")
 
         ' Remove HEAD tag
         HTMLCode = Regex.Replace(HTMLCode, "<head.*?</head>", "", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
@@ -2844,6 +2842,7 @@ Module modexportexam
             Dim j As Integer
             Dim k As Integer
             k = strtmparr(2).LastIndexOf(dot)
+            ExtractDomainfromURL = strtmparr(2)
 
 
             j = k - 1
