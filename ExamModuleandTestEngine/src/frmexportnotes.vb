@@ -88,6 +88,7 @@ Public Class frmexportnotes
             Dim response As FtpWebResponse
             Try
                 response = CType(request.GetResponse, FtpWebResponse)
+                response.Close()
                 exists = True
             Catch ex As WebException
                 Dim response1 = CType(ex.Response, FtpWebResponse)
