@@ -93,8 +93,8 @@ Public Class DatabaseTests
     End Sub
 
     ' The CSV files of AuthorImportExport.php as the server stand-in writes them (Python's csv module: header row, CRLF,
-    ' quotes around a field with a comma), imported as modexportexam does it. The import also asks the server for the
-    ' exam's settings and pictures (none for this folder), so the stand-in must be running.
+    ' quotes around a field with a comma, empty fields), imported as modexportexam does it. The import also asks the
+    ' server for the exam's settings and pictures (none for this folder), so the stand-in must be running.
     <Fact>
     Public Sub ServerCsvFilesImportIntoTheExamDatabase()
         Net.ServicePointManager.DefaultConnectionLimit = 9999
@@ -105,7 +105,8 @@ Public Class DatabaseTests
         Dim csvs As New Dictionary(Of String, String) From {
             {"Questions.csv", "Qid,QName,DiffLevel,QType,ExhibitPath,Grade,CatInd,Expln,SubCatInd,Subqtype,EnteredBy,LastEditedBy" & vbCrLf &
                 "1,""Which is prime, 4 or 7?"",NA,S,NA,1,1,NA,0,NA,Author#2,Author#2" & vbCrLf &
-                "2,2+2= ********,NA,FB1,NA,1,1,NA,0,NA,Author#2,Author#2" & vbCrLf & "3,Match,NA,DT1,NA,1,1,NA,0,NA,Author#2,Author#2"},
+                "2,2+2= ********,NA,FB1,NA,1,1,NA,0,NA,Author#2,Author#2" & vbCrLf & "3,Match,NA,DT1,NA,1,1,NA,0,NA,Author#2,Author#2" & vbCrLf &
+                "4,Name a gas.,NA,S,,1,1,,0,NA,Author#2,Author#2"},
             {"Answers.csv", "AnswerID,Answer,CorrectAns,QId" & vbCrLf & "1,4,0,1" & vbCrLf & "2,7,1,1"},
             {"FillNBlankType1.csv", "AnsSrNo,Answer,QID" & vbCrLf & "1,4,2"},
             {"DragNDropType1.csv", "AnsSrNo,Question,Answer,Quesctlvisible,Ansctlvisible,QID,AnsCor" & vbCrLf & "1,Red,Apple,1,1,3,1"},
@@ -122,7 +123,7 @@ Public Class DatabaseTests
 
         modexportexam.procto_importcsvto_mdbdatabase(strfolder)
 
-        Assert.Equal({"Which is prime, 4 or 7?", "2+2= ********", "Match"}, Column(ExamDb(), "select QName from Questions order by QId"))
+        Assert.Equal({"Which is prime, 4 or 7?", "2+2= ********", "Match", "Name a gas."}, Column(ExamDb(), "select QName from Questions order by QId"))
         Assert.Equal({"7"}, Column(ExamDb(), "select Answer from Answers where CorrectAns = 1"))
         Assert.Equal({"4"}, Column(ExamDb(), "select Answer from FillNBlankType1 where QID = 2 and AnsCtlVisible = 1"))
         Assert.Equal({"Apple"}, Column(ExamDb(), "select Answer from DragNDrop where Qid = 3 and AnsCor = 1 and Quesctlvisible = 1"))

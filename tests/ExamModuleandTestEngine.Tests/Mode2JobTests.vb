@@ -259,6 +259,30 @@ Public Class Mode2JobTests
         File.Delete(Path.Combine(strcorrected, "jobsheet.txt"))
     End Sub
 
+    ' Upload Corrected Answer of two corrected sheets, the second with no score file: the first one's result is saved, and
+    ' the second is not saved with the first one's scores.
+    <Fact>
+    Public Sub UploadCorrectedAnswerSavesNoResultForASheetWithoutItsScoreFile()
+        Dim strfolder As String = "User" & NewPaperAuthor() & "_" & strexam
+        Dim strcorrected As String = Path.Combine(App_path(), "corrected_anspaper")
+        Directory.CreateDirectory(strcorrected)
+        For Each strsheet In {"jobfirst.pdf", "jobsecond.pdf"}
+            FtpUpload(strfolder & "/cand_uploads/" & strsheet, PdfOf("My answers"))
+            File.WriteAllBytes(Path.Combine(strcorrected, strsheet), PdfOf("My answers, marked"))
+        Next
+        FtpUpload(strfolder & "/examiner_uploads/examinerdet.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement>" &
+            "<examiner><filename>jobfirst.pdf</filename><corrected>yes</corrected><uploaded>no</uploaded></examiner>" &
+            "<examiner><filename>jobsecond.pdf</filename><corrected>yes</corrected><uploaded>no</uploaded></examiner></DocumentElement>"))
+        File.WriteAllLines(Path.Combine(strcorrected, "jobfirst.txt"), {"MaxScore: 4", "Passscore: 2", "Percobt: 50", "Scoreobt: 2", "result: Pass"})
+        Dim frm As New frmppecorrection
+        CloseDialogs(Sub() frm.Show())
+        Dim lsttexts = CloseDialogs(Sub() CallPrivate(frm, "lblupload_LinkClicked", Nothing, Nothing))
+        Assert.Single(lsttexts, Function(strtext) strtext = "Results Saved")
+        For Each strfile In {"jobfirst.pdf", "jobsecond.pdf", "jobfirst.txt"}
+            File.Delete(Path.Combine(strcorrected, strfile))
+        Next
+    End Sub
+
     ' Assign Content to Class (as Export Content opens it): the class's one section lists, on open, its group that holds a
     ' candidate; ticked and OK links the content module to it on the server, unticked and OK takes the link away.
     <Fact>
