@@ -238,47 +238,27 @@ Public Class Mode2JobTests
     End Sub
 
     ' Correct PPE Exam: Upload Corrected Answer sends a sheet that frmEditpdf corrected (its files, as it leaves them)
-    ' and ticks the sheet's row Uploaded.
+    ' and ticks the sheet's row Uploaded. A second corrected sheet with no score file is not saved with the first one's scores.
     <Fact>
     Public Sub UploadCorrectedAnswerTicksTheSheetUploaded()
         Dim strfolder As String = "User" & NewPaperAuthor() & "_" & strexam
-        FtpUpload(strfolder & "/cand_uploads/jobsheet.pdf", PdfOf("My answers"))
-        FtpUpload(strfolder & "/examiner_uploads/examinerdet.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><examiner>" &
-            "<filename>jobsheet.pdf</filename><corrected>yes</corrected><uploaded>no</uploaded></examiner></DocumentElement>"))
         Dim strcorrected As String = Path.Combine(App_path(), "corrected_anspaper")
         Directory.CreateDirectory(strcorrected)
-        File.WriteAllBytes(Path.Combine(strcorrected, "jobsheet.pdf"), PdfOf("My answers, marked"))
+        For Each strsheet In {"jobsheet.pdf", "jobsecond.pdf"}
+            FtpUpload(strfolder & "/cand_uploads/" & strsheet, PdfOf("My answers"))
+            File.WriteAllBytes(Path.Combine(strcorrected, strsheet), PdfOf("My answers, marked"))
+        Next
+        FtpUpload(strfolder & "/examiner_uploads/examinerdet.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement>" &
+            "<examiner><filename>jobsheet.pdf</filename><corrected>yes</corrected><uploaded>no</uploaded></examiner>" &
+            "<examiner><filename>jobsecond.pdf</filename><corrected>yes</corrected><uploaded>no</uploaded></examiner></DocumentElement>"))
         File.WriteAllLines(Path.Combine(strcorrected, "jobsheet.txt"), {"MaxScore: 4", "Passscore: 2", "Percobt: 50", "Scoreobt: 2", "result: Pass"})
         Dim frm As New frmppecorrection
         CloseDialogs(Sub() frm.Show())
         Dim row As DataGridViewRow = frm.dganspaper.Rows(0)
         Assert.Equal({True, False}, {CBool(row.Cells(3).Value), CBool(row.Cells(4).Value)})
-        CloseDialogs(Sub() CallPrivate(frm, "lblupload_LinkClicked", Nothing, Nothing))
+        Assert.Single(CloseDialogs(Sub() CallPrivate(frm, "lblupload_LinkClicked", Nothing, Nothing)), "Results Saved")
         Assert.True(CBool(row.Cells(4).Value))
-        File.Delete(Path.Combine(strcorrected, "jobsheet.pdf"))
-        File.Delete(Path.Combine(strcorrected, "jobsheet.txt"))
-    End Sub
-
-    ' Upload Corrected Answer of two corrected sheets, the second with no score file: the first one's result is saved, and
-    ' the second is not saved with the first one's scores.
-    <Fact>
-    Public Sub UploadCorrectedAnswerSavesNoResultForASheetWithoutItsScoreFile()
-        Dim strfolder As String = "User" & NewPaperAuthor() & "_" & strexam
-        Dim strcorrected As String = Path.Combine(App_path(), "corrected_anspaper")
-        Directory.CreateDirectory(strcorrected)
-        For Each strsheet In {"jobfirst.pdf", "jobsecond.pdf"}
-            FtpUpload(strfolder & "/cand_uploads/" & strsheet, PdfOf("My answers"))
-            File.WriteAllBytes(Path.Combine(strcorrected, strsheet), PdfOf("My answers, marked"))
-        Next
-        FtpUpload(strfolder & "/examiner_uploads/examinerdet.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement>" &
-            "<examiner><filename>jobfirst.pdf</filename><corrected>yes</corrected><uploaded>no</uploaded></examiner>" &
-            "<examiner><filename>jobsecond.pdf</filename><corrected>yes</corrected><uploaded>no</uploaded></examiner></DocumentElement>"))
-        File.WriteAllLines(Path.Combine(strcorrected, "jobfirst.txt"), {"MaxScore: 4", "Passscore: 2", "Percobt: 50", "Scoreobt: 2", "result: Pass"})
-        Dim frm As New frmppecorrection
-        CloseDialogs(Sub() frm.Show())
-        Dim lsttexts = CloseDialogs(Sub() CallPrivate(frm, "lblupload_LinkClicked", Nothing, Nothing))
-        Assert.Single(lsttexts, Function(strtext) strtext = "Results Saved")
-        For Each strfile In {"jobfirst.pdf", "jobsecond.pdf", "jobfirst.txt"}
+        For Each strfile In {"jobsheet.pdf", "jobsecond.pdf", "jobsheet.txt"}
             File.Delete(Path.Combine(strcorrected, strfile))
         Next
     End Sub
@@ -374,7 +354,8 @@ Public Class Mode2JobTests
     End Sub
 
     ' Paper Exam configuration: the exam's settings and a section with its questions, saved to the server by
-    ' Update & Close, are what the screen shows when it opens again.
+    ' Update & Close, are what the screen shows when it opens again; a maximum time pasted with its unit (a paste
+    ' passes the digit-only key filter) is taken as its number.
     <Fact>
     Public Sub PaperExamConfigurationIsReadBackAsSaved()
         NewPaperAuthor()
@@ -384,7 +365,7 @@ Public Class Mode2JobTests
         frmconf.txtclasstitle.Text = "Grade 9"
         frmconf.txtsubjectname.Text = "Physics"
         frmconf.txtmaxscore.Text = "4"
-        frmconf.txtmaxtime.Text = "90"
+        frmconf.txtmaxtime.Text = "90 min"
         frmconf.txtpasspercentage.Text = "40"
         frmconf.txtinstructions.Text = "Answer all questions."
         frmconf.chkotp.Checked = True
@@ -414,37 +395,18 @@ Public Class Mode2JobTests
     <Fact>
     Public Sub PaperExamConfigurationSavesBesideARowWithNoQuestionYet()
         Dim strfolder As String = "User" & NewPaperAuthor() & "_" & strexam
-        UploadPaperConf(strfolder, "<Secbits><bitind>1</bitind><secname>A</secname><secslno>1</secslno><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>")
-        Dim frmconf As New frmpaperconf
-        CloseDialogs(Sub() frmconf.Show())
-        Assert.Contains("Exam configuration updated", CloseDialogs(Sub() frmconf.butupdateandclose.PerformClick()))
-    End Sub
-
-    ' Paper Exam configuration: a maximum time pasted with its unit (a paste passes the digit-only key filter) is
-    ' taken as its number by Update & Close.
-    <Fact>
-    Public Sub PaperExamConfigurationTakesAPastedMaximumTimeWithItsUnit()
-        Dim strfolder As String = "User" & NewPaperAuthor() & "_" & strexam
-        UploadPaperConf(strfolder, "")
-        Dim frmconf As New frmpaperconf
-        CloseDialogs(Sub() frmconf.Show())
-        frmconf.txtmaxtime.Text = "90 min"
-        Assert.Contains("Exam configuration updated", CloseDialogs(Sub() frmconf.butupdateandclose.PerformClick()))
-        Using client As New WebClient()
-            Assert.Contains("<maxtime>90</maxtime>", client.DownloadString(Modcon.gserverurl & "/" & strfolder & "/exampaperconf.xml"))
-        End Using
-    End Sub
-
-    ' The three files frmpaperconf saves, for one section A holding question 1, and strbitrows besides.
-    Private Sub UploadPaperConf(ByVal strfolder As String, ByVal strbitrows As String)
         FtpUpload(strfolder & "/exampaperconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><ExamDet><examname>" & strexam & "</examname>" &
             "<classtitle>Grade 9</classtitle><examtitle>Job Midterm</examtitle><maxmarks>4</maxmarks><maxtime>60</maxtime><mintime>0</mintime>" &
             "<passperc>40</passperc><noofsec>1</noofsec><instructions>Answer all questions.</instructions><subject>Physics</subject></ExamDet></DocumentElement>"))
         FtpUpload(strfolder & "/exampapersecconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><Sections><secind>1</secind><secname>A</secname>" &
             "<noofques>2</noofques><noofsec>1</noofsec><bitsenabled>no</bitsenabled></Sections></DocumentElement>"))
-        FtpUpload(strfolder & "/exampapersecbitconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement>" & strbitrows &
+        FtpUpload(strfolder & "/exampapersecbitconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement>" &
+            "<Secbits><bitind>1</bitind><secname>A</secname><secslno>1</secslno><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>" &
             "<Secbits><bitind>2</bitind><secname>A</secname><secslno>2</secslno><qid>1</qid><qname>State Newton's first law.</qname><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>" &
             "</DocumentElement>"))
+        Dim frmconf As New frmpaperconf
+        CloseDialogs(Sub() frmconf.Show())
+        Assert.Contains("Exam configuration updated", CloseDialogs(Sub() frmconf.butupdateandclose.PerformClick()))
     End Sub
 
     ' Generate Question Paper (ModPPE, as the paper exam's export runs it): the configured paper with the server's
