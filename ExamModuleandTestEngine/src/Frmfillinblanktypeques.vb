@@ -404,12 +404,12 @@ Public Class Frmfillinblanktypeques
         gintqid = CShort(lblqid.Text)
         Call updatetableafterinsert()
         diffcty = fetchdifflevel()
-        txtexpln.Text = Replace(txtexpln.Text, "'", "''")
+        Dim strexpln As String = Replace(txtexpln.Text, "'", "''")
         catidx = fetch_categoryindex(cboCategory.SelectedItem)
         ' Each "**" blank is stored as " ********". PopulatequestionandAnswer maps the eight stars
         ' back to "**" on load.
         str = Replace(rtxtquest.Text, "**", " ********")
-        cmdQinsert = New OleDbCommand("INSERT into Questions (QId,QName,DiffLevel,QType,Grade,CatInd,Expln,ExhibitPath) values(" & gintqid & ",'" & Replace(str, "'", "''") & "','" & diffcty & "','" & gstrqtype & "'," & Val(txtScore.Text) & "," & catidx & ",'" & IIf(Trim(txtexpln.Text) = "", "NA", txtexpln.Text) & "','" & IIf(Trim(txtExhibitPath.Text) = "", "NA", Replace(txtExhibitPath.Text, "'", "''")) & "')", con)
+        cmdQinsert = New OleDbCommand("INSERT into Questions (QId,QName,DiffLevel,QType,Grade,CatInd,Expln,ExhibitPath) values(" & gintqid & ",'" & Replace(str, "'", "''") & "','" & diffcty & "','" & gstrqtype & "'," & Val(txtScore.Text) & "," & catidx & ",'" & IIf(Trim(strexpln) = "", "NA", strexpln) & "','" & IIf(Trim(txtExhibitPath.Text) = "", "NA", Replace(txtExhibitPath.Text, "'", "''")) & "')", con)
         cmdQinsert.ExecuteNonQuery()
 
 

@@ -621,16 +621,14 @@ Public Class frmdragndropmatchtype1
         Dim strdifflevel As String = fetchdifflevel()
         ' inserting data into questions table
         Dim cmdinsquestions As OleDb.OleDbCommand
-        ' The explanation is escaped in the text box itself, so after this the box shows doubled
-        ' quotes.
-        txtexpln.Text = Replace(txtexpln.Text, "'", "''")
+        Dim strexpln As String = Replace(txtexpln.Text, "'", "''")
         Dim catind As Short
 
         catind = fetch_categoryindex(cboCategory.SelectedItem)
 
         ' The value list has no column names, so its order must match the Questions table's column
         ' order: QId, QName, DiffLevel, QType, ExhibitPath, Grade, CatInd, Expln.
-        cmdinsquestions = New OleDb.OleDbCommand("Insert into Questions values (" & intins & ",'" & Replace(txtquestion.Text, "'", "''") & "','" & strdifflevel & "','" & gstrqtype & "','" & IIf(Trim(txtExhibitPath.Text) = "", "NA", Replace(txtExhibitPath.Text, "'", "''")) & "'," & Val(txtScore.Text) & "," & catind & ",'" & IIf(Trim(txtexpln.Text) = "", "NA", txtexpln.Text) & "')", con)
+        cmdinsquestions = New OleDb.OleDbCommand("Insert into Questions values (" & intins & ",'" & Replace(txtquestion.Text, "'", "''") & "','" & strdifflevel & "','" & gstrqtype & "','" & IIf(Trim(txtExhibitPath.Text) = "", "NA", Replace(txtExhibitPath.Text, "'", "''")) & "'," & Val(txtScore.Text) & "," & catind & ",'" & IIf(Trim(strexpln) = "", "NA", strexpln) & "')", con)
         cmdinsquestions.ExecuteNonQuery()
         'continuing the same
         Dim cmdanswer As OleDb.OleDbCommand

@@ -414,7 +414,6 @@ Public Class frmhotspot
         updatetableafterinsert()
         DiffLevel = fetchdifflevel()
 
-        txtexpln.Text = Replace(txtexpln.Text, "'", "''")
         catindex = fetch_categoryindex(cboCategory.SelectedItem)
 
 
