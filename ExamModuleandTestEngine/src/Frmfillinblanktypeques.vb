@@ -675,6 +675,7 @@ Public Class Frmfillinblanktypeques
 
                 Next
                 MsgBox("Added successfully", MsgBoxStyle.Information, "New Record")
+                Call insertqidtable()
                 clearcontrol()
                 cboLevel.Items.Clear()
                 cboCategory.Items.Clear()

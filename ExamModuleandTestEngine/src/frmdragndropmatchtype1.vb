@@ -812,6 +812,7 @@ Public Class frmdragndropmatchtype1
 
                 Next
                 MsgBox("Added successfully", MsgBoxStyle.Information, "Simulator")
+                insertqidtable()
                 clearcontrols()
                 cboLevel.Items.Clear()
                 cboCategory.Items.Clear()

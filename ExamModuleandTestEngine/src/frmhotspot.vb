@@ -577,6 +577,7 @@ Public Class frmhotspot
         sqlcmd.ExecuteNonQuery()
         procto_insert_hstable(qid)
         MsgBox("Added successfully", vbInformation, "Hotspot")
+        insertqidtable()
 
         clearcontrols()
         cboLevel.Items.Clear()

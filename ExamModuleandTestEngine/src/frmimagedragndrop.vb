@@ -973,6 +973,7 @@ Public Class frmimagedragndrop
         Call procto_insertanstable()
         Call procto_insertcoordtable()
         MsgBox("Added successfully", MsgBoxStyle.Information, "Simulator")
+        Call insertqidtable()
         clearcontrols()
         cboLevel.Items.Clear()
         cboCategory.Items.Clear()

@@ -380,6 +380,7 @@ Public Class frmmcsa
                 intqid = Getmaxno()
                 insert_question(intqid)
                 MsgBox("Added successfully", MsgBoxStyle.Information, "New Record")
+                Call insertqidtable()
                 clearcontrols()
                 cboLevel.Items.Clear()
                 cboCategory.Items.Clear()

@@ -1284,6 +1284,7 @@ Public Class frmtestlet
         savescinsQcmd.ExecuteNonQuery()
 
         MsgBox("Scenario main question added successfully", MsgBoxStyle.OkOnly)
+        insertqidtable()
         strexpln = ""
         txtscqus.Text = ""
         txtnosubqus.Text = ""
