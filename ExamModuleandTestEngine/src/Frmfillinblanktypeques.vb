@@ -358,6 +358,7 @@ Public Class Frmfillinblanktypeques
     End Sub
 
     Private Sub butinsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butinsert.Click
+        Dim strprevevent As String = gstrevent
         gstrevent = "I"
         Dim strans As String
         strans = MsgBox("Do you want to perform insert operation for this question type or other question types?" & vbCrLf & "Click yes for inserting this particular question type" & vbCrLf & _
@@ -381,6 +382,7 @@ Public Class Frmfillinblanktypeques
             objgotoinsert.Show()
             Me.Close()
         ElseIf strans = MsgBoxResult.Cancel Then
+            gstrevent = strprevevent
             Return
         End If
 

@@ -627,6 +627,7 @@ Public Class frmdragndropmatchtype2
     Private Sub butinsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butinsert.Click
         Dim intInputAns As String
         Dim frm1 As frminsert
+        Dim strprevevent As String = gstrevent
         gstrevent = "I"
         intInputAns = MsgBox("Do you want to perform insert operation for this question type or other question types?" & vbCrLf & "Click yes for inserting this particular question type" & vbCrLf & "Click no for inserting for other question type", vbYesNoCancel + vbQuestion)
         If intInputAns = vbYes Then
@@ -647,6 +648,7 @@ Public Class frmdragndropmatchtype2
             frm1.Show()
             Me.Dispose()
         ElseIf intInputAns = vbCancel Then
+            gstrevent = strprevevent
             Exit Sub
         End If
     End Sub

@@ -355,6 +355,7 @@ Public Class frmhotspot
     End Sub
     Private Sub butinsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butinsert.Click
         Dim strvalue As String
+        Dim strprevevent As String = gstrevent
         gstrevent = "I"
         Dim frmins As frminsert
         ' OkCancel (1) Or AbortRetryIgnore (2) is 3, the YesNoCancel style, so the box shows Yes,
@@ -387,6 +388,7 @@ Public Class frmhotspot
             frmins.Show()
             Me.Dispose()
         ElseIf strvalue = CStr(vbCancel) Then
+            gstrevent = strprevevent
             Exit Sub
         End If
     End Sub

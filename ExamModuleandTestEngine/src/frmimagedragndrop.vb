@@ -823,10 +823,10 @@ Public Class frmimagedragndrop
     End Function
     Private Sub butinsert_Click(sender As Object, e As EventArgs) Handles butinsert.Click
         Dim Msg As String
+        Dim strprevevent As String = gstrevent
         gstrevent = "I"
         ' The style flags give 2 Or 32 Or 1 = 35, which is YesNoCancel with the question icon. The
-        ' replies come back as 6 (Yes), 7 (No) and 2 (Cancel). gstrevent is already "I" whichever
-        ' button is chosen.
+        ' replies come back as 6 (Yes), 7 (No) and 2 (Cancel).
         Msg = MsgBox("Do you want to perform insert operation for this question type or other question types?" & vbCrLf & "Click yes for inserting this particular question type" & vbCrLf & "Click no for inserting for other question type", MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question Or MsgBoxStyle.OkCancel)
         Dim objinsertform As frminsert
         Select Case Msg
@@ -848,6 +848,7 @@ Public Class frmimagedragndrop
                 objinsertform.Show()
                 Me.Dispose()
             Case 2
+                gstrevent = strprevevent
                 Exit Sub
         End Select
     End Sub

@@ -317,6 +317,7 @@ Public Class frmmcsa
     ''' another type, keeping that QId in gintqid.
     ''' </summary>
     Private Sub butinsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butinsert.Click
+        Dim strprevevent As String = gstrevent
         gstrevent = "I"
         Dim strans As String
         strans = MsgBox("Do you want to perform insert operation for this question type or other question types?" & vbCrLf & "Click yes for inserting this particular question type" & vbCrLf & _
@@ -339,6 +340,7 @@ Public Class frmmcsa
             objgotoinsert.Show()
             Me.Close()
         ElseIf strans = MsgBoxResult.Cancel Then
+            gstrevent = strprevevent
             Return
         End If
     End Sub

@@ -748,6 +748,7 @@ Public Class frmtestlet
         txtexpln.Text = ""
     End Sub
     Private Sub butinsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butinsert.Click
+        Dim strprevevent As String = gstrevent
         gstrevent = "I"
 
         ' OkCancel (1) plus AbortRetryIgnore (2) adds up to style 3, which is Yes/No/Cancel. The
@@ -781,6 +782,7 @@ Public Class frmtestlet
             Me.Dispose()
             
         ElseIf intmsg = CStr(2) Then
+            gstrevent = strprevevent
             Exit Sub
         End If
     End Sub
