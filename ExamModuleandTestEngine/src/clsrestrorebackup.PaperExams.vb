@@ -416,7 +416,7 @@ Partial Public Class clsrestrorebackup
             Catch eNotConnected As WebException
                 strresult = eNotConnected.Message
                 ' Not connected, report error
-                If strresult = "The remote server returned an error: (530) Not logged in." Then
+                If TypeOf eNotConnected.Response Is FtpWebResponse AndAlso CType(eNotConnected.Response, FtpWebResponse).StatusCode = FtpStatusCode.NotLoggedIn Then
                     'while showing login form if user press escape the form must check the condition
                     'to not show form again
                     If intlogincnt < 3 And gblnftplogincancel = False Then

@@ -430,7 +430,7 @@ Partial Public Class clsrestrorebackup
 
             Catch ex As WebException
                 strexmessage = ex.Message
-                If strexmessage = "The remote server returned an error: (530) Not logged in." Then
+                If TypeOf ex.Response Is FtpWebResponse AndAlso CType(ex.Response, FtpWebResponse).StatusCode = FtpStatusCode.NotLoggedIn Then
 
                     If attempts < 3 And gblnftplogincancel = False Then
                         showform = True

@@ -430,7 +430,7 @@ Partial Public Class frmauthoraddeditques
                 Exit Do
             Catch ex As Exception
                 strexmessage = ex.Message
-                If strexmessage = "The remote server returned an error: (530) Not logged in." Then
+                If TypeOf ex Is WebException AndAlso TypeOf CType(ex, WebException).Response Is FtpWebResponse AndAlso CType(CType(ex, WebException).Response, FtpWebResponse).StatusCode = FtpStatusCode.NotLoggedIn Then
                     If counter < 3 Then
                         login = True
                     Else

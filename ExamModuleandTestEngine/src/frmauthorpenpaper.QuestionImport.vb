@@ -531,7 +531,7 @@ go_ftp:
             Cursor = Cursors.Default
         Catch ex As Net.WebException
             strexmessage = ex.Message
-            If strexmessage = "The remote server returned an error: (530) Not logged in." Then
+            If TypeOf ex.Response Is FtpWebResponse AndAlso CType(ex.Response, FtpWebResponse).StatusCode = FtpStatusCode.NotLoggedIn Then
                 If intlogincount < 3 And gblnftplogincancel = False Then
                     blnreq = True
                     GoTo go_ftp

@@ -585,9 +585,9 @@ Repeatloop:
         Catch ex As WebException
 
             errmsg = ex.Message.ToString
-            ' Only this exact message text leads to the login prompt. Any other WebException is
+            ' Only a 530 reply (status NotLoggedIn) leads to the login prompt. Any other WebException is
             ' shown to the user.
-            If errmsg = "The remote server returned an error: (530) Not logged in." Then
+            If TypeOf ex.Response Is FtpWebResponse AndAlso CType(ex.Response, FtpWebResponse).StatusCode = FtpStatusCode.NotLoggedIn Then
                 ' ilognochance counts login prompts, so at most three are shown before giving up.
                 ' A cancel in the login form, signalled by gblnftplogincancel, stops retrying at
                 ' once. The flag is reset here so the next upload starts fresh.

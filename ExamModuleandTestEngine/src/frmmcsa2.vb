@@ -1181,7 +1181,7 @@ Public Class frmmcsa2
                 Me.Cursor = Cursors.Default
             Catch e As WebException
                 strexmessage = e.Message
-                If strexmessage = "The remote server returned an error: (530) Not logged in." Then
+                If TypeOf e.Response Is FtpWebResponse AndAlso CType(e.Response, FtpWebResponse).StatusCode = FtpStatusCode.NotLoggedIn Then
                     If intlogincount < 3 And gblnftplogincancel = False Then
                         blnisvalid = True
                         Continue While

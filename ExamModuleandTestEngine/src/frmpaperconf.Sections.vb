@@ -590,10 +590,10 @@ Partial Public Class frmpaperconf
                 Me.Cursor = Cursors.Default
             Catch ex As System.Net.WebException
                 strstatus = ex.Message
-                ' Only a 530 reply, matched on its exact message text, brings up the FTP login
+                ' Only a 530 reply (status NotLoggedIn) brings up the FTP login
                 ' dialog. Any other WebException ends the loop after one attempt and shows its
                 ' message.
-                If strstatus = "The remote server returned an error: (530) Not logged in." Then
+                If TypeOf ex.Response Is FtpWebResponse AndAlso CType(ex.Response, FtpWebResponse).StatusCode = FtpStatusCode.NotLoggedIn Then
                     ' The dialog is offered while fewer than three logins have been tried and the
                     ' user has not cancelled. After that the cancel flag is reset so the next
                     ' upload starts fresh.

@@ -1171,7 +1171,7 @@ Public Class frmpdf1
                 Cursor = Cursors.Default
             Catch ex As WebException
                 strexmessage = ex.Message
-                If strexmessage = "The remote server returned an error: (530) Not logged in." Then
+                If TypeOf ex.Response Is FtpWebResponse AndAlso CType(ex.Response, FtpWebResponse).StatusCode = FtpStatusCode.NotLoggedIn Then
                     If intcount < 3 And gblnftplogincancel = False Then
                         blnagain = True
                         Continue Do
