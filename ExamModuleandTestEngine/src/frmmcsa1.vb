@@ -1101,6 +1101,8 @@ regetloc:
                 writeStream = res.GetResponseStream()
                 Dim reader As New StreamReader(writeStream)
                 Dim data As String = reader.ReadToEnd()
+                reader.Close()
+                res.Close()
                 If data = "1" Then
                     MsgBox("Could not update question", MsgBoxStyle.Information, "update question")
                     Exit Sub
@@ -1125,10 +1127,6 @@ regetloc:
                     MsgBox("Category not found")
                     Exit Sub
                 End If
-
-                reader.Close()
-                writeStream.Close()
-                res.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -1173,6 +1171,8 @@ regetloc:
                 writeStream = res.GetResponseStream()
                 Dim reader As New StreamReader(writeStream)
                 Dim data As String = reader.ReadToEnd()
+                reader.Close()
+                res.Close()
                 If data = "1" Then 'could not insert question
                     MsgBox("Could not enter question", MsgBoxStyle.Information, "insert question")
                     Exit Sub
@@ -1197,9 +1197,6 @@ regetloc:
                     MsgBox("Category not found", MsgBoxStyle.Information, "category not found")
                     Exit Sub
                 End If
-                reader.Close()
-                writeStream.Close()
-                res.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -1278,6 +1275,8 @@ regetloc:
                 writeStream = res.GetResponseStream()
                 Dim reader As New StreamReader(writeStream)
                 Dim data As String = reader.ReadToEnd()
+                reader.Close()
+                res.Close()
                 If data = "1" Then 'could not reorder question table
                     MsgBox("Could not reorder question table", MsgBoxStyle.Information, "no question id")
                     Exit Sub
@@ -1288,9 +1287,6 @@ regetloc:
                 ElseIf data = "3" Then 'deleted from both question and answers
                     Exit Sub
                 End If
-                reader.Close()
-                writeStream.Close()
-                res.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -1482,6 +1478,8 @@ regetloc:
                 writeStream = res.GetResponseStream()
                 Dim reader As New StreamReader(writeStream)
                 Dim data As String = reader.ReadToEnd()
+                reader.Close()
+                res.Close()
                 If data = "1" Then 'could not delete data from questions table
                     MsgBox("Could not delete data from Questions table", MsgBoxStyle.Information, "delete question")
                     Exit Sub
@@ -1500,9 +1498,6 @@ regetloc:
                     MsgBox("Question deleted successfully", MsgBoxStyle.Information, "delete question")
                     Exit Sub
                 End If
-                reader.Close()
-                writeStream.Close()
-                res.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub

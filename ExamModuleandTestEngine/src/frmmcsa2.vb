@@ -1073,6 +1073,9 @@ Public Class frmmcsa2
 
                 Dim reader As StreamReader = New StreamReader(objResponseStream)
                 Dim res As String = reader.ReadToEnd()
+                reader.Close()
+                objResponseStream.Close()
+                webres.Close()
                 If res = "1" Then
                     MsgBox("Could not enter question", vbInformation, "insert question")
                     Exit Sub
@@ -1095,9 +1098,6 @@ Public Class frmmcsa2
                     MsgBox("Category not found", vbInformation, "insert question")
                     Exit Sub
                 End If
-                reader.Close()
-                objResponseStream.Close()
-                webres.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -1283,6 +1283,9 @@ Public Class frmmcsa2
 
                 Dim reader As StreamReader = New StreamReader(objResponseStream)
                 Dim res As String = reader.ReadToEnd()
+                reader.Close()
+                objResponseStream.Close()
+                webres.Close()
                 If res = "1" Then
                     MsgBox("Could not reorder question table", vbInformation, "insert question")
                     Exit Sub
@@ -1294,10 +1297,6 @@ Public Class frmmcsa2
 
                     Exit Sub
                 End If
-
-                reader.Close()
-                objResponseStream.Close()
-                webres.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub

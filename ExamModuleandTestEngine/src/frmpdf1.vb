@@ -547,6 +547,9 @@ Public Class frmpdf1
                 ServerStream = objresponse.GetResponseStream()
                 objStreamReader = New System.IO.StreamReader(ServerStream)
                 Dim strserverresponse As String = objStreamReader.ReadToEnd()
+                objStreamReader.Close()
+                ServerStream.Close()
+                objresponse.Close()
                 strquesdet = strserverresponse
                 If strserverresponse = "1" Then
                     MsgBox("QId not found", vbInformation, "Qid not found")
@@ -562,9 +565,6 @@ Public Class frmpdf1
 
                     Exit Sub
                 End If
-                objStreamReader.Close()
-                ServerStream.Close()
-                objresponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", vbInformation, "No internet connection")
                 Exit Sub
