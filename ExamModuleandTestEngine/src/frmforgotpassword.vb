@@ -136,7 +136,7 @@ Public Class frmforgotpassword
                 requestStream.Write(sentData, 0, sentData.Length)
                 requestStream.Close()
 
-                Dim response As WebResponse = curlWebRequest.GetResponse()
+                Using response As WebResponse = curlWebRequest.GetResponse()
                 requestStream = response.GetResponseStream()
                 Dim sr As StreamReader = New StreamReader(requestStream)
                 Dim data As String = sr.ReadToEnd()
@@ -151,7 +151,7 @@ Public Class frmforgotpassword
                 End If
                 sr.Close()
                 requestStream.Close()
-                response.Close()
+                End Using
 
 
             Else
