@@ -1579,6 +1579,14 @@ asd:
             dlgOpen.InitialDirectory = App_path()
             If dlgOpen.ShowDialog = Windows.Forms.DialogResult.OK Then
                 strfinalfile = dlgOpen.FileName
+                If checkfor_filesize(strfinalfile) = False Then
+                    MsgBox("File size cannot be more than 20MB", vbInformation, "File size")
+                    Exit Sub
+                End If
+                If validate_imagefile(Path.GetFileName(strfinalfile)) = False Then
+                    MsgBox("Invalid PDF explanation file name,only alphanumeric character,space,hyphen and underscore is allowed in file name", vbInformation, "Invalid file")
+                    Exit Sub
+                End If
                 txtExpln.Text = dlgOpen.FileName
                 txtExpln.Text = Path.GetFileName(strfinalfile)
                 filename = Path.GetFileName(strfinalfile)
