@@ -106,6 +106,7 @@ Public Class LocalBankTests
         Assert.Equal({"map.png|Label the picture"}, Rows("select ImgPathType1,QName from Type1ImagePath where QID=1"))
     End Sub
 
+    ' Opened again from the review list and saved, the question keeps its tick on the row that had it.
     <Fact>
     Public Sub MatchingEditorSavesPairsAndCorrectTicks()
         Using frm As frmdragndropmatchtype1 = OpenEditor(Of frmdragndropmatchtype1)("DT2")
@@ -113,12 +114,19 @@ Public Class LocalBankTests
             answerer.Inputs.Enqueue("2")
             answerer.Inputs.Enqueue("2")
             frm.butenter.PerformClick()
-            Choices(frm, "txtques", "chkanscor", {"cat", "dog"}, {0})
+            Choices(frm, "txtques", "chkanscor", {"cat", "dog"}, {1})
             Choices(frm, "txtans", Nothing, {"meow", "woof"}, {})
             frm.butsave.PerformClick()
         End Using
         Assert.Equal({"1|DT2"}, Rows("select QId,QType from Questions"))
-        Assert.Equal({"1|cat|meow|True", "2|dog|woof|False"}, Rows("select AnsSrno,Question,Answer,AnsCor from DragNDrop where Qid=1 and Quesctlvisible=1 order by AnsSrno"))
+        Assert.Equal({"1|cat|meow|False", "2|dog|woof|True"}, Rows("select AnsSrno,Question,Answer,AnsCor from DragNDrop where Qid=1 and Quesctlvisible=1 order by AnsSrno"))
+        Modcon.gstrevent = "r"
+        Modcon.gintqid = 1
+        Using frm As New frmdragndropmatchtype1
+            frm.Show()
+            frm.butsave.PerformClick()
+        End Using
+        Assert.Equal({"1|cat|meow|False", "2|dog|woof|True"}, Rows("select AnsSrno,Question,Answer,AnsCor from DragNDrop where Qid=1 and Quesctlvisible=1 order by AnsSrno"))
     End Sub
 
     <Fact>
@@ -134,36 +142,10 @@ Public Class LocalBankTests
         End Using
         Assert.Equal({"1|DT3"}, Rows("select QId,QType from Questions"))
         Assert.Equal({"1|one|1", "2|two|2", "3|NA|NA"}, Rows("select AnsInd,Question,Answer from DragNDrop1 where QId=1 and AnsInd<=3 order by AnsInd"))
-    End Sub
-
-    ' Opened again from the review list and saved, a matching question keeps its tick on the row that had it.
-    <Fact>
-    Public Sub MatchingEditorKeepsTheTickedRowOnEdit()
-        Using frm As frmdragndropmatchtype1 = OpenEditor(Of frmdragndropmatchtype1)("DT2")
-            frm.txtquestion.Text = "Match"
-            answerer.Inputs.Enqueue("2")
-            answerer.Inputs.Enqueue("2")
-            frm.butenter.PerformClick()
-            Choices(frm, "txtques", "chkanscor", {"cat", "dog"}, {1})
-            Choices(frm, "txtans", Nothing, {"meow", "woof"}, {})
-            frm.butsave.PerformClick()
-        End Using
+        ' An Expert question whose Grade is not its level's default (the defaults changed after it was saved) keeps
+        ' that Grade when it is opened again and saved.
+        Execute("update Questions set Grade=9,DiffLevel='E' where QId=1")
         Modcon.gstrevent = "r"
-        Modcon.gintqid = 1
-        Using frm As New frmdragndropmatchtype1
-            frm.Show()
-            frm.butsave.PerformClick()
-        End Using
-        Assert.Equal({"1|cat|False", "2|dog|True"}, Rows("select AnsSrno,Question,AnsCor from DragNDrop where Qid=1 and Quesctlvisible=1 order by AnsSrno"))
-    End Sub
-
-    ' A question whose Grade is not its level's default (the defaults changed after it was saved) keeps that
-    ' Grade when it is opened again and saved.
-    <Fact>
-    Public Sub OrderingEditorKeepsTheStoredGradeOnEdit()
-        Execute("insert into Questions(QId,QName,DiffLevel,QType,ExhibitPath,Grade,CatInd,Expln) values(1,'Order','E','DT3','NA',9,1,'NA')")
-        Modcon.gstrevent = "r"
-        Modcon.gstrqtype = "DT3"
         Modcon.gintqid = 1
         Using frm As New frmdragndropmatchtype2
             frm.Show()
