@@ -395,15 +395,8 @@ Public Class Mode2JobTests
     <Fact>
     Public Sub PaperExamConfigurationSavesBesideARowWithNoQuestionYet()
         Dim strfolder As String = "User" & NewPaperAuthor() & "_" & strexam
-        FtpUpload(strfolder & "/exampaperconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><ExamDet><examname>" & strexam & "</examname>" &
-            "<classtitle>Grade 9</classtitle><examtitle>Job Midterm</examtitle><maxmarks>4</maxmarks><maxtime>60</maxtime><mintime>0</mintime>" &
-            "<passperc>40</passperc><noofsec>1</noofsec><instructions>Answer all questions.</instructions><subject>Physics</subject></ExamDet></DocumentElement>"))
-        FtpUpload(strfolder & "/exampapersecconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><Sections><secind>1</secind><secname>A</secname>" &
-            "<noofques>2</noofques><noofsec>1</noofsec><bitsenabled>no</bitsenabled></Sections></DocumentElement>"))
-        FtpUpload(strfolder & "/exampapersecbitconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement>" &
-            "<Secbits><bitind>1</bitind><secname>A</secname><secslno>1</secslno><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>" &
-            "<Secbits><bitind>2</bitind><secname>A</secname><secslno>2</secslno><qid>1</qid><qname>State Newton's first law.</qname><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>" &
-            "</DocumentElement>"))
+        UploadPaperConf(strfolder, "<Secbits><bitind>1</bitind><secname>A</secname><secslno>1</secslno><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>" &
+            "<Secbits><bitind>2</bitind><secname>A</secname><secslno>2</secslno><qid>1</qid><qname>State Newton's first law.</qname><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>")
         Dim frmconf As New frmpaperconf
         CloseDialogs(Sub() frmconf.Show())
         Assert.Contains("Exam configuration updated", CloseDialogs(Sub() frmconf.butupdateandclose.PerformClick()))
@@ -415,16 +408,8 @@ Public Class Mode2JobTests
     Public Sub GenerateQuestionPaperWritesItsHtmlAndPdf()
         Dim stradmin As String = NewPaperAuthor()
         Dim strfolder As String = "User" & stradmin & "_" & strexam
-        ' The three files frmpaperconf saves (Update & Close), as it writes them.
-        FtpUpload(strfolder & "/exampaperconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><ExamDet><examname>" & strexam & "</examname>" &
-            "<classtitle>Grade 9</classtitle><examtitle>Job Midterm</examtitle><maxmarks>4</maxmarks><maxtime>90</maxtime><mintime>0</mintime>" &
-            "<passperc>40</passperc><noofsec>1</noofsec><instructions>Answer all questions.</instructions><subject>Physics</subject></ExamDet></DocumentElement>"))
-        FtpUpload(strfolder & "/exampapersecconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><Sections><secind>1</secind><secname>A</secname>" &
-            "<noofques>2</noofques><noofsec>1</noofsec><bitsenabled>no</bitsenabled></Sections></DocumentElement>"))
-        FtpUpload(strfolder & "/exampapersecbitconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement>" &
-            "<Secbits><bitind>1</bitind><secname>A</secname><secslno>1</secslno><qid>1</qid><qname>State Newton's first law.</qname><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>" &
-            "<Secbits><bitind>2</bitind><secname>A</secname><secslno>2</secslno><qid>2</qid><qname>Name the three states of matter.</qname><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>" &
-            "</DocumentElement>"))
+        UploadPaperConf(strfolder, "<Secbits><bitind>1</bitind><secname>A</secname><secslno>1</secslno><qid>1</qid><qname>State Newton's first law.</qname><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>" &
+            "<Secbits><bitind>2</bitind><secname>A</secname><secslno>2</secslno><qid>2</qid><qname>Name the three states of matter.</qname><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>")
         Directory.CreateDirectory(Path.Combine(App_path(), strfolder))
 
         CloseDialogs(Sub() ModPPE.add_PPEconfto_file(strfolder))
@@ -438,5 +423,16 @@ Public Class Mode2JobTests
         Dim strpdf As String = File.ReadAllText(Path.Combine(App_path(), strfolder, strexam & "_questpaper.pdf"))
         Assert.StartsWith("%PDF", strpdf)
         Assert.Contains("Name the three states of matter.", strpdf)
+    End Sub
+
+    ' The three files frmpaperconf saves (Update & Close), as it writes them: one section A of two questions, with
+    ' strbitrows as its sub-question rows.
+    Private Sub UploadPaperConf(ByVal strfolder As String, ByVal strbitrows As String)
+        FtpUpload(strfolder & "/exampaperconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><ExamDet><examname>" & strexam & "</examname>" &
+            "<classtitle>Grade 9</classtitle><examtitle>Job Midterm</examtitle><maxmarks>4</maxmarks><maxtime>90</maxtime><mintime>0</mintime>" &
+            "<passperc>40</passperc><noofsec>1</noofsec><instructions>Answer all questions.</instructions><subject>Physics</subject></ExamDet></DocumentElement>"))
+        FtpUpload(strfolder & "/exampapersecconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement><Sections><secind>1</secind><secname>A</secname>" &
+            "<noofques>2</noofques><noofsec>1</noofsec><bitsenabled>no</bitsenabled></Sections></DocumentElement>"))
+        FtpUpload(strfolder & "/exampapersecbitconf.xml", Text.Encoding.UTF8.GetBytes("<DocumentElement>" & strbitrows & "</DocumentElement>"))
     End Sub
 End Class
