@@ -337,7 +337,7 @@ Public Class frmexportnotes
                 End If
                 con = Nothing
             End If
-            Dim objconverter As New dllConvertDBLesson.Class1
+            Dim objconverter As New dllConvertDBLesson.LessonDatabaseConverter
             objconverter.ConvertDatabase(zp)
             Dim strzipfile As String = strbrowsepath + "\" + strnotesfname + ".zip"
             If File.Exists(strzipfile) Then File.Delete(strzipfile)

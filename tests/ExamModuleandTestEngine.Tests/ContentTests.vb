@@ -199,8 +199,8 @@ Public Class ContentTests
             "update AdminConfig set ExamName='Optics L1#Light'")
         Try
             ' a second run rebuilds the copies rather than adding to them
-            Assert.True(New dllConvertDBLesson.Class1().ConvertDatabase(strfolder))
-            Assert.True(New dllConvertDBLesson.Class1().ConvertDatabase(strfolder))
+            Assert.True(New dllConvertDBLesson.LessonDatabaseConverter().ConvertDatabase(strfolder))
+            Assert.True(New dllConvertDBLesson.LessonDatabaseConverter().ConvertDatabase(strfolder))
             For Each strcopy As String In {"author_db.sqlite", "author_db_ios.sqlite"}
                 Dim strfile As String = Path.Combine(strfolder, strcopy)
                 Assert.Equal({"Light basics|2|0", "Spectrum|0|1", "Light basics|0|0", "Prism|2|0"}, QueryRows(strfile, "select notes_title, l2id, selected<>0 from Tbl_Notes order by notes_ind"))

@@ -5,7 +5,7 @@ using System.Data.OleDb;
 
 namespace dllConvertDBLesson
 {
-    public class Class1
+    public class LessonDatabaseConverter
     {
         public string mpath = "";
         public string fpath = "";
