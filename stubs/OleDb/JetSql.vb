@@ -43,7 +43,7 @@ Namespace Global.System.Data.OleDb
         End Function
 
         ' INSERT ... VALUES without a column list and with fewer values than the table has columns (Questions gets 8 of
-        ' its 12 at frmdragndropmatchtype1.vb:629): the values fill the first columns.
+        ' its 12 in frmdragndropmatchtype1.vb): the values fill the first columns.
         Private Shared Function AddColumnList(sql As String, db As SQLiteConnection) As String
             Dim masked As String = Mask(sql)
             Dim m As Match = ShortInsert.Match(masked)

@@ -23,14 +23,14 @@ PREFIX = '/laas/'
 NOTES_SUB = ('SubNotes', 'status', 'HTML', 'PDF', 'TEXT', 'DOC', 'PPT', 'IMAGE', 'DOCX', 'XLSX', 'RTF', 'MEDIA', 'ODT',
              'ODP', 'ODS')
 EXAM_SUB = ('subtests', 'examiner_uploads', 'results', 'status', 'cand_uploads')
-# AdminConfig.xml children, by the positions modexportexam.vb:1279-1311 reads; AdminDef.xml is the same without Index,
-# each name with "Def" (frmpaperconf.ExamConfiguration.vb:352-356).
+# AdminConfig.xml children, by the positions modexportexam.vb reads; AdminDef.xml is the same without Index,
+# each name with "Def" (frmpaperconf.ExamConfiguration.vb).
 CONF = ('Index', 'ExamNum', 'ExamName', 'Etype', 'NofQues', 'PassPercentage', 'MaxScore', 'MaxTime', 'LearnMode',
         'ExamMode', 'SimulatorMode', 'BeginScore', 'IntScore', 'ExpScore', 'Previous', 'Review', 'Exams',
         'TrailVersionQuests', 'BookmarkDef', 'Pausetimerdef', 'default_user', 'ExamsEnabled', 'Starttime',
         'EnableLogin', 'candview', 'CatEnabled', 'AddQType', 'ExamType', 'MinTime', 'geolocation', 'otp',
         'imagecasting', 'videocasting', 'ExamStatus', 'viewcatscore')
-# AuthorCandOperations op=18 fields (clsrestrorebackup.AuthorsAndSubtests.vb:384) -> AdminConfig names; True for the Yes/No ones.
+# AuthorCandOperations op=18 fields (clsrestrorebackup.AuthorsAndSubtests.vb) -> AdminConfig names; 1 for the Yes/No ones.
 CONF_IN = {'NofQues': ('NofQues', 0), 'Passpercentage': ('PassPercentage', 0), 'MaxScore': ('MaxScore', 0),
            'MaxTime': ('MaxTime', 0), 'BeginScore': ('BeginScore', 0), 'IntScore': ('IntScore', 0),
            'ExpScore': ('ExpScore', 0), 'Exams': ('Exams', 0), 'MinTime': ('MinTime', 0),
@@ -138,7 +138,7 @@ def csv_text(header, rows):
     return out.getvalue()
 
 
-def day(t):  # as the program writes dates: "d MMM yyyy" (frmppecorrection.vb:495)
+def day(t):  # as the program writes dates: "d MMM yyyy" (frmppecorrection.vb)
     t = time.localtime(t)
     return '%d %s' % (t.tm_mday, time.strftime('%b %Y', t))
 
@@ -362,10 +362,10 @@ def answer_fields(r):
 
 def write_question(e, r, preview):
     cname, sname = cat_names(e, r)
-    if preview:  # Preview.xml: 6 question fields first (frmExam.AnswersAndNavigation.vb:462)
+    if preview:  # Preview.xml: 6 question fields first (frmExam.AnswersAndNavigation.vb)
         head = [('QName', r['qname']), ('QType', r['qtype']), ('Exhibit', r['exhibit']), ('Grade', r['grade']),
                 ('CatName', cname), ('Expln', r['expln'])]
-    else:  # Question.xml: 9 question fields first (modexportexam.vb:2236-2247)
+    else:  # Question.xml: 9 question fields first (modexportexam.vb)
         head = [('QName', r['qname']), ('DiffLevel', r['difflevel']), ('QType', r['qtype']), ('Exhibit', r['exhibit']),
                 ('Grade', r['grade']), ('CatName', cname), ('Expln', r['expln']), ('SubCatName', sname),
                 ('SubQType', r['subqtype'])]
@@ -537,7 +537,7 @@ def author_createdb(p):
         a = acct(p.get('adminid' if op == '7' else 'authorid'))
         return name_of(a) if a else 'No Record Found'
     oid = owner_of(p.get('candidateid', ''), p.get('adminid', ''))
-    if op == '13':  # delete a class (delete_tblgroup, frmeditdeletesubgroup.vb:258)
+    if op == '13':  # delete a class (delete_tblgroup, frmeditdeletesubgroup.vb)
         g = q1('select * from groups where owner=? and name=?', oid, p.get('groupname', ''))
         if not g:
             return '3'
@@ -1056,7 +1056,7 @@ def author_export_questions(p, admin=False):
     rows = q('select * from ques where exam=? order by qid', e['id'])
     if not rows:
         return '0'
-    # The columns the program's question import reads back (frmauthorpenpaper.SheetValidation.vb:279).
+    # The columns the program's question import reads back (frmauthorpenpaper.SheetValidation.vb).
     name = '%s_Questions.csv' % e['name']
     write(os.path.join(mkdir(folder(e)), name), csv_text(
         ('Slno', 'Question', 'QType', 'ExhibitPath', 'Grade', 'Category', 'SubCategory', 'Expln'),

@@ -135,7 +135,7 @@ Public Class DatabaseTests
         Assert.False(csvs.Keys.Any(Function(f) File.Exists(Path.Combine(Modcon.App_path(), f))))
     End Sub
 
-    ' Sheets listed and read as frmauthoraddeditques.CandidateImport.vb:39-60 and frmauthorpenpaper.QuestionImport.vb:207-225 do it: the schema
+    ' Sheets listed and read as frmauthoraddeditques.CandidateImport.vb and frmauthorpenpaper.QuestionImport.vb do it: the schema
     ' table, then one adapter a sheet, the connection closed after the first. The OleDb types are taken from the
     ' program's assembly by name: this project also sees System.Data's own, which VB cannot tell apart (BC30560).
     <Fact>
