@@ -1139,11 +1139,11 @@ class Handler(http.server.BaseHTTPRequestHandler):
         params.update(php_params(body.decode('utf-8', 'replace')))
         with LOCK:
             try:
-                body = fn(params)
+                answer = fn(params)
             except Exception as e:  # logged; the client sees an HTTP error instead of a dropped connection
                 self.log_message('%s failed: %r', name, e)
                 return self.reply(500, 'Internal Server Error')
-        self.reply(200, body)
+        self.reply(200, answer)
 
     def log_message(self, fmt, *args):
         sys.stderr.write('%s %s\n' % (self.log_date_time_string(), fmt % args))
