@@ -29,12 +29,12 @@ Namespace Global.System.Data.OleDb
 
         Private Function Run() As DataTable
             Dim connection As OleDbConnection = SelectCommand.Connection
-            Dim opened As Boolean = connection.State = ConnectionState.Closed
-            If opened Then connection.Open()
+            Dim openedHere As Boolean = connection.State = ConnectionState.Closed
+            If openedHere Then connection.Open()
             Try
                 Return connection.Query(SelectCommand.CommandText, SelectCommand.Parameters.Values)
             Finally
-                If opened Then connection.Close()
+                If openedHere Then connection.Close()
             End Try
         End Function
 
