@@ -52,33 +52,33 @@ namespace dllConvertDBLesson
             }
             SQLiteConnection.CreateFile(sqlitepath);
             string conStr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + mpath + ";Persist Security Info=True;Jet OLEDB:Database Password=<DATABASE_PASSWORD>";
-            using (OleDbConnection connection1 = new OleDbConnection(conStr))
-            using (SQLiteConnection m_dbConnection = new SQLiteConnection("data source=" + sqlitepath))
+            using (OleDbConnection mdbConnection = new OleDbConnection(conStr))
+            using (SQLiteConnection sqliteConnection = new SQLiteConnection("data source=" + sqlitepath))
             {
-                connection1.Open();
-                m_dbConnection.Open();
-                using (SQLiteTransaction transaction = m_dbConnection.BeginTransaction())
+                mdbConnection.Open();
+                sqliteConnection.Open();
+                using (SQLiteTransaction transaction = sqliteConnection.BeginTransaction())
                 {
                     foreach (string[] table in Tables)
                     {
                         string[] columns = table.Skip(1).Select(c => c.Split(' ')[0]).ToArray();
-                        using (SQLiteCommand command = new SQLiteCommand("CREATE TABLE `" + table[0] + "` (" + string.Join(", ", table.Skip(1)) + ")", m_dbConnection))
+                        using (SQLiteCommand command = new SQLiteCommand("CREATE TABLE `" + table[0] + "` (" + string.Join(", ", table.Skip(1)) + ")", sqliteConnection))
                         {
                             command.ExecuteNonQuery();
                         }
-                        OleDbDataReader reader1 = new OleDbCommand("Select " + string.Join(",", columns) + " from " + table[0], connection1).ExecuteReader();
-                        while (reader1.Read())
+                        OleDbDataReader reader = new OleDbCommand("Select " + string.Join(",", columns) + " from " + table[0], mdbConnection).ExecuteReader();
+                        while (reader.Read())
                         {
-                            using (SQLiteCommand command = new SQLiteCommand("Insert Into `" + table[0] + "` Values(" + string.Join(",", columns.Select(c => "@" + c)) + ")", m_dbConnection))
+                            using (SQLiteCommand command = new SQLiteCommand("Insert Into `" + table[0] + "` Values(" + string.Join(",", columns.Select(c => "@" + c)) + ")", sqliteConnection))
                             {
                                 for (int i = 0; i < columns.Length; i++)
                                 {
-                                    command.Parameters.AddWithValue("@" + columns[i], reader1[i]);
+                                    command.Parameters.AddWithValue("@" + columns[i], reader[i]);
                                 }
                                 command.ExecuteNonQuery();
                             }
                         }
-                        reader1.Close();
+                        reader.Close();
                     }
                     transaction.Commit();
                 }
