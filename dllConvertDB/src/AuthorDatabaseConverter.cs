@@ -473,18 +473,18 @@ namespace dllConvertDB
             }
 
             //Coordinates Values
-            List<int> nnlist = new List<int>();
+            List<int> qids = new List<int>();
             // The distinct question ids are read into a list first, so that each per-question
             // query below gets a fresh reader.
             command1 = new OleDbCommand("Select DISTINCT(QId) from Coordinates", connection1);
             reader1 = command1.ExecuteReader();
             while (reader1.Read())
             {
-                nnlist.Add(Convert.ToInt32(reader1[0]));
+                qids.Add(Convert.ToInt32(reader1[0]));
             }
-            foreach (int ik in nnlist)
+            foreach (int qid in qids)
             {
-                command1 = new OleDbCommand("Select * from Coordinates where Qid=" + ik + "", connection1);
+                command1 = new OleDbCommand("Select * from Coordinates where Qid=" + qid + "", connection1);
                 reader1 = command1.ExecuteReader();
                 // SrNo restarts at 1 for each question. A question with three controls gets 1, 2,
                 // 3, and the next question starts again at 1.
@@ -609,11 +609,11 @@ namespace dllConvertDB
                 }
             }
 
-            // examid is given explicitly from it, which starts at 1. The other six columns are
+            // examid is given explicitly, counting from 1. The other six columns are
             // taken in source order.
             command1 = new OleDbCommand("Select * from examinfo", connection1);
             reader1 = command1.ExecuteReader();
-            int it = 1;
+            int examid = 1;
             while (reader1.Read())
             {
                 using (SQLiteConnection m_dbConnection = new SQLiteConnection("data source=" + fpathios))
@@ -622,7 +622,7 @@ namespace dllConvertDB
                     {
                         m_dbConnection.Open();
                         command.CommandText = "Insert Into examinfo Values(@num,@ename,@enum,@comp,@auth,@folder,@file)";
-                        command.Parameters.AddWithValue("@num", it++);
+                        command.Parameters.AddWithValue("@num", examid++);
                         command.Parameters.AddWithValue("@ename", reader1[0]);
                         command.Parameters.AddWithValue("@enum", reader1[1]);
                         command.Parameters.AddWithValue("@comp", reader1[2]);
@@ -1033,17 +1033,17 @@ namespace dllConvertDB
                 }
             }
             //Coordinates Values
-            List<int> nnlist = new List<int>();
+            List<int> qids = new List<int>();
             // The distinct question ids are collected before any per-question reader is opened.
             command1 = new OleDbCommand("Select DISTINCT(QId) from Coordinates", connection1);
             reader1 = command1.ExecuteReader();
             while (reader1.Read())
             {
-                nnlist.Add(Convert.ToInt32(reader1[0]));
+                qids.Add(Convert.ToInt32(reader1[0]));
             }
-            foreach (int ik in nnlist)
+            foreach (int qid in qids)
             {
-                command1 = new OleDbCommand("Select * from Coordinates where Qid=" + ik + "", connection1);
+                command1 = new OleDbCommand("Select * from Coordinates where Qid=" + qid + "", connection1);
                 reader1 = command1.ExecuteReader();
                 // SrNo restarts at 1 for each question's controls, as in the iOS copy.
                 int sno = 1;
@@ -1097,7 +1097,7 @@ namespace dllConvertDB
 
             command1 = new OleDbCommand("Select * from examinfo", connection1);
             reader1 = command1.ExecuteReader();
-            int it = 1;
+            int examid = 1;
             while (reader1.Read())
             {
                 using (SQLiteConnection m_dbConnection = new SQLiteConnection("data source=" + fpath))
@@ -1106,7 +1106,7 @@ namespace dllConvertDB
                     {
                         m_dbConnection.Open();
                         command.CommandText = "Insert Into examinfo Values(@num,@ename,@enum,@comp,@auth,@folder,@file)";
-                        command.Parameters.AddWithValue("@num", it++);
+                        command.Parameters.AddWithValue("@num", examid++);
                         command.Parameters.AddWithValue("@ename", reader1[0]);
                         command.Parameters.AddWithValue("@enum", reader1[1]);
                         command.Parameters.AddWithValue("@comp", reader1[2]);
