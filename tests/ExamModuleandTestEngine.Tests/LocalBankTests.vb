@@ -221,7 +221,7 @@ Public Class LocalBankTests
     ' Preview opens dllexampreview's frmexam on the exam: it shows the first question, and the exampreview.txt marker
     ' keeps a second preview from opening until the first one closes.
     <Fact>
-    Public Sub PreviewShowsTheFirstQuestionInPart002()
+    Public Sub PreviewShowsTheFirstQuestionInTheExamPreview()
         Using frm As frmmcsa = OpenEditor(Of frmmcsa)("S")
             frm.txtquestion.Text = "Which planet is red?"
             Choices(frm, "txtans", "chkans", {"Venus", "Mars"}, {1})
