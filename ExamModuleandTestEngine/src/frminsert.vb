@@ -54,12 +54,10 @@ Public Class frminsert
 
 
     Private Sub frminsert_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Dim abc As Boolean = e.Cancel
-        Dim why As System.Windows.Forms.CloseReason = e.CloseReason
         ' Only a close with CloseReason.UserClosing brings back the author screen. That covers the
         ' title bar and the Cancel button, since Close() reports UserClosing. Closes for any other
         ' reason, such as Windows shutting down, open nothing.
-        Select Case why
+        Select Case e.CloseReason
             Case CloseReason.UserClosing
                 Dim frm As New Frmauthor()
                 frm.Show()
