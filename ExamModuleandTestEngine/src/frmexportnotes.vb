@@ -113,7 +113,6 @@ Public Class frmexportnotes
     End Function
     Private Sub procto_writexmltodatatable()
         Dim ds As New DataSet
-        Dim Row As DataRow
         dtnodedtls = New DataTable
         dtnodedtls.Rows.Clear()
         If System.IO.File.Exists(App_path() & "\" & "SubNotes.xml") Then
@@ -124,7 +123,6 @@ Public Class frmexportnotes
     End Sub
 
     Private Function getuniquefilename(ByVal s_input As String) As String
-        Dim result As String
 
         s_input = Replace(s_input, "/", "")
         s_input = Replace(s_input, "\", "")
@@ -283,11 +281,10 @@ Public Class frmexportnotes
     End Sub
     Private Sub procto_zipfilesandfolders(ByVal strnotesfname As String)
         Me.Cursor = Cursors.WaitCursor
-        Dim strfoldername, strtmpdbname, strbrowsepath As String
+        Dim strfoldername, strbrowsepath As String
 
         strfoldername = strnotesfname
         strbrowsepath = ""
-        Dim zipFileItem As String
         Dim fbd As New FolderBrowserDialog
         Dim cd As String = App_path()
         Dim zp As String = App_path() & "\" & strnotesfname
@@ -544,7 +541,7 @@ Public Class frmexportnotes
 
 
     Private Sub procto_download_notesfiles()
-        Dim struri, strfilename, strfoldername, strsourceimgpath As String
+        Dim struri, strfilename, strfoldername As String
         strfoldername = ""
         strfilename = ""
         struri = ""
@@ -594,7 +591,6 @@ Public Class frmexportnotes
     End Sub
     Private Sub fetch_imagefiles(ByVal strfoldername As String)
         Dim strsql, strexhibitpath, strtype As String
-        Dim knt As Integer
         Dim blnsel As Boolean
         strsql = "select * from Tbl_Notes"
         Dim cmd As New OleDb.OleDbCommand(strsql, con)
@@ -812,7 +808,6 @@ Public Class frmexportnotes
             Dim IPHostResponse As HttpWebResponse = CType(IPHostRequest.GetResponse(), HttpWebResponse)
             Dim iphoststream As Stream = IPHostResponse.GetResponseStream
             Dim byBuffer(20000000) As Byte
-            Dim iBytesRead As Integer
             Dim iBytesToRead As Integer = byBuffer.Length
             Dim iTotalBytesRead As Integer = 0
             Using FS As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
@@ -1034,10 +1029,9 @@ Public Class frmexportnotes
         End If
     End Sub
     Private Function validate_export_notes() As Boolean
-        Dim strtempvalue As String
         validate_export_notes = True
 
-        Dim iTotalCount As Integer = CStr(cbosubject.SelectedIndex)
+        Dim iTotalCount As Integer = cbosubject.SelectedIndex
         If iTotalCount = -1 Then
             MsgBox("Please select Level1", vbInformation, "Export content")
             Return False
@@ -1143,7 +1137,7 @@ Public Class frmexportnotes
     End Function
     Private Function validate_exportpass(ByVal strtmpvalue As String) As Boolean
         validate_exportpass = False
-        Dim intptr, ch, answer As Integer
+        Dim intptr, ch As Integer
 
         Dim strtext As String
         Dim strtmpstr As String
@@ -1169,7 +1163,7 @@ Public Class frmexportnotes
     End Function
     Private Function validate_exportfname(ByVal strtmpvalue As String) As Boolean
         validate_exportfname = False
-        Dim intptr, ch, answer As Integer
+        Dim intptr, ch As Integer
 
         Dim strtext As String
         Dim strtmpstr As String
@@ -1663,7 +1657,7 @@ Public Class frmexportnotes
         Return strtmpstring
     End Function
     Private Function functoextractimage_fromhtmlfile(ByVal strfilename As String, ByVal strnotetype As String)
-        Dim strtmpstr, strurl, strurlname As String
+        Dim strurl, strurlname As String
 
         Dim strline As String = ""
         Dim strmatch As String
@@ -1671,7 +1665,6 @@ Public Class frmexportnotes
         strmatch = Regex.Escape(strmatch)
         Dim strtmpstring As String
         Dim intimgpos, k, endpos As Integer
-        Dim myWords() As String
         Dim Match As Match
         Dim strdraftcont As String
         strdraftcont = Nothing
