@@ -286,8 +286,8 @@ Public Class frmexportnotes
         strfoldername = strnotesfname
         strbrowsepath = ""
         Dim fbd As New FolderBrowserDialog
-        Dim cd As String = App_path()
-        Dim zp As String = App_path() & "\" & strnotesfname
+        Dim strapppath As String = App_path()
+        Dim strnotesfolderpath As String = App_path() & "\" & strnotesfname
         With fbd
             .SelectedPath = App_path()
             .Description = "Select the source directory"
@@ -300,7 +300,7 @@ Public Class frmexportnotes
                 Exit Sub
             End If
         End With
-        If strbrowsepath = cd Then
+        If strbrowsepath = strapppath Then
             MsgBox("select a any folder or drive to export")
             blnexp = False
             Me.Cursor = Cursors.Default
@@ -335,7 +335,7 @@ Public Class frmexportnotes
                 con = Nothing
             End If
             Dim objconverter As New dllConvertDBLesson.LessonDatabaseConverter
-            objconverter.ConvertDatabase(zp)
+            objconverter.ConvertDatabase(strnotesfolderpath)
             Dim strzipfile As String = strbrowsepath + "\" + strnotesfname + ".zip"
             If File.Exists(strzipfile) Then File.Delete(strzipfile)
             Dim directoryToZip = Path.GetTempPath() & strnotesfname
@@ -437,9 +437,9 @@ Public Class frmexportnotes
         strreadstring = ""
         strfoldernename = App_path() & "\" & strnotesfname
         Dim strencpath As String = strfoldernename + "\notes.enc"
-        Dim fichero As String = Path.Combine(strfoldernename, Path.GetFileName(strencpath))
-        If File.Exists(fichero) Then
-            strreadstring = File.ReadAllText(fichero)
+        Dim strencfile As String = Path.Combine(strfoldernename, Path.GetFileName(strencpath))
+        If File.Exists(strencfile) Then
+            strreadstring = File.ReadAllText(strencfile)
         End If
         If strreadstring <> "" Then
             strreadstring = Replace(strreadstring, vbCr, "")
@@ -1608,7 +1608,7 @@ Public Class frmexportnotes
         strmatch = "IMG src="
         strmatch = Regex.Escape(strmatch)
         Dim strtmpstring As String
-        Dim a1, a2 As Integer
+        Dim intsrcstart, intsrcend As Integer
         Dim myWords() As String
         Dim Match As Match
         Dim strdraftcont As String
@@ -1626,9 +1626,9 @@ Public Class frmexportnotes
                     strtmpstring = Replace(strline, """", "")
                     For Each Match In Regex.Matches(strtmpstring, strmatch, RegexOptions.IgnoreCase)
                         If Match.Index > 0 Then
-                            a1 = Match.Index + 8
-                            a2 = strtmpstring.IndexOf(">", Match.Index)
-                            strurl = strtmpstring.Substring(a1, a2 - a1)
+                            intsrcstart = Match.Index + 8
+                            intsrcend = strtmpstring.IndexOf(">", Match.Index)
+                            strurl = strtmpstring.Substring(intsrcstart, intsrcend - intsrcstart)
                             myWords = Split(strurl, " ")
                             If UBound(myWords) > 0 Then
                                 strtmpstr = myWords(0)
