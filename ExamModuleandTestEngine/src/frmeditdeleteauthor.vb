@@ -181,15 +181,15 @@ Public Class frmeditdeleteauthor
                     newStream = myWebResponse.GetResponseStream()
                     Reader = New IO.StreamReader(newStream)
 
-                    Dim str1 As String = Reader.ReadToEnd()
-                    If (str1 = "0") Then
+                    Dim strresult As String = Reader.ReadToEnd()
+                    If (strresult = "0") Then
                         MsgBox("Author not found", 64, "delete author profile")
-                    ElseIf (str1 = "1") Then
+                    ElseIf (strresult = "1") Then
                         MsgBox("Could not reassign author", 64, "delete author profile")
-                    ElseIf (str1 = "2") Then
+                    ElseIf (strresult = "2") Then
                         MsgBox("could not delete the author", 64, "delete author profile")
 
-                    ElseIf (str1 = "5") Then
+                    ElseIf (strresult = "5") Then
                         blnauthdeleted = True
                         MsgBox("Reassigned and deleted", 64, "delete author profile")
 
@@ -256,10 +256,10 @@ Public Class frmeditdeleteauthor
                 newStream = myWebResponse.GetResponseStream()
                 Dim Reader As New IO.StreamReader(newStream)
 
-                Dim str1 As String = Reader.ReadToEnd()
-                If (str1 = "1") Then
+                Dim strresult As String = Reader.ReadToEnd()
+                If (strresult = "1") Then
                     MsgBox("No record found", 64, "author profile")
-                ElseIf (str1 = "2") Then
+                ElseIf (strresult = "2") Then
                     proctoread_authordetfrom_xmlfile()
 
                 End If
@@ -285,13 +285,11 @@ Public Class frmeditdeleteauthor
         struname = ""
         downloadfilepath = ""
 
-        Dim p, strauthfname, strauthlname, strauthemailid As String
-        Dim strauthid As Integer
+        Dim strauthfname, strauthlname, strauthemailid As String
+        Dim intauthid As Integer
         Dim strpass, strexaminer As String
 
         Dim i As Integer = 0
-        Dim strstat As String
-        strstat = ""
 
         struname = "User" & gstrcandid
 
@@ -313,13 +311,13 @@ Public Class frmeditdeleteauthor
                 Dim xNodes As XmlNodeList = xDoc.SelectNodes("Authors/AuthorDetails")
 
                 For Each xN As XmlNode In xNodes
-                    strauthid = CInt(xN.ChildNodes.Item(0).InnerText)
+                    intauthid = CInt(xN.ChildNodes.Item(0).InnerText)
                     strauthfname = xN.ChildNodes.Item(1).InnerText
                     strauthlname = xN.ChildNodes.Item(2).InnerText
                     strauthemailid = xN.ChildNodes.Item(3).InnerText
                     strpass = xN.ChildNodes.Item(4).InnerText
                     strexaminer = xN.ChildNodes.Item(5).InnerText
-                    display_authordet_ongrid(i, strauthfname, strauthlname, strauthemailid, CStr(strauthid), strpass, strexaminer)
+                    display_authordet_ongrid(i, strauthfname, strauthlname, strauthemailid, CStr(intauthid), strpass, strexaminer)
                     i = i + 1
 
 
