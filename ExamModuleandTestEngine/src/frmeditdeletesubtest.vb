@@ -98,8 +98,7 @@ Public Class frmeditdeletesubtest
         Dim strqbs As String
         Dim strfolders As String
         Dim stridfilenumber As String
-        Dim str_test As String
-        Dim str_sequence As Integer
+        Dim intsequence As Integer
         strfolders = ""
         stridfilenumber = ""
         ReDim str_tmpfoldername(0)
@@ -122,8 +121,8 @@ Public Class frmeditdeletesubtest
                 Dim arritemqbs() As String
                 arritemqbs = Split(strqbs, "#")
                 If UBound(arritemqbs) > 0 Then
-                    For str_sequence = 0 To UBound(arritemqbs) - 1
-                        cboexamname.Items.Add(arritemqbs(str_sequence))
+                    For intsequence = 0 To UBound(arritemqbs) - 1
+                        cboexamname.Items.Add(arritemqbs(intsequence))
                     Next
 
                 ElseIf UBound(arritemqbs) = 0 Then
@@ -132,8 +131,8 @@ Public Class frmeditdeletesubtest
                 Dim arritqbsfolds() As String
                 arritqbsfolds = Split(strfolders, "#")
                 If UBound(arritqbsfolds) > 0 Then
-                    For str_sequence = 0 To UBound(arritqbsfolds) - 1
-                        str_tmpfoldername(UBound(str_tmpfoldername)) = arritqbsfolds(str_sequence)
+                    For intsequence = 0 To UBound(arritqbsfolds) - 1
+                        str_tmpfoldername(UBound(str_tmpfoldername)) = arritqbsfolds(intsequence)
                         ReDim Preserve str_tmpfoldername(UBound(str_tmpfoldername) + 1)
                     Next
                 ElseIf UBound(arritqbsfolds) = 0 Then
@@ -146,9 +145,9 @@ Public Class frmeditdeletesubtest
                 Dim arriexamnumber() As String
                 arriexamnumber = Split(stridfilenumber, "#")
                 If UBound(arriexamnumber) > 0 Then
-                    For str_sequence = 0 To UBound(arriexamnumber) - 1
+                    For intsequence = 0 To UBound(arriexamnumber) - 1
 
-                        strtmpexamnumber(UBound(strtmpexamnumber)) = arriexamnumber(str_sequence)
+                        strtmpexamnumber(UBound(strtmpexamnumber)) = arriexamnumber(intsequence)
                         ReDim Preserve strtmpexamnumber(UBound(strtmpexamnumber) + 1)
                     Next
                 ElseIf UBound(arriexamnumber) = 0 Then
@@ -171,7 +170,6 @@ Public Class frmeditdeletesubtest
     Private Sub procto_populate_exams_incombo_forauthor()
         Dim i As Integer
         i = 0
-        Dim str_test As String
         If strexams <> "" Then
 
             Dim arrqbexams() As String
