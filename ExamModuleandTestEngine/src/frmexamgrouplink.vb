@@ -28,11 +28,8 @@ Public Class frmexamgrouplink
         Dim intfor As Integer = 0
         Dim strfilename As String = ""
         Dim strtmpexamname As String
-        Dim dirs() As DirectoryInfo
-        Dim i As Integer = 0
         Dim tmaindirectory As DirectoryInfo
         Dim dirscount() As DirectoryInfo
-        Dim strfilepath As String = ""
         ' Each array starts with one empty slot and gains a new empty slot after every item is
         ' stored.
         Dim strtmp() As String
@@ -439,7 +436,6 @@ Public Class frmexamgrouplink
         Dim strcandname As String = ""
         Dim stremailid As String = ""
         Dim strpass As String = ""
-        Dim intcandid As Integer
         Dim tmpinsertcomm As OleDbCommand
         Dim strgrpname As String
         Dim intgrpid As Integer
@@ -587,8 +583,6 @@ exitloop:
 
         Dim strtyp As String = "cg"
 
-        Dim strname As String
-        Dim introw As Integer
         Dim strquestion As String = ""
         Dim stransweroption As String = ""
         Dim strcorrectanswer As String = ""
