@@ -355,23 +355,23 @@ Public Class frmdatabasedetails
         End If
     End Sub
     Private Function functoretdomainname_fromurl(strurl As String) As String
-        Dim strdomanain As String = ""
+        Dim strdomain As String = ""
         Dim strorgurl As String = strurl
         If strorgurl.Contains("//") Then
             Dim urlparts As String() = strorgurl.Split("/")
-            strdomanain = urlparts(2)
+            strdomain = urlparts(2)
             Dim dotptr As Integer = urlparts(2).LastIndexOf("."c)
             Dim startptr As Integer = dotptr - 1
             For i As Integer = startptr To 0 Step -1
                 If urlparts(2)(i) = "." Then
-                    strdomanain = urlparts(2).Substring(i + 1, urlparts(2).Count - (i + 1))
+                    strdomain = urlparts(2).Substring(i + 1, urlparts(2).Count - (i + 1))
                     Exit For
                 End If
             Next
         Else
-            strdomanain = "Unable to extract Domain information."
+            strdomain = "Unable to extract Domain information."
         End If
-        Return strdomanain
+        Return strdomain
     End Function
     Private Function functo_fetchpasswd() As String
         Dim str_verifyact As String = "11"
