@@ -78,11 +78,11 @@ Public Class frmforgotpassword
                 ' use TLS 1.2.
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
                 Dim responseStream As Stream = Nothing
-                Dim curl__ As Uri = New Uri(gserverurl + "/desktop_forgotpassword.php")
-                Dim curlWebRequest As HttpWebRequest = WebRequest.Create(curl__)
-                Dim arr As String = ""
-                arr = "&uemail=" + txtemailid.Text
-                Dim sentData() As Byte = Encoding.UTF8.GetBytes(arr)
+                Dim requrl As Uri = New Uri(gserverurl + "/desktop_forgotpassword.php")
+                Dim curlWebRequest As HttpWebRequest = WebRequest.Create(requrl)
+                Dim strpostdata As String = ""
+                strpostdata = "&uemail=" + txtemailid.Text
+                Dim sentData() As Byte = Encoding.UTF8.GetBytes(strpostdata)
                 curlWebRequest.Method = "POST"
                 curlWebRequest.ContentType = "application/x-www-form-urlencoded"
                 Dim requestStream As Stream = curlWebRequest.GetRequestStream()
@@ -124,12 +124,12 @@ Public Class frmforgotpassword
             If NetworkInterface.GetIsNetworkAvailable() Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
                 Dim responseStream As Stream = Nothing
-                Dim curl__ As Uri = New Uri(gserverurl + "/desktop_forgotpasswordauth.php")
-                Dim curlWebRequest As HttpWebRequest = WebRequest.Create(curl__)
-                Dim arr As String = ""
+                Dim requrl As Uri = New Uri(gserverurl + "/desktop_forgotpasswordauth.php")
+                Dim curlWebRequest As HttpWebRequest = WebRequest.Create(requrl)
+                Dim strpostdata As String = ""
                 ' Same request as the admin one, to another endpoint, with type=auth added.
-                arr = "&uemail=" + txtemailid.Text + "&type=" + stroption
-                Dim sentData() As Byte = Encoding.UTF8.GetBytes(arr)
+                strpostdata = "&uemail=" + txtemailid.Text + "&type=" + stroption
+                Dim sentData() As Byte = Encoding.UTF8.GetBytes(strpostdata)
                 curlWebRequest.Method = "POST"
                 curlWebRequest.ContentType = "application/x-www-form-urlencoded"
                 Dim requestStream As Stream = curlWebRequest.GetRequestStream()
