@@ -1,20 +1,20 @@
 Imports System.Data.OleDb
 Imports System.Net
 Public Class frmforgotpass
-    Private tval As String
+    Private strmode As String
 
     Sub New(ByVal tmpval As String)
         ' This call is required by the designer.
         InitializeComponent()
         ' Add any initialization after the InitializeComponent() call.
-        tval = tmpval
+        strmode = tmpval
     End Sub
     Private Sub butenter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butenter.Click
-        Dim tmpname As String
+        Dim strnewpassword As String
         If validate_data() = False Then
             Exit Sub
         End If
-        tmpname = txtnewpassword.Text
+        strnewpassword = txtnewpassword.Text
         Dim uri As Uri
         Dim postdata As String
         Dim postarray As Byte()
@@ -30,7 +30,7 @@ Public Class frmforgotpass
                 uri = New Uri("http://www.registration.example/authorpwdrecovery.php")
                 myhttprequest = CType(WebRequest.Create(uri), HttpWebRequest)
                 postdata = ""
-                postdata = "&data=" & WebUtility.UrlEncode(tmpname) & "&email=" & WebUtility.UrlEncode(txtemailid.Text)
+                postdata = "&data=" & WebUtility.UrlEncode(strnewpassword) & "&email=" & WebUtility.UrlEncode(txtemailid.Text)
                 postarray = System.Text.Encoding.UTF8.GetBytes(postdata)
                 myhttprequest.Method = "POST"
                 myhttprequest.ContentType = "application/x-www-form-urlencoded"
@@ -59,7 +59,7 @@ Public Class frmforgotpass
     End Sub
 
     Private Sub update_userlogin()
-        If tval = "exp" Or tval = "exp1" Then
+        If strmode = "exp" Or strmode = "exp1" Then
             Dim cmd As New OleDbCommand("update User_login set user_pass=? where user_emailid=?", con)
             cmd.Parameters.AddWithValue("?", txtnewpassword.Text)
             cmd.Parameters.AddWithValue("?", txtemailid.Text)
@@ -70,13 +70,12 @@ Public Class frmforgotpass
     Private Function validate_data() As Boolean
         Dim cmd As OleDbCommand
         Dim mreader As OleDbDataReader
-        Dim tmpid, stremail As String
-        tmpid = ""
+        Dim stremail As String
         stremail = ""
         Dim status As Boolean = True
-        If tval = "imp" Then
+        If strmode = "imp" Then
             stremail = gstremailid
-        ElseIf tval = "exp" Or tval = "exp1" Then
+        ElseIf strmode = "exp" Or strmode = "exp1" Then
             cmd = New OleDbCommand("select * from User_login", con)
             mreader = cmd.ExecuteReader
             If mreader.HasRows = True Then
