@@ -306,8 +306,8 @@ Public Class frmdragndropmatchtype1
     Private Sub PopulateAnswers(ByRef intqid As Short)
         Dim cmdfetchans As OleDb.OleDbCommand
         Dim dtrfetchans As OleDb.OleDbDataReader
-        Dim bool2, bool3 As Boolean
-        Dim bool1 As Boolean
+        Dim boolansvisible, boolanscor As Boolean
+        Dim boolquesvisible As Boolean
         Dim i, j, k As Short
         i = 0
         j = 0
@@ -319,21 +319,21 @@ Public Class frmdragndropmatchtype1
             ' correct. Rows come in AnsSrno order. i and j advance only on their own flag, so the
             ' n-th row with a flag set fills the n-th box of that kind; k advances on every row, so
             ' a tick stays on its own row.
-            bool1 = dtrfetchans(5)
-            bool2 = dtrfetchans(6)
-            bool3 = dtrfetchans(8)
-            If bool1 = True Then
+            boolquesvisible = dtrfetchans(5)
+            boolansvisible = dtrfetchans(6)
+            boolanscor = dtrfetchans(8)
+            If boolquesvisible = True Then
                 txtques(i).Visible = True
                 txtques(i).Text = dtrfetchans(1)
                 chkanscor(i).Visible = True
                 i = i + 1
             End If
-            If bool2 = True Then
+            If boolansvisible = True Then
                 txtans(j).Visible = True
                 txtans(j).Text = dtrfetchans(2)
                 j = j + 1
             End If
-            If bool3 = True Then
+            If boolanscor = True Then
                 chkanscor(k).Visible = True
                 chkanscor(k).CheckState = CheckState.Checked
             End If
