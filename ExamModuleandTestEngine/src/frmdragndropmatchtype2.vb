@@ -327,7 +327,7 @@ Public Class frmdragndropmatchtype2
     Private Function Getmaxno(ByRef boolquestiontbl As Boolean, ByRef tmpintqid As Short) As Integer
         Dim rs As OleDbDataReader
         Dim cmd As OleDbCommand
-        Dim t1, t2 As Integer
+        Dim intmaxqid, intnextqid As Integer
         If boolquestiontbl = True Then
             cmd = New OleDbCommand("select max(QId) from Questions", con)
             rs = cmd.ExecuteReader
@@ -335,15 +335,15 @@ Public Class frmdragndropmatchtype2
                 rs.Read()
                 ' max over an empty table still returns one row holding null, which becomes 0, so
                 ' the first id is 1. A max of 41 gives 42.
-                t1 = IIf(IsDBNull(rs(0)), 0, rs(0))
-                t2 = t1 + 1
+                intmaxqid = IIf(IsDBNull(rs(0)), 0, rs(0))
+                intnextqid = intmaxqid + 1
             Else
-                t2 = 1
+                intnextqid = 1
             End If
             rs.Close()
         End If
         ' When boolquestiontbl is False nothing is queried and 0 is returned.
-        Return t2
+        Return intnextqid
     End Function
     Private Sub PopulatequestionandAnswer()
         Dim drow As DataRow
@@ -495,8 +495,8 @@ Public Class frmdragndropmatchtype2
                 ' Only the file name is stored. The picture is expected in App_path\gfoldername,
                 ' where copy_thefiles places it.
                 txtExhibitPath.Text = System.IO.Path.GetFileName(path)
-                Dim path1 As String = System.IO.Path.GetFileName(path)
-                copy_thefiles(path, path1)
+                Dim strexhibitname As String = System.IO.Path.GetFileName(path)
+                copy_thefiles(path, strexhibitname)
                 butexhibit.Text = "Remove Exhibit"
             Else
                 butexhibit.Text = "Add Exhibit"
@@ -508,11 +508,11 @@ Public Class frmdragndropmatchtype2
         End If
     End Sub
     Private Sub copy_thefiles(ByVal strfilename As String, ByVal strfilename1 As String)
-        Dim p_path As String = App_path() & "\" & gfoldername & "\" & strfilename1
+        Dim strdestpath As String = App_path() & "\" & gfoldername & "\" & strfilename1
         ' An existing file with the same name is kept, so a different picture with that name is
         ' not copied and the stored name points to the earlier file.
         If System.IO.File.Exists(App_path() & "\" & gfoldername & "\" & strfilename1) = False Then
-            System.IO.File.Copy(strfilename, p_path)
+            System.IO.File.Copy(strfilename, strdestpath)
         End If
     End Sub
     Private Sub butins_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butins.Click
