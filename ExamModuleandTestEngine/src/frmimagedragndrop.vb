@@ -46,12 +46,12 @@ Public Class frmimagedragndrop
     Private Sub butenter_Click(sender As Object, e As EventArgs) Handles butenter.Click
         Dim answeroptions As String = ""
         Dim no_controls As Integer = 0
-        Dim tempvar As String
-        Dim tempvar1 As String
+        Dim strctlprompt As String
+        Dim stranswerprompt As String
         Dim newval As String = ""
-        tempvar = "Enter the number of controls required to place on the image Minimum 1 maximum 12"
+        strctlprompt = "Enter the number of controls required to place on the image Minimum 1 maximum 12"
         Do While 1
-            newval = InputBox(tempvar, "Components", " ", 150, 150)
+            newval = InputBox(strctlprompt, "Components", " ", 150, 150)
             ' Val reads the leading number of the text, and the range test is made on that number.
             If Val(newval) <= 12 And Val(newval) > 0 Then
                 Exit Do
@@ -77,9 +77,9 @@ Public Class frmimagedragndrop
         For i As Integer = 0 To no_controls - 1
             lblimgtyp(i).Visible = True
         Next
-        tempvar1 = "Enter the number of controls required to enter the answer option minimum 2 maximum 12"
+        stranswerprompt = "Enter the number of controls required to enter the answer option minimum 2 maximum 12"
         Do While 1
-            answeroptions = InputBox(tempvar1, "Answer Options", " ", 150, 150)
+            answeroptions = InputBox(stranswerprompt, "Answer Options", " ", 150, 150)
             If Val(answeroptions) <= 12 And Val(answeroptions) >= 2 Then
                 Exit Do
             Else
@@ -109,13 +109,13 @@ Public Class frmimagedragndrop
     ''' </summary>
     Private Function condtocheck_numeric(ByVal cmdval As String) As Boolean
         condtocheck_numeric = False
-        Dim letterr1 As String
-        Dim lettervalr As Integer
+        Dim strletter As String
+        Dim intletterval As Integer
         Dim strremaining As String = cmdval
         For introcheck As Integer = 1 To Len(cmdval)
-            letterr1 = Strings.Left(strremaining, 1)
-            lettervalr = Asc(letterr1)
-            If lettervalr >= 48 And lettervalr <= 57 Then
+            strletter = Strings.Left(strremaining, 1)
+            intletterval = Asc(strletter)
+            If intletterval >= 48 And intletterval <= 57 Then
                 condtocheck_numeric = True
             Else
                 condtocheck_numeric = False
