@@ -275,14 +275,14 @@ Public Class frmimagedragndrop
         ElseIf gstrevent = "I" Then
             Call clearcontrols()
             ' gintqid comes from the caller; butinsert_Click sets it from lblqid.
-            lblqid.Text = CInt(gintqid)
+            lblqid.Text = gintqid
             If txtquestion.Visible And txtquestion.Enabled = True Then
                 txtquestion.Focus()
             End If
         ElseIf gstrevent = "r" Then
             ' QuestIds is not read here, so curqind keeps its value. visibilityofcontrols hides
             ' Next and Previous in this mode.
-            lblqid.Text = CInt(gintqid)
+            lblqid.Text = gintqid
             PopulatequestionandAnswer()
         End If
         visibilityofcontrols()
@@ -672,7 +672,7 @@ Public Class frmimagedragndrop
             boolval = IIf(txtans(i).Visible = True, True, False)
             ' The Boolean is concatenated as True or False, which Access SQL reads as a boolean
             ' literal.
-            objcmd = New OleDbCommand("insert into DragDropType1(Anssrno,AnsCtlVisible,Answer,Qid) " & "values(" & CInt(i + 1) & "," & boolval & ",?," & gintqid & ")", con)
+            objcmd = New OleDbCommand("insert into DragDropType1(Anssrno,AnsCtlVisible,Answer,Qid) " & "values(" & (i + 1) & "," & boolval & ",?," & gintqid & ")", con)
             objcmd.Parameters.AddWithValue("@Answer", ans)
             objcmd.ExecuteNonQuery()
         Next
@@ -682,7 +682,7 @@ Public Class frmimagedragndrop
             End If
         Next
         For i = 0 To coordansrno - 1
-            objcmd = New OleDbCommand("update DragDropType1 set Dispcoranssrno = " & CInt(i + 1) & " where Qid= " & gintqid & "and AnsSrNo=" & CInt(i + 1), con)
+            objcmd = New OleDbCommand("update DragDropType1 set Dispcoranssrno = " & (i + 1) & " where Qid= " & gintqid & "and AnsSrNo=" & (i + 1), con)
             objcmd.ExecuteNonQuery()
         Next
     End Sub
@@ -1033,7 +1033,7 @@ Public Class frmimagedragndrop
             ' AnsCtlVisible here follows whether the box holds non-blank text, not its Visible
             ' flag as on insert.
             boolval = IIf(Trim(txtans(i).Text) <> "", True, False)
-            objcmd = New OleDbCommand("Update DragDropType1 set Answer=?,AnsCtlVisible=" & boolval & " where Qid=" & gintqid & "and AnsSrNo=" & CInt(i + 1), con)
+            objcmd = New OleDbCommand("Update DragDropType1 set Answer=?,AnsCtlVisible=" & boolval & " where Qid=" & gintqid & "and AnsSrNo=" & (i + 1), con)
             objcmd.Parameters.AddWithValue("@Answer", ans)
             objcmd.ExecuteNonQuery()
         Next
@@ -1043,7 +1043,7 @@ Public Class frmimagedragndrop
             End If
         Next
         For i = 0 To coordansrno - 1
-            objcmd = New OleDbCommand("update DragDropType1 set Dispcoranssrno = " & CInt(i + 1) & " where Qid= " & gintqid & "and AnsSrNo=" & CInt(i + 1), con)
+            objcmd = New OleDbCommand("update DragDropType1 set Dispcoranssrno = " & (i + 1) & " where Qid= " & gintqid & "and AnsSrNo=" & (i + 1), con)
             objcmd.ExecuteNonQuery()
         Next
     End Sub
