@@ -139,26 +139,26 @@ Public Class frmloginforserverconfig
         End Try
     End Sub
     Private Function IsValidEmail(Email As String) As Boolean
-        Dim x As Integer
-        Dim P1 As Integer
-        Dim P2 As Integer
-        Dim P3 As Integer
-        Dim P4 As Integer
-        Dim P5 As Integer
-        Dim P6 As Integer
+        Dim lngPosSpace As Integer
+        Dim lngPosIsAt As Integer
+        Dim lngPosIsPeriod As Integer
+        Dim lngPosDoubleDots As Integer
+        Dim lngPosBPeriod As Integer
+        Dim lngPosBIsAt As Integer
+        Dim lngPosAtPeriod As Integer
 
         If IsAlphaNum(Email) Then
 
             IsValidEmail = True
-            x = InStr(1, Email, " ", CompareMethod.Text)
-            P5 = InStrRev(Email, "@", , CompareMethod.Text)
-            P1 = InStr(1, Email, "@", CompareMethod.Text)
-            P6 = InStr(1, Email, "@.", CompareMethod.Text)
-            P4 = InStr(1, Email, ".@", CompareMethod.Text)
-            P2 = InStr(P1 + 2, Email, ".", CompareMethod.Text)
-            P3 = InStr(P1 + 2, Email, "..", CompareMethod.Text)
+            lngPosSpace = InStr(1, Email, " ", CompareMethod.Text)
+            lngPosBIsAt = InStrRev(Email, "@", , CompareMethod.Text)
+            lngPosIsAt = InStr(1, Email, "@", CompareMethod.Text)
+            lngPosAtPeriod = InStr(1, Email, "@.", CompareMethod.Text)
+            lngPosBPeriod = InStr(1, Email, ".@", CompareMethod.Text)
+            lngPosIsPeriod = InStr(lngPosIsAt + 2, Email, ".", CompareMethod.Text)
+            lngPosDoubleDots = InStr(lngPosIsAt + 2, Email, "..", CompareMethod.Text)
 
-            If P6 > 0 Or P4 > 0 Or P5 <> P1 Or x > 0 Or P1 = 0 Or P2 = 0 Or P3 > 0 Or Microsoft.VisualBasic.Right(Email, 1) = "." Then
+            If lngPosAtPeriod > 0 Or lngPosBPeriod > 0 Or lngPosBIsAt <> lngPosIsAt Or lngPosSpace > 0 Or lngPosIsAt = 0 Or lngPosIsPeriod = 0 Or lngPosDoubleDots > 0 Or Microsoft.VisualBasic.Right(Email, 1) = "." Then
                 IsValidEmail = False
             End If
 
