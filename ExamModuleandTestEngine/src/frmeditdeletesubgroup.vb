@@ -12,13 +12,13 @@ Public Class frmeditdeletesubgroup
         If reason = CloseReason.UserClosing Then
 
             If gstrmode = "1" Then
-                Dim fadexam As New frmaddexam
-                fadexam.Show()
+                Dim frmobj As New frmaddexam
+                frmobj.Show()
                 Me.Dispose()
 
             ElseIf gstrmode = "2" Then
-                Dim fadexam As New frmauthoraddeditques
-                fadexam.Show()
+                Dim frmobj As New frmauthoraddeditques
+                frmobj.Show()
                 Me.Dispose()
 
             End If
