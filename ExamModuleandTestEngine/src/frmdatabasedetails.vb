@@ -559,13 +559,13 @@ Public Class frmdatabasedetails
         End If
         IsAlphaNum = True
     End Function
-    Private Function check_emailid_matchesdomain(ByVal strusremaild As String) As Boolean
+    Private Function check_emailid_matchesdomain(ByVal struseremailid As String) As Boolean
         Dim blnemailidmatch As Boolean = True
         Dim strdomainfruserid() As String
         Dim strdomainuserid As String
         Dim strdomain As String
         strdomainuserid = ""
-        strdomainfruserid = Split(strusremaild, "@")
+        strdomainfruserid = Split(struseremailid, "@")
         If UBound(strdomainfruserid, 1) > 0 Then
             strdomainuserid = strdomainfruserid(1)
         Else
