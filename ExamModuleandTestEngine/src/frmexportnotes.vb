@@ -522,15 +522,15 @@ Public Class frmexportnotes
             Next
         End If
 
-        For Each Str As String In Directory.GetFiles(srcdtpath)
-            Dim tardtfilpath = Path.Combine(tarpath, Path.GetFileName(Str))
-            strext = Path.GetExtension(Str)
+        For Each strfile As String In Directory.GetFiles(srcdtpath)
+            Dim tardtfilpath = Path.Combine(tarpath, Path.GetFileName(strfile))
+            strext = Path.GetExtension(strfile)
             If strext = ".mdb" Then
                 If Not (File.Exists(tardtfilpath)) Then
-                    File.Copy(Str, tardtfilpath)
+                    File.Copy(strfile, tardtfilpath)
                 ElseIf File.Exists(tardtfilpath) Then
                     File.Delete(tardtfilpath)
-                    File.Copy(Str, tardtfilpath)
+                    File.Copy(strfile, tardtfilpath)
                 End If
 
             End If
