@@ -60,15 +60,10 @@ Public Class frmeditdeleteauthor
     End Sub
 
     Private Sub butdelete_Click(sender As Object, e As EventArgs) Handles butdelete.Click
-        Dim strauthemailid, strnewmsg, strauthname, strcompmagrid, strauthid, strexaminer1, strcandrecord As String
+        Dim strauthemailid, strauthid As String
 
-        strcandrecord = ""
         strauthemailid = ""
-        strnewmsg = ""
-        strauthname = ""
-        strcompmagrid = ""
         strauthid = ""
-        strexaminer1 = ""
 
         Dim j, i, rcnt As Integer
         rcnt = dgeditreuseract.Rows.Count

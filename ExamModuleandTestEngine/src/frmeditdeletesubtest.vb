@@ -244,10 +244,8 @@ Public Class frmeditdeletesubtest
 
     Private Sub butedit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butedit.Click
         Dim intx As Integer
-        Dim strexam As String
         Dim introwindex As Integer
         Dim strq As String
-        strexam = ""
         If dgeditreuseract.Rows.Count = 0 Then
             MsgBox("No Exams for editing", MsgBoxStyle.Information, "Edit/Delete test modules")
             Exit Sub
@@ -328,10 +326,8 @@ Public Class frmeditdeletesubtest
         Dim strserverpath As String = ""
         Dim strftppath As String = ""
         Dim intnumquestions As Integer
-        Dim strfolder As String
         intnumquestions = 0
         Dim str_serverfolder As String
-        strfolder = ""
         ReDim strtmpsubtests(0)
         If gstrmode = "1" Then
             str_serverfolder = "User" & gstrcandid & "_" & strtmpexamname
