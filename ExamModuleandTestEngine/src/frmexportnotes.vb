@@ -39,11 +39,10 @@ Public Class frmexportnotes
     End Sub
     Private Sub add_level1to_datatable()
         fetch_subnotesfromserver()
-        Dim strftppath, strloacalfilpath, struri, strfoldname As String, k As Integer
+        Dim strftppath, strloacalfilpath, struri, strfoldname As String
         strftppath = functoretfinalftppath()
         struri = ""
         strloacalfilpath = ""
-        k = 0
         strfoldname = ""
         If gstrmode = "1" Then
             strfoldname = "User" + gstrcandid + "_NotesFiles"
@@ -146,7 +145,6 @@ Public Class frmexportnotes
     End Sub
 
     Private Sub butok_Click(sender As Object, e As EventArgs) Handles butok.Click
-        Dim strexportmode As String = ""
 
         Dim k As Integer = 0
         strlvlname = ""
@@ -161,7 +159,6 @@ Public Class frmexportnotes
         If validate_exortpassandversion() = False Then
             Exit Sub
         End If
-        strexportmode = "Level1"
         strlvlname = cbosubject.Text
         strlvlname = Trim(strlvlname)
         procto_export_subjectwise()
@@ -281,9 +278,8 @@ Public Class frmexportnotes
     End Sub
     Private Sub procto_zipfilesandfolders(ByVal strnotesfname As String)
         Me.Cursor = Cursors.WaitCursor
-        Dim strfoldername, strbrowsepath As String
+        Dim strbrowsepath As String
 
-        strfoldername = strnotesfname
         strbrowsepath = ""
         Dim fbd As New FolderBrowserDialog
         Dim strapppath As String = App_path()
@@ -378,10 +374,8 @@ Public Class frmexportnotes
         End If
     End Sub
     Private Sub create_textfile_fornotesenc()
-        Dim strexpdatetime, strwritestring, strreadstring, strexamname, struniquename, strmodtext, strmodline As String
+        Dim strexpdatetime, strreadstring, strexamname, struniquename, strmodtext As String
         strmodtext = ""
-        strmodline = ""
-        strwritestring = ""
         strreadstring = ""
         strexamname = ""
         strexpdatetime = ""
@@ -1611,8 +1605,6 @@ Public Class frmexportnotes
         Dim intsrcstart, intsrcend As Integer
         Dim myWords() As String
         Dim Match As Match
-        Dim strdraftcont As String
-        strdraftcont = Nothing
         Dim strfolderpath As String = App_path() & "/" & strnotesfname & "/" & strfilename
         If System.IO.File.Exists(strfolderpath) Then
             Dim fs As New FileStream(strfolderpath, FileMode.Open, FileAccess.Read)
@@ -1666,8 +1658,6 @@ Public Class frmexportnotes
         Dim strtmpstring As String
         Dim intimgpos, k, endpos As Integer
         Dim Match As Match
-        Dim strdraftcont As String
-        strdraftcont = Nothing
         Dim strfoldernename As String = App_path() & "/" & strnotesfname & "/" & strfilename
 
         If System.IO.File.Exists(strfoldernename) Then
@@ -1776,13 +1766,7 @@ Public Class frmexportnotes
     End Sub
 
     Private Sub oldcode()
-        Dim strmodtext As String
-        Dim k As Integer
-        Dim struniquename As String
         Dim stradmindetails As String
-        Dim strexportmode As String = ""
-        strmodtext = ""
-        k = 0
         strlvlname = ""
         blnexp = False
         If txtversnum.Text = "" Then
@@ -1796,7 +1780,6 @@ Public Class frmexportnotes
             Exit Sub
         End If
         procto_export_subjectwise()
-        strexportmode = "Level1"
         strlvlname = cbosubject.Text
         strlvlname = Trim(strlvlname)
         stradmindetails = fetch_adminid_forauthor()
@@ -1807,7 +1790,6 @@ Public Class frmexportnotes
             stradminid = gstradminid
         End If
         Dim strtime As String = Date.Now.ToString("hhmmss")
-        struniquename = getuniquefilename(strlvlname)
 
         strnotesfname = txtfilename.Text + "_" + strtime
 
@@ -1947,11 +1929,8 @@ Public Class frmexportnotes
 
     End Sub
     Private Sub upload_exportfileto_ftp(ByVal strsrcfname As String, ByVal strfoldename As String)
-        Dim struri, strlocalnetworkpath, stradppath, strsubfoldername As String
+        Dim strsubfoldername As String
         Dim strftppath As String = functoretfinalftppath()
-        stradppath = ""
-        struri = ""
-        strlocalnetworkpath = ""
         strsubfoldername = ""
         Dim strfilename, strfilpath As String
         strfilename = strfoldename & ".auth"
@@ -2013,10 +1992,9 @@ Public Class frmexportnotes
         Call procto_update_adminid_incandtable()
     End Sub
     Private Sub procto_update_adminid_incandtable()
-        Dim strcntval, strname As String
+        Dim strcntval As String
         Dim cmd As OleDb.OleDbCommand
         strcntval = ""
-        strname = ""
         If gstrmode = "1" Then
             strcntval = gstrcandid
         ElseIf gstrmode = "2" Then
@@ -2031,7 +2009,6 @@ Public Class frmexportnotes
             cmd.ExecuteNonQuery()
         End If
         dr.Close()
-        strname = "Admin"
         cmd = New OleDb.OleDbCommand("update Singuser_login set User_id=? where User_Name='Admin'", con)
         cmd.Parameters.AddWithValue("@userid", If(strcntval, ""))
         cmd.ExecuteNonQuery()
