@@ -19,8 +19,8 @@ Partial Public Class frmauthoraddeditques
     End Sub
 
     Private Sub mnudisclaimer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnudisclaimer.Click
-        Dim o As New Frmflowchartanddisclaimer("d")
-        o.ShowDialog()
+        Dim objfrm As New Frmflowchartanddisclaimer("d")
+        objfrm.ShowDialog()
     End Sub
 
     Private Sub mnuviewhelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuviewhelp.Click
@@ -65,7 +65,6 @@ Partial Public Class frmauthoraddeditques
 
         Dim infile As String = My.Settings.updatesurl
         Dim VerNo As String = ""
-        Dim DwLn As String = ""
         Dim curversion As String = My.Application.Info.Version.ToString()
         Try
             Dim network As Boolean = NetworkInterface.GetIsNetworkAvailable()
@@ -79,7 +78,6 @@ Partial Public Class frmauthoraddeditques
                     GetNode = xmlfile.SelectNodes("Author")
                     For Each row As XmlNode In GetNode
                         VerNo = row.ChildNodes.Item(0).InnerText
-                        DwLn = row.ChildNodes.Item(1).InnerText
                         DwLink = row.ChildNodes.Item(2).InnerText
                     Next
                     If (File.Exists(outfile)) Then
@@ -90,15 +88,9 @@ Partial Public Class frmauthoraddeditques
                     Return False
                 End If
 
-                Dim xxx, yyy As String
-                xxx = ""
-                yyy = ""
-
                 Dim strarr(), curvers() As String
                 strarr = Split(Trim(VerNo), ".")
                 curvers = Split(Trim(curversion), ".")
-                xxx = Trim(strarr(0)) & Trim(strarr(1)) & Trim(strarr(2)) & Trim(strarr(3))
-                yyy = Trim(curvers(0)) & Trim(curvers(1)) & Trim(curvers(2)) & Trim(curvers(3))
                 If New Version(CInt(Trim(strarr(0))), CInt(Trim(strarr(1))), CInt(Trim(strarr(2))), CInt(Trim(strarr(3)))) > New Version(CInt(Trim(curvers(0))), CInt(Trim(curvers(1))), CInt(Trim(curvers(2))), CInt(Trim(curvers(3)))) Then
                     Return True
                 Else
@@ -176,8 +168,8 @@ Partial Public Class frmauthoraddeditques
     End Sub
 
     Private Sub mnuabout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuabout.Click
-        Dim p As New frmabout()
-        p.ShowDialog()
+        Dim objfrm As New frmabout()
+        objfrm.ShowDialog()
     End Sub
 #End Region
 
@@ -186,8 +178,8 @@ Partial Public Class frmauthoraddeditques
             Exit Sub
         End If
         If check_author_multipleadmin() = True Then
-            Dim p As New frmadminemailids("grpadd")
-            p.Show()
+            Dim objfrm As New frmadminemailids("grpadd")
+            objfrm.Show()
             Dispose(False)
         Else
             Dim adminid As String
@@ -207,8 +199,8 @@ Partial Public Class frmauthoraddeditques
                 End If
             End If
 
-            Dim p As New frmgroupdetails("cr", "cr")
-            p.Show()
+            Dim objfrm As New frmgroupdetails("cr", "cr")
+            objfrm.Show()
             Dispose(False)
         End If
     End Sub
@@ -216,16 +208,16 @@ Partial Public Class frmauthoraddeditques
     Private Sub mnueditgroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnueditgroup.Click
         If gblnpreview = False Then
             If check_author_multipleadmin() = True Then
-                Dim p As New frmadminemailids("grpedit")
-                p.Show()
+                Dim objfrm As New frmadminemailids("grpedit")
+                objfrm.Show()
                 Dispose(False)
             Else
                 Dim adminid As String
                 adminid = fetch_adminid_forauthor()
                 procto_extractadmin_details(adminid)
                 If (check_group_exists() = True) Then
-                    Dim p As New frmeditdeletegroupdetails()
-                    p.Show()
+                    Dim objfrm As New frmeditdeletegroupdetails()
+                    objfrm.Show()
                     Dispose(False)
                 Else
                     MsgBox("No groups for editing", MsgBoxStyle.Information, "edit group")
@@ -238,7 +230,6 @@ Partial Public Class frmauthoraddeditques
 
     Private Function check_group_exists() As Boolean
         Dim flag As Boolean = True
-        Dim cop As String
         Dim ndmod As String = "10"
         Try
             Dim network As Boolean = NetworkInterface.GetIsNetworkAvailable()
@@ -263,13 +254,10 @@ Partial Public Class frmauthoraddeditques
                 rstream = s.GetResponseStream()
                 Using sr As New System.IO.StreamReader(rstream)
                 Dim sresp As String = sr.ReadToEnd()
-                cop = sresp
                 If sresp = "1" Then
-                    cop = ""
                     flag = False
                 ElseIf sresp = "2" Then
                     flag = False
-                    cop = ""
                 End If
                 sr.Close()
                 rstream.Close()
