@@ -15,7 +15,7 @@ Partial Public Class frmauthoraddeditques
                 Dim adapter1 As OleDbDataAdapter
                 Dim connstring2 As String
                 Dim table1 As DataTable
-                Dim table11 As DataTable = Nothing
+                Dim dtsheets As DataTable = Nothing
                 Dim count As Integer
                 Dim tablename As String
                 Dim strcandname As String
@@ -40,9 +40,9 @@ Partial Public Class frmauthoraddeditques
                    ";Extended Properties=Excel 8.0;"
                 connection = New OleDbConnection(connstring2)
                 connection.Open()
-                table11 = connection.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, Nothing)
+                dtsheets = connection.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, Nothing)
 
-                If table11 Is Nothing Then
+                If dtsheets Is Nothing Then
 
                 End If
                 strerrormsg = ""
@@ -50,7 +50,7 @@ Partial Public Class frmauthoraddeditques
                 Call fetch_canddetails_from_server()
 
 
-                For Each Row As DataRow In table11.Rows
+                For Each Row As DataRow In dtsheets.Rows
                     tablename = Row("TABLE_NAME").ToString
                     adapter1 = New OleDbDataAdapter("Select * from [" & tablename & "]", connection)
                     adapter1.TableMappings.Add("Table", "TestTable")
@@ -69,8 +69,8 @@ Partial Public Class frmauthoraddeditques
                     Exit Sub
                 End If
 
-                ReDim arrdirectory(table11.Rows.Count - 1)
-                For Each Row As DataRow In table11.Rows
+                ReDim arrdirectory(dtsheets.Rows.Count - 1)
+                For Each Row As DataRow In dtsheets.Rows
                     Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
                     blnskipoverwriteall = False
                     strdialogmess = ""
