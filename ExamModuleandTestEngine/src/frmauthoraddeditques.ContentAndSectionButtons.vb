@@ -10,7 +10,7 @@ Partial Public Class frmauthoraddeditques
     ''' prefixed with the row's Slno, followed by an extra blank line.
     ''' </summary>
     Private Function validateData_csvfile(ByVal dtsheetone As DataTable) As String
-        Dim strslno, strcandname, strgrpname, sernum, strcanduserid, strcandemailid, strcandpwd, strcandprofilepic As String
+        Dim strcandname, strgrpname, sernum, strcanduserid, strcandemailid, strcandpwd, strcandprofilepic As String
         Dim strreport, strheader As String
         Dim valgrp, validatemsg As String
         Dim srow As DataRow
@@ -271,7 +271,7 @@ Partial Public Class frmauthoraddeditques
         currentadminid = fetch_adminid_forauthor()
         procto_extractadmin_details(currentadminid)
         Dim op As String = "1"
-        Dim bstradminid, bstrcandemailid, bsturl, bstrcandpwd As String
+        Dim bsturl As String
         Dim httpreq As System.Net.HttpWebRequest
         Dim httpresp As System.Net.HttpWebResponse
         Dim httpurl As System.Uri
@@ -349,7 +349,7 @@ Partial Public Class frmauthoraddeditques
         currentadminid = fetch_adminid_forauthor()
         procto_extractadmin_details(currentadminid)
         Dim op As String = "6"
-        Dim bstrcandid, bstradminid, bstrsubjectcode, bstrsubjectname, bsterrormsg As String
+        Dim bsturl As String
         Dim httpreq As System.Net.HttpWebRequest
         Dim httpresp As System.Net.HttpWebResponse
         Dim httpurl As System.Uri
@@ -366,8 +366,8 @@ Partial Public Class frmauthoraddeditques
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
 
-                bsterrormsg = gserverurl & "/AuthorCreatedbNotes.php"
-                httpurl = New System.Uri(bsterrormsg)
+                bsturl = gserverurl & "/AuthorCreatedbNotes.php"
+                httpurl = New System.Uri(bsturl)
                 httpreq = CType(System.Net.HttpWebRequest.Create(httpurl), System.Net.HttpWebRequest)
 
                 postData = ""
@@ -530,7 +530,6 @@ Partial Public Class frmauthoraddeditques
     End Sub
 
     Private Sub mnubackup_Click(sender As Object, e As EventArgs) Handles mnubackup.Click
-        Dim strbackupfilepath, strmsg As String
 
 
         Me.Cursor = Cursors.WaitCursor
