@@ -681,11 +681,9 @@ Partial Public Class frmauthoraddeditques
     ''' "SampleCandExcelfile.xls". The whole file is read into memory first.
     ''' </summary>
     Private Sub upload_sample_excelfile()
-        Dim intupload As Integer = 0
         Dim pictureName As String = "SampleCandExcelfile.xls"
         Dim strftptarget As String
         Dim strrefname As String
-        Dim blnupload As Boolean = False
         strexmessage = ""
         Me.Cursor = Cursors.WaitCursor
         strftptarget = functoretfinalftppath()

@@ -381,9 +381,6 @@ Partial Public Class frmauthoraddeditques
         Dim strftpaddress As String
         strftpaddress = functoretfinalftppath()
 
-        Dim strftploginpath As String
-        strftploginpath = ""
-        Dim exftplogin As Boolean
         Dim strinitialftp As String
         Dim ftpRequest As System.Net.FtpWebRequest
         Dim struserid1 As String
@@ -500,12 +497,9 @@ Partial Public Class frmauthoraddeditques
     End Function
     Private Sub copyfilesfromfoldertoanotherfolder(strfilepath As String)
         Dim dtimportdata As New DataTable
-        Dim con As OleDbConnection
         Dim oldfilepath As String
         oldfilepath = strfilepath
         Dim intpos As Integer
-        Dim strfilename As String
-        Dim strprofname As String
 
         intpos = InStrRev(strfilepath, "\")
         If intpos > 0 Then

@@ -19,8 +19,6 @@ Partial Public Class frmauthoraddeditques
 
     Private Function validate_candidate_name(ByVal strtmpvalue As String) As Boolean
         Dim strname As String = ""
-        Dim strtmpadd As String = ""
-        Dim intcnt As Integer
         Dim strval As String = ""
         Dim r As Integer
         Dim blnalpha As Boolean
@@ -61,8 +59,6 @@ Partial Public Class frmauthoraddeditques
 
     Private Function check_groupname_alphanumeric(ByVal strgrpname As String) As Boolean
         Dim strname As String = strgrpname
-        Dim strtmpadd As String = ""
-        Dim intcnt As Integer
         Dim strval As String = ""
         Dim r As Integer
         Dim blnalpha As Boolean
@@ -121,7 +117,6 @@ Partial Public Class frmauthoraddeditques
             Dim blankpos As Integer
             Dim atdotpos As Integer
             Dim dotatpos As Integer
-            Dim atdot2pos As Integer
             Dim doubledot As Integer
 
             blankpos = InStr(1, Email, " ", vbTextCompare)
@@ -185,7 +180,6 @@ Partial Public Class frmauthoraddeditques
 
     Private Function validate_slno(ByVal strslno As String) As Boolean
         Dim strname As String = strslno
-        Dim strtmpadd As String = ""
         Dim strval As String = ""
         Dim r As Integer
         Dim blnalpha As Boolean = False
@@ -248,8 +242,6 @@ Partial Public Class frmauthoraddeditques
             If NetworkInterface.GetIsNetworkAvailable() = True Then
                 System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Ssl3 Or System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
                 Dim httpRequ As System.Net.HttpWebRequest
-                Dim httpResp As System.Net.HttpWebResponse
-                Dim streamResp As Stream = Nothing
                 Dim urlstring As New Uri(gserverurl & "/AuthorExport.php?adminid=" & gstradminid & "&authorid=" & gstrcandid)
                 httpRequ = WebRequest.Create(urlstring)
                 Dim post As String = ""
@@ -317,7 +309,6 @@ Partial Public Class frmauthoraddeditques
     Private Sub DownloadFile(ByVal ftpSourceFilePath As String, ByVal localDestinationFilePath As String)
         Dim intbytesRead As Integer = 0
         Dim buffer As Byte() = New Byte(2047) {}
-        Dim strfilepath As String = ""
         Dim intcnt As Integer = 0
         Dim blnloginbox As Boolean = False
         checkfor_ftploginfile()
@@ -445,10 +436,9 @@ Altered:
 #Region "import from csv file"
 
     Private Sub procto_import_candidatedetails_fromcsv(ByVal strexcelfname As String)
-        Dim strslno, strname, stremailid, struserid, strpasswd, strprofilepic, strprofilepicfilename, stroutputstr As String
+        Dim strslno, strname, stremailid, struserid, strpasswd, strprofilepic, strprofilepicfilename As String
         Dim strdialogmessage, strgrpname, strclassname, strsecname, strsubsecname As String
         Dim dtcandidate As System.Data.DataTable
-        Dim dttemp As System.Data.DataTable = Nothing
         Dim strerrormsg As String = ""
 
         Try
