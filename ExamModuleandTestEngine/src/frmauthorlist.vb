@@ -43,7 +43,7 @@ Public Class frmauthorlist
     End Sub
 
     Private Sub populate_authordetails()
-        Dim strnooftypes As String = "2"
+        Dim stroptype As String = "2"
         ' Every exception, including one raised while reading the XML, is reported here. The list
         ' keeps whatever authors were added before it.
         Try
@@ -54,7 +54,7 @@ Public Class frmauthorlist
                 Dim uri As Uri = New Uri(gserverurl + "/AuthorOperations.php")
                 Dim request As HttpWebRequest = DirectCast(WebRequest.Create(uri), HttpWebRequest)
                 Dim PostParam As String = ""
-                PostParam = "&op=" & strnooftypes & "&candidateid=" & gstrcandid
+                PostParam = "&op=" & stroptype & "&candidateid=" & gstrcandid
                 Dim data As Byte() = Encoding.UTF8.GetBytes(PostParam)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
@@ -87,10 +87,9 @@ Public Class frmauthorlist
         'loading author details available in AuthorDetails.xml file on the server
         Dim strfileonserver As String = ""
         Dim strfileonlocal As String = ""
-        Dim strauthorid As Integer
+        Dim intauthorid As Integer
         Dim strauthfirname, strauthsurname, strrole As String
         Dim intrown As Integer = 0
-        Dim strrec As String = ""
         Dim strauthname, strtempfold As String
         strtempfold = "User" & gstrcandid
 
@@ -112,7 +111,7 @@ Public Class frmauthorlist
                 For Each node As Xml.XmlNode In nodes
                     ' Child nodes are read by position: 0 id, 1 first name, 2 surname, 3 role. The
                     ' id goes into an Integer, so non-numeric text throws and ends the loop.
-                    strauthorid = node.ChildNodes.Item(0).InnerText
+                    intauthorid = node.ChildNodes.Item(0).InnerText
                     strauthfirname = node.ChildNodes.Item(1).InnerText
                     strauthsurname = node.ChildNodes.Item(2).InnerText
                     strauthname = strauthfirname & " " & strauthsurname
@@ -120,9 +119,9 @@ Public Class frmauthorlist
 
                     ' One POST per author in the file. Only authors the server confirms for this
                     ' exam are added.
-                    If check_author_assigneto_exam(strauthname, strauthorid, gfoldername) = True Then
+                    If check_author_assigneto_exam(strauthname, intauthorid, gfoldername) = True Then
                         cboauthorname.Items.Add(strauthname)
-                        strauthid(UBound(strauthid)) = strauthorid
+                        strauthid(UBound(strauthid)) = intauthorid
                         ReDim Preserve strauthid(UBound(strauthid) + 1)
                     End If
                     intrown = intrown + 1
@@ -190,7 +189,6 @@ Public Class frmauthorlist
         End If
     End Sub
     Private Function check_author_assigneto_exam(strauthname As String, intauthid As Integer, strtmpexname As String) As Boolean
-        Dim strtemfolname As String = gfoldername
         Dim stroptype As String = "9"
         Try
             If NetworkInterface.GetIsNetworkAvailable = True Then

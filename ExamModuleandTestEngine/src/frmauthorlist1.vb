@@ -60,7 +60,6 @@ Public Class frmauthorlist1
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
                 Dim req As HttpWebRequest
-                Dim resp As HttpWebResponse
                 Dim st As Stream = Nothing
                 Dim uri As Uri
                 uri = New Uri(gserverurl & "/AuthorOperations.php")
@@ -73,8 +72,8 @@ Public Class frmauthorlist1
                 st = req.GetRequestStream()
                 st.Write(byte1, 0, byte1.Length)
                 st.Close()
-                Using respStream As WebResponse = req.GetResponse()
-                    st = respStream.GetResponseStream()
+                Using response As WebResponse = req.GetResponse()
+                    st = response.GetResponseStream()
                     Using objsr As New StreamReader(st)
                         Dim str As String = objsr.ReadToEnd()
                         If str = "1" Then
@@ -85,7 +84,7 @@ Public Class frmauthorlist1
                         objsr.Close()
                     End Using
                     st.Close()
-                    respStream.Close()
+                    response.Close()
                 End Using
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
@@ -101,7 +100,6 @@ Public Class frmauthorlist1
         Dim tempurl As String = ""
         Dim tempstorepath As String = ""
         Dim strAuthorId, strfname, strlname, fullname, struseremailid As String
-        Dim strAdmin As String = ""
         Dim strFilename As String
         cboauthorname.Items.Clear()
         cboauthorname.Items.Add("Self")
@@ -157,7 +155,6 @@ Public Class frmauthorlist1
         ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
         Dim webReq As HttpWebRequest
         Dim webResp As HttpWebResponse = Nothing
-        Dim s As Stream
         webReq = CType(WebRequest.Create(filename), HttpWebRequest)
         Try
             webResp = CType(webReq.GetResponse, HttpWebResponse)
