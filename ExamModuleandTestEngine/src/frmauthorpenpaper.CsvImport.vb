@@ -76,7 +76,6 @@ Partial Public Class frmauthorpenpaper
         Dim strlatestcont As String
         Dim strouttxt As String = ""
         Dim strtmp As String = ""
-        Dim Options As RegexOptions = RegexOptions.IgnoreCase Or RegexOptions.Singleline
         strcontent = functoret_htmlbody(strhtml)
         strtmp = "<P STYLE=""margin-bottom: 0in""><FONT FACE=""Microsoft Sans Serif, sans-serif"">"
         If Not strcontent = "" Then
@@ -148,21 +147,20 @@ Partial Public Class frmauthorpenpaper
     End Function
     'Gets the image file names from the html and adds them to the temporary image list
     Private Sub functoret_imagfile(ByVal strres As String)
-        Dim strvideofilepath As String
         Dim stroutstring As String, strtmpimgname As String
         Dim strtmpstring As String
         Dim strsingleqpos1 As Integer, strsingleqpos2 As Integer
         Dim istart As Integer
         Dim ioutpos1 As Integer
-        Dim strtmpvideofilepath As String = Modcon.App_path & "\" & "htmleditortxt.txt"
+        Dim strtmptextfilepath As String = Modcon.App_path & "\" & "htmleditortxt.txt"
 
         Dim htmlstring As String
-        If File.Exists(strtmpvideofilepath) Then
-            File.Delete(strtmpvideofilepath)
+        If File.Exists(strtmptextfilepath) Then
+            File.Delete(strtmptextfilepath)
         End If
-        Dim AA As New StreamWriter(strtmpvideofilepath)
-        AA.WriteLine(strres)
-        AA.Close()
+        Dim sw As New StreamWriter(strtmptextfilepath)
+        sw.WriteLine(strres)
+        sw.Close()
         htmlstring = ""
         Dim imgpattern As String = "IMG"
         imgpattern = Regex.Escape(imgpattern)
@@ -172,10 +170,6 @@ Partial Public Class frmauthorpenpaper
         Dim fs As FileStream
         Dim sr As StreamReader
         Dim i As Integer
-        Dim stroutputstring As String
-        Dim limitloop As Integer
-        Dim strtmppath As String
-        Dim strimagename As String
         If File.Exists(strhtmlfilename) Then
             fs = New FileStream(strhtmlfilename, FileMode.Open, FileAccess.Read)
             sr = New StreamReader(fs)
@@ -223,7 +217,6 @@ Partial Public Class frmauthorpenpaper
     End Function
     Private Function check_question_alreadyexists(ByVal strques As String) As Integer
         Dim tblquestions_csv As DataTable
-        Dim ansarray() As String
         Dim intqid As Integer, strqtype As String, strtmpqname As String
         tblquestions_csv = get_quesfrom_csv()
         Dim blnquesalreadyexists As Boolean
@@ -275,7 +268,6 @@ Partial Public Class frmauthorpenpaper
                                          ByVal strgrade As String, ByVal strexpln As String, _
                                          ByVal strcat As String, ByVal strsubcategory As String, _
                                          ByVal inttmpqid As Integer)
-        Dim pStream As Stream = Nothing
         Dim request As HttpWebRequest
         Dim uri As Uri
         Dim strresult As String
