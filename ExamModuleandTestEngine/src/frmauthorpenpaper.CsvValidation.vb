@@ -162,10 +162,6 @@ Partial Public Class frmauthorpenpaper
         ' An empty result from functoret_htmlbody counts as invalid, so an HT question with no usable
         ' HTML always fails.
         strhtmlques = functoret_htmlbody(strques)
-        Dim stringToSearch As String = "<P STYLE=""margin-bottom: 0in""><FONT FACE=""Microsoft Sans Serif, sans-serif"">"
-        Dim NewstartTag As String = ""
-        Dim newendTag As String = ""
-        Dim Options As System.Text.RegularExpressions.RegexOptions = System.Text.RegularExpressions.RegexOptions.IgnoreCase Or System.Text.RegularExpressions.RegexOptions.Singleline
 
         If strhtmlques <> "" Then
             str_desca = strhtmlques
@@ -194,7 +190,6 @@ Partial Public Class frmauthorpenpaper
 
         Const START_IMAGE_TAG As String = "IMG"
         Dim strhtmlContent As String = strres
-        Dim strImageName As String = Nothing
         Dim intstartsrc As Integer
         Dim intEndsrcTag As Integer
         Dim strfilename As String = ""

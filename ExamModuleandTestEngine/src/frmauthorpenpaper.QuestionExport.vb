@@ -9,7 +9,7 @@ Partial Public Class frmauthorpenpaper
 
     Private Function check_author_exists() As Boolean
         check_author_exists = False
-        Dim work1 As String = "2"
+        Dim strop As String = "2"
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
@@ -19,7 +19,7 @@ Partial Public Class frmauthorpenpaper
                 uri = New Uri(gserverurl + "/AuthorOperations.php")
                 request = WebRequest.Create(uri)
                 Dim Param As String = ""
-                Param = "&op=" + work1 + "&candidateid=" + gstrcandid
+                Param = "&op=" + strop + "&candidateid=" + gstrcandid
                 Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(Param)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
@@ -57,13 +57,11 @@ Partial Public Class frmauthorpenpaper
     Private Sub proctoread_authordetfrom_xmlfile()
         Dim strfiles As String = ""
         Dim stroldtpath As String = ""
-        Dim newtmp As Integer
-        Dim strnewtmp As String
+        Dim intauthid As Integer
+        Dim strauthname As String
         Dim strtmpauthor As String
         Dim strtmplname As String
         Dim intcnt As Integer = 0
-        Dim strtmplist As String = ""
-        Dim strderpath As String
         Dim struserfolder As String
         intauthcnt = 0
         struserfolder = "User" + gstrcandid
@@ -82,13 +80,13 @@ Partial Public Class frmauthorpenpaper
                 nodes = xmld.SelectNodes("Authors/AuthorDetails")
 
                 For Each n As XmlNode In nodes
-                    newtmp = n.ChildNodes.Item(0).InnerText
+                    intauthid = n.ChildNodes.Item(0).InnerText
                     strtmpauthor = n.ChildNodes.Item(1).InnerText
                     strtmplname = n.ChildNodes.Item(2).InnerText
-                    strnewtmp = strtmpauthor & " " & strtmplname
+                    strauthname = strtmpauthor & " " & strtmplname
                     Dim strEmailId1 As String = n.ChildNodes.Item(3).InnerText
                     Dim blnauthexists As Boolean
-                    blnauthexists = check_author_assigneto_exam(strnewtmp, newtmp, gfoldername)
+                    blnauthexists = check_author_assigneto_exam(strauthname, intauthid, gfoldername)
                     If blnauthexists = True Then
                         intauthcnt = intauthcnt + 1
                     End If
@@ -131,8 +129,7 @@ Partial Public Class frmauthorpenpaper
         End Try
     End Function
     Private Function check_author_assigneto_exam(ByVal strauthname As String, ByVal intauthid As Integer, ByVal strtmpexname As String) As Boolean
-        Dim strtmpexamid As String = gfoldername
-        Dim work1 As String = "9"
+        Dim strop As String = "9"
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
@@ -142,7 +139,7 @@ Partial Public Class frmauthorpenpaper
                 uri = New Uri(gserverurl + "/AuthorOperations.php")
                 request = WebRequest.Create(uri)
                 Dim Param As String = ""
-                Param = "&op=" + work1 + "&candidateid=" + gstrcandid + "&authid=" + CStr(intauthid) + "&examname=" + strtmpexname
+                Param = "&op=" + strop + "&candidateid=" + gstrcandid + "&authid=" + CStr(intauthid) + "&examname=" + strtmpexname
                 Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(Param)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
@@ -308,14 +305,14 @@ Partial Public Class frmauthorpenpaper
         Dim len As Integer = 0
         Dim buffer(2047) As Byte
         Dim cnt As Integer = 0
-        Dim wrp As Boolean = False
+        Dim blnretrylogin As Boolean = False
         Me.Cursor = Cursors.WaitCursor
         checkfor_ftploginfile()
         While True
-            If wrp = True Then
+            If blnretrylogin = True Then
                 Dim frmftp As New frmftplogin
                 frmftp.ShowDialog()
-                wrp = False
+                blnretrylogin = False
                 cnt = cnt + 1
             End If
 
@@ -349,12 +346,12 @@ Partial Public Class frmauthorpenpaper
                 ElseIf FtpStatusCode.NotLoggedIn = wr.StatusCode Then
                     ' Login Failed
                     If cnt < 3 And gblnftplogincancel = False Then
-                        wrp = True
+                        blnretrylogin = True
                         Me.Cursor = Cursors.Default
                         Continue While
                     Else
                         MsgBox("Login failed or canceled", MsgBoxStyle.Information, "Login failure")
-                        wrp = False
+                        blnretrylogin = False
                         gblnftplogincancel = False
                         Me.Cursor = Cursors.Default
                         Exit While
@@ -366,7 +363,6 @@ Partial Public Class frmauthorpenpaper
     End Sub
     Private Sub procto_exportques_fromserverforauthor()
         Me.Cursor = Cursors.WaitCursor
-        Dim strtmpresp As String = ""
         Dim straddetails As String
         straddetails = fetch_adminid_forauthor()
         procto_extractadmin_details(straddetails)
