@@ -69,10 +69,9 @@ Partial Public Class frmauthorpenpaper
 
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable Then
-                Dim httpext As System.Net.ServicePointManager
                 ' SecurityProtocol is a shared, process-wide setting. It has to be set before the
                 ' request is created to apply to it.
-                httpext.SecurityProtocol = System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
+                System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
                 Dim httpRequest As HttpWebRequest
                 Dim responseStream As Stream = Nothing
                 Dim requestUri As New Uri(gserverurl + "/AuthorExamOperations.php")
@@ -122,8 +121,7 @@ Partial Public Class frmauthorpenpaper
         Dim intavailableques As Integer = 0
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable Then
-                Dim httpext As System.Net.ServicePointManager
-                httpext.SecurityProtocol = System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
+                System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
                 Dim httpRequest As HttpWebRequest
                 Dim responseStream As Stream = Nothing
                 Dim requestUri As New Uri(gserverurl + "/AuthorExamPreview.php")
@@ -229,13 +227,11 @@ Partial Public Class frmauthorpenpaper
         Dim strvalue As String
 
         stropertaion = "9"
-        Dim intret As Boolean
         Dim strreturn As String = ""
 
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable Then
-                Dim httpext As System.Net.ServicePointManager
-                httpext.SecurityProtocol = System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
+                System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
                 Dim httpRequest As HttpWebRequest
                 Dim responseStream As Stream = Nothing
                 Dim requestUri As New Uri(gserverurl + "/AuthorExamOperations.php")
@@ -473,7 +469,6 @@ Partial Public Class frmauthorpenpaper
         Dim strexamtitle As String = ""
         Dim strclasstitle As String = ""
 
-        Dim srtimetime As String = ""
         Dim strinstr As String = ""
         Dim strsubject As String = ""
         Dim strmaxmarks As Integer
@@ -481,10 +476,8 @@ Partial Public Class frmauthorpenpaper
         Dim strmaxtime As Integer
 
 
-        Dim str_instoful As String = ""
         Dim strinst, strhrs As String
 
-        Dim str_secins As String = ""
 
         ' With several rows the last row's values win.
         For Each row As DataRow In dtexamconf.Rows
@@ -502,7 +495,6 @@ Partial Public Class frmauthorpenpaper
 
         Next
 
-        str_instoful = ""
 
         strhrs = convert_hoursandminutes(strmaxtime)
 
