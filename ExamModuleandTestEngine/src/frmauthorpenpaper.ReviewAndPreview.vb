@@ -35,7 +35,7 @@ Partial Public Class frmauthorpenpaper
         Dim strpostdata As String = ""
         Dim myByteArray() As Byte
         Dim myWebResponse As WebResponse
-        Dim sstmtype As String = "12"
+        Dim strop As String = "12"
         Dim strresult As String = ""
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
@@ -43,7 +43,7 @@ Partial Public Class frmauthorpenpaper
                 myUri = New Uri(gserverurl + "/AuthorExamOperations.php")
                 myHttpWebRequest = CType(WebRequest.Create(myUri), HttpWebRequest)
                 strpostdata = ""
-                strpostdata = "&op=" + sstmtype + "&candidateid=" + gstrcandid + "&examname=" + Uri.EscapeDataString(gfoldername) + "&as=" + gstrmode
+                strpostdata = "&op=" + strop + "&candidateid=" + gstrcandid + "&examname=" + Uri.EscapeDataString(gfoldername) + "&as=" + gstrmode
                 myByteArray = Encoding.UTF8.GetBytes(strpostdata)
                 myHttpWebRequest.Method = "POST"
                 myHttpWebRequest.ContentType = "application/x-www-form-urlencoded"
@@ -191,14 +191,14 @@ Partial Public Class frmauthorpenpaper
         Dim strpostdata As String = ""
         Dim myByteArray() As Byte
         Dim myWebResponse As WebResponse
-        Dim sstmtype As String = "5"
+        Dim strop As String = "5"
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
                 System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
                 myUri = New Uri(gserverurl + "/PaperExamScripts.php")
                 myHttpWebRequest = CType(WebRequest.Create(myUri), HttpWebRequest)
                 strpostdata = ""
-                strpostdata = "&op=" + sstmtype + "&candidateid=" + gstrcandid + "&examname=" + gfoldername + "&startqid=" + CStr(shcurqid) + "&as=" + gstrmode
+                strpostdata = "&op=" + strop + "&candidateid=" + gstrcandid + "&examname=" + gfoldername + "&startqid=" + CStr(shcurqid) + "&as=" + gstrmode
                 myByteArray = Encoding.UTF8.GetBytes(strpostdata)
                 myHttpWebRequest.Method = "POST"
                 myHttpWebRequest.ContentType = "application/x-www-form-urlencoded"
@@ -241,8 +241,6 @@ Partial Public Class frmauthorpenpaper
     Private Sub procto_download_quesdetfile()
         Dim struploadpath As String = ""
         Dim strlocalsavename As String = ""
-        Dim intserquescnt As Integer = 0
-        Dim intrangeval As Integer = 0
         Dim struploadfoldername As String = ""
         Dim strapppath As String = ""
         If gstrmode = "1" Then
@@ -500,9 +498,7 @@ Partial Public Class frmauthorpenpaper
 
     End Sub
     Private Sub upload_sample_excelfile()
-        Dim uploadcheck As Integer = 0
         Dim strfilename As String = "SamplePPEQusExcelfile.xls"
-        Dim dbcheck As Boolean = False
         Me.Cursor = Cursors.WaitCursor
         Dim ftpPath As String = functoretfinalftppath()
         Dim struploadfoldername As String = ""
