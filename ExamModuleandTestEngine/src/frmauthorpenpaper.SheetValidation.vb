@@ -2,10 +2,8 @@ Partial Public Class frmauthorpenpaper
     Inherits System.Windows.Forms.Form
     Private Function validateData(ByVal dtsheetone As DataTable, ByVal currentwrksheetname As String) As String
         Dim strres, strtmpslno, strtmpques, strtmpqtype, strtmpcategory, strtmpexhibit As String
-        Dim strgrade, strsubcategory As String
+        Dim strsubcategory As String
         Dim errormsg As String = ""
-        Dim strerr As String = ""
-        Dim strerror As String = ""
 
         ' Messages use the sheet name without its last character. For example, a 7-character name
         ' is shown as 6.
@@ -252,7 +250,7 @@ Partial Public Class frmauthorpenpaper
     ''' </summary>
     Friend Shared Function validate_catname(ByVal strtmpvalue As String) As Boolean
         Dim intctr, ascval As Integer
-        Dim tmpstr, strtmporig As String
+        Dim strtmporig As String
         Dim flag As Boolean = False
         Dim isvalid As Boolean
         strtmporig = strtmpvalue
@@ -330,16 +328,7 @@ Partial Public Class frmauthorpenpaper
     Private Function validate_htmltypeques(ByVal strques As String) As Boolean
         Dim strtmp As String
         Dim flag As Boolean = True
-        Dim strsrcstr, straction, struserfeedbackid, strimagingpath, strmimetype As String
-        Dim strtobereplaced As String
         Dim strres As String = ""
-        strsrcstr = "<P STYLE=""margin-bottom: 0in""><FONT FACE=""Microsoft Sans Serif, sans-serif"">"
-        straction = ""
-        struserfeedbackid = ""
-        strimagingpath = ""
-        strtobereplaced = ""
-        Dim options As System.Text.RegularExpressions.RegexOptions = System.Text.RegularExpressions.RegexOptions.IgnoreCase Or _
-        System.Text.RegularExpressions.RegexOptions.Singleline
         ' An empty result from functoret_htmlbody fails the question without any image check.
         strtmp = functoret_htmlbody(strques)
         If Not strtmp = "" Then
@@ -362,10 +351,8 @@ Partial Public Class frmauthorpenpaper
     ''' </summary>
     Private Function check_image_exists(ByVal strres As String) As Boolean
         Dim flag As Boolean = True
-        Dim strques, strimagepath, strfilepath, starr() As String
-        Dim i, intpos1, intpos2, intpos3 As Integer
+        Dim intpos1, intpos2, intpos3 As Integer
         Dim strtmp As String = ""
-        Dim strtmpres As String
         strres = Trim(strres)
         strres = replace_doublequotes1(strres)
         strres = Replace(strres, "<P>", " ")
@@ -373,9 +360,7 @@ Partial Public Class frmauthorpenpaper
         strres = Replace(strres, "<p>", " ")
         strres = Replace(strres, "</p>", " ")
         Dim src As String = strres
-        Dim keywords As String = Nothing
         Dim regexPattern As String = "IMG"
-        Dim intpos7, intpos5 As Integer
         Dim strsource As String = ""
         regexPattern = System.Text.RegularExpressions.Regex.Escape(regexPattern)
         For Each match As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(src, regexPattern, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
@@ -687,7 +672,6 @@ Partial Public Class frmauthorpenpaper
     ''' </summary>
     Private Function validate_questions(ByVal strques As String, ByVal strqtype As String) As String
         Dim fileextension, strsourcefilepath, strfilename As String
-        Dim revised As String
         Dim strdoublequotes_searchstr As String = ControlChars.Quote
         Dim strdoublequotes_replacestr As String = """"""
         If UCase(strqtype) = "S" Or UCase(strqtype) = "M" Then
