@@ -218,7 +218,6 @@ Public Class frmcalculatescore
 
         Try
 
-            Dim p_bCancel As Boolean = e.Cancel
             Dim p_eCloseReason As CloseReason = e.CloseReason
 
             Select Case p_eCloseReason
@@ -257,7 +256,7 @@ Public Class frmcalculatescore
 
     Private Sub procto_download_examconfxmlfile(ByVal strxmlfile As String)
 
-        Dim strserfile As String = "", strlocalfile As String = "", strfoldname As String = ""
+        Dim strserfile As String = "", strlocalfile As String = ""
         Dim strappdir As String = "", strexamfolder As String = ""
 
         If gstrmode = "1" Then
@@ -456,9 +455,8 @@ Public Class frmcalculatescore
     Private Sub proto_sendqid_toserver(ByVal shcurqid As Short)
         Dim strres As String
         Dim strreqmode As String = "8"
-        Dim ftprequest As HttpWebRequest
+        Dim httprequest As HttpWebRequest
         Dim requesturi As Uri
-        Dim ftpStream As Stream = Nothing
         Dim streamResponse As Stream
         Dim strsendcombimarks As String
 
@@ -472,18 +470,18 @@ Public Class frmcalculatescore
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
 
                 requesturi = New Uri(gserverurl & "/PaperExamScripts.php")
-                ftprequest = CType(WebRequest.Create(requesturi), HttpWebRequest)
+                httprequest = CType(WebRequest.Create(requesturi), HttpWebRequest)
 
                 strsendcombimarks = ""
                 strsendcombimarks = "&op=" + strreqmode + "&candidateid=" + gstrcandid + "&examname=" + Uri.EscapeDataString(strtempexname) + "&startqid=" & shcurqid & "&as=" + gstrmode
 
                 Dim postByte As Byte() = Encoding.UTF8.GetBytes(strsendcombimarks)
-                ftprequest.Method = "POST"
-                ftprequest.ContentType = "application/x-www-form-urlencoded"
-                streamResponse = ftprequest.GetRequestStream()
+                httprequest.Method = "POST"
+                httprequest.ContentType = "application/x-www-form-urlencoded"
+                streamResponse = httprequest.GetRequestStream()
                 streamResponse.Write(postByte, 0, postByte.Length)
                 streamResponse.Close()
-                Dim response As WebResponse = ftprequest.GetResponse()
+                Dim response As WebResponse = httprequest.GetResponse()
                 streamResponse = response.GetResponseStream()
                 Dim reader As StreamReader = New StreamReader(streamResponse)
                 strres = reader.ReadToEnd()
@@ -526,8 +524,8 @@ Public Class frmcalculatescore
 
     Private Sub procto_download_quesdetfile()
         Dim strserfile As String = "", strlocalfile As String = ""
-        Dim strappdir As String, intquesirr As Integer = 0
-        Dim intscoreirr As Integer = 0, strexamfolder As String = ""
+        Dim strappdir As String
+        Dim strexamfolder As String = ""
 
 
         If gstrmode = "1" Then
@@ -547,9 +545,9 @@ Public Class frmcalculatescore
 
         If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
 
-            Dim blnfplag As Boolean
-            blnfplag = GetFile(strserfile, strlocalfile)
-            If blnfplag = True Then
+            Dim blndownloaded As Boolean
+            blndownloaded = GetFile(strserfile, strlocalfile)
+            If blndownloaded = True Then
                 procto_read_from_questionxmlfile()
             End If
 
@@ -727,9 +725,6 @@ Public Class frmcalculatescore
 
     Private Sub procto_upload_examinerdet_xmlfile()
 
-        Dim locres As Integer = 0
-        Dim blnfplag As Boolean = False
-        Dim strremfilenam As String = ""
         Dim strexfolder As String = ""
         Dim strserfile As String = "examinerdet.xml"
         Dim strlocalfile As String
