@@ -3,7 +3,6 @@
 ''' saves a JPEG of this window and closes itself.
 ''' </summary>
 Public Class frmcaptureimage1
-    Dim strpdffilename As String = ""
     Dim dtques As DataTable
     Dim strtempfoldername As String
     Dim strques As String
