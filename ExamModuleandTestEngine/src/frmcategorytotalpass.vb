@@ -98,29 +98,29 @@ Public Class frmcategorytotalpass
         Dim ival As Integer
 
         If strcategory <> "" Then
-            Dim totstudlist() As String = Split(strcategory, "#") ' Split the File with the Predefined Seperator. i.e. #
+            Dim arrcategories() As String = Split(strcategory, "#") ' Split the File with the Predefined Seperator. i.e. #
 
-            If UBound(totstudlist) > 0 Then
+            If UBound(arrcategories) > 0 Then
 
                 ' The last piece of the split is always skipped, as if the server list ends with a
                 ' trailing "#". For example "Maths#Science#" splits into "Maths", "Science", ""
                 ' and gives two rows. A reply with no "#" at all becomes a single row.
-                For i = 0 To UBound(totstudlist) - 1
+                For i = 0 To UBound(arrcategories) - 1
 
-                    cbocategory.Items.Add(totstudlist(i))
+                    cbocategory.Items.Add(arrcategories(i))
 
                     dgcategory.Rows.Add()
 
-                    dgcategory.Rows(ival).Cells(0).Value = totstudlist(i)
+                    dgcategory.Rows(ival).Cells(0).Value = arrcategories(i)
                     ival = ival + 1
                 Next i
             Else
-                If UBound(totstudlist) = 0 Then
-                    cbocategory.Items.Add(totstudlist(0))
+                If UBound(arrcategories) = 0 Then
+                    cbocategory.Items.Add(arrcategories(0))
 
                     dgcategory.Rows.Add()
 
-                    dgcategory.Rows(i).Cells(0).Value = totstudlist(0)
+                    dgcategory.Rows(i).Cells(0).Value = arrcategories(0)
                 End If
             End If
 
@@ -258,17 +258,17 @@ Public Class frmcategorytotalpass
 
         iretval = 0
         If strcategory <> "" Then
-            Dim totstudlist() As String = Split(strcategory, "#") ' Split the File with the Predefined Seperator. i.e. #
+            Dim arrcategories() As String = Split(strcategory, "#") ' Split the File with the Predefined Seperator. i.e. #
 
-            If UBound(totstudlist) > 0 Then
+            If UBound(arrcategories) > 0 Then
 
                 ' Counted the same way as fill_category: "a#b#c#" gives 3, "a" with no "#" gives
                 ' 1, and an empty reply gives 0.
-                For i = 0 To UBound(totstudlist) - 1
+                For i = 0 To UBound(arrcategories) - 1
                     iretval = iretval + 1
                 Next i
             Else
-                If UBound(totstudlist) = 0 Then
+                If UBound(arrcategories) = 0 Then
                     iretval = 1
                 End If
             End If
@@ -284,16 +284,16 @@ Public Class frmcategorytotalpass
         cbosubcatname.Items.Clear()
 
         If strcategory <> "" Then
-            Dim totstudlist() As String = Split(strcategory, "#") ' Split the File with the Predefined Seperator. i.e. #
+            Dim arrcategories() As String = Split(strcategory, "#") ' Split the File with the Predefined Seperator. i.e. #
 
-            If UBound(totstudlist) > 0 Then
+            If UBound(arrcategories) > 0 Then
 
-                For i = 0 To UBound(totstudlist) - 1
-                    cbosubcatname.Items.Add(totstudlist(i))
+                For i = 0 To UBound(arrcategories) - 1
+                    cbosubcatname.Items.Add(arrcategories(i))
                 Next i
             Else
-                If UBound(totstudlist) = 0 Then
-                    cbosubcatname.Items.Add(totstudlist(0))
+                If UBound(arrcategories) = 0 Then
+                    cbosubcatname.Items.Add(arrcategories(0))
                 End If
             End If
 
@@ -629,20 +629,15 @@ Repeatloop:
 
     End Sub
     Private Sub procto_readfrom_catconfxmlfile()
-        Dim strurl, struldfname, strlocalfname As String
+        Dim strurl, struldfname As String
         Dim targetDir As String
 
         Dim strfoldername As String
 
-        Dim strnooftquestions, strqparts As String
-        Dim tempvar As String
         Dim strcategpass, strsubcategpass As String
 
         strurl = ""
         struldfname = ""
-        strnooftquestions = 0
-        strqparts = ""
-        tempvar = ""
         strsubcategpass = ""
 
         strfoldername = ""
@@ -711,19 +706,19 @@ Repeatloop:
         ' "NA" is the placeholder written when there were no rows, and "" arrives when the
         ' download failed. Both leave column 2 untouched.
         If strlist <> "NA" And strlist <> "" Then
-            Dim totstudlist() As String = Split(strlist, "*") ' Split with the Predefined Seperator. i.e. *
+            Dim arrcategoryrows() As String = Split(strlist, "*") ' Split with the Predefined Seperator. i.e. *
 
-            Dim totsitems(), strcname, strmname As String
+            Dim totsitems(), strcname As String
 
-            If UBound(totstudlist) > 0 Then
+            If UBound(arrcategoryrows) > 0 Then
 
 
                 ' This string has no trailing separator, unlike the server lists, so every piece
                 ' including the last is used.
-                For i = 0 To UBound(totstudlist)
+                For i = 0 To UBound(arrcategoryrows)
 
 
-                    totsitems = Split(totstudlist(i), "#") ' Split the File with the Predefined Seperator. i.e. #
+                    totsitems = Split(arrcategoryrows(i), "#") ' Split the File with the Predefined Seperator. i.e. #
                     If UBound(totsitems) > 0 Then
                         strcategname = totsitems(0)
 
