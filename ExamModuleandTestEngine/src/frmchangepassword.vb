@@ -106,16 +106,16 @@ Public Class frmchangepassword
 
         If IsAlphaNum(Email) Then
 
-            Dim startlen As Integer
+            Dim doubledotpos As Integer
             Dim dotpos As Integer
             Dim startpos As Integer
             Dim endpos As Integer
             Dim invalidcharpos As Integer
             Dim invaliddotpos As Integer
-            Dim inval As Integer
+            Dim blankpos As Integer
 
             IsValidEmail = True
-            inval = InStr(1, Email, " ", CompareMethod.Text)
+            blankpos = InStr(1, Email, " ", CompareMethod.Text)
 
             endpos = InStrRev(Email, "@", -1, CompareMethod.Text)
             startpos = InStr(1, Email, "@", CompareMethod.Text)
@@ -124,9 +124,9 @@ Public Class frmchangepassword
             ' With no "@", startpos is 0 and the search starts at 2; the startpos check still
             ' rejects the address.
             dotpos = InStr(startpos + 2, Email, ".", CompareMethod.Text)
-            startlen = InStr(startpos + 2, Email, "..", CompareMethod.Text)
+            doubledotpos = InStr(startpos + 2, Email, "..", CompareMethod.Text)
 
-            If invalidcharpos > 0 Or invaliddotpos > 0 Or endpos <> startpos Or inval > 0 Or startpos = 0 Or dotpos = 0 Or startlen > 0 Or Microsoft.VisualBasic.Right(Email, 1) = "." Then
+            If invalidcharpos > 0 Or invaliddotpos > 0 Or endpos <> startpos Or blankpos > 0 Or startpos = 0 Or dotpos = 0 Or doubledotpos > 0 Or Microsoft.VisualBasic.Right(Email, 1) = "." Then
                 IsValidEmail = False
             End If
         Else
@@ -144,7 +144,7 @@ Public Class frmchangepassword
     End Function
     Private Function validate_name(ByVal strtmpvalue As String) As Boolean
         Dim ct As Integer
-        Dim m As String
+        Dim strchar As String
         Dim ascvalue As Integer
         Dim newstr As String
         Dim retvalue As Boolean
@@ -153,8 +153,8 @@ Public Class frmchangepassword
         ' Same scan as validate_password, but space (32) is also allowed. An empty name returns
         ' False.
         For ct = 1 To Len(strtmpvalue)
-            m = Microsoft.VisualBasic.Left(newstr, 1)
-            ascvalue = Asc(m)
+            strchar = Microsoft.VisualBasic.Left(newstr, 1)
+            ascvalue = Asc(strchar)
             If (ascvalue >= 48 And ascvalue <= 57) Or (ascvalue >= 65 And ascvalue <= 90) Or (ascvalue >= 97 And ascvalue <= 122) Or (ascvalue = 32) Then
                 retvalue = True
             Else
@@ -174,7 +174,7 @@ Public Class frmchangepassword
     End Sub
     Private Function validate_password(ByVal strtmpvalue As String) As Boolean
         Dim ct As Integer
-        Dim m As String
+        Dim strchar As String
         Dim ascvalue As Integer
         Dim newstr As String
         Dim retvalue As Boolean
@@ -184,8 +184,8 @@ Public Class frmchangepassword
         ' loop with False. An empty string never enters the loop, so retvalue keeps its default
         ' False.
         For ct = 1 To Len(strtmpvalue)
-            m = Microsoft.VisualBasic.Left(newstr, 1)
-            ascvalue = Asc(m)
+            strchar = Microsoft.VisualBasic.Left(newstr, 1)
+            ascvalue = Asc(strchar)
             If (ascvalue >= 48 And ascvalue <= 57) Or (ascvalue >= 65 And ascvalue <= 90) Or (ascvalue >= 97 And ascvalue <= 122) Then
                 retvalue = True
             Else
@@ -223,14 +223,14 @@ Public Class frmchangepassword
         Dim logid As String
         Dim pwd As String
         Dim pwdnew As String
-        Dim m1 As String
+        Dim strop As String
         logid = txtemailid.Text
         logid = Trim(logid)
         pwd = txtcurrentpassword.Text
         pwd = Trim(pwd)
         pwdnew = txtnewpassword.Text
         pwdnew = Trim(pwdnew)
-        m1 = "3"  'to change password to the server
+        strop = "3"  'to change password to the server
         Try
 
             ' This only reports whether a network interface is up. An unreachable server raises an
@@ -248,7 +248,7 @@ Public Class frmchangepassword
                 request = WebRequest.Create(uri)
 
                 Dim postdata As String = ""
-                postdata = "&op=" & m1 & "&uemail=" & Uri.EscapeDataString(logid) & "&pwd=" & Uri.EscapeDataString(pwd) & "&pwdnew=" & Uri.EscapeDataString(pwdnew)
+                postdata = "&op=" & strop & "&uemail=" & Uri.EscapeDataString(logid) & "&pwd=" & Uri.EscapeDataString(pwd) & "&pwdnew=" & Uri.EscapeDataString(pwdnew)
                 Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postdata)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
