@@ -57,7 +57,6 @@ Public Class frmcreatenotescontent
                 ' SecurityProtocol is process-wide, so this limits every later connection in the
                 ' application to TLS 1.1 or 1.2, not just this request.
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
-                Dim fromstream As System.IO.Stream = Nothing
                 Dim webReq As HttpWebRequest
 
                 Dim ourUri As New Uri(gserverurl & "/" & "AuthorCreatedbNotes.php")
@@ -152,24 +151,24 @@ Public Class frmcreatenotescontent
         lblcurserver.Text = "Currently using: " & strdbnameuseserver
     End Sub
     Private Sub procto_extractadmin_details(ByVal stradmindetails As String)
-        Dim kk() As String
-        kk = Split(stradmindetails, "#")
+        Dim strarr() As String
+        strarr = Split(stradmindetails, "#")
         ' Needs at least one "#", e.g. "7#name" sets id 7 and the name. A reply without "#" leaves
         ' both globals unchanged.
-        If UBound(kk) > 0 Then
-            gstradminid = kk(0)
-            gstradminname = kk(1)
+        If UBound(strarr) > 0 Then
+            gstradminid = strarr(0)
+            gstradminname = strarr(1)
         End If
     End Sub
     'functions to display the help text
     Private Sub procto_display_decription()
         Dim strhtmlFile As String = ""
         Dim strstart As String = "<html>" & vbNewLine & "<body> <expln></expln> </body>" & vbNewLine & "</html>"
-        Dim Str As String
-        Str = TextBox1.Text
+        Dim strexpln As String
+        strexpln = TextBox1.Text
         ' The hidden TextBox1 text, loaded from resources, replaces the placeholder tag inside the
         ' body.
-        strhtmlFile = strstart.Replace("<expln></expln>", Str)
+        strhtmlFile = strstart.Replace("<expln></expln>", strexpln)
         Dim strfname As String = My.Application.Info.DirectoryPath & "\testexpln.html"
         ' The help file is only overwritten, never created. If testexpln.html is absent, the
         ' browser still navigates to that path.
@@ -204,9 +203,6 @@ Public Class frmcreatenotescontent
         Dim objmyregistry As RegistryKey
         Dim objmyregistry1 As RegistryKey
         Dim objmysubkey As RegistryKey
-        Dim i As Integer = 0
-        Dim temp As String = ""
-        Dim regok As Boolean = False
         Dim regok1 As Boolean = False
         checkforadobereader_toopenthemanual = False
         Dim objsoftware As RegistryKey = Registry.LocalMachine.OpenSubKey("Software")
@@ -218,7 +214,6 @@ Public Class frmcreatenotescontent
                 'create a loop to populate the subkeys into an array 
                 Dim subKeyNames1() As String = objmyregistry.GetSubKeyNames()
                 For Each subkey In subKeyNames1
-                    temp = subkey
                     ' Only the presence of an InstallPath subkey matters; its value is not
                     ' checked.
                     objmysubkey = objmyregistry.OpenSubKey(subkey & "\" & "InstallPath", False)
@@ -255,7 +250,6 @@ Public Class frmcreatenotescontent
         Dim objmyregistry As RegistryKey
         Dim objmyregistry1 As RegistryKey
         Dim objmysubkey As RegistryKey
-        Dim temp As String = ""
         Dim regok As Boolean = False
         checkforadobereader = False
         Dim objsoftware As RegistryKey = Registry.LocalMachine.OpenSubKey("Software")
@@ -267,7 +261,6 @@ Public Class frmcreatenotescontent
                 'create a loop to populate the subkeys into an array 
                 Dim subKeyNames1() As String = objmyregistry.GetSubKeyNames()
                 For Each subkey In subKeyNames1
-                    temp = subkey
                     objmysubkey = objmyregistry.OpenSubKey(subkey & "\" & "InstallPath", False)
                     If objmysubkey IsNot Nothing Then
                         Dim name As String = CType(objmysubkey.GetValue(""), String)
@@ -358,7 +351,6 @@ Public Class frmcreatenotescontent
         Dim strftppath = functoretfinalftppath()
         Dim strremotename As String = ""
         Dim strlocalname As String = ""
-        Dim bytroom As Integer = 0
         Dim strcurrentdbname = ""
         If gstrmode = "1" Then
             'from inside exam module
@@ -369,7 +361,6 @@ Public Class frmcreatenotescontent
         End If
         strremotename = gserverurl & "/" & strcurrentdbname & "/" & "SubNotes.xml"
         strlocalname = App_path() & "\SubNotes.xml"
-        Dim strtempnotespath As String = App_path() & "/"
         'throw any existing xml file for the given branch
         If checkfor_fileexists(strlocalname) = True Then
             procto_delete_file(strlocalname)
