@@ -857,7 +857,7 @@ once_again:
 
 
     Private Function fetch_totalques(ByVal strexamname As String) As Integer
-        Dim strcom As String = "2"
+        Dim strop As String = "2"
         Dim numofqs As Integer = 0
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
@@ -865,15 +865,15 @@ once_again:
                 Dim stream As StreamReader
                 Dim enc As New System.Text.UTF8Encoding
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
-                Dim str1 As String
+                Dim strcompleteuri As String
                 Dim uri1 As System.Uri
                 Dim httpWResp As WebResponse = Nothing
-                str1 = gserverurl & "/AuthorExamPreview.php"
-                uri1 = New System.Uri(str1)
+                strcompleteuri = gserverurl & "/AuthorExamPreview.php"
+                uri1 = New System.Uri(strcompleteuri)
                 Dim webReq1 As HttpWebRequest = CType(WebRequest.Create(uri1), HttpWebRequest)
                 Dim postData2 As String
                 postData2 = ""
-                postData2 = "&op=" & strcom & "&candidateid=" & gstrcandid & "&examname=" & strexamname & _
+                postData2 = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & strexamname & _
                     "&as=" & gstrmode
                 Dim byteData1 As Byte() = enc.GetBytes(postData2)
                 webReq1.Method = "POST"
@@ -922,7 +922,6 @@ once_again:
         End If
         strdomainurl = gserverurl & "/" & strfoldername & "/Review.xml"
         strpath = App_path() & "\Review.xml"
-        Dim strloadpath As String = App_path() & "/"
         If checkfor_fileexists(strpath) Then
             procto_delete_file(strpath)
         End If
@@ -999,7 +998,6 @@ once_again:
     End Sub
 
     Private Sub display_quesdet_ongrid(ByVal strqid As String, ByVal strques As String, ByVal intind As Integer, ByVal strcategory As String, ByVal strsubcategory As String)
-        Dim strcompleteques As String = ""
         datagrdcustomize.Rows.Add()
         datagrdcustomize.Rows(intind).Cells(0).Value = intind + 1
         datagrdcustomize.Rows(intind).Cells(0).Tag = intind
@@ -1139,7 +1137,7 @@ once_again:
     Private Function fetch_ques_forqid(ByVal strqid As String) As String
         Dim strop As String = "8"
         Dim shrtqid As Short = strqid
-        Dim postData As String = ""
+        Dim strquesdet As String = ""
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
                 Dim encoding As New System.Text.UTF8Encoding
@@ -1164,19 +1162,19 @@ once_again:
                 WebResponse_Renamed = webReq.GetResponse
                 Stream = WebResponse_Renamed.GetResponseStream
                 Dim streader As StreamReader = New StreamReader(Stream)
-                Dim post As String = streader.ReadToEnd()
-                If post = "1" Then
+                Dim strreply As String = streader.ReadToEnd()
+                If strreply = "1" Then
                     MsgBox("QId not found", MsgBoxStyle.Information, "Create test module")
                     Exit Function
-                ElseIf post = "2" Then
+                ElseIf strreply = "2" Then
                     MsgBox("could not fetch category name", MsgBoxStyle.Information, "Create test module")
                     Exit Function
-                ElseIf post = "3" Then
+                ElseIf strreply = "3" Then
                     MsgBox("could not fetch answers", MsgBoxStyle.Information, "Create test module")
                     Exit Function
-                ElseIf post = "4" Then
-                    postData = procto_download_quesdetfile()
-                    fetch_ques_forqid = postData
+                ElseIf strreply = "4" Then
+                    strquesdet = procto_download_quesdetfile()
+                    fetch_ques_forqid = strquesdet
                     Exit Function
                 End If
                 streader.Close()
@@ -1395,7 +1393,6 @@ once_again:
 
     Private Sub functoret_imagefile(ByVal htmlstring As String)
         Dim strtmpstring As String = Replace(htmlstring, Chr(34), "", 1, -1, CompareMethod.Binary)
-        Dim strimagepath As String = Nothing
         Dim match_string As String = "IMG src="
         match_string = System.Text.RegularExpressions.Regex.Escape(match_string)
         Dim m As System.Text.RegularExpressions.Match
