@@ -371,7 +371,7 @@ Partial Public Class frmauthoraddeditques
         If gstrmode = "1" Then
             gstradminid = "0"
         End If
-        Dim struserid As Integer = fetch_candidateid_fromserver(stremailid)
+        Dim intcandid As Integer = fetch_candidateid_fromserver(stremailid)
 
         Dim strop As String = "2"
         Dim strtype As String = "cg"
@@ -393,7 +393,7 @@ Partial Public Class frmauthoraddeditques
 
                 postString = ""
                 postString = "&op=" + strop + "&candidateid=" + gstrcandid + "&typeid=" + strtype +
-                    "&candid=" + CStr(struserid) + "&groupname=" + strgrpname + "&as=" + gstrmode + "&adminid=" + gstradminid +
+                    "&candid=" + CStr(intcandid) + "&groupname=" + strgrpname + "&as=" + gstrmode + "&adminid=" + gstradminid +
                     "&sectionname=" + strsecname + "&subsectionname=" + strsubsec
                 Dim byteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(postString)
                 httpreq.Method = "POST"
@@ -437,7 +437,7 @@ Partial Public Class frmauthoraddeditques
         If gstrmode = "1" Then
             gstradminid = "0"
         End If
-        Dim struserid As Integer
+        Dim intcandid As Integer
         Dim strop As String = "3"
         Try
             If NetworkInterface.GetIsNetworkAvailable() = True Then
@@ -471,11 +471,11 @@ Partial Public Class frmauthoraddeditques
                 rsreader.Close()
                 rstream.Close()
                 wresponse.Close()
-                struserid = CInt(responsedata)
+                intcandid = CInt(responsedata)
                 If responsedata = "0" Then
                     Exit Function
                 Else
-                    Return struserid
+                    Return intcandid
                 End If
 
 
