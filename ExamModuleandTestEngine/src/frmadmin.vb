@@ -45,13 +45,13 @@ Public Class frmadmin
         Cursor = Cursors.WaitCursor
 
         Dim strresp As String
-        Dim struope As String = ""
+        Dim strop As String = ""
 
-        Dim struopa As String = "auth"
+        Dim strtype As String = "auth"
         If strmode = "1" Then
-            struope = "2"
+            strop = "2"
         ElseIf strmode = "2" Then
-            struope = "4"
+            strop = "4"
         End If
 
         Dim strres As String = ""
@@ -124,10 +124,10 @@ Public Class frmadmin
                 ' Both bodies carry the same fields, and the author login adds type=auth. User
                 ' input and the server URL are URL-encoded, while op and as are fixed codes.
                 If strmode = "1" Then
-                    strrequest = "&op=" & struope & "&uemail=" & WebUtility.UrlEncode(stremailid) & "&pwd=" & WebUtility.UrlEncode(strtmppass) & "&as=" & strmode & "&dlink=" & WebUtility.UrlEncode(gserverurl)
+                    strrequest = "&op=" & strop & "&uemail=" & WebUtility.UrlEncode(stremailid) & "&pwd=" & WebUtility.UrlEncode(strtmppass) & "&as=" & strmode & "&dlink=" & WebUtility.UrlEncode(gserverurl)
 
                 ElseIf strmode = "2" Then
-                    strrequest = "&op=" & struope & "&uemail=" & WebUtility.UrlEncode(stremailid) & "&pwd=" & WebUtility.UrlEncode(strtmppass) & "&as=" & strmode & "&dlink=" & WebUtility.UrlEncode(gserverurl) & "&type=" & struopa
+                    strrequest = "&op=" & strop & "&uemail=" & WebUtility.UrlEncode(stremailid) & "&pwd=" & WebUtility.UrlEncode(strtmppass) & "&as=" & strmode & "&dlink=" & WebUtility.UrlEncode(gserverurl) & "&type=" & strtype
                 End If
 
                 bytes = System.Text.Encoding.UTF8.GetBytes(strrequest)
@@ -200,15 +200,15 @@ Public Class frmadmin
 
             procto_extractadmin_details(stradmindetails)
 
-            Dim F21 As New frmaddexam
-            F21.Show()
+            Dim objfrmaddexam As New frmaddexam
+            objfrmaddexam.Show()
             Me.Dispose()
 
         ElseIf strmode = "2" Then
             gstrcandid = fetch_authid_from_server()
             If gstrcandid Is Nothing Then Return
-            Dim F20 As New frmauthoraddeditques
-            F20.Show()
+            Dim objfrmauthoraddeditques As New frmauthoraddeditques
+            objfrmauthoraddeditques.Show()
             Me.Dispose()
         End If
 
@@ -236,7 +236,7 @@ Public Class frmadmin
         Dim strres As String
 
         Dim strresp As String = ""
-        Dim struopa As String = "5"
+        Dim strop As String = "5"
         Try
             If NetworkInterface.GetIsNetworkAvailable Then
 
@@ -256,7 +256,7 @@ Public Class frmadmin
                 strrequest = ""
                 ' The email is sent without URL encoding. This holds only because IsValidEmail
                 ' admits no character that form decoding would change.
-                strrequest = "&op=" & struopa & "&uemail=" & gstremailid
+                strrequest = "&op=" & strop & "&uemail=" & gstremailid
 
                 bytes = System.Text.Encoding.UTF8.GetBytes(strrequest)
                 req.Method = "POST"
@@ -336,7 +336,7 @@ Public Class frmadmin
         Dim strres As String
 
         Dim strresp As String = ""
-        Dim struopa As String = "6"
+        Dim strop As String = "6"
         Try
             If NetworkInterface.GetIsNetworkAvailable Then
 
@@ -354,7 +354,7 @@ Public Class frmadmin
                 req = DirectCast(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
 
                 strrequest = ""
-                strrequest = "&op=" & struopa & "&uemail=" & gstremailid
+                strrequest = "&op=" & strop & "&uemail=" & gstremailid
 
                 bytes = System.Text.Encoding.UTF8.GetBytes(strrequest)
                 req.Method = "POST"
@@ -392,8 +392,8 @@ Public Class frmadmin
 
     Private Sub butregister_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butregister.Click
         If gblnpreview = False Then
-            Dim F27 As New frmregister
-            F27.Show()
+            Dim objfrmregister As New frmregister
+            objfrmregister.Show()
             Me.Dispose()
 
         Else
@@ -417,8 +417,8 @@ Public Class frmadmin
                 strmode = "3"
 
             End If
-            Dim F34 As New frmforgotpassword(stremailid, strmode)
-            F34.ShowDialog()
+            Dim objfrmforgotpassword As New frmforgotpassword(stremailid, strmode)
+            objfrmforgotpassword.ShowDialog()
         Else
             MsgBox("Please select mode of login from the dropdown")
             cbologin.Focus()
@@ -475,7 +475,7 @@ Public Class frmadmin
     Private Sub procto_list_admindetails()
 
         Dim strresp As String
-        Dim struopa As String = "6"
+        Dim strop As String = "6"
         Try
             If NetworkInterface.GetIsNetworkAvailable Then
 
@@ -493,7 +493,7 @@ Public Class frmadmin
                 req = DirectCast(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
 
                 strrequest = ""
-                strrequest = "&op=" & struopa
+                strrequest = "&op=" & strop
 
                 bytes = System.Text.Encoding.UTF8.GetBytes(strrequest)
                 req.Method = "POST"
@@ -541,7 +541,7 @@ Public Class frmadmin
 
 
         Dim strresp As String
-        Dim struopa As String = "6"
+        Dim strop As String = "6"
         Try
             If NetworkInterface.GetIsNetworkAvailable Then
 
@@ -559,7 +559,7 @@ Public Class frmadmin
                 req = DirectCast(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
 
                 strrequest = ""
-                strrequest = "&op=" & struopa
+                strrequest = "&op=" & strop
 
                 bytes = System.Text.Encoding.UTF8.GetBytes(strrequest)
                 req.Method = "POST"
@@ -599,8 +599,8 @@ Public Class frmadmin
 
     Private Sub lblregadmin_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblregadmin.LinkClicked
         If gblnpreview = False Then
-            Dim F27 As New frmregister
-            F27.Show()
+            Dim objfrmregister As New frmregister
+            objfrmregister.Show()
             Me.Dispose()
 
         Else
@@ -613,8 +613,8 @@ Public Class frmadmin
     ''' refused.
     ''' </summary>
     Private Sub butconfiguredatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butconfiguredatabase.Click
-        Dim F36 As New frmloginforserverconfig
-        F36.Show()
+        Dim objfrmloginforserverconfig As New frmloginforserverconfig
+        objfrmloginforserverconfig.Show()
         gblnpreview = True
     End Sub
 
@@ -622,20 +622,20 @@ Public Class frmadmin
         Dim strfile As String = "config.inc"
         Dim strread As String
 
-        Dim strexammodels(0) As String
+        Dim strconfiglines(0) As String
 
         Dim strfilename As String
 
         strfilename = App_programdatapath() & "\" & strfile
 
         If File.Exists(strfilename) Then
-            Dim A As New FileStream(strfilename, FileMode.Open, FileAccess.Read)
+            Dim fs As New FileStream(strfilename, FileMode.Open, FileAccess.Read)
 
-            Dim B As New StreamReader(A)
+            Dim sr As New StreamReader(fs)
 
 
-            While B.Peek <> -1
-                strread = B.ReadLine()
+            While sr.Peek <> -1
+                strread = sr.ReadLine()
 
                 strread = Trim(strread)
 
@@ -643,20 +643,20 @@ Public Class frmadmin
                 ' since nothing here catches it.
                 strread = base64Decode(strread)
 
-                strexammodels(UBound(strexammodels)) = strread
-                ReDim Preserve strexammodels(UBound(strexammodels) + 1)
+                strconfiglines(UBound(strconfiglines)) = strread
+                ReDim Preserve strconfiglines(UBound(strconfiglines) + 1)
             End While
 
-            B.Close()
+            sr.Close()
 
 
             ' Four lines or more are needed; with exactly four, index 4 is the empty slot left
             ' after the last line.
-            If UBound(strexammodels) > 3 Then
+            If UBound(strconfiglines) > 3 Then
 
-                gstrserusername = strexammodels(1)
-                gstrserpasswd = strexammodels(2)
-                gserverurl = strexammodels(4)
+                gstrserusername = strconfiglines(1)
+                gstrserpasswd = strconfiglines(2)
+                gserverurl = strconfiglines(4)
             End If
             ' True means only that the file exists; an empty file leaves the server globals
             ' unchanged.
