@@ -79,8 +79,6 @@ Public Class Frmfillinblanktypeques
         butexhibit.Text = "Add Exhibit"
     End Sub
     Private Sub PopulatequestionandAnswer()
-        Dim cmdquestfill As OleDbCommand
-        Dim readerquestfill As OleDbDataReader
         Dim dtquest As DataTable
         Dim dtasquest As OleDbDataAdapter
         Dim drow As DataRow
@@ -391,10 +389,8 @@ Public Class Frmfillinblanktypeques
     Private Sub butins_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butins.Click
         Dim cmdQinsert As OleDbCommand
         Dim cmdAns As OleDbCommand
-        Dim inscuridx As Short
         Dim catidx As Short
         Dim diffcty As String
-        Dim curanswer As String
         Dim boolvisible As Boolean
         Dim stranswer As String
         Dim str As String = ""
@@ -479,7 +475,6 @@ Public Class Frmfillinblanktypeques
         Dim strquest As String
         Dim strsChkQuestion As String = ""
         Dim Counter As Integer
-        Dim SearchString As String = ""
         Dim boolcancel As Boolean = True
         If Trim(rtxtquest.Text) = "" Then
             MsgBox("Please enter the question", MsgBoxStyle.Critical, "Question")
@@ -686,9 +681,6 @@ Public Class Frmfillinblanktypeques
                 lblqid.Text = Getmaxno(True, 0)
             Case "e", "r"
                 Dim qid As Short
-                Dim intanscount As Integer
-                Dim curansqid As Integer
-                Dim curquesid As Integer
                 Dim inscuridx As Short
                 Dim catidx As Short
                 Dim diffcty As String
@@ -862,7 +854,6 @@ ListNextquest:
         Dim strsChkQuestion As String = ""
         Dim srtanscnt As Short
         Dim Counter As Short
-        Dim SearchString As String = ""
         Dim intanscount As Short
         If Trim(rtxtquest.Text) = "" Then
             MsgBox("Please enter the question", MsgBoxStyle.Critical, "Question")
@@ -905,7 +896,6 @@ ListNextquest:
     End Sub
     Private Function condtocheck_numeric(ByVal cmdval As String) As Boolean
         Dim cmdnumval As String
-        Dim asccodeval As String
         Dim intasccode As Integer
         condtocheck_numeric = False
         For index As Integer = 1 To Len(cmdval)

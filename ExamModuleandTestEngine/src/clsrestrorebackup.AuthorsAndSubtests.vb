@@ -132,7 +132,6 @@ Partial Public Class clsrestrorebackup
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
                 Dim requestDB As HttpWebRequest = Nothing
                 Dim uridb As Uri
-                Dim streamdb As Stream = Nothing
                 uridb = New Uri(gserverurl & "/AuthorOperations.php")
                 requestDB = WebRequest.Create(uridb)
                 Dim requestDB_parameters As String = ""
@@ -382,7 +381,6 @@ Partial Public Class clsrestrorebackup
                     ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
                     Dim requestDB As HttpWebRequest = Nothing
                     Dim uridb As Uri
-                    Dim streamdb As Stream = Nothing
                     uridb = New Uri(gserverurl & "/AuthorCandOperations.php")
                     requestDB = WebRequest.Create(uridb)
                     Dim requestDB_parameters As String = ""
@@ -440,7 +438,6 @@ Partial Public Class clsrestrorebackup
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
                 Dim requestDB As HttpWebRequest = Nothing
                 Dim uridb As Uri
-                Dim streamdb As Stream = Nothing
                 uridb = New Uri(gserverurl & "/AuthorOperations.php")
                 requestDB = WebRequest.Create(uridb)
                 Dim requestDB_parameters As String = ""
@@ -488,7 +485,6 @@ Partial Public Class clsrestrorebackup
 
     Private Function fetch_authid_from_server(ByVal strauthemaild As String) As String
         Dim strauthid As String
-        Dim strjsonarray As String = ""
         Dim strop As String = "6"
 
         Try
@@ -497,7 +493,6 @@ Partial Public Class clsrestrorebackup
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
                 Dim requestDB As HttpWebRequest = Nothing
                 Dim uridb As Uri
-                Dim streamdb As Stream = Nothing
                 uridb = New Uri(gserverurl & "/AuthorCreatedb.php")
                 requestDB = WebRequest.Create(uridb)
                 Dim requestDB_parameters As String = ""

@@ -136,7 +136,6 @@ Partial Public Class clsrestrorebackup
     End Sub
     Private Sub save_level1_toserver(ByVal strlvlname As String, ByVal strlvltype As String, ByVal strl1id As String, ByVal strl2id As String)
         Dim stroptype As String = "2"
-        Dim strleveltype As String = "L1"
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
@@ -200,7 +199,6 @@ Partial Public Class clsrestrorebackup
     End Sub
     Private Sub save_level2_toserver(ByVal strlvlname As String, ByVal strlvltype As String, ByVal strl1id As String, ByVal strl2id As String)
         Dim stroptype As String = "3"
-        Dim strleveltype As String = "L2"
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
@@ -265,7 +263,6 @@ Partial Public Class clsrestrorebackup
 
     Private Sub save_level3_toserver(ByVal strlvlname As String, ByVal strlvltype As String, ByVal strl1id As String, ByVal strl2id As String)
         Dim stroptype As String = "4"
-        Dim strleveltype As String = "L3"
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
@@ -455,7 +452,6 @@ Partial Public Class clsrestrorebackup
     End Sub
     Private Sub upload_files_toftpserver(ByVal strfilepath As String, ByVal strnotestype As String, ByVal strnotesfname As String)
         Dim loginTry As Integer = 0
-        Dim strftpdefmsg = ""
         Dim needLogin As Boolean = False   'set a flag to tell if login is needed
         strexmessage = ""
         checkfor_ftploginfile()
@@ -517,7 +513,6 @@ Partial Public Class clsrestrorebackup
         Dim strimgfname As String
         Dim srcpos As Integer
         Dim quotpos As Integer
-        Dim strfinalimgfullname As String
         Dim strtextreader As StreamReader
         Dim fs As FileStream
         Dim strreadline As String = ""

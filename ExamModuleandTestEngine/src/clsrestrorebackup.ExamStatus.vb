@@ -19,7 +19,6 @@ Partial Public Class clsrestrorebackup
         Dim struserexamsfile As String = (strfilepath) + "\Exam_Details.csv"
         If System.IO.File.Exists(struserexamsfile) Then
             Dim tbllocaluser As DataTable = get_datafrom_csv(struserexamsfile)
-            Dim bIsTableUpToDate As String = ""
             For Each rdoq In tbllocaluser.Rows
                 strdbname = (IIf(IsDBNull(rdoq("DB_Name")), "NA", rdoq("DB_Name")))
                 strdbname = Trim(strdbname)
@@ -43,10 +42,9 @@ Partial Public Class clsrestrorebackup
         End If
 
         Try
-            Dim xx As Boolean = System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()
-            If xx = True Then
+            Dim blninetstate As Boolean = System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()
+            If blninetstate = True Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-                Dim resstream As System.IO.Stream = Nothing
                 Dim uri As New Uri(gserverurl + "/AuthorCreatedb.php")
                 Dim wreq As HttpWebRequest
                 wreq = WebRequest.Create(uri)
@@ -63,9 +61,9 @@ Partial Public Class clsrestrorebackup
                 Dim objresponse As System.Net.WebResponse = wreq.GetResponse()
                 newStream = objresponse.GetResponseStream()
 
-                Dim strread As New StreamReader(newStream)
-                Dim strrawresponse As String = strread.ReadToEnd()
-                strread.Close()
+                Dim sr As New StreamReader(newStream)
+                Dim strrawresponse As String = sr.ReadToEnd()
+                sr.Close()
                 newStream.Close()
                 objresponse.Close()
 
@@ -299,7 +297,6 @@ Partial Public Class clsrestrorebackup
         Dim fpath As String = (App_path()) & "\" & ("User") & (strbackupadminid) & "_Backup" & "\" & ("User") & (strbackupadminid) & "_" & (strexname) & "\results\" & strresfname
         If System.IO.File.Exists(fpath) Then
             Dim ftpsites As String = functoretfinalftppath()
-            Dim strtpath As String = ""
             Dim strfilename As String = ""
             If (gstrmode = "1") Then
                 strfilename = "User" + gstrcandid + "_" + strexname
@@ -347,7 +344,6 @@ Partial Public Class clsrestrorebackup
         Dim fpath As String = (App_path()) & "\" & ("User") & (strbackupadminid) & "_Backup" & "\" & ("User") & (strbackupadminid) & "_" & (strexname) & "\status\" & strresfname
         If System.IO.File.Exists(fpath) Then
             Dim ftpsites As String = functoretfinalftppath()
-            Dim strtpath As String = ""
             Dim strfilename As String = ""
             If (gstrmode = "1") Then
                 strfilename = "User" + gstrcandid + "_" + strexname

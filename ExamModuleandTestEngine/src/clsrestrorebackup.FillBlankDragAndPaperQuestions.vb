@@ -437,7 +437,6 @@ Partial Public Class clsrestrorebackup
                 System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
                 Dim objrequest As System.Net.HttpWebRequest
                 Dim ouri As System.Uri
-                Dim destStream As System.IO.Stream = Nothing
                 Dim objresponse As System.Net.WebResponse
                 Dim objhttpreponsestream As System.IO.StreamReader
                 Dim objpostdata As System.IO.Stream
@@ -607,7 +606,6 @@ Partial Public Class clsrestrorebackup
                 System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
                 Dim objrequest As System.Net.HttpWebRequest
                 Dim ouri As System.Uri
-                Dim destStream As System.IO.Stream = Nothing
                 Dim objresponse As System.Net.WebResponse
                 Dim objhttpreponsestream As System.IO.StreamReader
                 Dim objpostdata As System.IO.Stream

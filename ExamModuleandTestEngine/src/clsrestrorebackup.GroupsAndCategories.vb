@@ -112,7 +112,6 @@ Partial Public Class clsrestrorebackup
         End If
         gstradminid = Trim(gstradminid)
 
-        Dim dblresult As Double
         Dim op As String = "9"
         Try
 
@@ -124,7 +123,6 @@ Partial Public Class clsrestrorebackup
 
                 Dim fileReader As String
                 Dim request As HttpWebRequest
-                Dim strResult As String
 
 
                 Dim requestStream As Stream = Nothing
@@ -390,7 +388,6 @@ Partial Public Class clsrestrorebackup
     Private Sub save_subcategorydetails_toserver(strsubcategoryname As String, strexname As String, strmaincatname As String, intmaxscore As Integer, intpassscore As Integer, intmustpass As Integer)
 
 
-        Dim dblresult As Double
         Dim op As String = "17"
         Try
 
@@ -399,7 +396,6 @@ Partial Public Class clsrestrorebackup
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
                 Dim fileReader As String
                 Dim request As HttpWebRequest
-                Dim strResult As String
 
 
                 Dim requestStream As Stream = Nothing
@@ -454,7 +450,6 @@ Partial Public Class clsrestrorebackup
     Private Sub save_categorydetails_toserver(strcategoryname As String, strexname As String, intmaxscore As Integer, intpassscore As Integer, intmustpass As Integer)
 
 
-        Dim dblresult As Double
         Dim op As String = "1"
         Try
 
@@ -463,7 +458,6 @@ Partial Public Class clsrestrorebackup
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
                 Dim fileReader As String
                 Dim request As HttpWebRequest
-                Dim strResult As String
 
 
                 Dim requestStream As Stream = Nothing
@@ -559,7 +553,6 @@ Partial Public Class clsrestrorebackup
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
                 Dim fileReader As String
                 Dim request As HttpWebRequest
-                Dim strResult As String
                 Dim requestStream As Stream = Nothing
                 Dim myurl As Uri = New Uri(gserverurl & "/AuthorCreatedb.php")
                 request = WebRequest.Create(myurl)

@@ -444,7 +444,6 @@ Partial Public Class clsrestrorebackup
         If File.Exists(strdefpath) Then
             Dim dtdetails As DataTable
             dtdetails = get_datafrom_csv(strdefpath)
-            Dim strtmp As String = ""
             For Each prow As DataRow In dtdetails.Rows
                 strdbnm = IIf(IsDBNull(prow.Item("DB_Name")), "NA", prow.Item("DB_Name"))
                 strdbnm = Trim(strdbnm)

@@ -187,7 +187,6 @@ Partial Public Class clsrestrorebackup
             strcandid = Modcon.gstradminid
         End If
         Dim strfetchqus_op As String = "1"
-        Dim iCounter As Integer = 0
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable Then
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3

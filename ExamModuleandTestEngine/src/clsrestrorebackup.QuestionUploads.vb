@@ -163,7 +163,6 @@ Partial Public Class clsrestrorebackup
             If Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
 
-                Dim inputstream As Stream = Nothing
                 Dim stmWriter As Stream
                 Dim strmreader As StreamReader
                 Dim objresp As WebResponse
@@ -260,7 +259,6 @@ Partial Public Class clsrestrorebackup
         Dim segmPattern As String = "IMG"
         segmPattern = Regex.Escape(segmPattern)
         Dim tmpstrs As String
-        Dim htmlText1 As String = Nothing
         Dim strfilepath As String = App_path() & "\" & "htmleditortxt.txt"
         If File.Exists(strfilepath) Then
             Dim fp As New FileStream(strfilepath, FileMode.Open, FileAccess.Read)

@@ -69,13 +69,11 @@ Partial Public Class clsrestrorebackup
         ByVal strexname As String, ByVal strexdate As String, ByVal strextime As String, ByVal intscore As Integer,
         ByVal intpassscore As Integer, ByVal intmaxscore As Integer, ByVal intperc As Integer, ByVal strres As String,
         ByVal strfname As String, ByVal strexamnum As String, ByVal strexmode As String, ByVal strsubtestname As String)
-        Dim responseFromServer As String
         Dim op As String = "6"
 
         Try
             If NetworkInterface.GetIsNetworkAvailable() Then
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-                Dim objStream As System.IO.Stream = Nothing
                 Dim uri As New Uri(Modcon.gserverurl & "/desktop_login.php")
                 Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
                 Dim value As String = ""
@@ -127,7 +125,6 @@ Partial Public Class clsrestrorebackup
         Return chkexists
     End Function
     Private Function checkfor_onlineexam() As Boolean
-        Dim responseFromServer As String
         Dim chkexists As Boolean
         Dim exmtype As String
         Dim op As String
@@ -137,7 +134,6 @@ Partial Public Class clsrestrorebackup
         Try
             If NetworkInterface.GetIsNetworkAvailable() Then
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-                Dim objStream As System.IO.Stream = Nothing
                 Dim uri As New Uri(Modcon.gserverurl & "/AuthorCreatedb.php")
                 Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
                 Dim value As String = ""
@@ -178,7 +174,6 @@ Partial Public Class clsrestrorebackup
         Return chkexists
     End Function
     Private Function checkfor_PPEexam() As Boolean
-        Dim responseFromServer As String
         Dim chkexists As Boolean
         Dim exmtype As String
         Dim op As String
@@ -188,7 +183,6 @@ Partial Public Class clsrestrorebackup
         Try
             If NetworkInterface.GetIsNetworkAvailable() Then
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-                Dim objStream As System.IO.Stream = Nothing
                 Dim uri As New Uri(Modcon.gserverurl & "/AuthorCreatedb.php")
                 Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
                 Dim value As String = ""
@@ -245,7 +239,6 @@ Partial Public Class clsrestrorebackup
         Return chkexists
     End Function
     Private Function checkfor_PPEexam_forauthor() As Boolean
-        Dim responseFromServer As String
         Dim chkexists As Boolean
         Dim exmtype As String
         Dim op As String
@@ -255,7 +248,6 @@ Partial Public Class clsrestrorebackup
         Try
             If NetworkInterface.GetIsNetworkAvailable() Then
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-                Dim objStream As System.IO.Stream = Nothing
                 Dim uri As New Uri(Modcon.gserverurl & "/AuthorOperations.php")
                 Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
                 Dim value As String = ""
@@ -293,7 +285,6 @@ Partial Public Class clsrestrorebackup
         Return chkexists
     End Function
     Private Function checkfor_onlineexam_forauthor() As Boolean
-        Dim responseFromServer As String
         Dim chkexists As Boolean
         Dim exmtype As String
         Dim op As String
@@ -303,7 +294,6 @@ Partial Public Class clsrestrorebackup
         Try
             If NetworkInterface.GetIsNetworkAvailable() Then
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-                Dim objStream As System.IO.Stream = Nothing
                 Dim uri As New Uri(Modcon.gserverurl & "/AuthorOperations.php")
                 Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
                 Dim value As String = ""

@@ -109,7 +109,6 @@ Partial Public Class clsrestrorebackup
             frmconnectction.ShowDialog()
         End If
 
-        Dim dtstinfo As DirectoryInfo
         Dim allQuestionDirectories As String() = Directory.GetDirectories(extractpath)
 
         For Each Dir As String In allQuestionDirectories
@@ -184,7 +183,6 @@ Partial Public Class clsrestrorebackup
         Dim strsrcfile, destfilepath As String
         Dim strsrcdir As String = App_path() & "\" & "User" & strbackupadminid & "_Backup" & "\" & dest
 
-        Dim filecnt As Integer
         destfilepath = ""
 
         If Not String.IsNullOrEmpty(strsrcdir) Then
@@ -295,7 +293,6 @@ Partial Public Class clsrestrorebackup
                 ' application.
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
                 Dim myHttpWebRequest3 As Net.HttpWebRequest
-                Dim mystream1 As Stream = Nothing
                 Dim uri1 As Uri = New Uri(gserverurl + "/AuthorCandOperations.php")
                 myHttpWebRequest3 = WebRequest.Create(uri1)
 
@@ -359,7 +356,6 @@ Partial Public Class clsrestrorebackup
             If NetworkInterface.GetIsNetworkAvailable() Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
                 Dim myHttpWebRequest3 As Net.HttpWebRequest
-                Dim mystream1 As Stream = Nothing
                 Dim uri1 As Uri = New Uri(gserverurl + "/AuthorCandOperations.php")
                 myHttpWebRequest3 = WebRequest.Create(uri1)
 
@@ -457,7 +453,6 @@ Partial Public Class clsrestrorebackup
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
 
                 Dim myHttpWebRequest3 As Net.HttpWebRequest
-                Dim mystream1 As Stream = Nothing
                 Dim uri1 As Uri = New Uri(gserverurl + "/AuthorCandOperations.php")
                 myHttpWebRequest3 = WebRequest.Create(uri1)
 
@@ -578,7 +573,6 @@ Partial Public Class clsrestrorebackup
                 If NetworkInterface.GetIsNetworkAvailable() Then
                     ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
                     Dim myHttpWebRequest3 As Net.HttpWebRequest
-                    Dim mystream1 As Stream = Nothing
                     Dim uri1 As Uri = New Uri(gserverurl + "/AuthorCandOperations.php")
 
                     myHttpWebRequest3 = WebRequest.Create(uri1)

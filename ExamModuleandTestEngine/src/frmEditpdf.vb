@@ -107,15 +107,11 @@ Public Class frmEditpdf
     End Sub
     Private Sub procto_upload_examinerdet_xmlfile()
 
-        Dim retresult As Integer = 0
-        Dim uploaddone As Boolean = False
-        Dim ioexception As String = ""
         Dim strusername As String = ""
         Dim strfilename As String = "examinerdet.xml"
 
         checkfor_ftploginfile()
         Dim strservername As String = functoretfinalftppath()
-        Dim strfolderpath As String = ""
         Dim strfile As String
         strfile = Modcon.App_path() & "\corrected_anspaper" & "\" & strfilename
         If gstrmode = "1" Then

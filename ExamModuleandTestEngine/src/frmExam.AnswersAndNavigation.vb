@@ -33,7 +33,6 @@ Partial Public Class frmExam
     End Sub
     Private Sub procto_showpdfquesans()
 
-        Dim i As Integer = 0
         ' Only the S and M subtypes have answers to mark. Any other subtype shows nothing.
         Select Case strsubqtype
             Case "S"

@@ -15,7 +15,6 @@ Partial Public Class frmExam
         ' Resets scrolling so the new question starts at the top.
         panelques.VerticalScroll.Value = 0
         Dim strtmpcaption As String
-        Dim ashape As Integer
         Dim intCommandWidth As Short
         strtmpcaption = strtmpques
         strtmpcaption = replace_doublequotes(strtmpcaption)
@@ -74,7 +73,6 @@ Partial Public Class frmExam
         Dim input As String = htmlstring
         Dim matchIndex As Integer, src As Integer, strt As Integer, ending As Integer = Nothing
         Dim imageaddress As String = ""
-        Dim imageaddressprocessed As String = Nothing
         Dim strimgtag As String = "IMG"
         strimgtag = Regex.Escape(strimgtag)
         ' This matches the letters img anywhere, ignoring case, not only as a tag name. SRC is

@@ -82,7 +82,6 @@ Partial Public Class frmExam
         Dim hscmd As OleDbCommand
         Dim hsdr As OleDbDataReader
         Dim tp, lf, ht, wt As Single
-        Dim strconn As String = ""
         hscmd = New OleDbCommand("select * from HSImgCoord where QID=? and CtlType='Panel'", con)
         hscmd.Parameters.AddWithValue("?", gintqid)
         hsdr = hscmd.ExecuteReader

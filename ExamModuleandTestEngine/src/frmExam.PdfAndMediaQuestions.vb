@@ -193,7 +193,6 @@ Partial Public Class frmExam
                 System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
                 Dim httpReq As HttpWebRequest
                 Dim uri As Uri
-                Dim respStream As IO.Stream = Nothing
                 uri = New Uri(gserverurl & "/CheckQuestionsTable.php")
 
                 httpReq = WebRequest.Create(uri)
@@ -286,7 +285,6 @@ Partial Public Class frmExam
                 System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
                 Dim httpReq As HttpWebRequest
                 Dim uri As Uri
-                Dim respStream As IO.Stream = Nothing
                 uri = New Uri(gserverurl & "/AuthorCreatedb.php")
 
                 httpReq = WebRequest.Create(uri)
@@ -324,7 +322,6 @@ Partial Public Class frmExam
                 System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
                 Dim httpReq As HttpWebRequest
                 Dim uri As Uri
-                Dim respStream As IO.Stream = Nothing
                 uri = New Uri(gserverurl & "/AuthorCreatedb.php")
 
                 httpReq = WebRequest.Create(uri)
@@ -379,7 +376,6 @@ Partial Public Class frmExam
         Dim read As Integer = 0
         Dim buffer(2 * 1024 - 1) As Byte
         Dim cntr As Integer = 0
-        Dim blnCanceled As Boolean = False
 
         System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
         Try

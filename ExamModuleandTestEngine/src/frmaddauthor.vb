@@ -534,7 +534,6 @@ Public Class frmaddauthor
         Dim strurl As String = ""
         Dim strfname As String = ""
         Dim intcnt As Integer = 0
-        Dim strac As String = ""
         Dim strtmpuname As String = "User" & gstrcandid
         strurl = gserverurl & "/" & strtmpuname & "/AuthorDetails.xml"
         strfname = App_path() & "\AuthorDetails.xml"

@@ -475,7 +475,6 @@ Public Class frmaddexam
     End Sub
     Private Sub check_table_exists_indatabse()
         Dim cmd As OleDbCommand
-        Dim reader As OleDbDataReader
         Dim con As OleDbConnection = Nothing
         Dim schemaTable2 As DataTable
         Dim Restrictions() As String
@@ -589,7 +588,6 @@ Public Class frmaddexam
         Dim lResponse As HttpWebResponse = Nothing
         Dim lResponseStream As Stream = Nothing
         Dim lFileStream As FileStream = Nothing
-        Dim lRetryCount As Integer
         Dim lBuffer() As Byte
         ReDim lBuffer(1000000)
 
@@ -1099,7 +1097,6 @@ Public Class frmaddexam
     End Function
     Private Sub check_table_exists_indatabse(ByVal strfldname As String)
         Dim cmd As OleDbCommand
-        Dim reader As OleDbDataReader
         Dim con As OleDbConnection
         Dim schemaTable2 As DataTable
         Dim schemaTable1 As DataTable

@@ -179,7 +179,6 @@ Public Class frmaddsubgroup
         Try
             If (System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()) Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-                Dim responseStream As Stream = Nothing
                 Dim url As Uri = New Uri(gserverurl & "/AuthorCandOperations.php")
                 Dim webrequest As HttpWebRequest = CType(WebRequest.Create(url), HttpWebRequest)
 
@@ -263,7 +262,6 @@ Public Class frmaddsubgroup
         Try
             If (System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()) Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-                Dim responseStream As Stream = Nothing
                 Dim url As Uri = New Uri(gserverurl & "/AuthorOpScript.php")
                 Dim webrequest As HttpWebRequest = CType(WebRequest.Create(url), HttpWebRequest)
 
@@ -320,7 +318,6 @@ Public Class frmaddsubgroup
         Try
             If (System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()) Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-                Dim responseStream As Stream = Nothing
                 Dim url As Uri = New Uri(gserverurl & "/AuthorOpScript.php")
                 Dim webrequest As HttpWebRequest = CType(WebRequest.Create(url), HttpWebRequest)
 
@@ -379,7 +376,6 @@ Public Class frmaddsubgroup
         Try
             If (System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()) Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-                Dim responseStream As Stream = Nothing
                 Dim url As Uri = New Uri(gserverurl & "/AuthorCandOperations.php")
                 Dim webrequest As HttpWebRequest = CType(WebRequest.Create(url), HttpWebRequest)
 
@@ -467,7 +463,6 @@ Public Class frmaddsubgroup
         Try
             If (System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()) Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
-                Dim responseStream As Stream = Nothing
                 Dim url As Uri = New Uri(gserverurl & "/AuthorOpScript.php")
                 Dim webrequest As HttpWebRequest = CType(WebRequest.Create(url), HttpWebRequest)
 

@@ -233,7 +233,6 @@ Public Class frmadmin
     ''' exception it shows the message and returns Nothing.
     ''' </summary>
     Private Function fetch_candidateid_from_server() As String
-        Dim strres As String
 
         Dim strresp As String = ""
         Dim strop As String = "5"
@@ -242,8 +241,6 @@ Public Class frmadmin
 
                 Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
 
-                Dim dataStream As Stream = Nothing
-                Dim rdrstream As StreamReader
                 Dim req As System.Net.HttpWebRequest
                 Dim uri As Uri
                 Dim postStream As Stream
@@ -333,7 +330,6 @@ Public Class frmadmin
     ''' Same request and return rules as fetch_candidateid_from_server, with op 6.
     ''' </summary>
     Private Function fetch_authid_from_server() As String
-        Dim strres As String
 
         Dim strresp As String = ""
         Dim strop As String = "6"
@@ -342,8 +338,6 @@ Public Class frmadmin
 
                 Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
 
-                Dim dataStream As Stream = Nothing
-                Dim rdrstream As StreamReader
                 Dim req As System.Net.HttpWebRequest
                 Dim uri As Uri
                 Dim postStream As Stream
@@ -481,8 +475,6 @@ Public Class frmadmin
 
                 Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
 
-                Dim dataStream As Stream = Nothing
-                Dim rdrstream As StreamReader
                 Dim req As System.Net.HttpWebRequest
                 Dim uri As Uri
                 Dim postStream As Stream
@@ -547,8 +539,6 @@ Public Class frmadmin
 
                 Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
 
-                Dim dataStream As Stream = Nothing
-                Dim rdrstream As StreamReader
                 Dim req As System.Net.HttpWebRequest
                 Dim uri As Uri
                 Dim postStream As Stream

@@ -163,7 +163,6 @@ Public Class frmassignexamtoauthor
         Dim intauthid As Integer
         Dim strauthfname As String, strauthlname As String, strauthemailid As String
         Dim introwposition As Integer = 0
-        Dim strno As String = ""
         Dim strdir As String = "User" & gstrcandid
         stringxmlfilepath = gserverurl & "/" & strdir & "/AuthorDetails.xml"
         strfname = App_path() & "\" & "AuthorDetails.xml"
@@ -322,7 +321,6 @@ Public Class frmassignexamtoauthor
         Dim strexamname As String
         strexamname = cboexamname.Text
         Dim strop As String = "3"
-        Dim strgrpname As String = ""
         Dim strres As String = ""
         Try
             If NetworkInterface.GetIsNetworkAvailable Then
@@ -387,7 +385,6 @@ Public Class frmassignexamtoauthor
         Dim strexamname As String
         strexamname = cboexamname.Text
         Dim strop As String = "9"
-        Dim strgrpname As String = ""
         Dim strres As String = ""
         Try
             If NetworkInterface.GetIsNetworkAvailable Then

@@ -96,7 +96,6 @@ Public Class frmassignlessonstoclass
 
                 Dim request As System.Net.HttpWebRequest
                 Dim uri As New Uri(gserverurl & "/AuthorCandOperations.php")
-                Dim myStream As System.IO.Stream = Nothing
                 request = CType(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
                 Dim strdata As String = ""
 
@@ -177,7 +176,6 @@ Public Class frmassignlessonstoclass
 
                 Dim request As System.Net.HttpWebRequest
                 Dim uri As New Uri(gserverurl & "/AuthorOpScript.php")
-                Dim myStream As System.IO.Stream = Nothing
                 request = CType(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
                 Dim strdata As String = ""
 
@@ -269,7 +267,6 @@ Public Class frmassignlessonstoclass
 
                 Dim request As System.Net.HttpWebRequest
                 Dim uri As New Uri(gserverurl & "/AuthorCandOperations.php")
-                Dim myStream As System.IO.Stream = Nothing
                 request = CType(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
                 Dim strdata As String = ""
 
@@ -320,7 +317,6 @@ Public Class frmassignlessonstoclass
 
                 Dim request As System.Net.HttpWebRequest
                 Dim uri As New Uri(gserverurl & "/AuthorOpScript.php")
-                Dim myStream As System.IO.Stream = Nothing
                 request = CType(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
                 Dim strdata As String = ""
 
@@ -424,7 +420,6 @@ Public Class frmassignlessonstoclass
 
                 Dim request As System.Net.HttpWebRequest
                 Dim uri As New Uri(gserverurl & "/AuthorCandOperations.php")
-                Dim myStream As System.IO.Stream = Nothing
                 request = CType(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
                 Dim strdata As String = ""
 
@@ -475,7 +470,6 @@ Public Class frmassignlessonstoclass
 
                 Dim request As System.Net.HttpWebRequest
                 Dim uri As New Uri(gserverurl & "/AuthorCandOperations.php")
-                Dim myStream As System.IO.Stream = Nothing
                 request = CType(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
                 Dim strdata As String = ""
 
@@ -653,7 +647,6 @@ Public Class frmassignlessonstoclass
         Dim intsno As Integer
         Dim intgrpid As Integer
         Dim strgrpname As String
-        Dim strtypeid As String = "eg"
         Dim intcnt As Integer = 0
         For intsno = 0 To dggroupdetails.Rows.Count - 1
             intgrpid = CInt(dggroupdetails.Rows(intsno).Cells(0).Tag)
@@ -704,7 +697,6 @@ Public Class frmassignlessonstoclass
 
                 Dim request As System.Net.HttpWebRequest
                 Dim uri As New Uri(gserverurl & "/AuthorCandOperations.php")
-                Dim myStream As System.IO.Stream = Nothing
                 request = CType(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
                 Dim strdata As String = ""
 
@@ -761,7 +753,6 @@ Public Class frmassignlessonstoclass
 
                 Dim request As System.Net.HttpWebRequest
                 Dim uri As New Uri(gserverurl & "/AuthorCandOperations.php")
-                Dim myStream As System.IO.Stream = Nothing
                 request = CType(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
                 Dim strdata As String = ""
                 strdata = "&op=" & strop & "&candidateid=" & gstrcandid & "&typeid=" & strtypeid & "&examname=" & _
@@ -822,7 +813,6 @@ Public Class frmassignlessonstoclass
 
                 Dim request As System.Net.HttpWebRequest
                 Dim uri As New Uri(gserverurl & "/AuthorCreatedbNotes.php")
-                Dim myStream As System.IO.Stream = Nothing
                 request = CType(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
                 Dim strdata As String = ""
                 If gstrmode = "1" Then
@@ -919,7 +909,6 @@ Public Class frmassignlessonstoclass
         Dim Ftp_add As String = functoretfinalftppath()
         Dim remoteUri As String = ""
         Dim destempfilepath As String = ""
-        Dim intcnt As Integer = 0
         Dim userfoldername As String = ""
         If gstrmode = "1" Then
             userfoldername = "User" & gstrcandid & "_NotesFiles"
