@@ -7,7 +7,7 @@ Partial Public Class clsrestrorebackup
     ''' twelve flags.
     ''' </summary>
     Private Sub save_FBquestion_detailsto_server(ByVal strqus As String, ByVal strdifflvl As String, ByVal strqtype As String, ByVal strexhibitpath As String, ByVal strgrade As String, ByVal strexpln As String, ByVal strcategory As String, ByVal strsubcategory As String, ByVal strsubqtype As String, ByVal strexname As String, ByVal strfilepath As String, ByVal inttmpqid As Integer)
-        Dim aop As String = "29"
+        Dim strop As String = "29"
         Dim dtans As DataTable
         Dim strqusfile As String
         Dim strans() As String
@@ -24,18 +24,18 @@ Partial Public Class clsrestrorebackup
         Dim stransten As String = "NA"
         Dim stranseleven As String = "NA"
         Dim stranstwelv As String = "NA"
-        Dim strno1 As String
-        Dim strno2 As String
-        Dim strno3 As String
-        Dim strno4 As String
-        Dim strno5 As String
-        Dim strno6 As String
-        Dim strno7 As String
-        Dim strno8 As String
-        Dim strno9 As String
-        Dim strno10 As String
-        Dim strno11 As String
-        Dim strno12 As String
+        Dim strcor1 As String
+        Dim strcor2 As String
+        Dim strcor3 As String
+        Dim strcor4 As String
+        Dim strcor5 As String
+        Dim strcor6 As String
+        Dim strcor7 As String
+        Dim strcor8 As String
+        Dim strcor9 As String
+        Dim strcor10 As String
+        Dim strcor11 As String
+        Dim strcor12 As String
         strqusfile = strfilepath & "\FillNBlankType1.csv"
         If System.IO.File.Exists(strqusfile) Then
             ' If the file does not exist, dtans stays Nothing and is passed on as such.
@@ -63,18 +63,18 @@ Partial Public Class clsrestrorebackup
             stransten = "NA"
             stranseleven = "NA"
             stranstwelv = "NA"
-            strno1 = "1"
-            strno2 = "0"
-            strno3 = "0"
-            strno4 = "0"
-            strno5 = "0"
-            strno6 = "0"
-            strno7 = "0"
-            strno8 = "0"
-            strno9 = "0"
-            strno10 = "0"
-            strno11 = "0"
-            strno12 = "0"
+            strcor1 = "1"
+            strcor2 = "0"
+            strcor3 = "0"
+            strcor4 = "0"
+            strcor5 = "0"
+            strcor6 = "0"
+            strcor7 = "0"
+            strcor8 = "0"
+            strcor9 = "0"
+            strcor10 = "0"
+            strcor11 = "0"
+            strcor12 = "0"
         ElseIf intanscnt = 2 Then
             stransone = strans(0)
             stransone = validate_ans(stransone, strqtype)
@@ -90,18 +90,18 @@ Partial Public Class clsrestrorebackup
             stransten = "NA"
             stranseleven = "NA"
             stranstwelv = "NA"
-            strno1 = "1"
-            strno2 = "1"
-            strno3 = "0"
-            strno4 = "0"
-            strno5 = "0"
-            strno6 = "0"
-            strno7 = "0"
-            strno8 = "0"
-            strno9 = "0"
-            strno10 = "0"
-            strno11 = "0"
-            strno12 = "0"
+            strcor1 = "1"
+            strcor2 = "1"
+            strcor3 = "0"
+            strcor4 = "0"
+            strcor5 = "0"
+            strcor6 = "0"
+            strcor7 = "0"
+            strcor8 = "0"
+            strcor9 = "0"
+            strcor10 = "0"
+            strcor11 = "0"
+            strcor12 = "0"
         ElseIf intanscnt = 3 Then
             stransone = strans(0)
             stransone = validate_ans(stransone, strqtype)
@@ -118,18 +118,18 @@ Partial Public Class clsrestrorebackup
             stransten = "NA"
             stranseleven = "NA"
             stranstwelv = "NA"
-            strno1 = "1"
-            strno2 = "1"
-            strno3 = "1"
-            strno4 = "0"
-            strno5 = "0"
-            strno6 = "0"
-            strno7 = "0"
-            strno8 = "0"
-            strno9 = "0"
-            strno10 = "0"
-            strno11 = "0"
-            strno12 = "0"
+            strcor1 = "1"
+            strcor2 = "1"
+            strcor3 = "1"
+            strcor4 = "0"
+            strcor5 = "0"
+            strcor6 = "0"
+            strcor7 = "0"
+            strcor8 = "0"
+            strcor9 = "0"
+            strcor10 = "0"
+            strcor11 = "0"
+            strcor12 = "0"
         ElseIf intanscnt = 4 Then
             stransone = strans(0)
             stransone = validate_ans(stransone, strqtype)
@@ -147,18 +147,18 @@ Partial Public Class clsrestrorebackup
             stransten = "NA"
             stranseleven = "NA"
             stranstwelv = "NA"
-            strno1 = "1"
-            strno2 = "1"
-            strno3 = "1"
-            strno4 = "1"
-            strno5 = "0"
-            strno6 = "0"
-            strno7 = "0"
-            strno8 = "0"
-            strno9 = "0"
-            strno10 = "0"
-            strno11 = "0"
-            strno12 = "0"
+            strcor1 = "1"
+            strcor2 = "1"
+            strcor3 = "1"
+            strcor4 = "1"
+            strcor5 = "0"
+            strcor6 = "0"
+            strcor7 = "0"
+            strcor8 = "0"
+            strcor9 = "0"
+            strcor10 = "0"
+            strcor11 = "0"
+            strcor12 = "0"
         ElseIf intanscnt = 5 Then
             stransone = strans(0)
             stransone = validate_ans(stransone, strqtype)
@@ -177,18 +177,18 @@ Partial Public Class clsrestrorebackup
             stransten = "NA"
             stranseleven = "NA"
             stranstwelv = "NA"
-            strno1 = "1"
-            strno2 = "1"
-            strno3 = "1"
-            strno4 = "1"
-            strno5 = "1"
-            strno6 = "0"
-            strno7 = "0"
-            strno8 = "0"
-            strno9 = "0"
-            strno10 = "0"
-            strno11 = "0"
-            strno12 = "0"
+            strcor1 = "1"
+            strcor2 = "1"
+            strcor3 = "1"
+            strcor4 = "1"
+            strcor5 = "1"
+            strcor6 = "0"
+            strcor7 = "0"
+            strcor8 = "0"
+            strcor9 = "0"
+            strcor10 = "0"
+            strcor11 = "0"
+            strcor12 = "0"
         ElseIf intanscnt = 6 Then
             stransone = strans(0)
             stransone = validate_ans(stransone, strqtype)
@@ -208,18 +208,18 @@ Partial Public Class clsrestrorebackup
             stransten = "NA"
             stranseleven = "NA"
             stranstwelv = "NA"
-            strno1 = "1"
-            strno2 = "1"
-            strno3 = "1"
-            strno4 = "1"
-            strno5 = "1"
-            strno6 = "1"
-            strno7 = "0"
-            strno8 = "0"
-            strno9 = "0"
-            strno10 = "0"
-            strno11 = "0"
-            strno12 = "0"
+            strcor1 = "1"
+            strcor2 = "1"
+            strcor3 = "1"
+            strcor4 = "1"
+            strcor5 = "1"
+            strcor6 = "1"
+            strcor7 = "0"
+            strcor8 = "0"
+            strcor9 = "0"
+            strcor10 = "0"
+            strcor11 = "0"
+            strcor12 = "0"
         ElseIf intanscnt = 7 Then
             stransone = strans(0)
             stransone = validate_ans(stransone, strqtype)
@@ -240,18 +240,18 @@ Partial Public Class clsrestrorebackup
             stransten = "NA"
             stranseleven = "NA"
             stranstwelv = "NA"
-            strno1 = "1"
-            strno2 = "1"
-            strno3 = "1"
-            strno4 = "1"
-            strno5 = "1"
-            strno6 = "1"
-            strno7 = "1"
-            strno8 = "0"
-            strno9 = "0"
-            strno10 = "0"
-            strno11 = "0"
-            strno12 = "0"
+            strcor1 = "1"
+            strcor2 = "1"
+            strcor3 = "1"
+            strcor4 = "1"
+            strcor5 = "1"
+            strcor6 = "1"
+            strcor7 = "1"
+            strcor8 = "0"
+            strcor9 = "0"
+            strcor10 = "0"
+            strcor11 = "0"
+            strcor12 = "0"
         ElseIf intanscnt = 8 Then
             stransone = strans(0)
             stransone = validate_ans(stransone, strqtype)
@@ -273,18 +273,18 @@ Partial Public Class clsrestrorebackup
             stransten = "NA"
             stranseleven = "NA"
             stranstwelv = "NA"
-            strno1 = "1"
-            strno2 = "1"
-            strno3 = "1"
-            strno4 = "1"
-            strno5 = "1"
-            strno6 = "1"
-            strno7 = "1"
-            strno8 = "1"
-            strno9 = "0"
-            strno10 = "0"
-            strno11 = "0"
-            strno12 = "0"
+            strcor1 = "1"
+            strcor2 = "1"
+            strcor3 = "1"
+            strcor4 = "1"
+            strcor5 = "1"
+            strcor6 = "1"
+            strcor7 = "1"
+            strcor8 = "1"
+            strcor9 = "0"
+            strcor10 = "0"
+            strcor11 = "0"
+            strcor12 = "0"
         ElseIf intanscnt = 9 Then
             stransone = strans(0)
             stransone = validate_ans(stransone, strqtype)
@@ -307,18 +307,18 @@ Partial Public Class clsrestrorebackup
             stransten = "NA"
             stranseleven = "NA"
             stranstwelv = "NA"
-            strno1 = "1"
-            strno2 = "1"
-            strno3 = "1"
-            strno4 = "1"
-            strno5 = "1"
-            strno6 = "1"
-            strno7 = "1"
-            strno8 = "1"
-            strno9 = "1"
-            strno10 = "0"
-            strno11 = "0"
-            strno12 = "0"
+            strcor1 = "1"
+            strcor2 = "1"
+            strcor3 = "1"
+            strcor4 = "1"
+            strcor5 = "1"
+            strcor6 = "1"
+            strcor7 = "1"
+            strcor8 = "1"
+            strcor9 = "1"
+            strcor10 = "0"
+            strcor11 = "0"
+            strcor12 = "0"
         ElseIf intanscnt = 10 Then
             stransone = strans(0)
             stransone = validate_ans(stransone, strqtype)
@@ -342,18 +342,18 @@ Partial Public Class clsrestrorebackup
             stransten = validate_ans(stransten, strqtype)
             stranseleven = "NA"
             stranstwelv = "NA"
-            strno1 = "1"
-            strno2 = "1"
-            strno3 = "1"
-            strno4 = "1"
-            strno5 = "1"
-            strno6 = "1"
-            strno7 = "1"
-            strno8 = "1"
-            strno9 = "1"
-            strno10 = "1"
-            strno11 = "0"
-            strno12 = "0"
+            strcor1 = "1"
+            strcor2 = "1"
+            strcor3 = "1"
+            strcor4 = "1"
+            strcor5 = "1"
+            strcor6 = "1"
+            strcor7 = "1"
+            strcor8 = "1"
+            strcor9 = "1"
+            strcor10 = "1"
+            strcor11 = "0"
+            strcor12 = "0"
         ElseIf intanscnt = 11 Then
             stransone = strans(0)
             stransone = validate_ans(stransone, strqtype)
@@ -378,18 +378,18 @@ Partial Public Class clsrestrorebackup
             stranseleven = strans(10)
             stranseleven = validate_ans(stranseleven, strqtype)
             stranstwelv = "NA"
-            strno1 = "1"
-            strno2 = "1"
-            strno3 = "1"
-            strno4 = "1"
-            strno5 = "1"
-            strno6 = "1"
-            strno7 = "1"
-            strno8 = "1"
-            strno9 = "1"
-            strno10 = "1"
-            strno11 = "1"
-            strno12 = "0"
+            strcor1 = "1"
+            strcor2 = "1"
+            strcor3 = "1"
+            strcor4 = "1"
+            strcor5 = "1"
+            strcor6 = "1"
+            strcor7 = "1"
+            strcor8 = "1"
+            strcor9 = "1"
+            strcor10 = "1"
+            strcor11 = "1"
+            strcor12 = "0"
         ElseIf intanscnt = 12 Then
             stransone = strans(0)
             stransone = validate_ans(stransone, strqtype)
@@ -415,18 +415,18 @@ Partial Public Class clsrestrorebackup
             stranseleven = validate_ans(stranseleven, strqtype)
             stranstwelv = strans(11)
             stranstwelv = validate_ans(stranstwelv, strqtype)
-            strno1 = "1"
-            strno2 = "1"
-            strno3 = "1"
-            strno4 = "1"
-            strno5 = "1"
-            strno6 = "1"
-            strno7 = "1"
-            strno8 = "1"
-            strno9 = "1"
-            strno10 = "1"
-            strno11 = "1"
-            strno12 = "1"
+            strcor1 = "1"
+            strcor2 = "1"
+            strcor3 = "1"
+            strcor4 = "1"
+            strcor5 = "1"
+            strcor6 = "1"
+            strcor7 = "1"
+            strcor8 = "1"
+            strcor9 = "1"
+            strcor10 = "1"
+            strcor11 = "1"
+            strcor12 = "1"
         End If
         Try
             ' Without a network the user gets a message and nothing is posted. The answer values
@@ -446,13 +446,13 @@ Partial Public Class clsrestrorebackup
                 ouri = New System.Uri(gserverurl & "/AuthorExamOperations.php")
                 objrequest = DirectCast(System.Net.WebRequest.Create(ouri), System.Net.HttpWebRequest)
                 postdata = ""
-                postdata = "&op=" & aop & "&candidateid=" & gstrcandid & "&examname=" & System.Net.WebUtility.UrlEncode(strexname) & "&qname=" & System.Net.WebUtility.UrlEncode(strqus) _
+                postdata = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & System.Net.WebUtility.UrlEncode(strexname) & "&qname=" & System.Net.WebUtility.UrlEncode(strqus) _
                 & "&difflevel=" & strdifflvl & "&qtype=" & strqtype & "&exhibit=" & System.Net.WebUtility.UrlEncode(strexhibitpath) & "&grade=" & strgrade _
                 & "&catid=" & System.Net.WebUtility.UrlEncode(strcategory) & "&expln=" & System.Net.WebUtility.UrlEncode(strexpln) & "&ans1=" & System.Net.WebUtility.UrlEncode(stransone) _
                 & "&ans2=" & System.Net.WebUtility.UrlEncode(stranstwo) & "&ans3=" & System.Net.WebUtility.UrlEncode(stransthree) & "&ans4=" & System.Net.WebUtility.UrlEncode(stransfour) & "&ans5=" & System.Net.WebUtility.UrlEncode(stransfive) & "&ans6=" & System.Net.WebUtility.UrlEncode(stranssix) _
-                & "&c1=" & strno1 & "&c2=" & strno2 & "&c3=" & strno3 & "&c4=" & strno4 & "&c5=" & strno5 & "&c6=" & strno6 & "&ans7=" & System.Net.WebUtility.UrlEncode(stanssevn) _
+                & "&c1=" & strcor1 & "&c2=" & strcor2 & "&c3=" & strcor3 & "&c4=" & strcor4 & "&c5=" & strcor5 & "&c6=" & strcor6 & "&ans7=" & System.Net.WebUtility.UrlEncode(stanssevn) _
                 & "&ans8=" & System.Net.WebUtility.UrlEncode(stranseigth) & "&ans9=" & System.Net.WebUtility.UrlEncode(stransnine) _
-                & "&ans10=" & System.Net.WebUtility.UrlEncode(stransten) & "&ans11=" & System.Net.WebUtility.UrlEncode(stranseleven) & "&ans12=" & System.Net.WebUtility.UrlEncode(stranstwelv) & "&c1=" & strno1 & "&c2=" & strno2 & "&c3=" & strno3 & "&c4=" & strno4 & "&c5=" & strno5 & "&c6=" & strno6 & "&c7=" & strno7 & "&c8=" & strno8 & "&c9=" & strno9 & "&c10=" & strno10 & "&c11=" & strno11 & "&c12=" & strno12 _
+                & "&ans10=" & System.Net.WebUtility.UrlEncode(stransten) & "&ans11=" & System.Net.WebUtility.UrlEncode(stranseleven) & "&ans12=" & System.Net.WebUtility.UrlEncode(stranstwelv) & "&c1=" & strcor1 & "&c2=" & strcor2 & "&c3=" & strcor3 & "&c4=" & strcor4 & "&c5=" & strcor5 & "&c6=" & strcor6 & "&c7=" & strcor7 & "&c8=" & strcor8 & "&c9=" & strcor9 & "&c10=" & strcor10 & "&c11=" & strcor11 & "&c12=" & strcor12 _
                  & "&as=" & gstrmode & "&subcatid=" & System.Net.WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strsubqtype
                 ' Write uses the encoded byte count rather than the character count, which matters
                 ' when question text contains non-ASCII characters.
@@ -521,7 +521,7 @@ Partial Public Class clsrestrorebackup
     ''' answer visibility and correct flag.
     ''' </summary>
     Private Sub save_DT2question_detailsto_server(ByVal strqus As String, ByVal strdifflvl As String, ByVal strqtype As String, ByVal strexhibitpath As String, ByVal strgrade As String, ByVal strexpln As String, ByVal strcategory As String, ByVal strsubcategory As String, ByVal strsubqtype As String, ByVal strexname As String, ByVal strfilepath As String, ByVal inttmpqid As Integer)
-        Dim aop As String = "31"
+        Dim strop As String = "31"
         ' A missing file leaves an empty table rather than Nothing. The helper then returns a
         ' one-element array.
         Dim dtans As DataTable = New DataTable
@@ -613,7 +613,7 @@ Partial Public Class clsrestrorebackup
                 ouri = New System.Uri(gserverurl & "/AuthorExamOperations.php")
                 objrequest = DirectCast(System.Net.WebRequest.Create(ouri), System.Net.HttpWebRequest)
                 postdata = ""
-                postdata = "&op=" & aop & "&candidateid=" & gstrcandid & "&examname=" & System.Net.WebUtility.UrlEncode(strexname) & "&qname=" & System.Net.WebUtility.UrlEncode(strqus) _
+                postdata = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & System.Net.WebUtility.UrlEncode(strexname) & "&qname=" & System.Net.WebUtility.UrlEncode(strqus) _
                  & "&difflevel=" & strdifflvl & "&qtype=" & strqtype & "&exhibit=" & System.Net.WebUtility.UrlEncode(strexhibitpath) & "&grade=" & strgrade _
                  & "&catid=" & System.Net.WebUtility.UrlEncode(strcategory) & "&expln=" & System.Net.WebUtility.UrlEncode(strexpln) _
                  & "&as=" & gstrmode & "&subcatid=" & System.Net.WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strsubqtype _
