@@ -82,19 +82,19 @@ Partial Public Class clsrestrorebackup
                     "&PassScore=" & intpassscore & "&MaxScore=" & intmaxscore & "&Percentage=" & intperc &
                     "&Result=" & WebUtility.UrlEncode(strres) & "&FileName=" & WebUtility.UrlEncode(strfname) & "&ExamNum=" & WebUtility.UrlEncode(strexamnum) & "&Exammode=" & WebUtility.UrlEncode(strexmode) & "&SubTestName=" & WebUtility.UrlEncode(strsubtestname)
 
-                Dim finalr As Byte() = System.Text.Encoding.UTF8.GetBytes(value)
+                Dim postBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(value)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
                 Dim newStream As Stream = request.GetRequestStream()
-                newStream.Write(finalr, 0, finalr.Length)
+                newStream.Write(postBytes, 0, postBytes.Length)
                 newStream.Close()
 
                 Dim response As WebResponse = request.GetResponse()
                 newStream = response.GetResponseStream()
                 Dim reader As New StreamReader(newStream)
-                Dim dd As String = reader.ReadToEnd()
-                If dd = "0" Then
-                ElseIf dd = "1" Then
+                Dim strresp As String = reader.ReadToEnd()
+                If strresp = "0" Then
+                ElseIf strresp = "1" Then
                 End If
                 reader.Close()
                 newStream.Close()
@@ -140,24 +140,24 @@ Partial Public Class clsrestrorebackup
 
                 value = "&op=" & op & "&candidateid=" & gstrcandid & "&examtype=" & exmtype
 
-                Dim finalr As Byte() = System.Text.Encoding.UTF8.GetBytes(value)
+                Dim postBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(value)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
                 Dim newStream As Stream = request.GetRequestStream()
-                newStream.Write(finalr, 0, finalr.Length)
+                newStream.Write(postBytes, 0, postBytes.Length)
                 newStream.Close()
 
                 Dim response As WebResponse = request.GetResponse()
                 newStream = response.GetResponseStream()
                 Dim reader As New StreamReader(newStream)
-                Dim dd As String = reader.ReadToEnd()
+                Dim strresp As String = reader.ReadToEnd()
                 reader.Close()
                 newStream.Close()
                 response.Close()
-                If dd = "1" Then
+                If strresp = "1" Then
                     chkexists = False
                     Exit Try
-                ElseIf dd = "2" Then
+                ElseIf strresp = "2" Then
                     chkexists = False
                     Exit Try
                 End If
@@ -189,24 +189,24 @@ Partial Public Class clsrestrorebackup
 
                 value = "&op=" & op & "&candidateid=" & gstrcandid & "&examtype=" & exmtype
 
-                Dim finalr As Byte() = System.Text.Encoding.UTF8.GetBytes(value)
+                Dim postBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(value)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
                 Dim newStream As Stream = request.GetRequestStream()
-                newStream.Write(finalr, 0, finalr.Length)
+                newStream.Write(postBytes, 0, postBytes.Length)
                 newStream.Close()
 
                 Dim response As WebResponse = request.GetResponse()
                 newStream = response.GetResponseStream()
                 Dim reader As New StreamReader(newStream)
-                Dim dd As String = reader.ReadToEnd()
+                Dim strresp As String = reader.ReadToEnd()
                 reader.Close()
                 newStream.Close()
                 response.Close()
-                If dd = "1" Then
+                If strresp = "1" Then
                     chkexists = False
                     Exit Try
-                ElseIf dd = "2" Then
+                ElseIf strresp = "2" Then
                     chkexists = False
                     Exit Try
                 End If
@@ -254,21 +254,21 @@ Partial Public Class clsrestrorebackup
 
                 value = "&op=" & op & "&authid=" & gstrcandid & "&adminid=" & gstradminid & "&examtype=" & exmtype
 
-                Dim finalr As Byte() = System.Text.Encoding.UTF8.GetBytes(value)
+                Dim postBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(value)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
                 Dim newStream As Stream = request.GetRequestStream()
-                newStream.Write(finalr, 0, finalr.Length)
+                newStream.Write(postBytes, 0, postBytes.Length)
                 newStream.Close()
 
                 Dim response As WebResponse = request.GetResponse()
                 newStream = response.GetResponseStream()
                 Dim reader As New StreamReader(newStream)
-                Dim dd As String = reader.ReadToEnd()
+                Dim strresp As String = reader.ReadToEnd()
                 reader.Close()
                 newStream.Close()
                 response.Close()
-                If dd = "1" Then
+                If strresp = "1" Then
                     chkexists = False
                 Else
                     chkexists = True
@@ -300,21 +300,21 @@ Partial Public Class clsrestrorebackup
 
                 value = "&op=" & op & "&authid=" & gstrcandid & "&adminid=" & gstradminid & "&examtype=" & exmtype
 
-                Dim finalr As Byte() = System.Text.Encoding.UTF8.GetBytes(value)
+                Dim postBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(value)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
                 Dim newStream As Stream = request.GetRequestStream()
-                newStream.Write(finalr, 0, finalr.Length)
+                newStream.Write(postBytes, 0, postBytes.Length)
                 newStream.Close()
 
                 Dim response As WebResponse = request.GetResponse()
                 newStream = response.GetResponseStream()
                 Dim reader As New StreamReader(newStream)
-                Dim dd As String = reader.ReadToEnd()
+                Dim strresp As String = reader.ReadToEnd()
                 reader.Close()
                 newStream.Close()
                 response.Close()
-                If dd = "1" Then
+                If strresp = "1" Then
                     chkexists = False
                 Else
                     chkexists = True
@@ -438,8 +438,8 @@ Partial Public Class clsrestrorebackup
             dslevel1conf.ReadXml(sourcefile)
             dtsource = dslevel1conf.Tables(0)
         End If
-        For Each dm As DataRow In dtsource.Rows
-            strlevel1name = dm("Level1Name")
+        For Each drow As DataRow In dtsource.Rows
+            strlevel1name = drow("Level1Name")
         Next
 
         If Not File.Exists(App_path() & "\level1cont.xml") Then
@@ -489,7 +489,7 @@ Partial Public Class clsrestrorebackup
         dtlevel1conf.Columns.Add(column)
     End Sub
     Private Sub insert_update_datatable(ByVal strl1name As String, ByVal strsubtestname As String)
-        Dim dm As DataRow
+        Dim drow As DataRow
         Dim intslno As Integer
         strsubtestname = strsubtestname.Trim
 
@@ -501,20 +501,20 @@ Partial Public Class clsrestrorebackup
         Dim rowsFound() As DataRow
         rowsFound = dtlevel1conf.Select("submodname='" & strsubtestname.Replace("'", "''") & "'")
         If rowsFound.Length = 0 Then
-            dm = dtlevel1conf.NewRow()
+            drow = dtlevel1conf.NewRow()
         Else
-            dm = rowsFound(0)
+            drow = rowsFound(0)
         End If
         delete_rowfrom_datatable()
 
         If rowsFound.Length = 0 Then
-            dm("slno") = intslno
-            dm("level1name") = strl1name
-            dm("submodname") = strsubtestname
-            dtlevel1conf.Rows.Add(dm)
+            drow("slno") = intslno
+            drow("level1name") = strl1name
+            drow("submodname") = strsubtestname
+            dtlevel1conf.Rows.Add(drow)
         Else
-            dm("level1name") = strl1name
-            dm("submodname") = strsubtestname
+            drow("level1name") = strl1name
+            drow("submodname") = strsubtestname
         End If
         dtlevel1conf.AcceptChanges()
         dtlevel1conf.WriteXml(App_path() & "\level1cont.xml")
