@@ -95,7 +95,6 @@ Public Class frmassignexamtoauthor
         Dim intexams As Integer = 0
         Dim dummyarr() As String
         Dim strexnames As String
-        Dim strdere As String = ""
         Dim strexamstaken As String = ""
         cboexamname.Items.Clear()
         If strexamnames = "" Then
@@ -104,7 +103,6 @@ Public Class frmassignexamtoauthor
         dummyarr = Split(strexamnames, "*")
         If UBound(dummyarr) > 0 Then
             strexnames = dummyarr(0)
-            strdere = dummyarr(1)
             strexamstaken = dummyarr(2)
             Dim stringcat() As String
             stringcat = Split(strexnames, "#")
@@ -247,7 +245,7 @@ Public Class frmassignexamtoauthor
     Private Sub butok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butok.Click
         Dim intgrpid As Integer
         Dim strgrpname As String = ""
-        Dim blno As Boolean
+        Dim blnassigned As Boolean
         Dim intsaved As Integer
 
         If cboexamname.Text = "" Then
@@ -257,12 +255,12 @@ Public Class frmassignexamtoauthor
         For intcount = 0 To dgauthordetails.Rows.Count - 1
             intgrpid = dgauthordetails.Rows(intcount).Cells(0).Tag
             strgrpname = dgauthordetails.Rows(intcount).Cells(1).Value
-            blno = Convert.ToBoolean(dgauthordetails.Rows(intcount).Cells(2).Value)
-            If blno = True Then
+            blnassigned = Convert.ToBoolean(dgauthordetails.Rows(intcount).Cells(2).Value)
+            If blnassigned = True Then
                 If save_author_examdetails_toserver(intgrpid) = True Then
                     intsaved = intsaved + 1
                 End If
-            ElseIf blno = False Then
+            ElseIf blnassigned = False Then
                 delete_author_examdetails_fromserver(intgrpid)
             End If
         Next
