@@ -164,7 +164,7 @@ Public Class frmaddsection
         Dim strchar As String
         Dim strnewtext As String
         Dim ascval As Integer
-        Dim bflg As Boolean
+        Dim blnvalidchar As Boolean
 
         strnewtext = txtsecname.Text
 
@@ -178,9 +178,9 @@ Public Class frmaddsection
             ascval = Asc(strchar)
             If (((ascval >= 48) And (ascval <= 57)) Or ((ascval >= 65) And (ascval <= 90)) Or
                 ((ascval >= 97) And (ascval <= 122)) Or (ascval = 45) Or (ascval = 32)) Then
-                bflg = True
+                blnvalidchar = True
             Else
-                bflg = False
+                blnvalidchar = False
                 Exit For
             End If
             arrtext = Microsoft.VisualBasic.Right(arrtext, Len(arrtext) - 1)
@@ -188,7 +188,7 @@ Public Class frmaddsection
 
         b = False
 
-        If (Len(strnewtext) > 0) And (Len(strnewtext) <= 15) And bflg = True Then
+        If (Len(strnewtext) > 0) And (Len(strnewtext) <= 15) And blnvalidchar = True Then
             b = True
         End If
         Return b
