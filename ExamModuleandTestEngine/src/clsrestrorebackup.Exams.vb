@@ -173,11 +173,9 @@ Partial Public Class clsrestrorebackup
 
         Dim strexmdetailpath As String
         Dim dtable As DataTable
-        Dim readstring As String
         strexmdetailpath = strfilepath & "\Exam_Details.csv"
         If System.IO.File.Exists(strexmdetailpath) = True Then
             dtable = get_datafrom_csv(strexmdetailpath)
-            readstring = ""
 
             ' Each row overwrites the author, number and type, so after the loop they hold the
             ' matching row's values, or the last row's values if nothing matched.

@@ -374,7 +374,6 @@ Partial Public Class clsrestrorebackup
     End Sub
     Private Sub fetch_quesdetfor_review()
         Dim fetchqus_op As String = "12"
-        Dim strfetchresult As String = ""
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable Then
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
@@ -401,7 +400,6 @@ Partial Public Class clsrestrorebackup
                 Dim reader As New StreamReader(postStream)
                 Dim strquesdet As String
                 strquesdet = reader.ReadToEnd()
-                strfetchresult = strquesdet
                 If strquesdet = "2" Then
                     MsgBox("could not fetch any questions")
                     reader.Close()

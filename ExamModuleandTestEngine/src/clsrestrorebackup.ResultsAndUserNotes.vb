@@ -394,8 +394,6 @@ Partial Public Class clsrestrorebackup
     End Sub
     Private Sub procto_upload_subnotestoserver(ByVal sourcefile As String, ByVal strftpfilename As String,
                                                ByVal ftpfoldername As String)
-        Dim slcount As Integer
-        slcount = 0
         Dim ftplink As String = functoretfinalftppath()
         Dim strftpfolder As String = ""
         If gstrmode = "1" Then 'general user

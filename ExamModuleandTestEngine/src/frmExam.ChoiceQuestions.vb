@@ -217,11 +217,10 @@ Partial Public Class frmExam
 
     End Sub
     Private Function functoretanstagfordef(ByVal anscount As Integer) As String
-        Dim strcor, stranstag, strnewcont As String
+        Dim strcor, stranstag As String
         Dim i As Integer
         strcor = ""
         stranstag = ""
-        strnewcont = ""
         ' Every option is passed "n", so the cleared view has no input checked.
         For i = 1 To anscount Step 1
             stranstag = functoretcoranstag(i, "n")
@@ -230,8 +229,7 @@ Partial Public Class frmExam
         Return strcor
     End Function
     Private Function functoretcoranstag(ByVal i As Integer, ByVal stranscor As String) As String
-        Dim strcor, stranstag As String
-        strcor = ""
+        Dim stranstag As String
         stranstag = ""
         ' "y" renders the input checked with id on, and "n" renders it unchecked with id off. A
         ' strsubqtype other than S or M yields an empty string.
@@ -283,8 +281,7 @@ Partial Public Class frmExam
     End Function
     Private Function functoretcoranstagforshowans(ByVal i As Integer, ByVal stranscor As String) As String
 
-        Dim corcor, stranstag As String
-        corcor = ""
+        Dim stranstag As String
         stranstag = ""
         If stranscor = "y" Then
             If strsubqtype = "S" Then

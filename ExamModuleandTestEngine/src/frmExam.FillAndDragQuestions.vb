@@ -114,12 +114,6 @@ Partial Public Class frmExam
         End If
         hsdr.Close()
 
-        Dim strimgname As String
-        Dim ctlname As String
-        Dim ctltype As String
-        strimgname = "hsicon.jpg"
-        ctlname = "picdragdropcorans1"
-        ctltype = "PictureBox"
 
         ' Hides the candidate's placed marker so only the correct-area box is shown.
         picdragdropcorans.Parent = Nothing

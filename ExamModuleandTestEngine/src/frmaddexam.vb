@@ -518,9 +518,7 @@ Public Class frmaddexam
         Dim strupdatesurl As String = My.Settings.updatesurl
         Dim xmlversion As String
         Dim xmlmessage As String
-        Dim serverversion As String
         Dim appversion As String
-        serverversion = ""
         xmlversion = ""
         xmlmessage = ""
         appversion = My.Application.Info.Version.ToString

@@ -399,7 +399,6 @@ Public Class frmadminemailids
         Dim myHttpWebRequest As HttpWebRequest
         Dim datastream As Stream = Nothing
         Dim strmode1 As String = "10"
-        Dim strmessages As String
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable = True Then
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
@@ -420,14 +419,11 @@ Public Class frmadminemailids
                 Dim myStreamReader As StreamReader = New StreamReader(datastream)
                 Dim stringReader As String
                 stringReader = myStreamReader.ReadToEnd()
-                strmessages = stringReader
 
                 If stringReader = "1" Then
-                    strmessages = ""
                     blnexists = False
                 ElseIf stringReader = "2" Then
                     blnexists = False
-                    strmessages = ""
                 End If
                 myStreamReader.Close()
                 datastream.Close()

@@ -380,8 +380,6 @@ Public Class frmassignexamtoauthor
     End Sub
 
     Private Function check_author_assigneto_exam(ByVal strauthname As String, ByVal intauthid As Integer, ByVal strtmpexname As String) As Boolean
-        Dim strexamname As String
-        strexamname = cboexamname.Text
         Dim strop As String = "9"
         Dim strres As String = ""
         Try
