@@ -850,9 +850,9 @@ ListNextquest:
     End Sub
 
     Private Sub cmdAnswer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAnswer.Click
-        Dim srtquestion As String
+        Dim strquestion As String
         Dim strsChkQuestion As String = ""
-        Dim srtanscnt As Short
+        Dim intanscnt As Short
         Dim Counter As Short
         Dim intanscount As Short
         If Trim(rtxtquest.Text) = "" Then
@@ -867,9 +867,9 @@ ListNextquest:
             End If
         Next
         intcountspecialchar = 0
-        srtquestion = rtxtquest.Text
+        strquestion = rtxtquest.Text
 
-        strsChkQuestion = srtquestion
+        strsChkQuestion = strquestion
         Counter = 0
         ' This is the same blank count as validatedata. The result must not exceed twelve, the
         ' number of answer slots.
@@ -885,10 +885,10 @@ ListNextquest:
 
             ' This only shows slots. Slots already visible beyond the blank count stay visible
             ' until validatedata finds the count mismatch and resets them.
-            For srtanscnt = 0 To Math.Min(intcountspecialchar, UBound(txtansopt)) - 1
-                txtansopt(srtanscnt).Visible = True
-                lblansopt(srtanscnt).Visible = True
-                lblansopt(srtanscnt).Text = srtanscnt + 1 & "."
+            For intanscnt = 0 To Math.Min(intcountspecialchar, UBound(txtansopt)) - 1
+                txtansopt(intanscnt).Visible = True
+                lblansopt(intanscnt).Visible = True
+                lblansopt(intanscnt).Text = intanscnt + 1 & "."
                 txtansopt(0).Focus()
             Next
         End If

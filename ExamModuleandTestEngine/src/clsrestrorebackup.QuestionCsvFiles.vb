@@ -211,8 +211,8 @@ Partial Public Class clsrestrorebackup
                 webResponse = request.GetResponse()
                 postStream = webResponse.GetResponseStream()
                 Dim reader As New StreamReader(postStream)
-                Dim sresnewloginbody2 As String
-                sresnewloginbody2 = reader.ReadToEnd()
+                Dim strreply As String
+                strreply = reader.ReadToEnd()
                 reader.Close()
                 postStream.Close()
                 webResponse.Close()

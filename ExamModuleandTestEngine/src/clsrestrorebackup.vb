@@ -309,13 +309,13 @@ Partial Public Class clsrestrorebackup
 
                 Dim myHttpWebResponse As Net.WebResponse = myHttpWebRequest3.GetResponse()
                 reqstream = myHttpWebResponse.GetResponseStream()
-                Dim rsltesqstream As New System.IO.StreamReader(reqstream)
-                Dim stresult As String = rsltesqstream.ReadToEnd()
+                Dim sr As New System.IO.StreamReader(reqstream)
+                Dim stresult As String = sr.ReadToEnd()
 
                 ' Reply "1" ends the call at once, reply "2" shows a message, and any other reply
                 ' is ignored.
                 If stresult = "1" Then
-                    rsltesqstream.Close()
+                    sr.Close()
                     reqstream.Close()
                     myHttpWebResponse.Close()
                     Exit Sub
@@ -324,7 +324,7 @@ Partial Public Class clsrestrorebackup
                 ElseIf stresult = "3" Then
                 End If
 
-                rsltesqstream.Close()
+                sr.Close()
                 reqstream.Close()
                 myHttpWebResponse.Close()
             Else
@@ -372,10 +372,10 @@ Partial Public Class clsrestrorebackup
 
                 Dim myHttpWebResponse As Net.WebResponse = myHttpWebRequest3.GetResponse()
                 reqstream = myHttpWebResponse.GetResponseStream()
-                Dim rsltesqstream As New System.IO.StreamReader(reqstream)
-                Dim stresult As String = rsltesqstream.ReadToEnd()
+                Dim sr As New System.IO.StreamReader(reqstream)
+                Dim stresult As String = sr.ReadToEnd()
 
-                rsltesqstream.Close()
+                sr.Close()
                 reqstream.Close()
                 myHttpWebResponse.Close()
 
@@ -469,8 +469,8 @@ Partial Public Class clsrestrorebackup
 
                 Dim myHttpWebResponse As Net.WebResponse = myHttpWebRequest3.GetResponse()
                 reqstream = myHttpWebResponse.GetResponseStream()
-                Dim rsltesqstream As New System.IO.StreamReader(reqstream)
-                Dim stresult As String = rsltesqstream.ReadToEnd()
+                Dim sr As New System.IO.StreamReader(reqstream)
+                Dim stresult As String = sr.ReadToEnd()
 
                 If stresult = "1" Then
                 ElseIf stresult = "2" Then
@@ -478,7 +478,7 @@ Partial Public Class clsrestrorebackup
                 ElseIf stresult = "3" Then
                 End If
 
-                rsltesqstream.Close()
+                sr.Close()
                 reqstream.Close()
                 myHttpWebResponse.Close()
             Else
@@ -590,8 +590,8 @@ Partial Public Class clsrestrorebackup
 
                     Dim myHttpWebResponse As Net.WebResponse = myHttpWebRequest3.GetResponse()
                     reqstream = myHttpWebResponse.GetResponseStream()
-                    Dim rsltesqstream As New System.IO.StreamReader(reqstream)
-                    Dim stresult As String = rsltesqstream.ReadToEnd()
+                    Dim sr As New System.IO.StreamReader(reqstream)
+                    Dim stresult As String = sr.ReadToEnd()
 
                     If stresult = "1" Then
                     ElseIf stresult = "2" Then
@@ -599,7 +599,7 @@ Partial Public Class clsrestrorebackup
                     ElseIf stresult = "4" Then
                     End If
 
-                    rsltesqstream.Close()
+                    sr.Close()
                     reqstream.Close()
                     myHttpWebResponse.Close()
                 Else

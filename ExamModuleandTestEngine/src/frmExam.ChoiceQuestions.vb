@@ -322,9 +322,7 @@ Partial Public Class frmExam
         ' Windows paths ignore case, so this replaces the Question.txt template that append_tofile
         ' reads.
         FileName = App_path() & "\question.txt"
-        Dim StringToBeADded As String
-        StringToBeADded = strtmptext
-        System.IO.File.WriteAllText(FileName, StringToBeADded)
+        System.IO.File.WriteAllText(FileName, strtmptext)
     End Sub
     ''' <summary>
     ''' Row 0 takes the full height and row 1 collapses to 0 percent.

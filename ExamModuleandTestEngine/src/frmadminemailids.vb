@@ -356,11 +356,11 @@ Public Class frmadminemailids
                 ' The body starts with "&" and carries gstremailid as it stands.
                 str = "&op=" & strmode & "&authemailid=" & gstremailid
 
-                Dim strm As Byte() = System.Text.Encoding.UTF8.GetBytes(str)
+                Dim postBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(str)
                 myHttpWebRequest.Method = "POST"
                 myHttpWebRequest.ContentType = "application/x-www-form-urlencoded"
                 datastream = myHttpWebRequest.GetRequestStream()
-                datastream.Write(strm, 0, strm.Length)
+                datastream.Write(postBytes, 0, postBytes.Length)
                 datastream.Close()
                 Dim webresp As WebResponse = myHttpWebRequest.GetResponse()
                 datastream = webresp.GetResponseStream()
@@ -408,11 +408,11 @@ Public Class frmadminemailids
                 ' gstradminid must already be set by procto_extractadmin_details, or the previous
                 ' account's id is sent.
                 str = "&op=" & strmode1 & "&candidateid=" & gstrcandid & "&as=" & gstrmode + "&adminid=" + gstradminid
-                Dim strm As Byte() = System.Text.Encoding.UTF8.GetBytes(str)
+                Dim postBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(str)
                 myHttpWebRequest.Method = "POST"
                 myHttpWebRequest.ContentType = "application/x-www-form-urlencoded"
                 datastream = myHttpWebRequest.GetRequestStream()
-                datastream.Write(strm, 0, strm.Length)
+                datastream.Write(postBytes, 0, postBytes.Length)
                 datastream.Close()
                 Dim webresp As WebResponse = myHttpWebRequest.GetResponse()
                 datastream = webresp.GetResponseStream()
@@ -455,11 +455,11 @@ Public Class frmadminemailids
                 myHttpWebRequest = WebRequest.Create(url)
                 Dim str As String = ""
                 str = "&op=" & strmode1 & "&candidateid=" & gstrcandid + "&as=" & gstrmode + "&adminid=" + gstradminid
-                Dim strm As Byte() = System.Text.Encoding.UTF8.GetBytes(str)
+                Dim postBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(str)
                 myHttpWebRequest.Method = "POST"
                 myHttpWebRequest.ContentType = "application/x-www-form-urlencoded"
                 datastream = myHttpWebRequest.GetRequestStream()
-                datastream.Write(strm, 0, strm.Length)
+                datastream.Write(postBytes, 0, postBytes.Length)
                 datastream.Close()
                 Dim webresp As WebResponse = myHttpWebRequest.GetResponse()
                 datastream = webresp.GetResponseStream()
@@ -504,11 +504,11 @@ Public Class frmadminemailids
                 ' gstrcandid is sent as authid, and the admin id set from the selected account
                 ' goes with it.
                 str = "&op=" & strmodeexams & "&authid=" & gstrcandid + "&adminid=" + gstradminid
-                Dim strm As Byte() = System.Text.Encoding.UTF8.GetBytes(str)
+                Dim postBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(str)
                 myHttpWebRequest.Method = "POST"
                 myHttpWebRequest.ContentType = "application/x-www-form-urlencoded"
                 datastream = myHttpWebRequest.GetRequestStream()
-                datastream.Write(strm, 0, strm.Length)
+                datastream.Write(postBytes, 0, postBytes.Length)
                 datastream.Close()
                 Dim webresp As WebResponse = myHttpWebRequest.GetResponse()
                 datastream = webresp.GetResponseStream()
@@ -577,11 +577,11 @@ Public Class frmadminemailids
                 ElseIf gstrmode = "2" Then
                     str = "&op=" & strmodeexams & "&adminid=" & gstradminid & "&Type=" & strnotes
                 End If
-                Dim strm As Byte() = System.Text.Encoding.UTF8.GetBytes(str)
+                Dim postBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(str)
                 myHttpWebRequest.Method = "POST"
                 myHttpWebRequest.ContentType = "application/x-www-form-urlencoded"
                 datastream = myHttpWebRequest.GetRequestStream()
-                datastream.Write(strm, 0, strm.Length)
+                datastream.Write(postBytes, 0, postBytes.Length)
                 datastream.Close()
                 Dim webresp As WebResponse = myHttpWebRequest.GetResponse()
                 datastream = webresp.GetResponseStream()
