@@ -68,13 +68,12 @@ Partial Public Class frmExam
     ''' </summary>
     Dim strtmpans(), strtmpques() As String
     ''' <summary>
-    ''' One As clause types every name in the list, so all four of these declarations give each name
+    ''' One As clause types every name in the list, so all three of these declarations give each name
     ''' the stated type.
     ''' </summary>
     Dim blnexpln, blnshans As Boolean
     Dim strenteredby, streditedby, stradminname, strauthname As String
     Dim strpdfques As String
-    Dim webbrowser2 As WebBrowser
     Dim straudvidfile As String = ""
     Dim straudvidexpln As String = ""
     Dim strquesdet As String = ""
@@ -84,7 +83,6 @@ Partial Public Class frmExam
     Dim ctrlheight As Integer = 0
     Dim intlblcnt As Integer = 0
     Dim IntDragNo As Int16
-    Dim Intcountvbcrlf As Integer
     Dim mxquswt, mxqusht, mxanswt, mxansht As Integer
     Dim tmpmaxquslen As Integer = 0
     Dim tmpmaxanslen As Integer = 0
