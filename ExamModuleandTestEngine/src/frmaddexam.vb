@@ -546,19 +546,19 @@ Public Class frmaddexam
                     Return False
                 End If
 
-                Dim newxml As String
-                Dim xml1 As String
+                Dim strserverversion As String
+                Dim strlocalversion As String
                 Dim sversion() As String
-                newxml = ""
-                xml1 = ""
+                strserverversion = ""
+                strlocalversion = ""
 
                 sversion = Split(Trim(xmlversion), ".")
                 Dim Xversion() As String
                 Xversion = Split(Trim(appversion), ".")
-                newxml = Trim(sversion(0)) + "." + Trim(sversion(1)) + "." + Trim(sversion(2)) + "." + Trim(sversion(3))
-                xml1 = Trim(Xversion(0)) + "." + Trim(Xversion(1)) + "." + Trim(Xversion(2)) + "." + Trim(Xversion(3))
+                strserverversion = Trim(sversion(0)) + "." + Trim(sversion(1)) + "." + Trim(sversion(2)) + "." + Trim(sversion(3))
+                strlocalversion = Trim(Xversion(0)) + "." + Trim(Xversion(1)) + "." + Trim(Xversion(2)) + "." + Trim(Xversion(3))
 
-                If New Version(newxml) > New Version(xml1) Then
+                If New Version(strserverversion) > New Version(strlocalversion) Then
                     updateavailable = True
                     Return updateavailable
 
