@@ -17,7 +17,6 @@ Public Class frmexcelfileerrorlog
                 If gblnpreview = True Then
                     gblnpreview = False
                 End If
-                e.Cancel = e.Cancel
         End Select
     End Sub
 

@@ -20,12 +20,10 @@ Public Class Frmfillinblanktypeques
     ''' Only a user close returns to Frmauthor. e.Cancel is left at its incoming value.
     ''' </summary>
     Private Sub Frmfillinblanktypeques_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dim cancel As Boolean = e.Cancel
         Select Case e.CloseReason
             Case CloseReason.UserClosing
                 Frmauthor.Show()
                 Me.Dispose()
-                e.Cancel = cancel
         End Select
     End Sub
 

@@ -11,13 +11,10 @@ Public Class frmaddeditsubject
     End Sub
 
     Private Sub frmaddeditsubject_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Dim tmpcancel As Boolean = e.Cancel
-        Dim tmpreason As CloseReason = e.CloseReason
-        If tmpreason = CloseReason.UserClosing Then
+        If e.CloseReason = CloseReason.UserClosing Then
             Dim frm As New frmcreatenotescontent
             frm.Show()
             Me.Dispose()
-            e.Cancel = tmpcancel
         End If
     End Sub
 

@@ -615,17 +615,13 @@ Public Class frmassignlessonstoclass
     End Sub
 
     Private Sub frmassignlessonstoclass_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Dim Cancel As Boolean = e.Cancel
-        Dim CloseReason As System.Windows.Forms.CloseReason = e.CloseReason
-        If CloseReason = CloseReason.UserClosing Then
+        If e.CloseReason = CloseReason.UserClosing Then
             If strtype = "exp" Then
                 Me.Dispose()
-                e.Cancel = Cancel
             ElseIf strtype = "cr" Then
                 Dim newform As frmcreatenotescontent = New frmcreatenotescontent()
                 newform.Show()
                 Me.Dispose()
-                e.Cancel = Cancel
             End If
 
         End If

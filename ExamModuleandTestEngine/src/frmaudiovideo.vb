@@ -20,16 +20,13 @@ Public Class frmaudiovideo
     End Sub
 
     Private Sub frmaudiovideo_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Dim cancel As Boolean = e.Cancel
-        Dim reason As CloseReason = e.CloseReason
-        If reason = CloseReason.UserClosing Then
+        If e.CloseReason = CloseReason.UserClosing Then
             ' Only on a user close: the player is taken out of the layout, stopped and disposed
             ' before the form itself is disposed.
             Me.TableLayoutPanel1.Controls.Remove(Me.AxWindowsMediaPlayer1)
             Me.AxWindowsMediaPlayer1.close()
             Me.AxWindowsMediaPlayer1.Dispose()
             Me.AxWindowsMediaPlayer1 = Nothing
-            e.Cancel = cancel
         End If
     End Sub
 
