@@ -41,10 +41,10 @@ Public Class frmdraganddropimage
     End Sub
     Private Sub proctocheckforexplanation()
 
-        Dim cmd11 As New OleDbCommand("SELECT Expln FROM Questions where QId = ? and QType='DT1'", con)
-        cmd11.Parameters.AddWithValue("@QId", gintqid)
+        Dim cmdexpln As New OleDbCommand("SELECT Expln FROM Questions where QId = ? and QType='DT1'", con)
+        cmdexpln.Parameters.AddWithValue("@QId", gintqid)
         Dim dtrExplanationReader As OleDbDataReader
-        dtrExplanationReader = cmd11.ExecuteReader
+        dtrExplanationReader = cmdexpln.ExecuteReader
         dtrExplanationReader.Read()
         Dim strExplanation As String = dtrExplanationReader("Expln")
 
