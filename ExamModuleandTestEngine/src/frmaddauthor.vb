@@ -118,11 +118,11 @@ Public Class frmaddauthor
         ' not the form mode.
         Dim strtype As String = "1"
         Dim servname As String = "auth"
-        Dim chk As String = ""
+        Dim strexaminer As String = ""
         If chkexaminer.Checked = True Then
-            chk = "Yes"
+            strexaminer = "Yes"
         Else
-            chk = "No"
+            strexaminer = "No"
         End If
         Try
             If Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
@@ -138,7 +138,7 @@ Public Class frmaddauthor
                 Dim postparam As String = ""
                 ' Free-text fields are escaped with EscapeDataString. The examiner flag is always
                 ' the literal "Yes" or "No".
-                postparam = "&op=" & strtype & "&candidateid=" & gstrcandid & "&authfirstname=" & Uri.EscapeDataString(txtfirstname.Text) & "&authlastname=" & Uri.EscapeDataString(strlastname) & "&authemailid=" & Uri.EscapeDataString(txtemailid.Text) & "&authpasswd=" & Uri.EscapeDataString(txtpassword.Text) & "&dlink=" & Uri.EscapeDataString(gserverurl) & "&type=" & servname & "&examiner=" & chk
+                postparam = "&op=" & strtype & "&candidateid=" & gstrcandid & "&authfirstname=" & Uri.EscapeDataString(txtfirstname.Text) & "&authlastname=" & Uri.EscapeDataString(strlastname) & "&authemailid=" & Uri.EscapeDataString(txtemailid.Text) & "&authpasswd=" & Uri.EscapeDataString(txtpassword.Text) & "&dlink=" & Uri.EscapeDataString(gserverurl) & "&type=" & servname & "&examiner=" & strexaminer
                 Dim byteData As Byte() = System.Text.Encoding.UTF8.GetBytes(postparam)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
@@ -374,11 +374,11 @@ Public Class frmaddauthor
     ''' </summary>
     Private Function update_authordetails_toserver() As Boolean
         Dim strtype As String = "23"
-        Dim chk As String = ""
+        Dim strexaminer As String = ""
         If chkexaminer.Checked = True Then
-            chk = "Yes"
+            strexaminer = "Yes"
         Else
-            chk = "No"
+            strexaminer = "No"
         End If
         Try
             If Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
@@ -390,7 +390,7 @@ Public Class frmaddauthor
                 requri = New Uri(gserverurl + "/AuthorCandOperations.php")
                 request = WebRequest.Create(requri)
                 Dim postparam As String = ""
-                postparam = "&op=" & strtype & "&candidateid=" & gstrcandid & "&afname=" & Uri.EscapeDataString(txtfirstname.Text) & "&alname=" & Uri.EscapeDataString(txtlastname.Text) & "&aemailid=" & Uri.EscapeDataString(txtemailid.Text) & "&apasswd=" & Uri.EscapeDataString(txtpassword.Text) & "&examiner=" & chk & "&as=" & gstrmode
+                postparam = "&op=" & strtype & "&candidateid=" & gstrcandid & "&afname=" & Uri.EscapeDataString(txtfirstname.Text) & "&alname=" & Uri.EscapeDataString(txtlastname.Text) & "&aemailid=" & Uri.EscapeDataString(txtemailid.Text) & "&apasswd=" & Uri.EscapeDataString(txtpassword.Text) & "&examiner=" & strexaminer & "&as=" & gstrmode
                 Dim byteData As Byte() = System.Text.Encoding.UTF8.GetBytes(postparam)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
