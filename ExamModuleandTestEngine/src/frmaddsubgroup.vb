@@ -223,15 +223,15 @@ Public Class frmaddsubgroup
         End Try
     End Sub
     Private Function check_groupname_alphanumeric() As Boolean
-        Dim strpass As String
-        Dim flag, onebyte As Integer
+        Dim strgrpname As String
+        Dim i, onebyte As Integer
         Dim onechar, strval As String
         Dim boolcharval As Boolean
         Dim intstrlen As Integer
-        strpass = txtgroupname.Text
+        strgrpname = txtgroupname.Text
         check_groupname_alphanumeric = False
-        strval = strpass
-        For flag = 1 To Len(strpass)
+        strval = strgrpname
+        For i = 1 To Len(strgrpname)
             onechar = Microsoft.VisualBasic.Left(strval, 1)
             onebyte = Asc(onechar)
 
@@ -244,7 +244,7 @@ Public Class frmaddsubgroup
             strval = Microsoft.VisualBasic.Right(strval, Len(strval) - 1)
         Next
         check_groupname_alphanumeric = False
-        intstrlen = Len(strpass)
+        intstrlen = Len(strgrpname)
 
         If intstrlen > 0 And intstrlen <= 15 And boolcharval = True Then
             check_groupname_alphanumeric = True

@@ -383,12 +383,12 @@ Public Class frmassignlessonstoclass
     End Sub
 
     Private Function check_candexists_inthisgroup(ByVal strgrpname As String) As Boolean
-        Dim canddet As Integer
+        Dim intcandid As Integer
         Dim intcnt As Integer
         Dim blnflag As Boolean = False
         For intcnt = 0 To dgaddcandgroup.Rows.Count - 1
-            canddet = CInt(dgaddcandgroup.Rows(intcnt).Cells(0).Tag)
-            If check_candidate_foundinagroup(canddet, strgrpname) = True Then
+            intcandid = CInt(dgaddcandgroup.Rows(intcnt).Cells(0).Tag)
+            If check_candidate_foundinagroup(intcandid, strgrpname) = True Then
                 blnflag = True
                 Exit For
             End If
@@ -509,7 +509,7 @@ Public Class frmassignlessonstoclass
     Private Sub proctoread_canddetfrom_xmlfile()
         Dim remoteUri As String = ""
         Dim destempfilepath As String = ""
-        Dim canddet As Integer
+        Dim intcandid As Integer
         Dim strcandname As String
         Dim strcandmailid As String
         Dim intcntr As Integer = 0
@@ -533,11 +533,11 @@ Public Class frmassignlessonstoclass
                 doc.Load(destempfilepath)
                 Dim nodes As XmlNodeList = doc.SelectNodes("Candidates/CandDetails")
                 For Each xn As XmlNode In nodes
-                    canddet = xn.ChildNodes.Item(0).InnerText
+                    intcandid = xn.ChildNodes.Item(0).InnerText
                     strcandname = xn.ChildNodes.Item(1).InnerText
                     strcandmailid = xn.ChildNodes.Item(2).InnerText
                     strpasswrd = xn.ChildNodes.Item(3).InnerText
-                    display_canddet_ongrid(intcntr, strcandname, strcandmailid, canddet, strpasswrd)
+                    display_canddet_ongrid(intcntr, strcandname, strcandmailid, intcandid, strpasswrd)
                     intcntr = intcntr + 1
                 Next
 
