@@ -105,8 +105,8 @@ Partial Public Class clsrestrorebackup
         ' Without a valid connection a login dialog is shown modally, and the restore goes on
         ' whatever the dialog's outcome.
         If Not isValidConnection() Then
-            Dim frmconnectction = New frmftplogin()
-            frmconnectction.ShowDialog()
+            Dim frmftplgn = New frmftplogin()
+            frmftplgn.ShowDialog()
         End If
 
         Dim allQuestionDirectories As String() = Directory.GetDirectories(extractpath)
@@ -283,7 +283,7 @@ Partial Public Class clsrestrorebackup
             gstradminid = "0"
         End If
 
-        Dim strmode2 As String = "2"
+        Dim stropcode As String = "2"
 
         Try
 
@@ -298,7 +298,7 @@ Partial Public Class clsrestrorebackup
 
                 Dim postdata As String = ""
 
-                postdata = "&op=" + strmode2 + "&candidateid=" + WebUtility.UrlEncode(gstrcandid) + "&typeid=" + WebUtility.UrlEncode(strtypeid) + "&candid=" + CStr(intcandid) + "&groupname=" + WebUtility.UrlEncode(strgrpname) + "&as=" + WebUtility.UrlEncode(gstrmode) + "&adminid=" + WebUtility.UrlEncode(gstradminid) + "&sectionname=" + WebUtility.UrlEncode(strsecname) + "&subsectionname=" + WebUtility.UrlEncode(strsubsec)
+                postdata = "&op=" + stropcode + "&candidateid=" + WebUtility.UrlEncode(gstrcandid) + "&typeid=" + WebUtility.UrlEncode(strtypeid) + "&candid=" + CStr(intcandid) + "&groupname=" + WebUtility.UrlEncode(strgrpname) + "&as=" + WebUtility.UrlEncode(gstrmode) + "&adminid=" + WebUtility.UrlEncode(gstradminid) + "&sectionname=" + WebUtility.UrlEncode(strsecname) + "&subsectionname=" + WebUtility.UrlEncode(strsubsec)
                 Dim postreqstream As Byte() = System.Text.Encoding.UTF8.GetBytes(postdata)
                 myHttpWebRequest3.Method = "POST"
                 myHttpWebRequest3.ContentType = "application/x-www-form-urlencoded"
@@ -348,7 +348,7 @@ Partial Public Class clsrestrorebackup
             gstradminid = "0"
         End If
 
-        Dim strmode3 As String = "3"
+        Dim stropcode As String = "3"
 
 
         Try
@@ -361,7 +361,7 @@ Partial Public Class clsrestrorebackup
 
                 Dim postdata As String = ""
 
-                postdata = "&op=" + strmode3 + "&candidateid=" + WebUtility.UrlEncode(gstrcandid) + "&candidatemailid=" + WebUtility.UrlEncode(stremailid) + "&as=" + WebUtility.UrlEncode(gstrmode) + "&adminid=" + WebUtility.UrlEncode(gstradminid)
+                postdata = "&op=" + stropcode + "&candidateid=" + WebUtility.UrlEncode(gstrcandid) + "&candidatemailid=" + WebUtility.UrlEncode(stremailid) + "&as=" + WebUtility.UrlEncode(gstrmode) + "&adminid=" + WebUtility.UrlEncode(gstradminid)
                 Dim postreqstream As Byte() = System.Text.Encoding.UTF8.GetBytes(postdata)
                 myHttpWebRequest3.Method = "POST"
                 myHttpWebRequest3.ContentType = "application/x-www-form-urlencoded"

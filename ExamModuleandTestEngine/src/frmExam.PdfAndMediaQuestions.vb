@@ -32,8 +32,8 @@ Partial Public Class frmExam
     End Sub
 
     Private Sub butaudiovideoexpln_Click(sender As Object, e As System.EventArgs) Handles butaudiovideoexpln.Click
-        Dim myforum As New frmaudiovideo(straudvidexpln)
-        myforum.ShowDialog()
+        Dim objfrmaudiovideo As New frmaudiovideo(straudvidexpln)
+        objfrmaudiovideo.ShowDialog()
     End Sub
 
     Private Sub populate_pdftypeques(strtmpques As String)
