@@ -264,7 +264,7 @@ Public Class frmselecttopic
         rdoonline.Checked = True
         strexamtype = "Online"
 
-        Dim strmsg, strserip, strdomain As String
+        Dim strdomain As String
         strdomain = functo_display_domainname()
         lblcurserver.Text = ""
         lblcurserver.Text = "Currently using: " & strdomain
@@ -293,7 +293,6 @@ Public Class frmselecttopic
                 Dim strResponse As String
                 Dim request As HttpWebRequest
                 Dim uri As Uri
-                Dim reader As StreamReader
                 Dim responseStream As System.IO.Stream = Nothing
                 Dim response As WebResponse
                 uri = New Uri(gserverurl & "/AuthorOperations.php")
@@ -356,7 +355,6 @@ Public Class frmselecttopic
                 Dim strResponse As String
                 Dim request As HttpWebRequest
                 Dim uri As Uri
-                Dim reader As StreamReader
                 Dim responseStream As System.IO.Stream = Nothing
                 Dim response As WebResponse
                 uri = New Uri(gserverurl & "/AuthorCreatedb.php")
@@ -541,14 +539,12 @@ Public Class frmselecttopic
             strtmpcandid = gstradminid
         End If
         Dim strop As String = "1" 'fetch  Q and ANs  based on CandidateId and ExamName
-        Dim rows As Integer = 0
         Try
             If NetworkInterface.GetIsNetworkAvailable() Then
                 System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
                 Dim strResponse As String
                 Dim request As HttpWebRequest
                 Dim uri As Uri
-                Dim reader As StreamReader
                 Dim responseStream As System.IO.Stream = Nothing
                 Dim response As WebResponse
                 uri = New Uri(gserverurl + "/AuthorImportExport.php")
@@ -931,7 +927,7 @@ Public Class frmselecttopic
         objwriter.WriteLine(strfinaltext)
     End Sub
     Private Sub procto_add_answertohtmlfile(ByVal inthtqid As Integer, ByVal strtmpans() As String, ByVal strqtype As String, ByVal strtmpcorans() As String, ByVal strsubqtype As String)
-        Dim strpdfanstag = "", strcorans = "", strfinaltext = ""
+        Dim strfinaltext = ""
         Dim strtableheadtag = "<tr><td><table class=""table1"">" & vbCrLf
         Dim strtableclosetag = "</table></td></tr>"
         Select Case strqtype
@@ -957,7 +953,7 @@ Public Class frmselecttopic
         End Select
     End Sub
     Private Sub procto_add_FBanswertohtmlfile(ByVal inthtqid As Integer, ByVal strtmpans() As String, ByVal strqtype As String, ByVal strtmpcorans() As String, ByVal strsubqtype As String)
-        Dim strpdfanstag = "", strcorans = "", strfinaltext = ""
+        Dim strfinaltext = ""
         Dim strtableheadtag = "<tr><td><table class=""table1"">" & vbCrLf
         Dim strtableclosetag = "</table></td></tr>"
         Dim strpdfanstag2 As String = fetchanswerforFBtypeques(inthtqid, strtmpans, strqtype)
@@ -966,9 +962,7 @@ Public Class frmselecttopic
         objwriter.WriteLine(strfinaltext)
     End Sub
     Private Function fetchanswerforFBtypeques(ByVal inthtqid As Integer, ByVal strtmpans() As String, ByVal strqtype As String) As String
-        Dim strpdfanstag As String = "", strcorans As String = "", strfinaltext As String = "", strtmpanswer As String = ""
-        Dim strtableclosetag = "</table></td></tr>"
-        Dim strtempans0 As String = "", strtempans1 As String = "", strtempans2 As String = "", strtempans3 As String = "", strtempcorans As String = ""
+        Dim strpdfanstag As String = "", strfinaltext As String = ""
         For introw1 = 0 To UBound(strtmpans) - 1
             strtmpans(introw1) = Replace(strtmpans(introw1), "<P>", " ")
             strtmpans(introw1) = Replace(strtmpans(introw1), "</P>", " ")
@@ -979,31 +973,24 @@ Public Class frmselecttopic
                             strpdfanstag & "</tr>" & vbCrLf &
                             "<tr><td><br/></td><td><br/></td></tr><tr>" & vbCrLf
         Next
-        strfinaltext = strfinaltext
         Return strfinaltext
     End Function
     Private Function fetchanswerforpdftypeques(ByVal inthtqid As Integer, ByVal strtmpans() As String, ByVal strqtype As String) As String
-        Dim strpdfanstag As String = "", strcorans As String = "", strfinaltext As String = "", strtmpanswer As String = ""
-        Dim strtableclosetag = "</table></td></tr>"
-        Dim strtempans0 As String = "", strtempans1 As String = "", strtempans2 As String = "", strtempans3 As String = "", strtempcorans As String = ""
+        Dim strpdfanstag As String = "", strfinaltext As String = ""
         For introw1 = 0 To UBound(strtmpans) - 1
             strtmpans(introw1) = Replace(strtmpans(introw1), "<P>", " ")
             strtmpans(introw1) = Replace(strtmpans(introw1), "</P>", " ")
-            Dim ltr As String = proctoconvert_numtoletter(introw1 + 1)
             Dim tempans As String = strtmpans(introw1)
             strpdfanstag = functoretanstag(introw1 + 1, strqtype, tempans)
             strfinaltext = strfinaltext & "<tr>" & vbCrLf &
                             strpdfanstag & "</tr>" & vbCrLf &
                             "<tr><td><br/></td><td><br/></td></tr><tr>" & vbCrLf
         Next
-        strfinaltext = strfinaltext
         Return strfinaltext
     End Function
 
     Private Function fetchanswerforhtmltypeques(ByVal inthtqid As Integer, ByVal strtmpans() As String, ByVal strqtype As String) As String
-        Dim strpdfanstag As String = "", strcorans As String = "", strfinaltext As String = "", strtmpanswer As String = ""
-        Dim strtableclosetag = "</table></td></tr>"
-        Dim strtempans0 As String = "", strtempans1 As String = "", strtempans2 As String = "", strtempans3 As String = "", strtempcorans As String = ""
+        Dim strpdfanstag As String = "", strfinaltext As String = ""
         For introw1 = 0 To UBound(strtmpans) - 1
             strtmpans(introw1) = Replace(strtmpans(introw1), "<P>", " ")
             strtmpans(introw1) = Replace(strtmpans(introw1), "</P>", " ")
@@ -1015,7 +1002,6 @@ Public Class frmselecttopic
                             strpdfanstag & "</tr>" & vbCrLf &
                             "<tr><td><br/></td><td><br/></td></tr><tr>" & vbCrLf
         Next
-        strfinaltext = strfinaltext
         Return strfinaltext
     End Function
     Private Function functoret_corans(ByVal strcoransarr() As String) As String
@@ -1109,7 +1095,6 @@ Public Class frmselecttopic
     End Function
     Private Function functoret_coransweroptions(dtans As DataTable, inttmpqid As Integer) As String()
         Dim inttmpqid1 As Integer
-        Dim strtmpanswers As String
         Dim strtmpansarr(0) As String
         For Each dans As DataRow In dtans.Rows
             inttmpqid1 = IIf(IsDBNull(dans("QId")), "0", dans("QId"))
@@ -1123,7 +1108,6 @@ Public Class frmselecttopic
     End Function
     Private Function get_datafrom_csv(sfilepath As String) As DataTable
         Dim dtcsv As New DataTable
-        Dim con As OleDbConnection
         Dim filePath As String = System.IO.Path.GetFullPath(sfilepath)
         Dim fileNameOnly As String = System.IO.Path.GetFileName(filePath)
         Dim folder As String = System.IO.Path.GetDirectoryName(filePath)
@@ -1204,7 +1188,6 @@ Public Class frmselecttopic
         If System.IO.File.Exists(strpath) = True Then
             System.IO.File.Delete(strpath)
         End If
-        Dim intafstimgcnt As Integer
         Dim objw As New System.IO.StreamWriter(strpath)
         objw.WriteLine(strres)
         objw.Close()
@@ -1230,7 +1213,6 @@ Public Class frmselecttopic
                         If matche.Index > 0 Then
                             Dim temps As String = strsearch.Substring(matche.Index)
                             temps = Trim(temps)
-                            Dim blank As Integer
                             Dim fstsrc = InStr(temps, "SRC", CompareMethod.Text)
                             If fstsrc > 0 Then
                                 Dim sstindex As Integer = fstsrc + 4
@@ -1349,7 +1331,6 @@ Public Class frmselecttopic
         Dim bytesRead As Integer = 0
         Dim buffer(2047) As Byte
         Dim currentAttemptCnt As Integer = 0
-        Dim isSuccess As Boolean = False
         System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
         Try
 
@@ -1445,7 +1426,6 @@ Public Class frmselecttopic
         Return isFileDownloaded
     End Function
     Private Sub procto_read_fromlocalfile(ByVal strfilepath As String)
-        Dim strmsg As String
         Dim strline As String
         Dim introw As Integer = 0
         Me.Cursor = Cursors.WaitCursor
@@ -1499,7 +1479,6 @@ Public Class frmselecttopic
     End Sub
     Private Sub fetch_ques_forqid(ByVal intqid As Integer)
         Dim strop As String = "8"
-        Dim strtemppath As String = ""
         Try
             If NetworkInterface.GetIsNetworkAvailable() Then
                 System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
@@ -1716,16 +1695,7 @@ Public Class frmselecttopic
     End Sub
     Private Sub procto_update_qus_anstable(ByVal intqid As Integer)
         Dim strtmpquestn As String
-        Dim introwcnt As Integer = 0
-        Dim intansoptcnt As Integer = 0
-        Dim intquestncnt As Integer = 0
-        Dim intoptcnt As Integer = 0
-        Dim strtmpopt As String = ""
-        Dim stransnum As String = ""
-        Dim strcorans As String = ""
-        Dim strtmpcorans As String
-        Dim strscrsht As String = "", strradval As String = ""
-        Dim strpdffname As String
+        Dim strscrsht As String = ""
         ReDim strtmpimgfiles(0)
         If UBound(strtmpquesarr) > 0 Then
             strtmpquestn = strtmpquesarr(0)
@@ -1734,10 +1704,7 @@ Public Class frmselecttopic
             Dim fexbonlnq = strtmpquesarr(3)
             fexbonlnq = functoextractimage(fexbonlnq)
             Dim ftmlinktxt As Integer = strtmpquesarr(4)
-            Dim fcorans = strtmpquesarr(5)
-            Dim fstrqid = strtmpquesarr(1)
             Dim fexpln = strtmpquesarr(6)
-            Dim fdt2ques = strtmpquesarr(7)
             Dim fsubqtype = strtmpquesarr(8)
             proctodownload_qusaudandexhibit(fexbonlnq)
             If ftransid = "HT" Then
@@ -1817,7 +1784,7 @@ Public Class frmselecttopic
         End Try
     End Function
     Private Sub proctoadd_subtestanstofile(ByVal inthtqid As Integer, ByVal strqtype As String, ByVal strsubqtype As String)
-        Dim strpdfanstag = "", strcorans = "", strfinaltext = ""
+        Dim strfinaltext = ""
         Dim strtableheadtag = "<tr><td><table class=""table1"">" & vbCrLf
         Dim strtableclosetag = "</table></td></tr>"
         Select Case strqtype
@@ -1851,9 +1818,7 @@ Public Class frmselecttopic
         End Select
     End Sub
     Private Function fetchanswerforhtmltypeques1(ByVal inthtqid As Integer, ByVal strqtype As String, ByVal strsubqtype As String) As String
-        Dim strpdfanstag As String = "", strcorans As String = "", strfinaltext As String = "", strtmpanswer As String = ""
-        Dim strtableclosetag = "</table></td></tr>"
-        Dim strtempans0 As String = "", strtempans1 As String = "", strtempans2 As String = "", strtempans3 As String = "", strtempcorans As String = ""
+        Dim strpdfanstag As String = "", strfinaltext As String = "", strtmpanswer As String = ""
         Dim introw As Integer = 0
         For introw1 = 0 To intansopt - 1
             strtmpanswer = strtmpansarr(introw)
@@ -1878,16 +1843,13 @@ Public Class frmselecttopic
         Return strfinaltext
     End Function
     Private Function fetchanswerforFBtypeques1(ByVal inthtqid As Integer, ByVal strqtype As String, ByVal strsubqtype As String) As String
-        Dim strpdfanstag As String = "", strcorans As String = "", strfinaltext As String = "", strtmpanswer As String = ""
-        Dim strtableclosetag = "</table></td></tr>"
-        Dim strtempans0 As String = "", strtempans1 As String = "", strtempans2 As String = "", strtempans3 As String = "", strtempcorans As String = ""
+        Dim strpdfanstag As String = "", strfinaltext As String = "", strtmpanswer As String = ""
         Dim introw As Integer = 0
         For introw1 = 0 To intansopt - 1
             strtmpanswer = strtmpansarr(introw)
             strtmpanswer = Replace(strtmpanswer, "<P>", " ")
             strtmpanswer = Replace(strtmpanswer, "</P>", " ")
             strtmpanswer = Replace(strtmpanswer, """", "")
-            Dim ltr As String = proctoconvert_numtoletter(introw1 + 1)
             Dim tempans As String = CStr(introw1 + 1) & ". " & strtmpanswer
             strpdfanstag = "<td>" & tempans & "</td>"
 
@@ -1899,15 +1861,12 @@ Public Class frmselecttopic
         Return strfinaltext
     End Function
     Private Function fetchanswerforpdftypeques1(ByVal inthtqid As Integer, ByVal strqtype As String)
-        Dim strpdfanstag As String = "", strcorans As String = "", strfinaltext As String = "", strtmpanswer As String = ""
-        Dim strtableclosetag = "</table></td></tr>"
-        Dim strtempans0 As String = "", strtempans1 As String = "", strtempans2 As String = "", strtempans3 As String = "", strtempcorans As String = ""
+        Dim strpdfanstag As String = "", strfinaltext As String = "", strtmpanswer As String = ""
         Dim introw As Integer = 0
         For introw1 = 0 To intansopt - 1
             strtmpanswer = strtmpansarr(introw)
             strtmpanswer = Replace(strtmpanswer, "<P>", " ")
             strtmpanswer = Replace(strtmpanswer, "</P>", " ")
-            Dim ltr As String = proctoconvert_numtoletter(introw1 + 1)
             Dim tempans As String = strtmpanswer
             strpdfanstag = functoretanstag(introw1 + 1, strqtype, tempans)
             strfinaltext = strfinaltext & "<tr>" & vbCrLf &
@@ -1920,7 +1879,6 @@ Public Class frmselecttopic
     Private Function functoret_corans1() As String
         Dim strcorans As String = "", strpdfcortag As String = ""
         Dim ii As Integer = 0
-        Dim intropen As Integer
         For introw1 = 0 To intansopt - 1
             ii = ii + 1
             Dim strtmpradval As String = strtmpansarr(ii)
@@ -2030,14 +1988,12 @@ Public Class frmselecttopic
             strtmpcandid = gstradminid
         End If
         Dim strop As String = "1" 'fetch  Q  based on CandidateId and ExamName
-        Dim rows As Integer = 0
         Try
             If NetworkInterface.GetIsNetworkAvailable() Then
                 System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
                 Dim strResponse As String
                 Dim request As HttpWebRequest
                 Dim uri As Uri
-                Dim reader As StreamReader
                 Dim responseStream As System.IO.Stream = Nothing
                 Dim response As WebResponse
                 uri = New Uri(gserverurl + "/AuthorImportExport.php")
@@ -2243,7 +2199,6 @@ Public Class frmselecttopic
         Return strtmpres
     End Function
     Private Sub procto_add_subtest_dt2questohtmlfile(ByVal inttmpqid As Integer)
-        Dim cnt As Short = 0
         Dim strq1, strq2, strq3, strq4, strq5, strq6 As String
         Dim stra1, stra2, stra3, stra4, stra5, stra6 As String
         For Each drow As DataRow In dtques.Rows
