@@ -46,13 +46,6 @@ Public Class frmviewques
     Private Sub setscreenfor_dragtype2questions()
         Dim i As Integer = 0
         Dim j As Integer = 0
-        Dim shctlscount As Integer = 0
-        Dim sqcount As Integer = 0
-        Dim shctlheight As Integer = 0
-        Dim slheight, slheight1, sanheight, sanheight1 As Integer
-        Dim stop1, sctltop As Integer
-        Dim sleft As Integer
-        Dim shansctlscount As Integer
         Panel1.VerticalScroll.Value = 0
         assignwidthandheight_todragtype2ctls()
         Modcon.lblmcsaques.MaximumSize = New Size(Panel1.Width - 50, 0)
@@ -73,7 +66,6 @@ Public Class frmviewques
                     Modcon.lbldragtype2qus(i).Top = Modcon.lbldragtype2qus(i - 1).Top + Modcon.lbldragtype2qus(i - 1).Height + 10
                 End If
 
-                shctlscount = shctlscount + 1
 
             End If
 
@@ -86,7 +78,6 @@ Public Class frmviewques
                 Else
                     Modcon.lbldragtype2ans(j).Top = Modcon.lbldragtype2ans(j - 1).Top + Modcon.lbldragtype2ans(j - 1).Height + 10
                 End If
-                shansctlscount = shansctlscount + 1
 
             End If
         Next
@@ -301,7 +292,6 @@ Public Class frmviewques
         strqdetfname = gserverurl & "/" & strfname & "/Question.xml"
 
         strqdetlocalfile = Modcon.App_path & "\Question.xml"
-        Dim ifpath As String = Modcon.App_path & "/"
 
         If checkfor_fileexists(strqdetlocalfile) = True Then
             procto_delete_file(strqdetlocalfile)
@@ -493,8 +483,6 @@ Public Class frmviewques
         Dim j As Integer = 0
         Dim k As Integer = 0
         Dim strvalue As String = ""
-        Dim strvalue1 As String = ""
-        Dim intvalue As Integer = 0
 
             For j = 0 To intansopt - 1
                 strvalue = strtmpans(k)
@@ -540,7 +528,6 @@ Public Class frmviewques
         htmlstring = Replace(htmlstring, "<p>", " ")
         htmlstring = Replace(htmlstring, "</p>", " ")
         Dim inText As String = htmlstring
-        Dim matchTagStr As String = Nothing
 
         Dim indSrc As Integer
         Dim indStart As Integer
@@ -577,8 +564,6 @@ Public Class frmviewques
     End Sub
     Private Sub display_quesans_inbrowser(ByVal strqtype As String, ByVal strques As String, ByVal strexhibitpath As String, ByVal strexpln As String, ByVal strsubqtype As String)
         Dim strquestoinsert, strsub, strpath As String
-        Dim strcontents As String
-        Dim filepath1 As String
 
         Select Case strqtype
             Case "S", "M", "FB1"
@@ -675,18 +660,17 @@ Public Class frmviewques
     Private Function functoret_corans() As String
         Dim i As Integer = 0
         Dim k As Integer = 0
-        Dim strvalue As String = ""
-        Dim intval As String
+        Dim strval As String
         Dim strconcat As String = ""
         Dim strfin As String
-        Dim intval1 As Integer = 0
+        Dim intval As Integer = 0
 
         For i = 0 To intansopt - 1
             k = k + 1
-            intval = strtmpans(k)
-            intval1 = CType(intval, Integer)
+            strval = strtmpans(k)
+            intval = CType(strval, Integer)
 
-            If intval1 = 1 Then
+            If intval = 1 Then
                 strconcat = strconcat & proctoconvert_numtoletter(i + 1) & ","
             End If
             k = k + 1
@@ -702,7 +686,6 @@ Public Class frmviewques
     End Function
     Private Function fetchanswerforhtmltypeques(ByVal strqtype As String) As String
         Dim i As Integer = 0
-        Dim j As Integer = 0
         Dim strvalue As String = ""
         Dim strvalue2 As String = ""
         Dim strval3 As String = ""
@@ -721,16 +704,12 @@ Public Class frmviewques
             strvalue = "<tr>" & vbCrLf & strval3 & "</tr>" & vbCrLf & "<tr><td><br/></td><td><br/></td></tr><tr>" & vbCrLf
             stranscnt = stranscnt & strvalue
         Next
-        stranscnt = stranscnt
         Return stranscnt
     End Function
     Private Function fetchanswerforfilltypeques(ByVal strqtype As String) As String
         Dim i As Integer = 0
-        Dim j As Integer = 0
         Dim strvalue As String = ""
         Dim strvalue2 As String = ""
-        Dim strval3 As String = ""
-        Dim strvalue1 As String = ""
         Dim intvalue As Integer = 0
         Dim stranscnt As String = ""
         For i = 0 To intansopt - 1
@@ -739,12 +718,10 @@ Public Class frmviewques
             intvalue = intvalue + 2
             strvalue = Replace(strvalue, "<P>", " ")
             strvalue = Replace(strvalue, "</P>", " ")
-            strvalue1 = proctoconvert_numtoletter(i + 1)
             strvalue2 = i + 1 & ". " & strvalue
             strvalue = "<td>" & strvalue2 & "</td>"
             stranscnt = stranscnt & "<tr>" & vbCrLf & strvalue & "</tr>" & vbCrLf & "<tr><td><br/></td><td><br/></td></tr><tr>" & vbCrLf
         Next
-        stranscnt = stranscnt
         Return stranscnt
     End Function
     Private Function functoretanstag(ByVal i As Integer, ByVal strsubqtype As String, ByVal strtxtans As String) As String
@@ -862,9 +839,8 @@ Public Class frmviewques
 
     End Sub
     Private Sub populate_draganddropques()
-        Dim strqname, strtmp As String
+        Dim strqname As String
         strqname = ""
-        strtmp = ""
         Dim tmplen As Short
         Dim strtmpexpln As String = ""
         ReDim strtmpans(0)
@@ -1086,25 +1062,20 @@ Public Class frmviewques
     End Sub
     Private Sub assignwidthandheight_todragtype2ctls()
         Dim i, k As Integer
-        Dim q, j As Integer
-        q = 0
         For i = 0 To 9
             If Modcon.lbldragtype2qus(i).Visible = True Then
 
 
                 Call checkfordragtype2quslen(i)
 
-                q = q + 1
 
             End If
         Next
-        j = 0
         For i = 0 To 9
             If Modcon.lbldragtype2ans(i).Visible = True Then
 
                 Call checkfordragtype2anslen(i)
 
-                j = j + 1
 
             End If
         Next
