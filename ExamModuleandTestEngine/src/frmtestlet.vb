@@ -754,8 +754,8 @@ Public Class frmtestlet
         ' OkCancel (1) plus AbortRetryIgnore (2) adds up to style 3, which is Yes/No/Cancel. The
         ' result comes back as a string, so it is compared with "6" (Yes), "7" (No) and "2"
         ' (Cancel).
-        Dim intmsg As String = MsgBox("Do you want to perform insert operation for this question type or other question types?" + vbCrLf + "Click yes for inserting this particular question type" + vbCrLf + "Click no for inserting for other question type", MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Question)
-        If intmsg = CStr(6) Then
+        Dim strmsg As String = MsgBox("Do you want to perform insert operation for this question type or other question types?" + vbCrLf + "Click yes for inserting this particular question type" + vbCrLf + "Click no for inserting for other question type", MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Question)
+        If strmsg = CStr(6) Then
 
             gintqid = lblqid.Text
             clearcontrols()
@@ -772,7 +772,7 @@ Public Class frmtestlet
 
 
             txtscqus.Focus()
-        ElseIf intmsg = CStr(7) Then
+        ElseIf strmsg = CStr(7) Then
             ' No hands insertion to frminsert, keeping gintqid as the current QId, and disposes
             ' this form.
             Dim frmin As frminsert
@@ -781,14 +781,13 @@ Public Class frmtestlet
             frmin.Show()
             Me.Dispose()
             
-        ElseIf intmsg = CStr(2) Then
+        ElseIf strmsg = CStr(2) Then
             gstrevent = strprevevent
             Exit Sub
         End If
     End Sub
 
     Private Sub butins_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butins.Click
-        Dim intctr As Short
         Dim strans As Boolean
         Dim inscmd As OleDb.OleDbCommand
         Dim strinsert As String
@@ -866,7 +865,6 @@ Public Class frmtestlet
 
         Dim savescinsQcmd As OleDb.OleDbCommand
         Dim savescinsQdreader As OleDb.OleDbDataReader
-        Dim strexp As String
         Dim strscenario As String
         Dim intctgcodeScsub As Short
         Dim inssubqident As Short
@@ -941,10 +939,7 @@ Public Class frmtestlet
     Private Function validatedata() As Boolean
         Dim intctr As Short
         Dim intsubqno As Short
-        Dim isatleastonecorrect As Boolean
         Dim intcorans As Short
-        Dim intctr_edit As Short
-        Dim intctr_ins As Short
 
         ' The count comes from nosqus, which is captured when txtnosubqus loses focus. Only in
         ' edit mode with nosqus still 0 is the text box read directly.
@@ -1107,17 +1102,14 @@ Public Class frmtestlet
         Dim inssubqident As Short
         Dim strexpltext As String
         Dim forsubqident As Short
-        Dim intcorrect As String
         Dim strdiff As String
         Dim idx As Short
 
         Dim nosubqus As Short
         Dim intctgcode As Short
-        Dim intscore As Short
         Dim insstring(9) As String
         Dim contprimarykey As Short
         Dim intansid As Short
-        Dim updinsstring(11) As String
         Dim updinsstringans(9) As String
         Dim updstring(9) As String
         Dim inscmd As OleDb.OleDbCommand
