@@ -114,7 +114,6 @@ Public Class frmselnumques
         Dim readervers As String = ""
         Dim folder_keyname As Microsoft.Win32.RegistryKey
         Dim strpath As String
-        Dim intvers As Integer = 0
         Dim readerpresent As Boolean = False
         checkforadobereader_toopenthemanual = False
 
