@@ -362,8 +362,6 @@ Public Class frmviewpaperpenques
     Private Sub procto_download_quesdetfile()
         Dim download_url As String = ""
         Dim local_file As String = ""
-        Dim retval As Integer = 0
-        Dim delay As Integer = 0
         Dim strfoldername As String = ""
 
 
@@ -376,8 +374,6 @@ Public Class frmviewpaperpenques
 
 
         local_file = Modcon.App_path() & "\Question.xml"
-        Dim strpaperdir As String
-        strpaperdir = Modcon.App_path() & "/"
 
 
         If checkfor_fileexists(local_file) = True Then
