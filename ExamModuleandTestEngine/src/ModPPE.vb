@@ -194,7 +194,7 @@ Module ModPPE
         End Try
     End Sub
     Private Sub add_examconfto_htmlfile()
-        Dim strclassname, strexamname, subjectname, strmaxmarks As String
+        Dim strclassname, strexamname, subjectname As String
         Dim intmaxmarks, intpassperc, intmaxtime As Integer
         Dim strinstrs As String = ""
         Dim strtablerowadd, strfinaltime As String
@@ -260,7 +260,6 @@ Module ModPPE
         Dim intsecslno, qid As Integer
         Dim intbitind As Integer
         Dim bitsenabled As String
-        Dim intqcnt As Integer = 1
         Dim quesslno As Integer = 1
         Dim strvalues As String
         Dim strqinnerhtml As String = ""
@@ -270,7 +269,6 @@ Module ModPPE
         Dim strbitcontent As String = ""
 
         For Each row As DataRow In dtpapersecconf.Rows
-            intqcnt = 1
             quesslno = 1
             strqinnerhtml = ""
             strsecname = row("secname")
@@ -495,7 +493,6 @@ Module ModPPE
 
             If Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
                 System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
-                Dim file As System.IO.Stream = Nothing
                 'STEP 1: Create a HttpWebrequest
                 'URL to target
                 Dim newUri = New Uri(gserverurl + "/" + "PaperExamScripts.php")
@@ -560,8 +557,6 @@ Module ModPPE
         Dim strfilename As String = ""
         Dim newFile As String = ""
         Dim strexamconfdirname As String
-        Dim barcodeprogress As Integer = 0
-        Dim barcodemaxprog As Integer = 0
 
         ftppath = gserverurl
         strexamconfdirname = ""
@@ -784,12 +779,12 @@ Module ModPPE
     Private Function CheckIfFtpFileExists(ByVal fileUri As String) As Boolean
         Dim retval As Boolean
         Dim ftploginattempt As Integer = 0
-        Dim alnflag As Boolean = False
+        Dim blnftploginneeded As Boolean = False
         modexportexam.checkfor_ftploginfile()
-        If alnflag = True Then
+        If blnftploginneeded = True Then
             Dim objftplog As New frmftplogin
             objftplog.ShowDialog()
-            alnflag = False
+            blnftploginneeded = False
             ftploginattempt += 1
         End If
 
@@ -805,15 +800,15 @@ Module ModPPE
             response.Close()
             retval = True
         Catch ex As System.Net.WebException
-            Dim alnresponse As System.Net.FtpWebResponse = CType(ex.Response, System.Net.FtpWebResponse)
-            If alnresponse Is Nothing Then
+            Dim errresponse As System.Net.FtpWebResponse = CType(ex.Response, System.Net.FtpWebResponse)
+            If errresponse Is Nothing Then
                 retval = False
-            ElseIf alnresponse.StatusCode = System.Net.FtpStatusCode.ActionNotTakenFileUnavailable Then
+            ElseIf errresponse.StatusCode = System.Net.FtpStatusCode.ActionNotTakenFileUnavailable Then
                 retval = False
-            ElseIf alnresponse.StatusCode = System.Net.FtpStatusCode.NotLoggedIn Then
+            ElseIf errresponse.StatusCode = System.Net.FtpStatusCode.NotLoggedIn Then
                 retval = False
             End If
-            If alnresponse IsNot Nothing Then alnresponse.Close()
+            If errresponse IsNot Nothing Then errresponse.Close()
         End Try
         Return retval
     End Function
@@ -902,22 +897,22 @@ Module ModPPE
     End Sub
     Public Function condtocheck_numeric(ByVal cmdval As String) As Boolean
         Dim lstrval As String
-        Dim ucode As Integer
-        Dim lstrlstname As String
-        Dim numval As Boolean = False
+        Dim intcharcode As Integer
+        Dim strfirstchar As String
+        Dim blnnumeric As Boolean = False
         lstrval = cmdval
         For i As Integer = 1 To Len(cmdval)
-            lstrlstname = Microsoft.VisualBasic.Left(lstrval, 1)
-            ucode = Asc(lstrlstname)
-            If ucode >= 48 And ucode <= 57 Then
-                numval = True
+            strfirstchar = Microsoft.VisualBasic.Left(lstrval, 1)
+            intcharcode = Asc(strfirstchar)
+            If intcharcode >= 48 And intcharcode <= 57 Then
+                blnnumeric = True
             Else
-                numval = False
+                blnnumeric = False
                 Exit For
             End If
             lstrval = Right(lstrval, Len(lstrval) - 1)
         Next
-        condtocheck_numeric = numval
+        condtocheck_numeric = blnnumeric
 
     End Function
 End Module
