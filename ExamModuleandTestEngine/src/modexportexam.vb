@@ -188,12 +188,10 @@ Module modexportexam
     End Sub
     Private Sub create_examencfile(ByVal strfoldername As String)
         Dim strsysdate As String
-        Dim strtmpfoldername As String
 
         strsysdate = Format(Date.Now, "dd-MM-yy")
         gstrexamfoldername = gstrexamfoldername & "_" & strsysdate
 
-        strtmpfoldername = ""
         Dim folderpath = App_path() & "\" & strfoldername
         Dim strtxtFilePath = folderpath & "\exam.enc"
         If Not File.Exists(strtxtFilePath) Then
@@ -251,8 +249,6 @@ Module modexportexam
         Dim strop As String
         strop = "1"
 
-        Dim intfetch As Integer
-        intfetch = 0
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
 
@@ -762,7 +758,6 @@ Module modexportexam
         Dim dr As OleDbDataReader
         Dim strexhibit As String
         Dim strquest As String
-        Dim strtmpquestimgname As String
         Dim strexpln As String
         Dim strans As String
         Dim strtmpqtype As String
@@ -771,13 +766,11 @@ Module modexportexam
         strexpln = ""
         Dim strdifflevel As String
 
-        strtmpquestimgname = ""
         strdifflevel = ""
 
         cmd = New OleDbCommand("select * from Questions", con)
         dr = cmd.ExecuteReader
         While dr.Read
-            strtmpquestimgname = ""
             strexhibit = IIf(IsDBNull(dr.Item("ExhibitPath")), "NA", dr.Item("ExhibitPath"))
             strquest = dr.Item("QName")
             strexpln = IIf(IsDBNull(dr.Item("Expln")), "NA", dr.Item("Expln"))
@@ -1336,7 +1329,6 @@ Module modexportexam
     Private Sub insertinto_adminconf_table()
 
         Dim strtmpserverpath As String
-        Dim strtmpfolderpath As String
         Dim intexams As Integer
         Dim intnofques As Integer
         Dim intexamnum As Integer
@@ -1376,7 +1368,6 @@ Module modexportexam
 
         intexamnum = 0
         intnofques = fetch_totalques()
-        strtmpfolderpath = gfoldername
         Dim cmd As OleDbCommand
         strtmpserverpath = functoretfinalftppath()
 
@@ -1790,8 +1781,6 @@ Module modexportexam
     Public Function fetchingadminid() As String
         Dim op As String
 
-        Dim orderid As String
-        orderid = ""
         op = "16"
         Try
 
@@ -2076,8 +2065,6 @@ Module modexportexam
     End Sub
     Private Sub fetch_ques_forqid(ByVal intqid As Integer)
         Dim op As String
-        Dim strtmpemailid As String
-        strtmpemailid = ""
         op = "8"
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
@@ -3096,10 +3083,6 @@ Module modexportexam
         Dim i As Integer
 
         Dim fileByteBuffer(BufferSize - 1) As Byte
-        Dim tmplen As Integer
-        tmplen = 0
-        Dim blnuserid As Boolean
-        blnuserid = False
         ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Ssl3 Or System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
 
         Try
@@ -3153,11 +3136,9 @@ Module modexportexam
 
         strserverpath = ""
         strlocalpath = ""
-        Dim intcatpass As Integer
         Dim strsubcatlist As String
         Dim strcatpass As String
 
-        intcatpass = 0
         strsubcatlist = ""
         strcatpass = ""
         Dim strtmpfolderpath As String
@@ -3444,8 +3425,6 @@ Module modexportexam
         Dim strop As String
         strop = "1"
 
-        Dim intfetch As Integer
-        intfetch = 0
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
 
@@ -3634,23 +3613,18 @@ Module modexportexam
         Dim dr As OleDbDataReader
         Dim strexhibit As String
         Dim strquest As String
-        Dim strtmpquestimgname As String
         Dim strexpln As String
-        Dim strans As String
         Dim strtmpqtype As String
         strexhibit = ""
         strquest = ""
         strexpln = ""
         Dim strdifflevel As String
 
-        strans = ""
-        strtmpquestimgname = ""
         strdifflevel = ""
 
         cmd = New OleDbCommand("select * from Questions", con)
         dr = cmd.ExecuteReader
         While dr.Read
-            strtmpquestimgname = ""
             strexhibit = IIf(IsDBNull(dr.Item("ExhibitPath")), "NA", dr.Item("ExhibitPath"))
             strquest = dr.Item("QName")
             strexpln = IIf(IsDBNull(dr.Item("Expln")), "NA", dr.Item("Expln"))
