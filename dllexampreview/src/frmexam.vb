@@ -112,9 +112,7 @@ Public Class frmexam
     ''' the question. The answer column starts level with the first question label.
     ''' </summary>
     Private Sub setscreenfor_dragtype2questions()
-        Dim intcount As Integer = 0
         Dim i, j As Integer
-        Dim noofxtn As Integer
         panelques.VerticalScroll.Value = 0
         assignwidthandheight_todragtype2ctls()
         Modcon.lblmcsaques.MaximumSize = New Size(panelques.Width - 50, 0)
@@ -127,7 +125,6 @@ Public Class frmexam
                 Else
                     Modcon.lbldragtype2qus(i).Top = Modcon.lbldragtype2qus(i - 1).Top + Modcon.lbldragtype2qus(i - 1).Height + 10
                 End If
-                intcount = intcount + 1
             End If
         Next
         For j = 0 To 9
@@ -137,7 +134,6 @@ Public Class frmexam
                 Else
                     Modcon.lbldragtype2ans(j).Top = Modcon.lbldragtype2ans(j - 1).Top + Modcon.lbldragtype2ans(j - 1).Height + 10
                 End If
-                noofxtn = noofxtn + 1
             End If
         Next
     End Sub
@@ -469,7 +465,6 @@ Public Class frmexam
         ' AnsCor, in AnsSrno order.
         Dim command As New OleDbCommand("select Question from DragNDrop where Qid=" & gintqid & " and AnsCor=yes order by AnsSrno", con)
         Dim reader As OleDbDataReader = command.ExecuteReader()
-        Dim strAns As String
         Dim i As Integer = 0
         'make all label ctrl invisible
         For i = 0 To 9
@@ -499,7 +494,6 @@ Public Class frmexam
 
     End Sub
     Private Sub show_hotspotquesans()
-        Dim strCorAns As String = ""
         Dim pictures As OleDbDataReader
         Dim cmdtext As OleDbCommand = New OleDbCommand("select * from HSImgCoord where QID=" & gintqid & " and CtlType='Panel'", con)
         pictures = cmdtext.ExecuteReader
@@ -529,11 +523,6 @@ Public Class frmexam
         End If
         pictures.Close()
 
-        Dim strpictureboxhot As String = "hsicon.jpg"
-        Dim stsname, strnamedragcorans As String
-        Dim i As Integer = 0
-        stsname = "picdragdropcorans1"
-        strnamedragcorans = "PictureBox"
         picdragdropcorans.Parent = Nothing
         picdragdropcorans.Visible = False
     End Sub
@@ -590,7 +579,7 @@ CheckContinue:
     ''' the parameter.
     ''' </summary>
     Private Sub remove_controls(ByVal strqtype As String)
-        Dim i, j, k, l As Integer
+        Dim i, j, k As Integer
         If strqtype = "S" Or strqtype = "M" Then
             panelques.Controls.Remove(Modcon.lblmcsaques)
         ElseIf strqtype = "SIM" Or strqtype = "SML" Or strqtype = "DT1" Or strqtype = "DT2" Or strqtype = "DT3" Or strqtype = "SIM1" Then
@@ -961,12 +950,10 @@ CheckContinue:
     ''' load.
     ''' </summary>
     Private Sub assignwidthandheight_todragtype2ctls()
-        Dim qidx, j As Integer
         Dim i As Integer = 0
         For i = 0 To 9
             If Modcon.lbldragtype2qus(i).Visible = True Then
                 checkfordragtype2quslen(i)
-                qidx = qidx + 1
             End If
         Next
         ' Only DT2 answer labels are measured. DT3 answer slots are blank until shown, yet they
@@ -976,7 +963,6 @@ CheckContinue:
             For i = 0 To 9
                 If Modcon.lbldragtype2ans(i).Visible = True Then
                     checkfordragtype2anslen(i)
-                    j = j + 1
                 End If
             Next
         End If
@@ -1104,7 +1090,6 @@ CheckContinue:
         reader = command.ExecuteReader
         If reader.HasRows Then
             Dim x, y, z As Short
-            Dim strupdx As String
             reader.Read()
             ' The order is drawn only while the first row has no AnsRand (null or 0). Once written
             ' it is reused, so the question keeps the same order on every later view.
@@ -1147,7 +1132,6 @@ top:
     Private Sub create_labelctlfor_dragtype2ques()
         create_labeltodispques()
         Dim i As Short = 0
-        Dim strques2 As String
         Dim radom As Short
         Dim command As New OleDbCommand("select * from DragNDrop where Qid=" & gintqid & " and Quesctlvisible=yes", con)
         Dim reader As OleDbDataReader = command.ExecuteReader()
@@ -1460,7 +1444,6 @@ top:
         Dim strexhpath As String = ""
         panelques.Visible = True
         Dim pic1 As Image = Nothing
-        Dim scid As Integer
         desc = ""
         Dim command As New OleDbCommand("select * from Testlet_Scmqus where Qid = " & gintqid, con)
         Dim reader As OleDbDataReader = command.ExecuteReader
@@ -1743,8 +1726,6 @@ top:
     End Sub
 
     Private Sub picdragdropcorans1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picdragdropcorans1.Paint
-        Dim borderwidth As Integer = 4
-        Dim borderColor As Color = Color.Green
         If strQuestType = "HS" Then
             If picdragdropcorans1.Visible Then
                 ' Only hotspot questions draw the inset border on the answer box.
@@ -1765,18 +1746,11 @@ top:
         Dim strline As String
         Dim strtext3 As String
         Dim i As Integer
-        Dim kl1 As Integer
-        Dim strvbnull As String
-        Dim tempstrtext3 As String
-        Dim maxoptno As Integer
         Dim ar() As String
-        Dim maxwidth, arraycontrolcnt, intlen2, lblcnt As Integer
+        Dim arraycontrolcnt, intlen2, lblcnt As Integer
         Dim command1 As OleDbCommand
         leftindent = 0
         startptofirsttextbox = 0
-        maxoptno = 0
-        maxwidth = 0
-        kl1 = 0
         arraycontrolcnt = 0
         intlen2 = 0
         y = panelques.Top + 10
