@@ -1132,14 +1132,14 @@ top:
     Private Sub create_labelctlfor_dragtype2ques()
         create_labeltodispques()
         Dim i As Short = 0
-        Dim radom As Short
+        Dim intansrand As Short
         Dim command As New OleDbCommand("select * from DragNDrop where Qid=" & gintqid & " and Quesctlvisible=yes", con)
         Dim reader As OleDbDataReader = command.ExecuteReader()
         While reader.Read()
-            radom = reader.Item("AnsRand")
+            intansrand = reader.Item("AnsRand")
             ' Looks up the row whose AnsSrno equals this row's AnsRand, so the slots show the
             ' questions in the stored shuffled order. Tag keeps the shown row's AnsSrno.
-            command = New OleDbCommand("select AnsSrno,Question from DragNDrop where AnsSrno=" & radom & "and QID=" & gintqid & " and Quesctlvisible=yes", con)
+            command = New OleDbCommand("select AnsSrno,Question from DragNDrop where AnsSrno=" & intansrand & "and QID=" & gintqid & " and Quesctlvisible=yes", con)
             Dim reader1 As OleDbDataReader = command.ExecuteReader()
             reader1.Read()
             If Not checkforcaption(reader1.Item(1)) Then
