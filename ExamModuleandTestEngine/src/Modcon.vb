@@ -250,14 +250,14 @@ Public Module Modcon
 
         Dim cmd As OleDb.OleDbCommand
         Dim condest As OleDb.OleDbConnection
-        Dim condest_path As String = "F:\AuthorExamModule\bin\Debug\exam1\author_db.mdb"
-        Dim srcdatabase As String = App_path() & "\imagefiles\author_db.mdb"
+        Dim strsrcpath As String = "F:\AuthorExamModule\bin\Debug\exam1\author_db.mdb"
+        Dim strdestpath As String = App_path() & "\imagefiles\author_db.mdb"
         Dim consrc As OleDb.OleDbConnection
-        ' consrc opens the file at condest_path, and condest opens the file at srcdatabase. The
-        ' inserts below run on consrc and write into the file at srcdatabase. That is the same
+        ' consrc opens the file at strsrcpath, and condest opens the file at strdestpath. The
+        ' inserts below run on consrc and write into the file at strdestpath. That is the same
         ' file condest has just cleared.
-        consrc = New OleDbConnection("provider=microsoft.jet.oledb.4.0;Data Source=" & condest_path & ";Persist Security Info=True;Jet OLEDB:Database Password=YOUR_DB_PASSWORD")
-        condest = New OleDbConnection("provider=microsoft.jet.oledb.4.0;Data Source=" & srcdatabase & ";Persist Security Info=True;Jet OLEDB:Database Password=YOUR_DB_PASSWORD")
+        consrc = New OleDbConnection("provider=microsoft.jet.oledb.4.0;Data Source=" & strsrcpath & ";Persist Security Info=True;Jet OLEDB:Database Password=YOUR_DB_PASSWORD")
+        condest = New OleDbConnection("provider=microsoft.jet.oledb.4.0;Data Source=" & strdestpath & ";Persist Security Info=True;Jet OLEDB:Database Password=YOUR_DB_PASSWORD")
         Try
         consrc.Open()
         condest.Open()
@@ -269,42 +269,42 @@ Public Module Modcon
         ' Jet reads [path;PWD=...].Table as a table in another database file. This lets one
         ' statement read from the open database and write to the other, without a second command
         ' on condest.
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].Categories([Index],CatName) SELECT [Index],CatName From Categories", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].Categories([Index],CatName) SELECT [Index],CatName From Categories", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].Questions(QId,QName,DiffLevel,QType,ExhibitPath,Grade,CatInd,Expln) SELECT QId,QName,DiffLevel,QType,ExhibitPath,Grade,CatInd,Expln From Questions", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].Questions(QId,QName,DiffLevel,QType,ExhibitPath,Grade,CatInd,Expln) SELECT QId,QName,DiffLevel,QType,ExhibitPath,Grade,CatInd,Expln From Questions", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].Answers([Index],Answer,CorrectAns,QId) SELECT [Index],Answer,CorrectAns,QId From Answers", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].Answers([Index],Answer,CorrectAns,QId) SELECT [Index],Answer,CorrectAns,QId From Answers", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].Coordinates(CtlName,CtlTop,CtlLeft,CtlType,CtlVisible,CtlWidth,CtlHeight,Qid) SELECT CtlName,CtlTop,CtlLeft,CtlType,CtlVisible,CtlWidth,CtlHeight,Qid From Coordinates", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].Coordinates(CtlName,CtlTop,CtlLeft,CtlType,CtlVisible,CtlWidth,CtlHeight,Qid) SELECT CtlName,CtlTop,CtlLeft,CtlType,CtlVisible,CtlWidth,CtlHeight,Qid From Coordinates", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].DragDropType1(AnsSrNo,AnsCtlVisible,Answer,AnsRnd,AnsSel,Dispcoranssrno,Qid) SELECT AnsSrNo,AnsCtlVisible,Answer,AnsRnd,AnsSel,Dispcoranssrno,Qid From DragDropType1", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].DragDropType1(AnsSrNo,AnsCtlVisible,Answer,AnsRnd,AnsSel,Dispcoranssrno,Qid) SELECT AnsSrNo,AnsCtlVisible,Answer,AnsRnd,AnsSel,Dispcoranssrno,Qid From DragDropType1", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].DragNDrop(AnsSrno,Question,Answer,AnsRand,AnsSel,Quesctlvisible,AnsCtlvisible,Qid,AnsCor) SELECT AnsSrno,Question,Answer,AnsRand,AnsSel,Quesctlvisible,AnsCtlvisible,Qid,AnsCor From DragNDrop", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].DragNDrop(AnsSrno,Question,Answer,AnsRand,AnsSel,Quesctlvisible,AnsCtlvisible,Qid,AnsCor) SELECT AnsSrno,Question,Answer,AnsRand,AnsSel,Quesctlvisible,AnsCtlvisible,Qid,AnsCor From DragNDrop", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].DragNDrop1(AnsInd,Question,Answer,AnsSel,QId) SELECT AnsInd,Question,Answer,AnsSel,QId From DragNDrop1", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].DragNDrop1(AnsInd,Question,Answer,AnsSel,QId) SELECT AnsInd,Question,Answer,AnsSel,QId From DragNDrop1", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].examinfo(examid,examname,examnumber,companyname,authorname,examfoldername,examfilepath) SELECT examid,examname,examnumber,companyname,authorname,examfoldername,examfilepath From examinfo", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].examinfo(examid,examname,examnumber,companyname,authorname,examfoldername,examfilepath) SELECT examid,examname,examnumber,companyname,authorname,examfoldername,examfilepath From examinfo", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].group_details(groupid,groupname) SELECT groupid,groupname From group_details", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].group_details(groupid,groupname) SELECT groupid,groupname From group_details", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].HsIconCoord(Ctlname,CtlType,CtlTop,CtlLeft,CtlWidth,CtlHeight,QID,CtlPath,AnsCor) SELECT Ctlname,CtlType,CtlTop,CtlLeft,CtlWidth,CtlHeight,QID,CtlPath,AnsCor From HsIconCoord", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].HsIconCoord(Ctlname,CtlType,CtlTop,CtlLeft,CtlWidth,CtlHeight,QID,CtlPath,AnsCor) SELECT Ctlname,CtlType,CtlTop,CtlLeft,CtlWidth,CtlHeight,QID,CtlPath,AnsCor From HsIconCoord", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].HSImgCoord(CtlName,CtlType,CtlTop,CtlLeft,CtlWidth,CtlHeight,Qid,CtlPath) SELECT CtlName,CtlType,CtlTop,CtlLeft,CtlWidth,CtlHeight,Qid,CtlPath From HSImgCoord", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].HSImgCoord(CtlName,CtlType,CtlTop,CtlLeft,CtlWidth,CtlHeight,Qid,CtlPath) SELECT CtlName,CtlType,CtlTop,CtlLeft,CtlWidth,CtlHeight,Qid,CtlPath From HSImgCoord", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].Tbl_Examgrouplink(typeid,candid,groupname,examname) SELECT typeid,candid,groupname,examname From Tbl_Examgrouplink", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].Tbl_Examgrouplink(typeid,candid,groupname,examname) SELECT typeid,candid,groupname,examname From Tbl_Examgrouplink", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].Testlet_ScAns(AnsId,Answer,CorrectAns,SubQid,Qid,AnsSel) SELECT AnsId,Answer,CorrectAns,SubQid,Qid,AnsSel From Testlet_ScAns", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].Testlet_ScAns(AnsId,Answer,CorrectAns,SubQid,Qid,AnsSel) SELECT AnsId,Answer,CorrectAns,SubQid,Qid,AnsSel From Testlet_ScAns", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].Testlet_ScmQus(Qid,ScQname,NoofQus,Exp_Path) SELECT Qid,ScQname,NoofQus,Exp_Path From Testlet_ScmQus", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].Testlet_ScmQus(Qid,ScQname,NoofQus,Exp_Path) SELECT Qid,ScQname,NoofQus,Exp_Path From Testlet_ScmQus", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].Testlet_ScsubQus(SubQid,SubQname,SubQtype,Qid,score) SELECT SubQid,SubQname,SubQtype,Qid,score From Testlet_ScsubQus", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].Testlet_ScsubQus(SubQid,SubQname,SubQtype,Qid,score) SELECT SubQid,SubQname,SubQtype,Qid,score From Testlet_ScsubQus", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].Type1ImagePath(ImgPathType1,QID,QName,conf_filepath) SELECT ImgPathType1,QID,QName,conf_filepath From Type1ImagePath", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].Type1ImagePath(ImgPathType1,QID,QName,conf_filepath) SELECT ImgPathType1,QID,QName,conf_filepath From Type1ImagePath", consrc)
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].AdminConfig([Index],ExamNum,ExamName,Etype,NofQues,PassPercentage,MaxScore,MaxTime,LearnMode,ExamMode,SimulatorMode,BeginScore,IntScore,ExpScore,Previous,Review,Exams,TrailVersionQuests,BookmarkDef,Pausetimerdef,default_user) SELECT [Index],ExamNum,ExamName,Etype,NofQues,PassPercentage,MaxScore,MaxTime,LearnMode,ExamMode,SimulatorMode,BeginScore,IntScore,ExpScore,Previous,Review,Exams,TrailVersionQuests,BookmarkDef,Pausetimerdef,default_user From AdminConfig", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].AdminConfig([Index],ExamNum,ExamName,Etype,NofQues,PassPercentage,MaxScore,MaxTime,LearnMode,ExamMode,SimulatorMode,BeginScore,IntScore,ExpScore,Previous,Review,Exams,TrailVersionQuests,BookmarkDef,Pausetimerdef,default_user) SELECT [Index],ExamNum,ExamName,Etype,NofQues,PassPercentage,MaxScore,MaxTime,LearnMode,ExamMode,SimulatorMode,BeginScore,IntScore,ExpScore,Previous,Review,Exams,TrailVersionQuests,BookmarkDef,Pausetimerdef,default_user From AdminConfig", consrc)
 
         cmd.ExecuteNonQuery()
-        cmd = New OleDb.OleDbCommand("Insert into [" & srcdatabase & ";PWD=YOUR_DB_PASSWORD].AdminDef([Index],ExamNameDef,EtypeDef,NofQuesDef,PassPercentageDef,MaxScoreDef,MaxTimeDef,LearnModeDef,ExamModeDef,SimulatorModeDef,BeginScoreDef,IntScoreDef,ExpScoreDef,PreviousDef,ReviewDef,ExamsDef,TrailVersionQuestsDef,ExamNum,BookmarkDef,Pausetimerdef,default_user) SELECT [Index],ExamNameDef,EtypeDef,NofQuesDef,PassPercentageDef,MaxScoreDef,MaxTimeDef,LearnModeDef,ExamModeDef,SimulatorModeDef,BeginScoreDef,IntScoreDef,ExpScoreDef,PreviousDef,ReviewDef,ExamsDef,TrailVersionQuestsDef,ExamNum,BookmarkDef,Pausetimerdef,default_user From AdminDef", consrc)
+        cmd = New OleDb.OleDbCommand("Insert into [" & strdestpath & ";PWD=YOUR_DB_PASSWORD].AdminDef([Index],ExamNameDef,EtypeDef,NofQuesDef,PassPercentageDef,MaxScoreDef,MaxTimeDef,LearnModeDef,ExamModeDef,SimulatorModeDef,BeginScoreDef,IntScoreDef,ExpScoreDef,PreviousDef,ReviewDef,ExamsDef,TrailVersionQuestsDef,ExamNum,BookmarkDef,Pausetimerdef,default_user) SELECT [Index],ExamNameDef,EtypeDef,NofQuesDef,PassPercentageDef,MaxScoreDef,MaxTimeDef,LearnModeDef,ExamModeDef,SimulatorModeDef,BeginScoreDef,IntScoreDef,ExpScoreDef,PreviousDef,ReviewDef,ExamsDef,TrailVersionQuestsDef,ExamNum,BookmarkDef,Pausetimerdef,default_user From AdminDef", consrc)
         cmd.ExecuteNonQuery()
         MsgBox("Inserted ")
         Finally
