@@ -84,10 +84,10 @@ Public Class frmsuperviserpassword
         End If
 
         'check password length - min 6 max 10
-        Dim strtmplen As Integer = Len(txtpassword.Text)
+        Dim intpasswordlen As Integer = Len(txtpassword.Text)
         ' Passwords must be 6 to 10 characters. On failure the box is cleared so the user retypes
         ' it from the start.
-        If strtmplen < 6 Then
+        If intpasswordlen < 6 Then
             MsgBox("Password length should be minimum 6 characters.", vbInformation, "Password")
             txtpassword.Text = ""
             txtpassword.Focus()
@@ -96,7 +96,7 @@ Public Class frmsuperviserpassword
             Return blnresult
         End If
 
-        If strtmplen > 10 Then
+        If intpasswordlen > 10 Then
             MsgBox("Password length should not be more than 10 characters.", vbInformation, "Password")
             txtpassword.Text = ""
             txtpassword.Focus()
@@ -129,14 +129,14 @@ Public Class frmsuperviserpassword
         'allowed values only alphanumeric
         Dim i As Integer
         Dim strtmpval As String = strtmpvalue
-        Dim strlets As String
+        Dim strfirstchar As String
         Dim intasciinumber As Integer
         Dim blnboolvalue As Boolean
         For i = 1 To Len(strtmpvalue)
             ' The string is read from the front and loses its first character on each pass, so
             ' Left always yields the next unchecked character.
-            strlets = Microsoft.VisualBasic.Left(strtmpval, 1)
-            intasciinumber = Asc(strlets)
+            strfirstchar = Microsoft.VisualBasic.Left(strtmpval, 1)
+            intasciinumber = Asc(strfirstchar)
             ' The result comes from the last character checked, so one disallowed character stops
             ' the loop and gives False. An empty string never enters the loop and also gives
             ' False. Allowed codes are 48-57 (digits), 65-90 (A-Z), 97-122 (a-z) and 32 (space).
@@ -339,41 +339,41 @@ Public Class frmsuperviserpassword
                 objrequeststream = objresponse.GetResponseStream()
                 Using objreader As New StreamReader(objrequeststream)
                 'step-6 process the response from server
-                Dim strkstuser As String = String.Empty
-                strkstuser = objreader.ReadToEnd()
+                Dim strreply As String = String.Empty
+                strreply = objreader.ReadToEnd()
 
                 ' Replies "0" and "1" both mean the email is already a supervisor. "2" means it is
                 ' registered but not activated. Only "3" is a success, and only "3" counts toward
                 ' intsupcnt. Any reply not listed falls through and returns False with no message.
-                If strkstuser = "1" Then
+                If strreply = "1" Then
                     save_supervisordetailsto_server = False
                     MsgBox("This Email id already registered as Supervisor", vbInformation, "Supervisor")
                     Exit Function
                 End If
-                If strkstuser = "0" Then
+                If strreply = "0" Then
                     save_supervisordetailsto_server = False
                     MsgBox("This Email id already registered as Supervisor", vbInformation, "Supervisor")
                     Exit Function
                 End If
-                If strkstuser = "2" Then
+                If strreply = "2" Then
                     save_supervisordetailsto_server = False
                     MsgBox("Email id already registered, please activate your account by clicking link in Email is sent to your Registered Email ID.", vbInformation, "Activate supervisor")
                     Exit Function
                 End If
-                If strkstuser = "3" Then
+                If strreply = "3" Then
                     save_supervisordetailsto_server = True
                     intsupcnt = intsupcnt + 1
                     MsgBox("Supervisor added successfully,Please activate your account by clicking link in Email is sent to your Registered Email ID.", vbInformation, "Activate supervisor")
                     Exit Function
 
                 End If
-                If strkstuser = "4" Then
+                If strreply = "4" Then
                     save_supervisordetailsto_server = False
                     MsgBox("Could not register Supervisor please try again", vbInformation, "supervisor not registered")
                     Exit Function
 
                 End If
-                If strkstuser = "5" Then
+                If strreply = "5" Then
                     save_supervisordetailsto_server = False
                     MsgBox("Supervisor is registered, but could not send activation Email, please ask your server admin to check Emails folder on server", vbInformation, "Supervisor")
                     Exit Function
