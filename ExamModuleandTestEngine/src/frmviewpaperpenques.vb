@@ -215,8 +215,8 @@ Public Class frmviewpaperpenques
         htmlstring = Replace(htmlstring, "</p>", " ")
 
         Dim s As String = htmlstring
-        Dim MatchCount As MatchCollection = Nothing
-        Dim aval As Integer
+        Dim matches As MatchCollection = Nothing
+        Dim intsrcpos As Integer
         Dim evalstart As Integer
         Dim evalend As Integer
         Dim imgstrfilename As String = ""
@@ -226,15 +226,15 @@ Public Class frmviewpaperpenques
         findtext = Regex.Escape(findtext)
 
         ' Enumerate all matches
-        MatchCount = Regex.Matches(s, findtext, RegexOptions.IgnoreCase)
-        For Each m As Match In MatchCount
+        matches = Regex.Matches(s, findtext, RegexOptions.IgnoreCase)
+        For Each m As Match In matches
             If m.Index > 0 Then
                 Dim stringstart As String
                 stringstart = s.Substring(m.Index)
 
-                aval = InStr(stringstart, "SRC", CompareMethod.Text)
-                If aval > 0 Then
-                    evalstart = aval + 4
+                intsrcpos = InStr(stringstart, "SRC", CompareMethod.Text)
+                If intsrcpos > 0 Then
+                    evalstart = intsrcpos + 4
                     evalend = stringstart.IndexOf(Chr(34), evalstart)
                     If evalend > -1 Then
                         imgstrfilename = stringstart.Substring(evalstart - 1, evalend + 1 - evalstart)
