@@ -85,8 +85,8 @@ Public Class frmviewlogfile
 
                 ' A missing log is recognised by the text "Page Not Found Error" inside the
                 ' downloaded file, not by the HTTP status.
-                Dim boolcontyentpresent As Boolean = check_file_content(stroutputfname)
-                If boolcontyentpresent = False Then
+                Dim bolcontentpresent As Boolean = check_file_content(stroutputfname)
+                If bolcontentpresent = False Then
                     MsgBox("Log file doesn't exist")
                     If gblnpreview = True Then gblnpreview = False
                     Me.Close()
@@ -103,7 +103,7 @@ Public Class frmviewlogfile
     ''' Returns False as soon as any line contains the not-found text. An empty file returns True.
     ''' </summary>
     Private Function check_file_content(ByVal fname As String) As Boolean
-        Dim bolpagemsgfound As Boolean = True
+        Dim bolcontentpresent As Boolean = True
         Dim objFilestream As New System.IO.FileStream(fname, _
                         System.IO.FileMode.Open, System.IO.FileAccess.Read)
         Dim objStreamreader As New System.IO.StreamReader(objFilestream)
@@ -114,16 +114,16 @@ Public Class frmviewlogfile
 
             Dim intindex As Integer = strReader.IndexOf("Page Not Found Error")
             If intindex >= 0 Then
-                bolpagemsgfound = False
+                bolcontentpresent = False
 
                 objStreamreader.Close()
-                Return bolpagemsgfound
+                Return bolcontentpresent
 
             End If
         Loop
         objStreamreader.Close()
 
-        Return bolpagemsgfound
+        Return bolcontentpresent
 
     End Function
     Private Function RemoteFileOk(ByVal Url As String) As Boolean
@@ -161,9 +161,6 @@ Public Class frmviewlogfile
         Do While objStreamreader.Peek <> -1
             Dim strReader As String
             strReader = objStreamreader.ReadLine()
-            Dim intindex As Integer = strReader.IndexOf("Page Not Found Error")
-            If intindex >= 0 Then
-            End If
 
             ' Each line is prefixed with a line break, so the text begins with an empty line.
             Me.txtlog.Text = Me.txtlog.Text & vbCrLf & strReader
