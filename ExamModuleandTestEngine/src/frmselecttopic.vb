@@ -795,9 +795,9 @@ Public Class frmselecttopic
                     "<p STYLE=""margin-bottom: 0in""><FONT FACE=""Microsoft Sans Serif, sans-serif"">" & vbCrLf &
                     "<table>"
 
-        Dim objvriter As New System.IO.StreamWriter(strpdffilename)
-        objvriter.WriteLine(strfilehead)
-        objvriter.Close()
+        Dim objpdfwriter As New System.IO.StreamWriter(strpdffilename)
+        objpdfwriter.WriteLine(strfilehead)
+        objpdfwriter.Close()
         Dim strfname = App_path() & "\" & strpdffoldername & "\testexpln.html"
         File.WriteAllText(strfname, "")
         objwriter = New System.IO.StreamWriter(strfname)
@@ -1173,10 +1173,10 @@ Public Class frmselecttopic
         End If
     End Function
     Private Function replace_doublequotes(ByVal strtmpstring As String)
-        Dim str1 As String = """"
-        Dim str2 As String = """" & """"
+        Dim strquote As String = """"
+        Dim strdoublequote As String = """" & """"
 
-        strtmpstring = Replace(strtmpstring, str1, str2)
+        strtmpstring = Replace(strtmpstring, strquote, strdoublequote)
 
         Return strtmpstring
 
@@ -1219,11 +1219,11 @@ Public Class frmselecttopic
                                 Dim fstindex As Integer = temps.IndexOf("""", sstindex) 'Get the first occurrence of the char after the index
                                 If fstindex > -1 Then
 
-                                    Dim blankstr As String = temps.Substring(sstindex - 1, (fstindex + 1) - sstindex)
-                                    blankstr = blankstr.Replace("""", "")
-                                    Dim exists As Boolean = checkimage_exists(blankstr)
+                                    Dim strimgsrc As String = temps.Substring(sstindex - 1, (fstindex + 1) - sstindex)
+                                    strimgsrc = strimgsrc.Replace("""", "")
+                                    Dim exists As Boolean = checkimage_exists(strimgsrc)
                                     If exists = False Then
-                                        strtmpimgfiles(UBound(strtmpimgfiles)) = blankstr
+                                        strtmpimgfiles(UBound(strtmpimgfiles)) = strimgsrc
                                         ReDim Preserve strtmpimgfiles(UBound(strtmpimgfiles) + 1)
                                     End If
 
@@ -1252,9 +1252,9 @@ Public Class frmselecttopic
 
 
     Private Function replace_doublequotes1(ByVal strtmpstring As String)
-        Dim str1 As String = """" & """"
-        Dim str2 As String = """"
-        strtmpstring = Replace(strtmpstring, str1, str2)
+        Dim strdoublequote As String = """" & """"
+        Dim strquote As String = """"
+        strtmpstring = Replace(strtmpstring, strdoublequote, strquote)
         Return strtmpstring
 
 
