@@ -680,7 +680,7 @@ Public Class frmselecttopic
     End Sub
     Private Sub Prcto_readfromcsvfile()
         ReDim strtmpimgfiles(0)
-        Dim strqtype, srtsubqtype, strexln As String
+        Dim strqtype, strsubqtype, strexln As String
         Dim intqid As Integer
         Dim strans() As String
         Dim strExhibitOrAudio, strtmpques As String
@@ -705,7 +705,7 @@ Public Class frmselecttopic
             intqid = IIf(IsDBNull(drow("QId")), "NA", drow("QId"))
             strtmpques = IIf(IsDBNull(drow("QName")), "NA", drow("QName"))
             strqtype = IIf(IsDBNull(drow("QType")), "NA", drow("QType"))
-            srtsubqtype = IIf(IsDBNull(drow("Subqtype")), "NA", drow("Subqtype"))
+            strsubqtype = IIf(IsDBNull(drow("Subqtype")), "NA", drow("Subqtype"))
 
 
             strtmpques = validate_questions(strtmpques, strqtype)
@@ -729,36 +729,36 @@ Public Class frmselecttopic
                 strscrsht = "img" & CStr(intqid) & "_pdfques.jpg"
                 Dim frmcaptureimage As New frmcaptureimage(strtmpques, strpdffoldername, strscrsht)
                 frmcaptureimage.ShowDialog()
-                proctoadd_pdfquestofile(CInt(intqid))
-                procto_add_answertohtmlfile(intqid, strans, CStr(strqtype), strcorans, srtsubqtype)
+                proctoadd_pdfquestofile(intqid)
+                procto_add_answertohtmlfile(intqid, strans, strqtype, strcorans, strsubqtype)
                 If strexln <> "NA" Then
                     proctodownload_pdffile(strexln)
                     strscrsht = "img" & CStr(intqid) & "_pdfexpln.jpg"
                     Dim frmcapexplnimage As New frmcaptureimage(strexln, strpdffoldername, strscrsht)
                     frmcapexplnimage.ShowDialog()
-                    proctoadd_pdfexplntofile(CInt(intqid))
+                    proctoadd_pdfexplntofile(intqid)
                 End If
             ElseIf strqtype = "DT2" Then
-                proctoadd_questohtmlfile(CInt(intqid), CStr(strqtype), srtsubqtype, strtmpques, strExhibitOrAudio)
-                proctoadd_dt2quesansto_htmlfile(CInt(intqid), dtDT2, "mt")
+                proctoadd_questohtmlfile(intqid, strqtype, strsubqtype, strtmpques, strExhibitOrAudio)
+                proctoadd_dt2quesansto_htmlfile(intqid, dtDT2, "mt")
                 If strexln <> "" And strexln <> "NA" Then
-                    proctoadd_dt2explanationtohtmlfile(intqid, strqtype, srtsubqtype, strexln, strExhibitOrAudio)
+                    proctoadd_dt2explanationtohtmlfile(intqid, strqtype, strsubqtype, strexln, strExhibitOrAudio)
                 End If
 
             End If
             If strqtype = "S" Or strqtype = "M" Or strqtype = "HT" Then
 
-                proctoadd_questohtmlfile(CInt(intqid), CStr(strqtype), srtsubqtype, strtmpques, strExhibitOrAudio)
-                procto_add_answertohtmlfile(intqid, strans, CStr(strqtype), strcorans, srtsubqtype)
+                proctoadd_questohtmlfile(intqid, strqtype, strsubqtype, strtmpques, strExhibitOrAudio)
+                procto_add_answertohtmlfile(intqid, strans, strqtype, strcorans, strsubqtype)
                 If strexln <> "" And strexln <> "NA" Then
-                    proctoadd_explanationtohtmlfile(CInt(intqid), CStr(strqtype), CStr(srtsubqtype), strexln, strExhibitOrAudio)
+                    proctoadd_explanationtohtmlfile(intqid, strqtype, strsubqtype, strexln, strExhibitOrAudio)
 
                 End If
             ElseIf strqtype = "FB1" Then
-                proctoadd_questohtmlfile(CInt(intqid), CStr(strqtype), srtsubqtype, strtmpques, strExhibitOrAudio)
-                procto_add_FBanswertohtmlfile(intqid, strans, CStr(strqtype), strcorans, srtsubqtype)
+                proctoadd_questohtmlfile(intqid, strqtype, strsubqtype, strtmpques, strExhibitOrAudio)
+                procto_add_FBanswertohtmlfile(intqid, strans, strqtype, strcorans, strsubqtype)
                 If strexln <> "" And strexln <> "NA" Then
-                    proctoadd_explanationtohtmlfile(CInt(intqid), CStr(strqtype), CStr(srtsubqtype), strexln, strExhibitOrAudio)
+                    proctoadd_explanationtohtmlfile(intqid, strqtype, strsubqtype, strexln, strExhibitOrAudio)
                 End If
             End If
             introw = introw + 1
@@ -1734,14 +1734,14 @@ Public Class frmselecttopic
                 strscrsht = "img" & CStr(intqid) & "_pdfques.jpg"
                 Dim frmcaptureimage As New frmcaptureimage(strtmpquestn, strpdffoldername, strscrsht)
                 frmcaptureimage.ShowDialog()
-                proctoadd_pdfquestofile(CInt(intqid))
+                proctoadd_pdfquestofile(intqid)
                 proctoadd_subtestanstofile(intqid, ftransid, fsubqtype)
                 If fexpln <> "NA" Then
                     proctodownload_pdffile(fexpln)
                     strscrsht = "img" & CStr(intqid) & "_pdfexpln.jpg"
                     Dim frmcapexplnimage As New frmcaptureimage(fexpln, strpdffoldername, strscrsht)
                     frmcapexplnimage.ShowDialog()
-                    proctoadd_pdfexplntofile(CInt(intqid))
+                    proctoadd_pdfexplntofile(intqid)
                 End If
             ElseIf ftransid = "DT2" Then
                 proctoadd_questohtmlfile1(intqid, ftransid, fsubqtype, strtmpquestn, fexbonlnq)
@@ -2037,7 +2037,7 @@ Public Class frmselecttopic
     Private Sub Prcto_read_from_csvfile()
         ReDim strtmpimgfiles(0)
         Dim strtmpques As String
-        Dim strqtype, srtsubqtype, strexln As String
+        Dim strqtype, strsubqtype, strexln As String
         Dim intqid As Integer
         Dim strExhibitOrAudio As String
         Dim strscrstnshot As String = ""
@@ -2056,7 +2056,7 @@ Public Class frmselecttopic
             intqid = IIf(IsDBNull(drow("QId")), "NA", drow("QId"))
             strtmpques = IIf(IsDBNull(drow("QName")), "NA", drow("QName"))
             strqtype = IIf(IsDBNull(drow("QType")), "NA", drow("QType"))
-            srtsubqtype = IIf(IsDBNull(drow("Subqtype")), "NA", drow("Subqtype"))
+            strsubqtype = IIf(IsDBNull(drow("Subqtype")), "NA", drow("Subqtype"))
 
             strtmpques = validate_questions(strtmpques, strqtype)
             strExhibitOrAudio = IIf(IsDBNull(drow("ExhibitPath")), "NA", drow("ExhibitPath"))
@@ -2071,20 +2071,20 @@ Public Class frmselecttopic
                 strscrstnshot = "img" & CStr(intqid) & "_pdfques.jpg"
                 Dim frmcaptureimage As New frmcaptureimage(strtmpques, strpdffoldername, strscrstnshot)
                 frmcaptureimage.ShowDialog()
-                proctoadd_pdfquestofile(CInt(intqid))
+                proctoadd_pdfquestofile(intqid)
                 If strexln <> "NA" Then
                     proctodownload_pdffile(strexln)
                     strscrstnshot = "img" & CStr(intqid) & "_pdfexpln.jpg"
                     Dim frmcapexplnimage As New frmcaptureimage(strexln, strpdffoldername, strscrstnshot)
                     frmcapexplnimage.ShowDialog()
-                    proctoadd_pdfexplntofile(CInt(intqid))
+                    proctoadd_pdfexplntofile(intqid)
                 End If
             End If
 
             If strqtype = "S" Or strqtype = "M" Or strqtype = "HT" Then
-                proctoaddPPE_questohtmlfile(CInt(intqid), strqtype, srtsubqtype, strtmpques, strExhibitOrAudio)
+                proctoaddPPE_questohtmlfile(intqid, strqtype, strsubqtype, strtmpques, strExhibitOrAudio)
                 If strexln <> "" And strexln <> "NA" Then
-                    proctoadd_explanationtohtmlfile(CInt(intqid), CStr(strqtype), CStr(srtsubqtype), strexln, strExhibitOrAudio)
+                    proctoadd_explanationtohtmlfile(intqid, strqtype, strsubqtype, strexln, strExhibitOrAudio)
 
                 End If
             End If
