@@ -89,15 +89,15 @@ Public Class frmtestlet
         Dim maxcmd As OleDb.OleDbCommand
         Dim maxdreader As OleDb.OleDbDataReader
 
-        Dim xint As Integer
+        Dim intmax As Integer
         If boolquestiontbl = True Then
 
             maxcmd = New OleDb.OleDbCommand("select max(QId) from Questions", con)
             maxdreader = maxcmd.ExecuteReader()
             If maxdreader.HasRows = True Then
                 maxdreader.Read()
-                xint = IIf(IsDBNull(maxdreader(0)) = True, 0, maxdreader.Item(0))
-                Getmaxno = xint + 1
+                intmax = IIf(IsDBNull(maxdreader(0)) = True, 0, maxdreader.Item(0))
+                Getmaxno = intmax + 1
             Else
                 Getmaxno = 1
             End If
@@ -107,8 +107,8 @@ Public Class frmtestlet
             maxcmd.Parameters.AddWithValue("@Qid", tmpintqid)
             maxdreader = maxcmd.ExecuteReader()
             maxdreader.Read()
-            xint = IIf(IsDBNull(maxdreader(0)) = True, 0, maxdreader.Item(0))
-            Getmaxno = xint + 1
+            intmax = IIf(IsDBNull(maxdreader(0)) = True, 0, maxdreader.Item(0))
+            Getmaxno = intmax + 1
             maxdreader.Close()
         End If
     End Function
@@ -254,20 +254,20 @@ Public Class frmtestlet
     Private Sub PopulateScAnstbldata()
         Dim scanstbcmd As OleDb.OleDbCommand
         Dim scanstbdreader As OleDb.OleDbDataReader
-        Dim sint As Short
+        Dim intansind As Short
 
         scanstbcmd = New OleDb.OleDbCommand("select * from Testlet_ScAns where Qid=" & gintqid & " and subQid = " & scsubqid & " order by AnsId", con)
 
         scanstbdreader = scanstbcmd.ExecuteReader()
-        sint = 0
+        intansind = 0
         Do While scanstbdreader.Read()
 
-            txtans(sint).Text = scanstbdreader.Item("Answer")
+            txtans(intansind).Text = scanstbdreader.Item("Answer")
             ' The Tag keeps AnsId so InsertUpdatetables can update this row in place. A Tag of ""
             ' or 0 marks a choice that is not yet in the table.
-            txtans(sint).Tag = scanstbdreader.Item("AnsId")
-            chkans(sint).CheckState = IIf(scanstbdreader.Item("CorrectAns") = True, CheckState.Checked, CheckState.Unchecked)
-            sint = sint + 1
+            txtans(intansind).Tag = scanstbdreader.Item("AnsId")
+            chkans(intansind).CheckState = IIf(scanstbdreader.Item("CorrectAns") = True, CheckState.Checked, CheckState.Unchecked)
+            intansind = intansind + 1
         Loop
 
         scanstbdreader.Close()
