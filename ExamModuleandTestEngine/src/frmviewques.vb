@@ -170,21 +170,21 @@ Public Class frmviewques
         Dim request As HttpWebRequest
         Dim uri As Uri
         Dim reader As StreamReader
-        Dim pre As String
+        Dim strop As String
         Dim posdata As String
         Dim postBytes As Byte()
         Dim dataStream As Stream = Nothing
         Dim myResponse As WebResponse
         Dim loginstatus As String
 
-        pre = 8
+        strop = 8
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable = True Then
                 System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
                 uri = New Uri(gserverurl & "/AuthorExamOperations.php")
                 request = WebRequest.Create(uri)
                 posdata = ""
-                posdata = "&op=" & pre & "&candidateid=" & gstrcandid & "&examname=" & Uri.EscapeDataString(strtempexamname) & "&startqid=" & shcurqid & "&as=" & gstrmode
+                posdata = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & Uri.EscapeDataString(strtempexamname) & "&startqid=" & shcurqid & "&as=" & gstrmode
                 postBytes = System.Text.Encoding.UTF8.GetBytes(posdata)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
@@ -225,21 +225,21 @@ Public Class frmviewques
         Dim request As HttpWebRequest
         Dim uri As Uri
         Dim reader As StreamReader
-        Dim pre As String
+        Dim strop As String
         Dim posdata As String
         Dim postBytes As Byte()
         Dim dataStream As Stream = Nothing
         Dim myResponse As WebResponse
         Dim loginstatus As String
 
-        pre = 8
+        strop = 8
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable = True Then
                 System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
                 uri = New Uri(gserverurl & "/PaperExamScripts.php")
                 request = WebRequest.Create(uri)
                 posdata = ""
-                posdata = "&op=" & pre & "&candidateid=" & gstrcandid & "&examname=" & strtempexamname & "&startqid=" & shcurqid & "&as=" & gstrmode
+                posdata = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & strtempexamname & "&startqid=" & shcurqid & "&as=" & gstrmode
                 postBytes = System.Text.Encoding.UTF8.GetBytes(posdata)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
