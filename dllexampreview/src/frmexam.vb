@@ -1076,7 +1076,7 @@ CheckContinue:
         ' Holds the AnsRand values drawn so far, in 13 slots, so at most 13 question rows can be
         ' shuffled. Unused slots stay 0, so AnsSrno must start above 0. Otherwise a draw of 0
         ' always looks taken and the retry loop never ends.
-        Dim ar(12) As Short
+        Dim arrrandorder(12) As Short
         Dim command As New OleDbCommand("select min(AnsSrno),max(AnsSrno) from DragNDrop where QID=" & gintqid & " and Quesctlvisible=yes", con)
         Dim reader As OleDbDataReader = command.ExecuteReader
         reader.Read()
@@ -1104,17 +1104,17 @@ CheckContinue:
                         ' and Rnd() 0.6 give Int(4 * 0.6 + 1) = Int(3.4) = 3.
                         y = Int(((uBou - lb) + 1) * Rnd() + lb)
                         For z = 0 To uBou - 1
-                            If y = ar(z) Then
+                            If y = arrrandorder(z) Then
                                 ' A repeated value jumps to the end of the While body and is drawn
                                 ' again, so each value is written once.
                                 GoTo top
                             End If
                         Next
-                        ar(x) = y
+                        arrrandorder(x) = y
                         Try
                             ' + binds tighter than &, so x + 1 is computed before it is joined
                             ' into the SQL text.
-                            command = New OleDbCommand("Update DragNDrop set AnsRand =" & ar(x) & " where QID=" & gintqid & " and AnsSrno=" & x + 1 & "and Quesctlvisible=yes", con)
+                            command = New OleDbCommand("Update DragNDrop set AnsRand =" & arrrandorder(x) & " where QID=" & gintqid & " and AnsSrno=" & x + 1 & "and Quesctlvisible=yes", con)
                             command.ExecuteNonQuery()
                         Catch ex As Exception
                             MsgBox("Error in opening the recorset objct")
@@ -1746,7 +1746,7 @@ top:
         Dim strline As String
         Dim strtext3 As String
         Dim i As Integer
-        Dim ar() As String
+        Dim arrsegments() As String
         Dim arraycontrolcnt, intlen2, lblcnt As Integer
         Dim command1 As OleDbCommand
         leftindent = 0
@@ -1780,9 +1780,9 @@ top:
         Else
             leftindent = lblcaption.Left
         End If
-        ar = tmpstr.Split(New String() {"********"}, StringSplitOptions.None)
+        arrsegments = tmpstr.Split(New String() {"********"}, StringSplitOptions.None)
         startptofirsttextbox = 0
-        For Each s As String In ar
+        For Each s As String In arrsegments
             strline = s
             strtext3 = strline
             If strline <> "" Then
@@ -1892,7 +1892,7 @@ top:
     End Sub
     Private Sub displaythestring(ByRef strline As String, ByRef ctrlindex As Short)
         Dim temp As String
-        Dim stmt1 As Integer = 0
+        Dim intmarkpos As Integer = 0
         Dim varbit As Integer = 0
         Dim mastertxt As String = strline
         mastertxt = mastertxt.Replace(vbCr, "")
@@ -1907,8 +1907,8 @@ top:
         If UBound(arrayStrings) > 0 Then
             For i As Integer = 0 To UBound(arrayStrings)
                 temp = arrayStrings(i)
-                stmt1 = InStr(temp, "********")
-                If stmt1 > 0 Then
+                intmarkpos = InStr(temp, "********")
+                If intmarkpos > 0 Then
                     While True
                         ReDim Preserve Modcon.txtfillans(IntDragNo)
 
@@ -1950,13 +1950,13 @@ top:
 
                         ' Skips the eight marker characters. Text after the last marker in the
                         ' word becomes a label below.
-                        temp = Mid(temp, stmt1 + 8)
+                        temp = Mid(temp, intmarkpos + 8)
                         IntDragNo = IntDragNo + 1
                         'for label control
-                        stmt1 = InStr(temp, "********")
+                        intmarkpos = InStr(temp, "********")
 
-                        If stmt1 > 0 Then
-                            temp = Mid(temp, stmt1 + 8)
+                        If intmarkpos > 0 Then
+                            temp = Mid(temp, intmarkpos + 8)
                         Else
 
                             Exit While
