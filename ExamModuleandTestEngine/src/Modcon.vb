@@ -381,14 +381,14 @@ Public Module Modcon
     ''' is trimmed on its own. For example, "a b  c" becomes "abc". A Nothing argument has Len 0 and
     ''' returns "".
     ''' </summary>
-    Function RemoveXtraSpaces(ByVal strVal As String) As String
+    Function RemoveAllWhitespace(ByVal strVal As String) As String
         Dim i As Integer = 1
         Dim strTemp As String = ""
         For i = 1 To Len(strVal)
             strTemp = strTemp + Mid(strVal, i, 1).Trim
         Next
-        RemoveXtraSpaces = strTemp
-        Return RemoveXtraSpaces
+        RemoveAllWhitespace = strTemp
+        Return RemoveAllWhitespace
     End Function
 
     Public gstrmode As String

@@ -465,7 +465,7 @@ Public Class frmexamconf
     Private Function procto_readrfrom_directory() As String
         Dim tmppath As String = App_path() & "\" & gfoldername & "\exam.enc"
         Dim readText As String = System.IO.File.ReadAllText(tmppath)
-        readText = RemoveXtraSpaces(readText)
+        readText = RemoveAllWhitespace(readText)
         Return readText
     End Function
 End Class

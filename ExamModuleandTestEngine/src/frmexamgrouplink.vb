@@ -97,7 +97,7 @@ Public Class frmexamgrouplink
         filepath = Modcon.App_path & "\" & strfilename & "\" & "exam.enc"
 
         Dim body As String = System.IO.File.ReadAllText(filepath)
-        body = RemoveXtraSpaces(body)
+        body = RemoveAllWhitespace(body)
 
         Return body
     End Function
