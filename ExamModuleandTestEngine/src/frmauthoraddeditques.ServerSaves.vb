@@ -14,7 +14,6 @@ Partial Public Class frmauthoraddeditques
         End If
         gstradminid = Trim(gstradminid)
 
-        Dim objhttpmod As ModWebserviceCL.clsHttpRequest
         Dim strpostdata As String
         Dim strreturnmsg As String
         Dim strmessage As String
@@ -101,7 +100,6 @@ Partial Public Class frmauthoraddeditques
         strgrpname = Trim(strgrpname)
         gstradminid = Trim(gstradminid)
 
-        Dim objhttpmod As ModWebserviceCL.clsHttpRequest
         Dim strpostdata As String
         Dim strreturnmsg As String
         Dim strmessage As String
@@ -191,7 +189,6 @@ Partial Public Class frmauthoraddeditques
         strgrpname = Trim(strgrpname)
 
         gstradminid = Trim(gstradminid)
-        Dim objhttpmod As ModWebserviceCL.clsHttpRequest
         Dim strpostdata As String
         Dim strreturnmsg As String
         Dim strmessage As String
@@ -288,7 +285,6 @@ Partial Public Class frmauthoraddeditques
         Dim strUploadcode As String = "1"
         If strexmessage = "" Then
             Try
-                Dim objhttpmod As ModWebserviceCL.clsHttpRequest
                 Dim strpostdata As String
                 Dim strreturnmsg As String
                 Dim strmessage As String
