@@ -17,9 +17,8 @@ Public Class frmmcsa1
     Dim IntPrevQuestionId As Short
     Dim dtqus As DataTable
     Dim dtques As DataTable
-    Dim dsqus As New DataSet
     Private Sub frmmcsa1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dim cancle As Boolean = e.Cancel
+        Dim blncancel As Boolean = e.Cancel
         Dim reason As CloseReason = e.CloseReason
         Select Case reason
             Case CloseReason.UserClosing
@@ -27,7 +26,7 @@ Public Class frmmcsa1
                 Dim frmform As New frmauthorpenpaper
                 frmform.Show()
                 Me.Dispose()
-                e.Cancel = cancle
+                e.Cancel = blncancel
         End Select
     End Sub
     Private Sub frmmcsa1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -105,7 +104,6 @@ Public Class frmmcsa1
         End If
     End Sub
     Private Function fetch_newqidfromserver() As String
-        Dim streditid As String
         Dim stroperation As String = "6" 'to check for already answe
         Dim strenteredpass As String = ""
         Try
@@ -190,17 +188,13 @@ Public Class frmmcsa1
     Private Sub PopulatequestionandAnswer()
         ReDim strtmpques(0)
         Dim intqid As Integer
-        Dim strcontent As String = ""
         Dim strtype As String = ""
         intqid = gintqid
         Dim subcattext = ""
         proto_sendqid_toserver(intqid)
         Dim intgrade As Integer
-        Dim ii As Integer
-        Dim strreply As String = ""
         Dim strcatid As String = ""
         Dim subcatid As String = ""
-        Dim defqtext As String = ""
         clearcontrols()
         For Each row As DataRow In dtques.Rows
             txtquestion.Text = row("QName")
@@ -471,7 +465,6 @@ Public Class frmmcsa1
     End Sub
     Private Sub fetchtotnumofques()
         Dim stroperation As String = "9" 'protocol to fetchtotnumof questions 
-        Dim intval As Integer = 0
         Try
             If NetworkInterface.GetIsNetworkAvailable Then
                 ' Your code for execute if connected
@@ -616,7 +609,6 @@ Public Class frmmcsa1
         Dim answerfilename As String = ""
         Dim AnscpylocCopyPath As String = ""
         Dim i As Integer = 0
-        Dim jj As Integer = 0
         Dim fname As String = ""
         Dim fpath As String = ""
         If gstrmode = "1" Then
@@ -707,7 +699,6 @@ Public Class frmmcsa1
         End Try
     End Function
     Private Sub functoret_imagefile(ByVal htmlstring As String)
-        Dim substrstring As String = ""
         htmlstring = Trim(htmlstring)
         htmlstring = replace_doublequotes1(htmlstring)
 
@@ -801,8 +792,6 @@ Public Class frmmcsa1
         InsertUpdatetables()
     End Sub
     Private Function validatedata() As Boolean
-        Dim strselectedans As String = ""
-        Dim ischeck As Boolean
         validatedata = True
         If txtquestion.Text = "" Then
             MsgBox("Please Enter the Question", vbInformation, "Question")
@@ -830,8 +819,6 @@ Public Class frmmcsa1
         Dim strscore As String = ""
         Dim strcat As String = ""
         Dim strsubcategory As String = ""
-        Dim sqry As String = ""
-        Dim shextissue As Integer = 0
         strexmessage = ""
         Select Case gstrevent
             Case "a"
@@ -1221,7 +1208,7 @@ regetloc:
     End Sub
 
     Private Sub butinsert_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butinsert.Click
-        Dim bv, strmssg As String
+        Dim strmssg As String
         Dim ques As String = ""
         gstrevent = "I"
         strmssg = MsgBox("Do you want to perform insert operation for this question type or other question types?" & vbCrLf & "Click yes for inserting this particular question type" & vbCrLf & "Click no for inserting for other question type", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question)
@@ -1306,17 +1293,10 @@ regetloc:
         Dim strexhibit As String = ""
         Dim strpath As String = ""
         Dim strdesc As String = ""
-        Dim strdate As String = ""
         Dim strcat As String = ""
         Dim strcategory As String = ""
         Dim strsubcat As String = ""
         Dim strexpln As String
-        Dim strnewans As String = ""
-        Dim stransnum As String = ""
-        Dim i, userans As Short
-        Dim strqid As String = ""
-        Dim strans As String = ""
-        Dim intans As Integer
         strexmessage = ""
         If validatedata() = False Then
             Exit Sub
@@ -1507,7 +1487,7 @@ regetloc:
         End Try
     End Sub
     Private Sub butprevious_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butprevious.Click
-        Dim chfnd As Boolean
+        Dim blnfound As Boolean
         Dim x As Integer
         Dim intind As Integer
         Dim strvals() As String
@@ -1537,11 +1517,11 @@ regetloc:
                     intqid = strvals(1)
                     gintqid = intqid
                     If curqind = intind Then
-                        chfnd = True
+                        blnfound = True
                         Exit For
                     End If
                 Next
-                If chfnd = True Then
+                If blnfound = True Then
                     PopulatequestionandAnswer()
                     Exit Do
                 Else
@@ -1568,7 +1548,7 @@ regetloc:
         Next ctl
     End Sub
     Private Sub butnext_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butnext.Click
-        Dim chfnd As Boolean
+        Dim blnfound As Boolean
         Dim x As Integer
         Dim intind As Integer
         Dim strvals() As String
@@ -1589,11 +1569,11 @@ regetloc:
                     intqid = strvals(1)
                     gintqid = intqid
                     If curqind = intind Then
-                        chfnd = True
+                        blnfound = True
                         Exit For
                     End If
                 Next
-                If chfnd = True Then
+                If blnfound = True Then
                     PopulatequestionandAnswer()
                     Exit Do
                 Else
@@ -1611,7 +1591,6 @@ regetloc:
     End Sub
 
     Private Sub functoret_imagfile()
-        Dim strmainimgpath As String = ""
         Dim strcont As String = "IMG src="
         strcont = Regex.Escape(strcont)
         Dim strstring As String
@@ -1856,11 +1835,9 @@ regetloc:
         End If
     End Sub
     Private Function functoextractimage_fromhtmlfile()
-        Dim tmpstr As String
         Dim imageName As String
         Dim lgth As Integer
         Dim index As Integer
-        Dim substrstring As String = ""
         Dim imagetext As String
         Dim strstring As String
         Dim strstr As String = ""
