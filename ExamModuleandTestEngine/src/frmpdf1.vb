@@ -309,15 +309,12 @@ Public Class frmpdf1
     Private Sub PopulatequestionandAnswer()
         ReDim strtmpques(0)
         Dim intqid As Integer
-        Dim strqname As String = ""
         Dim strqtype As String = ""
         intqid = gintqid
         Dim intscore As Integer
         Dim stransname As String = ""
         Dim strcat As String = ""
         proto_sendqid_toserver(CShort(intqid))
-        Dim strentby As String
-        Dim strlapedby As String
         Dim strques As String = ""
         clearcontrols()
         For Each drrow As DataRow In dtques.Rows
@@ -385,7 +382,7 @@ Public Class frmpdf1
 
     Private Sub displayques_enterandeditedby()
         Dim strentered() As String
-        Dim strediteced() As String
+        Dim stredited() As String
         If strenteredby <> "" Then
             strentered = Split(strenteredby, "#")
             Dim intenterid, intediterid As Integer
@@ -419,13 +416,13 @@ Public Class frmpdf1
 
         End If
         If streditedby <> "" Then
-            strediteced = Split(streditedby, "#")
+            stredited = Split(streditedby, "#")
             Dim intenterid, intediterid As Integer
             Dim strtemp As String
-            If UBound(strediteced) > 0 Then
-                strtemp = strediteced(0)
+            If UBound(stredited) > 0 Then
+                strtemp = stredited(0)
                 If strtemp = "Admin" Then
-                    intenterid = CInt(strediteced(1))
+                    intenterid = CInt(stredited(1))
                     fetch_adminnameforid(intenterid)
                     If stradminname = "No Record Found" Then
                         stradminname = "None"
@@ -434,7 +431,7 @@ Public Class frmpdf1
 
 
                 ElseIf strtemp = "Author" Then
-                    intediterid = CInt(strediteced(1))
+                    intediterid = CInt(stredited(1))
                     fetch_authnameforid(intediterid)
                     If strauthname = "No Record Found" Then
                         strauthname = "None"
@@ -577,8 +574,6 @@ Public Class frmpdf1
     Private Sub procto_download_quesdetfile()
         Dim strfromfile As String = ""
         Dim strtofile As String = ""
-        Dim intserverfilesize As Integer = 0
-        Dim intclientfilesize As Integer = 0
         Dim strcand As String = ""
         If gstrmode = "1" Then
             strcand = "User" & gstrcandid & "_" & gfoldername
@@ -588,7 +583,6 @@ Public Class frmpdf1
 
         strfromfile = gserverurl & "/" & strcand & "/" & "Question.xml"
         strtofile = App_path() & "\Question.xml"
-        Dim clientdir As String = App_path() & "/"
         If checkfor_fileexists(strtofile) = True Then
             procto_delete_file(strtofile)
         End If
@@ -1017,7 +1011,6 @@ Public Class frmpdf1
         Dim stranswer As String = ""
         Dim strexpln As String
         Dim strtransname As String = ""
-        Dim strquesnames As String = ""
         strexmessage = ""
         If validatedata() = False Then
             Exit Sub
