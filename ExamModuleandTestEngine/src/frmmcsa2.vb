@@ -3,7 +3,6 @@ Imports System.Net
 Public Class frmmcsa2
     Dim curqind As Int16
     Dim IntPrevQuestionId As Int16
-    Dim intTotalQuest As Integer
     Dim strquesdet As String
     Dim strtmpquesids As String
     Dim strtmpans() As String
@@ -246,7 +245,6 @@ Public Class frmmcsa2
         Dim strexhibitpath As String = ""
         Dim strexpln As String = ""
         Dim strcat As String
-        Dim strtmpexpln As String = ""
         Dim strsubcategory As String = ""
         Dim intscore As Integer
         Dim intqid As Integer
@@ -603,8 +601,6 @@ Public Class frmmcsa2
     Private Sub procto_download_quesdetfile()
         Dim strdownpath As String = ""
         Dim strdestpath As String = ""
-        Dim ictr As Integer = 0
-        Dim intlastidx = 0
         Dim strfoldername As String = ""
         If gstrmode = "1" Then
             strfoldername = "User" & gstrcandid & "_" & gfoldername
@@ -614,8 +610,6 @@ Public Class frmmcsa2
         strdownpath = gserverurl & "/" & strfoldername & "/" & "Question.xml"
 
         strdestpath = App_path() & "\" & "Question.xml"
-
-        Dim strisdestfolder = App_path() & "/"
 
         If checkfor_fileexists(strdestpath) Then
             procto_delete_file(strdestpath)
