@@ -109,7 +109,7 @@ Public Class frmppecorrection
         procto_populate_exams_incombo()
     End Sub
     Private Sub procto_populate_exams_incombo()
-        Dim lnti As Integer = 0
+        Dim i As Integer = 0
         Dim strcont As String
         Dim strfoldername As String = ""
         Dim examnumber As String = ""
@@ -128,8 +128,8 @@ Public Class frmppecorrection
                 Dim strdata1() As String
                 Dim strdata2() As String
                 If UBound(strdata) > 0 Then
-                    For lnti = 0 To UBound(strdata) - 1
-                        cboexamname.Items.Add(strdata(lnti))
+                    For i = 0 To UBound(strdata) - 1
+                        cboexamname.Items.Add(strdata(i))
                     Next
                 ElseIf UBound(strdata) = 0 Then
                     cboexamname.Items.Add(strdata(0))
@@ -137,8 +137,8 @@ Public Class frmppecorrection
                 strdata1 = Split(strfoldername, "#")
                 'add the parts of the strings to tmpfoldername
                 If UBound(strdata1) > 0 Then
-                    For lnti = 0 To UBound(strdata1) - 1
-                        str_tmpfoldername(UBound(str_tmpfoldername)) = strdata1(lnti)
+                    For i = 0 To UBound(strdata1) - 1
+                        str_tmpfoldername(UBound(str_tmpfoldername)) = strdata1(i)
                         ReDim Preserve str_tmpfoldername(UBound(str_tmpfoldername) + 1)
                     Next
                 ElseIf UBound(strdata1) = 0 Then
@@ -147,8 +147,8 @@ Public Class frmppecorrection
                 End If
                 strdata2 = Split(examnumber, "#")
                 If UBound(strdata2) > 0 Then
-                    For lnti = 0 To UBound(strdata2) - 1
-                        strtmpexamnumber(UBound(strtmpexamnumber)) = strdata2(lnti)
+                    For i = 0 To UBound(strdata2) - 1
+                        strtmpexamnumber(UBound(strtmpexamnumber)) = strdata2(i)
                         ReDim Preserve strtmpexamnumber(UBound(strtmpexamnumber) + 1)
                     Next
                 ElseIf UBound(strdata2) = 0 Then
@@ -413,7 +413,6 @@ Public Class frmppecorrection
 
     Private Sub butselect_Click(sender As System.Object, e As System.EventArgs) Handles butselect.Click
         Dim i As Integer
-        Dim strpapersheet As String = ""
         Dim strfselrow As String
         Dim selectedrow As Integer
         Dim strexname As String = cboexamname.Text
@@ -556,7 +555,6 @@ Public Class frmppecorrection
         End Try
     End Sub
     Private Sub upload_answersheet_corrected(stranssheetfname As String, intind As Integer)
-        Dim lnti As Integer = 0
         Dim blnexitstatus As Boolean = False
         Dim strftpdowloadfilepath As String = ""
         Dim strftpuserfolder As String = ""
@@ -593,7 +591,6 @@ Public Class frmppecorrection
         End Try
     End Sub
     Private Sub upload_scoresheet(stranssheetfname As String)
-        Dim lnti As Integer = 0
         Dim blnexitstatus As Boolean = False
         Dim strftpdowloadfilepath As String = ""
         Dim strftpuserfolder As String = ""
@@ -856,7 +853,6 @@ Public Class frmppecorrection
         End If
     End Sub
     Private Sub procto_upload_examinerdet_xmlfile()
-        Dim lnti As Integer = 0
         Dim blnexitstatus As Boolean = False
         Dim strftpdowloadfilepath As String = ""
         Dim strftpuserfolder As String = ""
@@ -962,8 +958,8 @@ Public Class frmppecorrection
         Dim strlocalsavefilepath As String = ""
         Dim intselectionno As Integer = 0
         Dim struserfolder As String = ""
-        Dim lttag As Integer
-        Dim lnti As Integer
+        Dim intchildcount As Integer
+        Dim i As Integer
         Dim tmpsubtest() As String
         Dim strftppath As String = Modexportexam.functoretfinalftppath()
         tmpsubtest = New String(0) {}
@@ -986,9 +982,9 @@ Public Class frmppecorrection
                     Dim nodelist As XmlNodeList
                     nodelist = xd.SelectNodes("SubTestList")
                     For Each node As XmlNode In nodelist
-                        lttag = node.ChildNodes.Count
-                        For lnti = 0 To lttag - 1 Step 1
-                            tmpsubtest(UBound(tmpsubtest)) = node.ChildNodes.Item(lnti).InnerText
+                        intchildcount = node.ChildNodes.Count
+                        For i = 0 To intchildcount - 1 Step 1
+                            tmpsubtest(UBound(tmpsubtest)) = node.ChildNodes.Item(i).InnerText
                             ReDim Preserve tmpsubtest(UBound(tmpsubtest) + 1)
                         Next
                     Next
@@ -998,8 +994,8 @@ Public Class frmppecorrection
             If UBound(tmpsubtest) > 0 Then
                 cbosubtest.Visible = True
                 lblsubtest.Visible = True
-                For lnti = 0 To UBound(tmpsubtest) - 1
-                    cbosubtest.Items.Add(tmpsubtest(lnti))
+                For i = 0 To UBound(tmpsubtest) - 1
+                    cbosubtest.Items.Add(tmpsubtest(i))
                 Next
             Else
                 cbosubtest.Items.Clear()
