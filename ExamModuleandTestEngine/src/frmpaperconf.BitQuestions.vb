@@ -279,18 +279,18 @@ Partial Public Class frmpaperconf
             If validate_selectques(gstrtag) = False Then
                 Exit Sub
             End If
-            Dim sn, bn As Integer
+            Dim intslno, intnumsubques As Integer
             ' Cell 0 holds the serial number and cell 1 holds the sub-question count.
-            sn = functoret_grdcellvalue(0)
-            bn = functoret_grdcellvalue(1)
+            intslno = functoret_grdcellvalue(0)
+            intnumsubques = functoret_grdcellvalue(1)
 
             ' An empty cell converts to 0, so it is caught here as well.
-            If bn = 0 Then
-                MsgBox("Please enter no of sub ques for Sl.no " & sn)
+            If intnumsubques = 0 Then
+                MsgBox("Please enter no of sub ques for Sl.no " & intslno)
                 Exit Sub
             End If
-            If bn > intttlnumsques Then
-                MsgBox("No of sub ques selected for Sl.No" & sn & " greater than total question available")
+            If intnumsubques > intttlnumsques Then
+                MsgBox("No of sub ques selected for Sl.No" & intslno & " greater than total question available")
                 Exit Sub
             End If
             lblgrdtitle.Visible = True
@@ -306,7 +306,7 @@ Partial Public Class frmpaperconf
             dgqus.Left = lblsecconf.Left
             dgqus.Top = lblgrdtitle.Top + lblgrdtitle.Height + 15
             dgqus.Size = New System.Drawing.Size(387, 204)
-            display_qus_ongrid(gstrtag, sn)
+            display_qus_ongrid(gstrtag, intslno)
 
 
         End If

@@ -66,14 +66,14 @@ Partial Public Class frmpaperconf
     Private Function fetchtotalsectionqes() As Integer
         Dim intindex As Integer
         Dim intsectot As Integer
-        Dim curques As Integer
+        Dim inttotques As Integer
         ' CInt throws if the combo text is not numeric. Val treats a blank count as 0, so counts
         ' "5", "" and "7" for three sections sum to 12.
         intsectot = CInt(cbonumofsections.Text)
         For intindex = 0 To intsectot - 1
-            curques = curques + Val(txtnumques(intindex).Text)
+            inttotques = inttotques + Val(txtnumques(intindex).Text)
         Next
-        Return curques
+        Return inttotques
     End Function
     ''' <summary>
     ''' Returns the exam's question count from the server. It returns 0 when offline (after a
@@ -511,8 +511,8 @@ repeate:
         retval = e.Cancel
         Select Case e.CloseReason
             Case CloseReason.UserClosing
-                Dim step2 As New frmauthorpenpaper
-                step2.Show()
+                Dim frmform As New frmauthorpenpaper
+                frmform.Show()
                 ' A user close opens frmauthorpenpaper and disposes this form. e.Cancel is set
                 ' back to its incoming value, and other close reasons do nothing here.
                 MyBase.Dispose()
@@ -609,8 +609,6 @@ repeate:
 
     Private Function check_quesselected() As Boolean
         Dim dtsellocal As New DataTable
-        Dim strstep As String
-        strstep = ""
         Dim dssel As New DataSet
         dtsellocal.Rows.Clear()
         check_quesselected = True

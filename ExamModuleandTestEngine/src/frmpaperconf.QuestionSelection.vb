@@ -35,10 +35,8 @@ Partial Public Class frmpaperconf
     Private Sub butsavequs_Click(sender As System.Object, e As System.EventArgs) Handles butsavequs.Click
         Dim intind As Integer
         Dim intgrdqid As Integer
-        Dim intbitslno As Integer
         Dim intbitind As Integer
         Dim blnchecked As Boolean
-        Dim strcheck As String
         Dim intsection As Integer = lblgrdtitle.Tag
         Dim intsecnumques As Integer = functoret_secnumques()
         Dim strtitle As String = ""
@@ -399,7 +397,6 @@ Partial Public Class frmpaperconf
         Dim strscreenrecord As String = ""
 
         Dim strxmlfile As String = "exampaperconf.xml"
-        Dim strexists As String
         ' Any local copy is removed before the fetch, so a file from an earlier session is not
         ' read. When the file is absent here, a new one is written from the current form fields.
         procto_download_examconfxmlfile(strxmlfile)

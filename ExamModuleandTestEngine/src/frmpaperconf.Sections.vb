@@ -174,7 +174,6 @@ Partial Public Class frmpaperconf
     Private Sub add_data_togrid(ByVal tempstrtag As String)
         Dim intstrtag As Integer
         intstrtag = CInt(tempstrtag)
-        Dim strdgdisplay As String
         Dim dgbitqus As System.Windows.Forms.DataGridView
         Dim strchkgrdname As String = "dgbitqus"
         Dim intnumques As Integer = 0
@@ -285,14 +284,11 @@ Partial Public Class frmpaperconf
 
 
     Private Function validate_title(ByVal strtmpvalue As String) As Boolean
-        Dim strsectionname As String = ""
         Dim intlenvalue As Integer
-        Dim tempstrvalue As String
         Dim chkstrvalue As String = strtmpvalue
         Dim iTempCount As Integer
         Dim strTemp As String
         Dim intAsctoRet As Integer
-        Dim blnvalidtitle As Boolean
 
         Dim boolValidItem As Boolean
         intlenvalue = Len(strtmpvalue)
@@ -418,7 +414,6 @@ Partial Public Class frmpaperconf
         Dim objrowsec As DataRow
         Dim strmanysec As String = ""
         dtsec.Rows.Clear()
-        Dim strtmptag As String
         Dim intnumques, intcnt, intslno, intnumsec As Integer
         intnumsec = cbonumofsections.SelectedIndex
         intslno = cbonumofsections.SelectedIndex
@@ -485,7 +480,7 @@ Partial Public Class frmpaperconf
             MsgBox("Please enter at least one section title and number of questions", MsgBoxStyle.Information, "Sections")
             boolsecvalid = False
         Else
-            Dim intqid, intcntrecexits, intcount As Integer
+            Dim intqid, intcntrecexits As Integer
             intcntrecexits = 0
             ' It also needs at least one bit row that has a question id assigned.
             For Each objrow As DataRow In dtsecbit.Rows
@@ -519,11 +514,11 @@ Partial Public Class frmpaperconf
 
 
     Private Function check_secname_exists(ByVal strsecname As String) As Boolean
-        Dim strnm As String
+        Dim strname As String
         Dim boolexits As Boolean = False
         For Each objrow As DataRow In dtsec.Rows
-            strnm = objrow.Item("secname")
-            If strnm = strsecname Then
+            strname = objrow.Item("secname")
+            If strname = strsecname Then
                 boolexits = True
                 Exit For
             End If
