@@ -632,7 +632,7 @@ Public Class frmmcsa2
             Dim xmlsettings As New System.Xml.XmlReaderSettings()
             xmlsettings.DtdProcessing = System.Xml.DtdProcessing.Prohibit
             xmlsettings.XmlResolver = Nothing
-            Using xmlrdr As System.Xml.XmlReader = System.Xml.XmlReader.Create(CStr(App_path() & "\" & "Question.xml"), xmlsettings)
+            Using xmlrdr As System.Xml.XmlReader = System.Xml.XmlReader.Create(App_path() & "\" & "Question.xml", xmlsettings)
                 ds.ReadXml(xmlrdr)
             End Using
             dtques = ds.Tables(0)

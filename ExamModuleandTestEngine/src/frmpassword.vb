@@ -33,12 +33,12 @@ Public Class frmpassword
     ' The import of frmaddexam.procto_importexam: the .auth (a zip) is extracted to App_path\<its name>, replacing an
     ' exam of that name if the author agrees. False when nothing was imported.
     Friend Function procto_importexam() As Boolean
-        Dim zstrfilename As String = Path.ChangeExtension(strfilename, ".zip")
+        Dim strzipfilename As String = Path.ChangeExtension(strfilename, ".zip")
         Dim extractPath As String = App_path() & "\" & Split(Path.GetFileName(strfilename), ".")(0)
-        File.Move(strfilename, zstrfilename)
+        File.Move(strfilename, strzipfilename)
         If Directory.Exists(extractPath) Then
             If MsgBox("Exam is already exist , Do you want to replace? ", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
-                File.Move(zstrfilename, strfilename)
+                File.Move(strzipfilename, strfilename)
                 Return False
             End If
             If Not con Is Nothing Then
@@ -47,9 +47,9 @@ Public Class frmpassword
             End If
             Directory.Delete(extractPath, True)
         End If
-        ZipFile.ExtractToDirectory(zstrfilename, extractPath)
+        ZipFile.ExtractToDirectory(strzipfilename, extractPath)
         check_table_exists_indatabse(extractPath)
-        File.Move(zstrfilename, strfilename)
+        File.Move(strzipfilename, strfilename)
         Return True
     End Function
 

@@ -13,7 +13,7 @@ Public Class frmreview
     ''' showing it. e.Cancel is set back to its value on entry.
     ''' </summary>
     Private Sub frmreview_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dim closeflag As Boolean = e.Cancel
+        Dim blncancel As Boolean = e.Cancel
         Select Case e.CloseReason
             Case CloseReason.UserClosing
                 If strreviewtype = "PPE" Then
@@ -24,7 +24,7 @@ Public Class frmreview
                     ObjauthorForm.Show()
                 End If
                 Me.Dispose()
-                e.Cancel = closeflag
+                e.Cancel = blncancel
                 Exit Sub
         End Select
     End Sub
@@ -78,7 +78,7 @@ Public Class frmreview
         Me.Close()
     End Sub
     Private Sub butdelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butdelete.Click
-        Dim introwidexid As Integer  ' Row Index of the datagridview
+        Dim introwindex As Integer  ' Row Index of the datagridview
         Dim intqid As Integer
         Dim cmdtogetQType As OleDbCommand
         Dim drdtotogetQuesType As OleDbDataReader
@@ -90,21 +90,21 @@ Public Class frmreview
         Else
             ' Code to check which row has been selected
 
-            introwidexid = -1
+            introwindex = -1
             ' Only the first selected row is used, even when several rows are selected.
             For i As Integer = 0 To dgreview.Rows.Count - 1
                 If dgreview.Rows(i).Selected = True Then
-                    introwidexid = i
+                    introwindex = i
                     Exit For
                 End If
             Next
-            If introwidexid = -1 Then
+            If introwindex = -1 Then
                 MsgBox("Please select a row for deleting")
             Else
                 If MsgBox("Are you sure to Delete  the Questions ?", MsgBoxStyle.YesNo, "Confirmation") = MsgBoxResult.Yes Then
                     ' Cells(0) holds the QId loaded by display_quesdet, so the grid must be
                     ' reloaded after every renumbering.
-                    intqid = dgreview.Rows(introwidexid).Cells(0).Value
+                    intqid = dgreview.Rows(introwindex).Cells(0).Value
                     cmdtogetQType = New OleDbCommand("select QType from Questions where Qid=" & intqid, con)
                     drdtotogetQuesType = cmdtogetQType.ExecuteReader
                     If drdtotogetQuesType.HasRows = True Then

@@ -13,12 +13,12 @@ Public Class frmreviewnotes
     End Sub
 
     Private Sub frmreviewnotes_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Dim tmpcancel As Boolean = e.Cancel
+        Dim blncancel As Boolean = e.Cancel
         If e.CloseReason = CloseReason.UserClosing Then
             Dim frm As New frmcreatenotescontent
             frm.Show()
             Me.Dispose()
-            e.Cancel = tmpcancel
+            e.Cancel = blncancel
         End If
     End Sub
 
