@@ -223,7 +223,6 @@ Public Class frmppecorrection
     Private Sub procto_readfromxmlfile(strexamname1 As String)
         Dim strserverpath As String = ""
         Dim strlocalpath As String = ""
-        Dim intselectionno As Integer = 0
         Dim struserfolder As String = ""
         Cursor = Cursors.WaitCursor
         If gstrmode = "1" Then
@@ -233,7 +232,6 @@ Public Class frmppecorrection
         End If
         strserverpath = gserverurl + "/" + struserfolder + "/cand_uploads/Papers.xml"
         strlocalpath = App_path() & "\Papers.xml"
-        Dim strfilepath As String = App_path() & "/"
         If (checkfor_fileexists(strlocalpath)) Then
             procto_delete_file(strlocalpath)
         End If
@@ -272,7 +270,6 @@ Public Class frmppecorrection
     Private Sub procto_readfromxmlfile1(strexamname1 As String)
         Dim strserverpath As String = ""
         Dim strlocalpath As String = ""
-        Dim intselectionno As Integer = 0
         Dim struserfolder As String = ""
         Cursor = Cursors.WaitCursor
         If gstrmode = "1" Then
@@ -282,7 +279,6 @@ Public Class frmppecorrection
         End If
         strserverpath = gserverurl + "/" + struserfolder + "/cand_uploads/upload.xml"
         strlocalpath = App_path() & "\upload.xml"
-        Dim strfilepath As String = App_path() & "/"
         If (checkfor_fileexists(strlocalpath)) Then
             procto_delete_file(strlocalpath)
         End If
@@ -555,12 +551,9 @@ Public Class frmppecorrection
         End Try
     End Sub
     Private Sub upload_answersheet_corrected(stranssheetfname As String, intind As Integer)
-        Dim blnexitstatus As Boolean = False
-        Dim strftpdowloadfilepath As String = ""
         Dim strftpuserfolder As String = ""
         Modexportexam.checkfor_ftploginfile()
         Dim strftppath As String = Modexportexam.functoretfinalftppath()
-        Dim strftpfilepath As String = ""
         Dim strftpsavefilepath As String = App_path() & "\corrected_anspaper" & "\" & stranssheetfname
         If gstrmode = "1" Then
             strftpuserfolder = "User" + gstrcandid + "_" + cboexamname.Text
@@ -591,8 +584,6 @@ Public Class frmppecorrection
         End Try
     End Sub
     Private Sub upload_scoresheet(stranssheetfname As String)
-        Dim blnexitstatus As Boolean = False
-        Dim strftpdowloadfilepath As String = ""
         Dim strftpuserfolder As String = ""
         Dim strftpsavefilepath As String
         Dim arrpartanswerfile() As String
@@ -604,7 +595,6 @@ Public Class frmppecorrection
         strnewfile = strnewfile & ".txt"
         Modexportexam.checkfor_ftploginfile()
         Dim strftppath As String = Modexportexam.functoretfinalftppath()
-        Dim strftpfilepath As String = ""
         strftpsavefilepath = App_path() & "\corrected_anspaper" & "\" & strnewfile
         If gstrmode = "1" Then
             strftpuserfolder = "User" + gstrcandid + "_" + cboexamname.Text
@@ -853,13 +843,10 @@ Public Class frmppecorrection
         End If
     End Sub
     Private Sub procto_upload_examinerdet_xmlfile()
-        Dim blnexitstatus As Boolean = False
-        Dim strftpdowloadfilepath As String = ""
         Dim strftpuserfolder As String = ""
         Dim strexaminerxmlfile As String = "examinerdet.xml"
         Modexportexam.checkfor_ftploginfile()
         Dim strftppath As String = Modexportexam.functoretfinalftppath()
-        Dim strftpfilepath As String = ""
         Dim strftpsavefilepath As String = App_path() & "\corrected_anspaper" & "\" & strexaminerxmlfile
         If gstrmode = "1" Then
             strftpuserfolder = "User" + gstrcandid + "_" + cboexamname.Text
@@ -956,7 +943,6 @@ Public Class frmppecorrection
     Private Sub procto_download_subtests(strtmpexamname As String)
         Dim strserversavefilepath As String = ""
         Dim strlocalsavefilepath As String = ""
-        Dim intselectionno As Integer = 0
         Dim struserfolder As String = ""
         Dim intchildcount As Integer
         Dim i As Integer
@@ -970,7 +956,6 @@ Public Class frmppecorrection
         End If
         strserversavefilepath = gserverurl + "/" + struserfolder + "/SubTests.xml"
         strlocalsavefilepath = App_path() & "\SubTests.xml"
-        Dim strfilepath As String = App_path() & "/"
         If (checkfor_fileexists(strlocalsavefilepath)) = True Then
             procto_delete_file(strlocalsavefilepath)
         End If
