@@ -22,7 +22,6 @@ Public Class frmmcsa1
         Dim reason As CloseReason = e.CloseReason
         Select Case reason
             Case CloseReason.UserClosing
-                Dim result As DialogResult
                 Dim frmform As New frmauthorpenpaper
                 frmform.Show()
                 Me.Dispose()
@@ -176,7 +175,6 @@ Public Class frmmcsa1
         Dim strvalues() As String
         Dim intqid As Short
         Dim strtmpval As String
-        Dim intind As Integer = 0
         If UBound(gstrqids) > 0 Then
             strtmpval = gstrqids(0)
             strvalues = Strings.Split(strtmpval, "#")
@@ -194,7 +192,6 @@ Public Class frmmcsa1
         proto_sendqid_toserver(intqid)
         Dim intgrade As Integer
         Dim strcatid As String = ""
-        Dim subcatid As String = ""
         clearcontrols()
         For Each row As DataRow In dtques.Rows
             txtquestion.Text = row("QName")
@@ -312,7 +309,6 @@ Public Class frmmcsa1
     End Sub
     Private Sub fetch_adminnameforid(ByVal intadminid As Integer)
         Dim stroperation As String = "7" 'to check for already answe
-        Dim strenteredpass As String = ""
         Try
             If NetworkInterface.GetIsNetworkAvailable Then
                 ' Your code for execute if connected
@@ -353,7 +349,6 @@ Public Class frmmcsa1
     End Sub
     Private Sub fetch_authnameforid(ByVal intauthid As Integer)
         Dim stroperation As String = "8" 'to check for already answe
-        Dim strenteredpass As String = ""
         Try
             If NetworkInterface.GetIsNetworkAvailable Then
                 ' Your code for execute if connected
@@ -608,7 +603,6 @@ Public Class frmmcsa1
     Private Sub procto_download_quesdetfile()
         Dim answerfilename As String = ""
         Dim AnscpylocCopyPath As String = ""
-        Dim i As Integer = 0
         Dim fname As String = ""
         Dim fpath As String = ""
         If gstrmode = "1" Then
@@ -634,7 +628,6 @@ Public Class frmmcsa1
     End Sub
     Private Sub procto_read_from_questionxmlfile()
         Dim dsaddress As New DataSet
-        Dim fpath As String = ""
         dtques = New DataTable
         dtques.Rows.Clear()
         If System.IO.File.Exists(App_path() & "\Question.xml") Then
@@ -708,7 +701,6 @@ Public Class frmmcsa1
         htmlstring = Replace(htmlstring, "</p>", " ")
 
         Dim strstr As String = htmlstring
-        Dim imageName As String = Nothing
         Dim parseStr As String = strstr
         Dim indMain As Integer
         Dim index As Integer
@@ -812,11 +804,8 @@ Public Class frmmcsa1
     End Function
     Private Sub InsertUpdatetables()
         Dim strques As String = ""
-        Dim stransid As String = ""
         Dim strexp As String
         Dim strexhibit As String = ""
-        Dim strpath As String = ""
-        Dim strscore As String = ""
         Dim strcat As String = ""
         Dim strsubcategory As String = ""
         strexmessage = ""
@@ -869,7 +858,6 @@ Public Class frmmcsa1
         Dim strsubqtype As String
         Dim dlevel As String
         Dim operation As String = "4"
-        Dim intmark As Integer = 0
         Dim strmarks As String = cboscore.Text
         strsubqtype = "NA"
         dlevel = "NA"
@@ -1021,11 +1009,8 @@ regetloc:
         Dim difflevel As String
 
         Dim strques As String = ""
-        Dim stransid As String = ""
         Dim strexp As String
         Dim strexhibit As String = ""
-        Dim strpath As String = ""
-        Dim strscore As String = ""
         Dim strcat As String = ""
         Dim strsubcategory As String = ""
         Dim strdesc As String = ""
@@ -1059,7 +1044,6 @@ regetloc:
         Dim strsubqtype As String
         Dim dlevel As String
         Dim operation As String = "9"
-        Dim intmark As Integer = 0
         Dim strmarks As String = cboscore.Text
         strsubqtype = "NA"
         dlevel = "NA"
@@ -1209,7 +1193,6 @@ regetloc:
 
     Private Sub butinsert_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butinsert.Click
         Dim strmssg As String
-        Dim ques As String = ""
         gstrevent = "I"
         strmssg = MsgBox("Do you want to perform insert operation for this question type or other question types?" & vbCrLf & "Click yes for inserting this particular question type" & vbCrLf & "Click no for inserting for other question type", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question)
 
@@ -1286,17 +1269,11 @@ regetloc:
         procto_insert_question()
     End Sub
     Private Sub procto_insert_question()
-        Dim difflevel As String
         Dim strques As String = ""
-        Dim stransid As String = ""
         Dim strexp As String
         Dim strexhibit As String = ""
-        Dim strpath As String = ""
-        Dim strdesc As String = ""
         Dim strcat As String = ""
-        Dim strcategory As String = ""
         Dim strsubcat As String = ""
-        Dim strexpln As String
         strexmessage = ""
         If validatedata() = False Then
             Exit Sub
@@ -1594,7 +1571,6 @@ regetloc:
         Dim strcont As String = "IMG src="
         strcont = Regex.Escape(strcont)
         Dim strstring As String
-        Dim imageName As String = Nothing
         Dim fpath As String = App_path() & "\" & "htmleditortxt.txt"
         Dim str As String = ""
         If System.IO.File.Exists(fpath) Then
@@ -1651,7 +1627,6 @@ regetloc:
         Me.Close()
     End Sub
     Private Sub butfind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butfind.Click
-        Dim ques As String
         Dim intqid As Short
         If butprevious.Enabled = False Then
             butprevious.Enabled = True
@@ -1785,7 +1760,6 @@ regetloc:
         Dim strediton As String = ""
         Dim finalstr As String = ""
         Dim strcontext As String = ""
-        Dim strfncall As String = ""
         Dim fpath As String = App_path() & "\" & "htmleditortxt.txt"
         If System.IO.File.Exists(fpath) Then
             System.IO.File.Delete(fpath)
@@ -1835,7 +1809,6 @@ regetloc:
         End If
     End Sub
     Private Function functoextractimage_fromhtmlfile()
-        Dim imageName As String
         Dim lgth As Integer
         Dim index As Integer
         Dim imagetext As String
@@ -2007,7 +1980,6 @@ regetloc:
         Dim strediton As String = ""
         Dim finalstr As String = ""
         Dim strcontext As String = ""
-        Dim strfncall As String = ""
         Dim fpath As String = App_path() & "\" & "htmleditortxt.txt"
         If System.IO.File.Exists(fpath) Then
             System.IO.File.Delete(fpath)
