@@ -243,7 +243,6 @@ Public Class frmmcsa2
         ReDim strtmpques(0)
         Dim strtmpqname As String = ""
         Dim strexhibitpath As String = ""
-        Dim strexpln As String = ""
         Dim strcat As String
         Dim strsubcategory As String = ""
         Dim intscore As Integer

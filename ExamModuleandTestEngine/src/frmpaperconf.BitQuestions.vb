@@ -480,7 +480,6 @@ Partial Public Class frmpaperconf
         dgqus.Rows.Clear()
         'declare variables for question_id and counter index
         Dim intqid, intcnt As Integer
-        Dim strcheck As String = ""
         Dim strsectitle As String
         strsectitle = functoret_sectitle(tempstrtag)
         'declare variable to store value of value exists
@@ -523,7 +522,6 @@ Partial Public Class frmpaperconf
         dgqus.Rows.Clear()
         'declare variables for question_id and counter index
         Dim intqid, intcnt As Integer
-        Dim strcheck As String = ""
         Dim strsectitle As String
         strsectitle = functoret_sectitle(tempstrtag)
         'declare variable to store value of value exists

@@ -92,7 +92,6 @@ Partial Public Class frmpaperconf
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
                 Dim req As System.Net.HttpWebRequest
                 Dim uri As System.Uri
-                Dim postStream As System.IO.Stream = Nothing
                 uri = New System.Uri(gserverurl & "/AuthorExamPreview.php")
                 req = System.Net.WebRequest.Create(uri)
                 Dim postData As String = ""
@@ -193,7 +192,6 @@ Partial Public Class frmpaperconf
 
                 Dim req As System.Net.HttpWebRequest
                 Dim uri As System.Uri
-                Dim postStream As System.IO.Stream = Nothing
                 uri = New System.Uri(gserverurl & "/AuthorCandOperations.php")
                 req = System.Net.WebRequest.Create(uri)
                 Dim postData As String = ""

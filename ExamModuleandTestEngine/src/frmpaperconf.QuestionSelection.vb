@@ -35,11 +35,9 @@ Partial Public Class frmpaperconf
     Private Sub butsavequs_Click(sender As System.Object, e As System.EventArgs) Handles butsavequs.Click
         Dim intind As Integer
         Dim intgrdqid As Integer
-        Dim intbitind As Integer
         Dim blnchecked As Boolean
         Dim intsection As Integer = lblgrdtitle.Tag
         Dim intsecnumques As Integer = functoret_secnumques()
-        Dim strtitle As String = ""
         Dim intcheckedcount As Integer
         intcheckedcount = check_ques_selected()
         Dim intbitsreq As Integer
@@ -113,7 +111,6 @@ Partial Public Class frmpaperconf
     ''' appended.
     ''' </summary>
     Private Sub insert_update_datatablefor_ques(intqid As Integer, intind As Integer, i As Integer, strquestitle As String)
-        Dim drarr() As DataRow
         Dim dr As DataRow
         Dim blnnewinsert As Boolean
         For Each dr In dtsecbit.Rows

@@ -64,7 +64,6 @@ Partial Public Class frmpaperconf
     Private Sub visible_invisible_bitquesgrid(ByVal tempstrtag As String, ByVal strstat As String)
         Dim intstrtag As Integer
         intstrtag = CInt(tempstrtag)
-        Dim strchkgrdname As String = "dgbitqus"
         dgqus.Visible = False
         lblgrdtitle.Visible = False
         butsavequs.Visible = False
@@ -228,7 +227,6 @@ Partial Public Class frmpaperconf
         Dim strtmpsecname As String
         Dim intnoofbits As Integer
         Dim intsecslno As Integer
-        Dim strtmpsecbit As String
         Dim intslnos As Integer = intslno + 1
         ' The table is reloaded from the file on every call, so unsaved in-memory bit rows are
         ' replaced. add_data_togrid calls this once per question row.
@@ -257,7 +255,6 @@ Partial Public Class frmpaperconf
     Private Function functoret_bitsectitle(ByVal tempstrtag As String, ByVal intslno As Integer) As String
         Dim strsecname As String = functoret_sectitle(tempstrtag)
         Dim strtmpsecname As String
-        Dim intnoofbits As Integer
         Dim intsecslno As Integer
         Dim strtmpsecbit As String = ""
         Dim intslnos As Integer = intslno + 1

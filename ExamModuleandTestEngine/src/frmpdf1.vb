@@ -315,7 +315,6 @@ Public Class frmpdf1
         Dim stransname As String = ""
         Dim strcat As String = ""
         proto_sendqid_toserver(CShort(intqid))
-        Dim strques As String = ""
         clearcontrols()
         For Each drrow As DataRow In dtques.Rows
             txtquestion.Text = drrow("QName")
@@ -1008,9 +1007,7 @@ Public Class frmpdf1
 
     Private Sub procto_insert_question()
         Dim strques As String = ""
-        Dim stranswer As String = ""
         Dim strexpln As String
-        Dim strtransname As String = ""
         strexmessage = ""
         If validatedata() = False Then
             Exit Sub
