@@ -108,13 +108,13 @@ Partial Public Class frmpaperconf
                 Dim respons As WebResponse = req.GetResponse()
                 os = respons.GetResponseStream()
                 Dim stmrdr As New StreamReader(os)
-                Dim reader2 As String = stmrdr.ReadToEnd()
+                Dim strresponse As String = stmrdr.ReadToEnd()
                 stmrdr.Close()
                 os.Close()
                 respons.Close()
                 ' The response body is converted implicitly to Integer. A non-numeric reply
                 ' throws, the empty Catch swallows it, and the function returns 0.
-                intnumques = reader2
+                intnumques = strresponse
                 fetch_totalques = intnumques
             Else
                 MsgBox("You need internet connection to use this feature", vbInformation, "No internet connection")
@@ -205,15 +205,15 @@ Partial Public Class frmpaperconf
                 Dim respons As WebResponse = req.GetResponse()
                 os = respons.GetResponseStream()
                 Dim stmrdr As New StreamReader(os)
-                Dim reader2 As String = stmrdr.ReadToEnd()
+                Dim strresponse As String = stmrdr.ReadToEnd()
                 stmrdr.Close()
                 os.Close()
                 respons.Close()
                 ' Only replies "0" and "1" produce a message. Any other reply returns without one.
-                If reader2 = "0" Then
+                If strresponse = "0" Then
                     MsgBox("Not updated", vbInformation, "Save configuration")
                     Exit Function
-                ElseIf reader2 = "1" Then
+                ElseIf strresponse = "1" Then
                     MsgBox("Updated successfuly", vbInformation, "Update configuration")
                     Exit Function
                 End If
