@@ -16,7 +16,7 @@ Public Class ExamRunTests
     ' 3 FTP password, 5 server URL); the admin works on his own exam strexam (mode "1", as=1). The
     ' connection limit is raised as frmmain raises it for the session.
     Private Shared Sub procto_openexam(ByVal strexam As String)
-        ServicePointManager.DefaultConnectionLimit = 1000
+        ServicePointManager.DefaultConnectionLimit = 9999
         Dim strlines() As String = File.ReadAllLines(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ExamModuleandTestEngine", "config.inc"))
         Modcon.gserverurl = Encoding.UTF8.GetString(Convert.FromBase64String(strlines(4)))
         Modcon.gstrserusername = Encoding.UTF8.GetString(Convert.FromBase64String(strlines(1)))
