@@ -27,7 +27,7 @@ Public Class frmforgotpass
             If (System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()) Then
                 Dim response As String
                 myrequeststream = Nothing
-                uri = New Uri("http://www.registration.example/authorpwdrecovery.php")
+                uri = New Uri("https://www.registration.example/authorpwdrecovery.php")
                 myhttprequest = CType(WebRequest.Create(uri), HttpWebRequest)
                 postdata = ""
                 postdata = "&data=" & WebUtility.UrlEncode(strnewpassword) & "&email=" & WebUtility.UrlEncode(txtemailid.Text)

@@ -66,7 +66,7 @@ Public Class frmppecorrection
             Dim objhttp As System.Net.HttpWebRequest
             Dim objstreamwriter As System.IO.Stream = Nothing
             If (System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable) Then
-                System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
+                System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
                 Dim objuri As System.Uri
                 objuri = New System.Uri(gserverurl & "/AuthorCreatedb.php")
                 objhttp = CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest)
@@ -178,7 +178,7 @@ Public Class frmppecorrection
             Dim objhttp As System.Net.HttpWebRequest
             Dim objstreamwriter As System.IO.Stream = Nothing
             If (System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable) Then
-                System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
+                System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
                 Dim objuri As System.Uri
                 objuri = New System.Uri(gserverurl & "/PaperExamScripts.php")
                 objhttp = CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest)
@@ -340,10 +340,10 @@ Public Class frmppecorrection
         End If
     End Sub
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
-        System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
+        System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
         Dim httpRequest As Net.HttpWebRequest = CType(Net.WebRequest.Create(filename), Net.HttpWebRequest)
         Try
-            System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
+            System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
             Dim httpResponse As Net.HttpWebResponse = CType(httpRequest.GetResponse(), Net.HttpWebResponse)
             Dim httpResponseStream As System.IO.Stream = httpResponse.GetResponseStream()
             Dim bytes(50000000) As Byte
@@ -509,7 +509,7 @@ Public Class frmppecorrection
             Dim objhttp As System.Net.HttpWebRequest
             Dim objstreamwriter As System.IO.Stream = Nothing
             If (System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable) Then
-                System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
+                System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
                 Dim strresult As String
                 Dim objuri As System.Uri
                 objuri = New System.Uri(gserverurl & "/PaperExamScripts.php")
@@ -567,7 +567,7 @@ Public Class frmppecorrection
         End If
         'Upload Corrected answer sheet
         Try
-            System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
+            System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
             Dim request As Net.FtpWebRequest = DirectCast(Net.WebRequest.Create(strftppath & "/" & strftpuserfolder & "/examiner_uploads/" & stranssheetfname), Net.FtpWebRequest)
             request.Credentials = New Net.NetworkCredential(gstrserusername, gstrserpasswd)
             request.Method = Net.WebRequestMethods.Ftp.UploadFile
@@ -603,7 +603,7 @@ Public Class frmppecorrection
         End If
         Dim strfiletobeuploaded As String = strftpsavefilepath
         Try
-            System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
+            System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
             Dim request As Net.FtpWebRequest = DirectCast(Net.WebRequest.Create(strftppath & "/" & strftpuserfolder & "/examiner_uploads/" & strnewfile), Net.FtpWebRequest)
             request.Credentials = New Net.NetworkCredential(gstrserusername, gstrserpasswd)
             request.Method = Net.WebRequestMethods.Ftp.UploadFile
@@ -692,7 +692,7 @@ Public Class frmppecorrection
             Dim objhttp As System.Net.HttpWebRequest
             Dim objstreamwriter As System.IO.Stream = Nothing
             If (System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable) Then
-                System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
+                System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
                 Dim strresult As String
                 Dim objuri As System.Uri
                 objuri = New System.Uri(gserverurl & "/PaperExamScripts.php")
@@ -742,7 +742,7 @@ Public Class frmppecorrection
             Dim objhttp As System.Net.HttpWebRequest
             Dim objstreamwriter As System.IO.Stream = Nothing
             If (System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable) Then
-                System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
+                System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
                 Dim strresult As String
                 Dim objuri As System.Uri
                 objuri = New System.Uri(gserverurl & "/desktop_login.php")
@@ -856,7 +856,7 @@ Public Class frmppecorrection
         Dim strfiletobeuploaded As String = strftpsavefilepath
         If IO.File.Exists(strfiletobeuploaded) Then
             Try
-                System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
+                System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
                 Dim request As Net.FtpWebRequest = DirectCast(Net.WebRequest.Create(strftppath & "/" & strftpuserfolder & "/examiner_uploads/" & strexaminerxmlfile), Net.FtpWebRequest)
                 request.Credentials = New Net.NetworkCredential(gstrserusername, gstrserpasswd)
                 request.Method = Net.WebRequestMethods.Ftp.UploadFile
@@ -907,7 +907,7 @@ Public Class frmppecorrection
             Dim objhttp As System.Net.HttpWebRequest
             Dim objstreamwriter As System.IO.Stream = Nothing
             If (System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable) Then
-                System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
+                System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
                 Dim objuri As System.Uri
                 objuri = New System.Uri(gserverurl & "/AuthorExamOperations.php")
                 objhttp = CType(System.Net.HttpWebRequest.Create(objuri), System.Net.HttpWebRequest)
@@ -994,7 +994,7 @@ Public Class frmppecorrection
         End If
     End Sub
     Private Function CheckIfFtpFileExists(ByVal fileUri As String) As Boolean
-        System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
+        System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
         Dim request As System.Net.FtpWebRequest = System.Net.FtpWebRequest.Create(fileUri)
         request.Credentials = New System.Net.NetworkCredential(gstrserusername, gstrserpasswd)
         request.Method = System.Net.WebRequestMethods.Ftp.GetFileSize

@@ -238,7 +238,8 @@ Public Class Mode2JobTests
     End Sub
 
     ' Correct PPE Exam: Upload Corrected Answer sends a sheet that frmEditpdf corrected (its files, as it leaves them)
-    ' and ticks the sheet's row Uploaded. A second corrected sheet with no score file is not saved with the first one's scores.
+    ' and ticks the sheet's row Uploaded, its requests offering no SSL 3.0. A second corrected sheet with no score file is
+    ' not saved with the first one's scores.
     <Fact>
     Public Sub UploadCorrectedAnswerTicksTheSheetUploaded()
         Dim strfolder As String = "User" & NewPaperAuthor() & "_" & strexam
@@ -258,6 +259,7 @@ Public Class Mode2JobTests
         Assert.Equal({True, False}, {CBool(row.Cells(3).Value), CBool(row.Cells(4).Value)})
         Assert.Single(CloseDialogs(Sub() CallPrivate(frm, "lblupload_LinkClicked", Nothing, Nothing)), "Results Saved")
         Assert.True(CBool(row.Cells(4).Value))
+        Assert.False(Net.ServicePointManager.SecurityProtocol.HasFlag(Net.SecurityProtocolType.Ssl3))
         For Each strfile In {"jobsheet.pdf", "jobsecond.pdf", "jobsheet.txt"}
             File.Delete(Path.Combine(strcorrected, strfile))
         Next
