@@ -228,13 +228,13 @@ Partial Public Class frmpaperconf
         Dim intnoofbits As Integer
         Dim intsecslno As Integer
         Dim intslnos As Integer = intslno + 1
-        ' The table is reloaded from the file on every call, so unsaved in-memory bit rows are
-        ' replaced. add_data_togrid calls this once per question row.
+        ' The saved file is read into a copy on every call, so the bit rows chosen since stay in
+        ' dtsecbit. add_data_togrid calls this once per question row.
         If File.Exists(App_path() & "\exampapersecbitconf.xml") = True Then
-            dtsecbit.Rows.Clear()
-            dtsecbit.ReadXml(App_path() & "\exampapersecbitconf.xml")
-            If dtsecbit.Rows.Count > 0 Then
-                For Each objrow As DataRow In dtsecbit.Rows
+            Dim dtsaved As DataTable = dtsecbit.Clone()
+            dtsaved.ReadXml(App_path() & "\exampapersecbitconf.xml")
+            If dtsaved.Rows.Count > 0 Then
+                For Each objrow As DataRow In dtsaved.Rows
                     strtmpsecname = objrow.Item("secname")
                     If strtmpsecname = strsecname Then
                         intsecslno = objrow.Item("secslno")
@@ -259,10 +259,10 @@ Partial Public Class frmpaperconf
         Dim strtmpsecbit As String = ""
         Dim intslnos As Integer = intslno + 1
         If File.Exists(App_path() & "\exampapersecbitconf.xml") = True Then
-            dtsecbit.Rows.Clear()
-            dtsecbit.ReadXml(App_path() & "\exampapersecbitconf.xml")
-            If dtsecbit.Rows.Count > 0 Then
-                For Each objrow As DataRow In dtsecbit.Rows
+            Dim dtsaved As DataTable = dtsecbit.Clone()
+            dtsaved.ReadXml(App_path() & "\exampapersecbitconf.xml")
+            If dtsaved.Rows.Count > 0 Then
+                For Each objrow As DataRow In dtsaved.Rows
                     strtmpsecname = objrow.Item("secname")
                     If strtmpsecname = strsecname Then
                         intsecslno = objrow.Item("secslno")

@@ -404,6 +404,26 @@ Public Class Mode2JobTests
         Assert.Contains("Exam configuration updated", CloseDialogs(Sub() frmconf.butupdateandclose.PerformClick()))
     End Sub
 
+    ' Paper Exam configuration: a question saved to a section stays chosen when another section's number of questions
+    ' is typed afterwards, and Update & Close saves it.
+    <Fact>
+    Public Sub PaperExamConfigurationKeepsASavedSectionWhenAnotherSectionIsFilledIn()
+        Dim strfolder As String = "User" & NewPaperAuthor() & "_" & strexam
+        UploadPaperConf(strfolder, "<Secbits><bitind>1</bitind><secname>A</secname><secslno>1</secslno><qid>1</qid><qname>State Newton's first law.</qname><noofbits>0</noofbits><bittitle>NA</bittitle></Secbits>")
+        Dim frmconf As New frmpaperconf
+        CloseDialogs(Sub() frmconf.Show())
+        frmconf.dgqus.Rows.Cast(Of DataGridViewRow)().First(Function(row) CInt(row.Cells(0).Value) = 2).Cells(2).Value = True
+        CloseDialogs(Sub() frmconf.butsavequs.PerformClick())
+        frmconf.cbonumofsections.SelectedIndex = 1
+        Dim fldflags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        DirectCast(GetType(frmpaperconf).GetField("txtsec", fldflags).GetValue(frmconf), TextBox())(1).Text = "B"
+        DirectCast(GetType(frmpaperconf).GetField("txtnumques", fldflags).GetValue(frmconf), TextBox())(1).Text = "1"
+        Assert.Contains("Exam configuration updated", CloseDialogs(Sub() frmconf.butupdateandclose.PerformClick()))
+        Using client As New WebClient()
+            Assert.Contains("<qid>2</qid>", client.DownloadString(Modcon.gserverurl & "/" & strfolder & "/exampapersecbitconf.xml"))
+        End Using
+    End Sub
+
     ' Generate Question Paper (ModPPE, as the paper exam's export runs it): the configured paper with the server's
     ' questions as <exam>_questpaper.html, and frmgenquespdf turns it into <exam>_questpaper.pdf.
     <Fact>
