@@ -583,7 +583,7 @@ Partial Public Class clsrestrorebackup
                 q_optcount = functoretanscount(dtableans, qusid)
             End If
             ' Counts of 1 to 6 are handled. Slots beyond the count are sent as "NA", with a
-            ' correct flag of "0".
+            ' correct flag of "0"; any other count (a question without options) sends all six so.
             If q_optcount = 4 Then
 
                 qoption1 = quesansopt(0)
@@ -682,6 +682,19 @@ Partial Public Class clsrestrorebackup
                 qoption5 = "NA"
                 qoption6 = "NA"
                 correctoption1 = correctansopt(0)
+                correctoption2 = "0"
+                correctoption3 = "0"
+                correctoption4 = "0"
+                correctoption5 = "0"
+                correctoption6 = "0"
+            Else
+                qoption1 = "NA"
+                qoption2 = "NA"
+                qoption3 = "NA"
+                qoption4 = "NA"
+                qoption5 = "NA"
+                qoption6 = "NA"
+                correctoption1 = "0"
                 correctoption2 = "0"
                 correctoption3 = "0"
                 correctoption4 = "0"

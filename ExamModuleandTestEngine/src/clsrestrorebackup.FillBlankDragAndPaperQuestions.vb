@@ -8,7 +8,7 @@ Partial Public Class clsrestrorebackup
     ''' </summary>
     Private Sub save_FBquestion_detailsto_server(ByVal strqus As String, ByVal strdifflvl As String, ByVal strqtype As String, ByVal strexhibitpath As String, ByVal strgrade As String, ByVal strexpln As String, ByVal strcategory As String, ByVal strsubcategory As String, ByVal strsubqtype As String, ByVal strexname As String, ByVal strfilepath As String, ByVal inttmpqid As Integer)
         Dim strop As String = "29"
-        Dim dtans As DataTable
+        Dim dtans As DataTable = New DataTable
         Dim strqusfile As String
         Dim strans() As String
         Dim intanscnt As Integer
@@ -38,7 +38,7 @@ Partial Public Class clsrestrorebackup
         Dim strcor12 As String
         strqusfile = strfilepath & "\FillNBlankType1.csv"
         If System.IO.File.Exists(strqusfile) Then
-            ' If the file does not exist, dtans stays Nothing and is passed on as such.
+            ' If the file does not exist, dtans stays an empty table and the question has no answers.
             dtans = get_datafrom_csv(strqusfile)
         End If
         ' strans must hold at least intanscnt entries, or the index below throws. That would
@@ -522,8 +522,8 @@ Partial Public Class clsrestrorebackup
     ''' </summary>
     Private Sub save_DT2question_detailsto_server(ByVal strqus As String, ByVal strdifflvl As String, ByVal strqtype As String, ByVal strexhibitpath As String, ByVal strgrade As String, ByVal strexpln As String, ByVal strcategory As String, ByVal strsubcategory As String, ByVal strsubqtype As String, ByVal strexname As String, ByVal strfilepath As String, ByVal inttmpqid As Integer)
         Dim strop As String = "31"
-        ' A missing file leaves an empty table rather than Nothing. The helper then returns a
-        ' one-element array.
+        ' A missing file leaves an empty table rather than Nothing. The helper then returns six
+        ' "NA" slots.
         Dim dtans As DataTable = New DataTable
         Dim strqusfile As String
         Dim strallquesone As String
@@ -561,9 +561,8 @@ Partial Public Class clsrestrorebackup
             dtans = get_datafrom_csv(strqusfile)
         End If
         Dim strans(0) As String
-        ' Each call must return at least six entries, so the CSV needs six or more rows for this
-        ' QId. Fewer rows throw IndexOutOfRangeException on the lines below. This happens before
-        ' the Try, so the exception reaches the caller. Rows beyond the sixth are not sent.
+        ' Each call returns at least six entries: slots beyond the QId's rows hold "NA". Rows
+        ' beyond the sixth are not sent.
         strans = functoret_dargdropquscnt(inttmpqid, dtans, "q")
         ' Slot numbers come from row order. The five calls read the same rows in the same order,
         ' so ques1, ans1, qv1, av1 and cor1 all describe the first row.
@@ -674,8 +673,9 @@ Partial Public Class clsrestrorebackup
     ''' <summary>
     ''' Collects one column (chosen by strstat) from every row whose QId equals inttmpqid, in table
     ''' order. Each match is stored and then the array grows by one, so the result always ends with
-    ''' one unassigned element. For example, 6 matching rows give length 7 with indexes 0 to 5
-    ''' filled; no match gives length 1 holding Nothing.
+    ''' one unassigned element. Fewer than six matches are filled up with "NA" to six. For example,
+    ''' 6 matching rows give length 7 with indexes 0 to 5 filled; no match gives length 7 with
+    ''' indexes 0 to 5 holding "NA".
     ''' </summary>
     Private Function functoret_dargdropquscnt(ByVal inttmpqid As Integer, dtans As DataTable, ByVal strstat As String) As String()
         Dim intans As Integer
@@ -705,6 +705,10 @@ Partial Public Class clsrestrorebackup
                 ReDim Preserve strans(0 To UBound(strans) + 1)
             End If
         Next
+        Do While UBound(strans) < 6
+            strans(UBound(strans)) = "NA"
+            ReDim Preserve strans(0 To UBound(strans) + 1)
+        Loop
         Return strans
     End Function
 

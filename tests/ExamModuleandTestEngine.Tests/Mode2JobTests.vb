@@ -126,6 +126,37 @@ Public Class Mode2JobTests
         End Using
     End Sub
 
+    ' Backup, then Restore into an empty account, of an exam whose second question has no options (as start.sh adds
+    ' its questions) and whose drag-and-drop question has two rows: each question comes back with its own options and
+    ' rows, so a second Backup holds the same Answers.csv and DragNDropType1.csv.
+    <Fact>
+    Public Sub RestoreKeepsEachQuestionsOwnOptionsAndAShortDragAndDrop()
+        Dim strsrcadmin As String = NewAuthor("Online")
+        Post("AuthorExamOperations.php", "op=5", "candidateid=" & strsrcadmin, "as=1", "examname=" & strexam, "qname=Which planet is red?", "difflevel=NA",
+             "qtype=S", "exhibit=NA", "grade=1", "catid=Job Cat", "expln=NA", "ans1=Venus", "ans2=Mars", "c1=0", "c2=1", "subcatid=NA", "subqtype=NA")
+        Post("PaperExamScripts.php", "op=4", "as=1", "candidateid=" & strsrcadmin, "examname=" & strexam, "qname=Why is the sky blue?", "qtype=S",
+             "subqtype=NA", "dlevel=NA", "exhibit=NA", "grade=1", "catid=Job Cat", "expln=NA", "subcatid=NA")
+        Post("AuthorExamOperations.php", "op=31", "candidateid=" & strsrcadmin, "as=1", "examname=" & strexam, "qname=Match the capitals.", "difflevel=NA",
+             "qtype=DT2", "exhibit=NA", "grade=1", "catid=Job Cat", "expln=NA", "subcatid=NA", "subqtype=NA",
+             "ques1=France", "ans1=Paris", "qv1=1", "av1=1", "cor1=1", "ques2=Italy", "ans2=Rome", "qv2=1", "av2=1", "cor2=1")
+        Modcon.gstradminid = ""
+        CloseDialogs(Sub() CallPrivate(New frmauthoraddeditques, "butbackup_Click", Nothing, EventArgs.Empty))
+        Dim stradmin As String = NewAuthor("Online")
+        Dim strmsg As String = "not run"
+        CloseDialogs(Sub() strmsg = New clsrestrorebackup().proctorestore_examdata(Directory.GetFiles(App_path(), "User" & strsrcadmin & "_*Backup.zip").Single()))
+        Assert.Null(strmsg)
+        CloseDialogs(Sub() CallPrivate(New frmauthoraddeditques, "butbackup_Click", Nothing, EventArgs.Empty))
+        Dim csvof = Function(stradminid As String, strcsv As String)
+                        Using zip = Compression.ZipFile.OpenRead(Directory.GetFiles(App_path(), "User" & stradminid & "_*Backup.zip").Single())
+                            Return New StreamReader(zip.GetEntry("User" & stradminid & "_" & strexam & "/" & strcsv).Open()).ReadToEnd()
+                        End Using
+                    End Function
+        Assert.Contains("Italy,Rome", csvof(strsrcadmin, "DragNDropType1.csv"))
+        For Each strcsv In {"Answers.csv", "DragNDropType1.csv"}
+            Assert.Equal(csvof(strsrcadmin, strcsv), csvof(stradmin, strcsv))
+        Next
+    End Sub
+
     ' Import Candidate(s) from a CSV sheet: a bad row stops the import and is named in the error log; the good rows of
     ' the sheet, imported again without it, become candidates of their class.
     <Fact>
