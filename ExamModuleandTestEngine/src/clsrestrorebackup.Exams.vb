@@ -178,7 +178,7 @@ Partial Public Class clsrestrorebackup
             dtable = get_datafrom_csv(strexmdetailpath)
 
             ' Each row overwrites the author, number and type, so after the loop they hold the
-            ' matching row's values, or the last row's values if nothing matched.
+            ' matching row's values, or the last row's values if nothing matched (reset below).
             For Each dr As DataRow In dtable.Rows
                 strdbname = IIf(IsDBNull(dr("DB_Name")) = True, "NA", dr("DB_Name"))
                 strdbname = Trim(strdbname)
@@ -199,14 +199,15 @@ Partial Public Class clsrestrorebackup
         ' This is also true when the csv is missing, because strdbname is then still "".
         If strtmpexname <> strdbname Then
 
-            'If the selected template is not listed in the exam details file, the exam is added
-            'under the administrator's name without an exam number.
+            'If the selected template is not listed in the exam details file, it goes under the
+            'administrator's name without an exam number, and with no type no exam is created.
             strtmpauthname = gstradminname
             strexnumber = "NA"
             strdbname = strtmpexname
+            strexamtype = "NA"
         End If
-        ' strexamtype is a class field and is only set from the csv. With no file, it keeps
-        ' whatever value an earlier call left. Types other than "Online" and "PPE" create nothing.
+        ' strexamtype is a class field, set only from the exam's own row of the csv. Types other
+        ' than "Online" and "PPE" (an exam the csv does not list) create nothing.
         If strexamtype = "Online" Then
 
             ' When a row matched, strdbname equals the trimmed exam name.

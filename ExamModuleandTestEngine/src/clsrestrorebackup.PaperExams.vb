@@ -454,6 +454,8 @@ Partial Public Class clsrestrorebackup
                 End If
             Next
         End If
+        'an exam the file does not list has no type, not the last row's or an earlier exam's
+        strexamtype = "NA"
     End Sub
 
 

@@ -157,6 +157,25 @@ Public Class Mode2JobTests
         Next
     End Sub
 
+    ' Restore takes an exam's type from the exam's own row of Exam_Details.csv: an exam the file does not list gets
+    ' none, not the type of the file's last row.
+    <Fact>
+    Public Sub ExamNotListedInExamDetailsGetsNoType()
+        NewAuthor("Online")
+        Dim strdir As String = Path.Combine(Path.GetTempPath(), "jobdetails" & strtag)
+        Directory.CreateDirectory(strdir)
+        File.WriteAllLines(Path.Combine(strdir, "Exam_Details.csv"), {"DB_Name,ExamType,Author,Exam_Number", strexam & ",Online,Job Admin,1", "Job Paper,PPE,Job Admin,2"})
+        Dim objrestore As New clsrestrorebackup
+        Dim functype = Function() GetType(clsrestrorebackup).GetField("strexamtype", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(objrestore)
+        CallPrivate(objrestore, "functoret_examtype", strexam, strdir)
+        Assert.Equal("Online", functype())
+        CallPrivate(objrestore, "functoret_examtype", "Job Unlisted", strdir)
+        Assert.Equal("NA", functype())
+        CloseDialogs(Sub() CallPrivate(objrestore, "procto_send_examdetailsto_server", "Job Unlisted", strdir))
+        Assert.Equal("NA", functype())
+        Directory.Delete(strdir, True)
+    End Sub
+
     ' Import Candidate(s) from a CSV sheet: a bad row stops the import and is named in the error log; the good rows of
     ' the sheet, imported again without it, become candidates of their class.
     <Fact>
