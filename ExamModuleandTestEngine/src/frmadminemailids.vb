@@ -34,6 +34,8 @@ Public Class frmadminemailids
             proctocall_candeditoperation()
         ElseIf strtmptext = "grpedit" Then
             proctocall_groupeditoperation()
+        ElseIf strtmptext = "secedit" Then
+            proctocall_sectioneditoperation()
         ElseIf strtmptext = "grpadd" Then
             proctocall_groupaddoperation()
         ElseIf strtmptext = "grplink" Then
@@ -231,6 +233,25 @@ Public Class frmadminemailids
             Me.Dispose()
         Else
             MsgBox("No groups for editing", MsgBoxStyle.Information, "admin email-id")
+            Me.Close()
+        End If
+    End Sub
+    ''' <summary>
+    ''' Editing sections, like groups, is offered only when the server reports groups.
+    ''' </summary>
+    Private Sub proctocall_sectioneditoperation()
+        Dim stradminids As String = ""
+        stradminids = cboadminid.Text
+        Dim stradmindetails As String = modexportexam.fetch_adminid(stradminids, gstrorderid)
+        procto_extractadmin_details(stradmindetails)
+        Dim blnexists As Boolean = check_group_exists()
+        If blnexists = True Then
+            Dim objfrmeditdeletesec As frmeditdeletesections
+            objfrmeditdeletesec = New frmeditdeletesections
+            objfrmeditdeletesec.Show()
+            Me.Dispose()
+        Else
+            MsgBox("No sections for editing", MsgBoxStyle.Information, "admin email-id")
             Me.Close()
         End If
     End Sub

@@ -668,7 +668,7 @@ Partial Public Class frmauthoraddeditques
 
         If gblnpreview = False Then
             If check_author_multipleadmin() = True Then
-                Dim objfrm As New frmadminemailids("grpedit")
+                Dim objfrm As New frmadminemailids("secedit")
                 objfrm.Show()
                 Me.Dispose(False)
             Else

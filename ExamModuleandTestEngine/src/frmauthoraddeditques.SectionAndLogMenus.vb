@@ -16,7 +16,7 @@ Partial Public Class frmauthoraddeditques
         If gblnpreview = False Then
             Dim objfrm As frmadminemailids
             If check_author_multipleadmin() = True Then
-                objfrm = New frmadminemailids("grpedit")
+                objfrm = New frmadminemailids("secedit")
                 objfrm.Show()
                 ' This form is disposed once the next form is shown. The edit and add paths do not
                 ' set gblnpreview.

@@ -223,4 +223,33 @@ Public Class CandidateGroupTests
         Assert.Equal("0", candidateof())
         Assert.Equal("0", linkof())
     End Sub
+
+    ' An author of two admins, each with a class holding a section, picks the second admin for Edit/Delete Section
+    ' (menu and button): the section screen opens on that admin's class, not the class screen.
+    <Theory>
+    <InlineData("mnueditsec_Click")>
+    <InlineData("buteditsec_Click")>
+    Public Sub Mode2AuthorOfTwoAdminsEditsTheSectionsOfThePickedAdmin(ByVal strhandler As String)
+        StartMode2()
+        Dim strid As String = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Modcon.gstremailid = "twoadmins" & strid & "@examserver.test"
+        Modcon.gblnpreview = False
+        For Each stradminmail In {"adminone" & strid & "@examserver.test", "admintwo" & strid & "@examserver.test"}
+            Post("desktop_login.php", "op=1", "fname=Two", "lname=Admin", "uemail=" & stradminmail, "pwd=pw", "dlink=" & Modcon.gserverurl)
+            Dim stradmin As String = Post("AuthorCreatedb.php", "op=5", "uemail=" & stradminmail)
+            Post("AuthorOperations.php", "op=1", "candidateid=" & stradmin, "authfirstname=Two", "authlastname=Admins", "authemailid=" & Modcon.gstremailid,
+                 "authpasswd=pw", "dlink=" & Modcon.gserverurl, "type=auth", "examiner=Yes")
+            Modcon.gstrcandid = Post("AuthorCreatedb.php", "op=6", "uemail=" & Modcon.gstremailid)
+            Dim strclass() As String = {"candidateid=" & Modcon.gstrcandid, "as=2", "adminid=" & stradmin, "groupname=Class of " & stradminmail, "sectionname=Sec"}
+            Post("AuthorCandOperations.php", strclass.Concat({"op=9"}).ToArray())
+            Post("AuthorOpScript.php", strclass.Concat({"op=1"}).ToArray())
+        Next
+        Dim frmhub As New frmauthoraddeditques
+        frmhub.GetType().GetMethod(strhandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frmhub, {Nothing, EventArgs.Empty})
+        Dim frmpick = OpenForm(Of frmadminemailids)()
+        frmpick.cboadminid.SelectedItem = "admintwo" & strid & "@examserver.test"
+        frmpick.butok.PerformClick()
+        Assert.Empty(Application.OpenForms.OfType(Of frmeditdeletegroupdetails)())
+        Assert.Equal({"Class of admintwo" & strid & "@examserver.test"}, OpenForm(Of frmeditdeletesections)().cboclassname.Items.Cast(Of String)())
+    End Sub
 End Class
