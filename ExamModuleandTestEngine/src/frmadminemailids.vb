@@ -36,6 +36,12 @@ Public Class frmadminemailids
             proctocall_groupeditoperation()
         ElseIf strtmptext = "secedit" Then
             proctocall_sectioneditoperation()
+        ElseIf strtmptext = "secadd" Then
+            proctocall_sectionaddoperation()
+        ElseIf strtmptext = "subgrpadd" Then
+            proctocall_subgroupaddoperation()
+        ElseIf strtmptext = "subgrpedit" Then
+            proctocall_subgroupeditoperation()
         ElseIf strtmptext = "grpadd" Then
             proctocall_groupaddoperation()
         ElseIf strtmptext = "grplink" Then
@@ -230,6 +236,66 @@ Public Class frmadminemailids
             Dim objfrmeditdeletegrpdet As frmeditdeletegroupdetails
             objfrmeditdeletegrpdet = New frmeditdeletegroupdetails
             objfrmeditdeletegrpdet.Show()
+            Me.Dispose()
+        Else
+            MsgBox("No groups for editing", MsgBoxStyle.Information, "admin email-id")
+            Me.Close()
+        End If
+    End Sub
+    ''' <summary>
+    ''' Adding a section needs an exam and a class of the selected account.
+    ''' </summary>
+    Private Sub proctocall_sectionaddoperation()
+        Dim stradminids As String = ""
+        stradminids = cboadminid.Text
+        Dim stradmindetails As String = modexportexam.fetch_adminid(stradminids, gstrorderid)
+        procto_extractadmin_details(stradmindetails)
+        If checkfor_exams() = False Then
+            MsgBox("No exams associated with this account", MsgBoxStyle.Information, "admin email-id")
+            Me.Close()
+        ElseIf check_group_exists() = False Then
+            MsgBox("Please add atleast one class before adding the section", MsgBoxStyle.Information, "admin email-id")
+            Me.Close()
+        Else
+            Dim objfrmaddsec As frmaddsection
+            objfrmaddsec = New frmaddsection("cr", "cr")
+            objfrmaddsec.Show()
+            Me.Dispose()
+        End If
+    End Sub
+    ''' <summary>
+    ''' Adding a group of a section needs an exam and a class of the selected account.
+    ''' </summary>
+    Private Sub proctocall_subgroupaddoperation()
+        Dim stradminids As String = ""
+        stradminids = cboadminid.Text
+        Dim stradmindetails As String = modexportexam.fetch_adminid(stradminids, gstrorderid)
+        procto_extractadmin_details(stradmindetails)
+        If checkfor_exams() = False Then
+            MsgBox("No exams associated with this account", MsgBoxStyle.Information, "admin email-id")
+            Me.Close()
+        ElseIf check_group_exists() = False Then
+            MsgBox("Please add atleast one class and section before adding the group", MsgBoxStyle.Information, "admin email-id")
+            Me.Close()
+        Else
+            Dim objfrmaddsubgrp As frmaddsubgroup
+            objfrmaddsubgrp = New frmaddsubgroup("cr", "cr")
+            objfrmaddsubgrp.Show()
+            Me.Dispose()
+        End If
+    End Sub
+    ''' <summary>
+    ''' Editing the groups of sections is offered only when the server reports classes.
+    ''' </summary>
+    Private Sub proctocall_subgroupeditoperation()
+        Dim stradminids As String = ""
+        stradminids = cboadminid.Text
+        Dim stradmindetails As String = modexportexam.fetch_adminid(stradminids, gstrorderid)
+        procto_extractadmin_details(stradmindetails)
+        If check_group_exists() = True Then
+            Dim objfrmeditdeletesubgrp As frmeditdeletesubgroup
+            objfrmeditdeletesubgrp = New frmeditdeletesubgroup
+            objfrmeditdeletesubgrp.Show()
             Me.Dispose()
         Else
             MsgBox("No groups for editing", MsgBoxStyle.Information, "admin email-id")

@@ -636,7 +636,7 @@ Partial Public Class frmauthoraddeditques
             ' With several admins, the author first picks one on frmadminemailids, and this form
             ' is disposed.
             If check_author_multipleadmin() = True Then
-                Dim objfrm As New frmadminemailids("grpadd")
+                Dim objfrm As New frmadminemailids("secadd")
                 objfrm.Show()
                 Me.Dispose(False)
             Else
@@ -693,7 +693,7 @@ Partial Public Class frmauthoraddeditques
         Dim strcurradminid As String
         If gblnpreview = False Then
             If check_author_multipleadmin() = True Then
-                Dim objfrm As New frmadminemailids("grpadd")
+                Dim objfrm As New frmadminemailids("subgrpadd")
                 objfrm.Show()
                 Me.Dispose(False)
             Else
@@ -724,7 +724,7 @@ Partial Public Class frmauthoraddeditques
         Dim strcurradminid As String
         If gblnpreview = False Then
             If check_author_multipleadmin() = True Then
-                Dim objfrm As New frmadminemailids("grpedit")
+                Dim objfrm As New frmadminemailids("subgrpedit")
                 objfrm.Show()
                 Me.Dispose(False)
             Else
@@ -799,7 +799,7 @@ Partial Public Class frmauthoraddeditques
         Dim currentadminid As String
         If gblnpreview = False Then
             If check_author_multipleadmin() = True Then
-                Dim objfrm As New frmadminemailids("grpadd")
+                Dim objfrm As New frmadminemailids("secadd")
                 objfrm.Show()
                 Me.Dispose(False)
             Else

@@ -65,7 +65,7 @@ Partial Public Class frmauthoraddeditques
     Private Sub mnuaddsubgroup_Click(sender As Object, e As EventArgs) Handles mnuaddsubgroup.Click
         If gblnpreview = False Then
             If check_author_multipleadmin() = True Then
-                Dim objfrm As New frmadminemailids("grpadd")
+                Dim objfrm As New frmadminemailids("subgrpadd")
                 objfrm.Show()
                 Me.Dispose(False)
             Else
@@ -96,7 +96,7 @@ Partial Public Class frmauthoraddeditques
     Private Sub mnueditsubgroup_Click(sender As Object, e As EventArgs) Handles mnueditsubgroup.Click
         If gblnpreview = False Then
             If check_author_multipleadmin() = True Then
-                Dim objfrm As New frmadminemailids("grpedit")
+                Dim objfrm As New frmadminemailids("subgrpedit")
                 objfrm.Show()
                 Me.Dispose(False)
             Else

@@ -224,12 +224,18 @@ Public Class CandidateGroupTests
         Assert.Equal("0", linkof())
     End Sub
 
-    ' An author of two admins, each with a class holding a section, picks the second admin for Edit/Delete Section
-    ' (menu and button): the section screen opens on that admin's class, not the class screen.
+    ' An author of two admins, each with an exam and a class holding a section, picks the second admin for a section or
+    ' group screen (menu and button): that screen opens on that admin's class, not the class screen.
     <Theory>
-    <InlineData("mnueditsec_Click")>
-    <InlineData("buteditsec_Click")>
-    Public Sub Mode2AuthorOfTwoAdminsEditsTheSectionsOfThePickedAdmin(ByVal strhandler As String)
+    <InlineData("mnueditsec_Click", GetType(frmeditdeletesections), "cboclassname")>
+    <InlineData("buteditsec_Click", GetType(frmeditdeletesections), "cboclassname")>
+    <InlineData("mnuaddsec_Click", GetType(frmaddsection), "cbogroupname")>
+    <InlineData("butaddsection_Click", GetType(frmaddsection), "cbogroupname")>
+    <InlineData("mnuaddsubgroup_Click", GetType(frmaddsubgroup), "cboclassname")>
+    <InlineData("butaddsubgroup_Click", GetType(frmaddsubgroup), "cboclassname")>
+    <InlineData("mnueditsubgroup_Click", GetType(frmeditdeletesubgroup), "cboclassname")>
+    <InlineData("buteditsubgroup_Click", GetType(frmeditdeletesubgroup), "cboclassname")>
+    Public Sub Mode2AuthorOfTwoAdminsOpensTheSectionOrGroupScreenOfThePickedAdmin(ByVal strhandler As String, ByVal typscreen As Type, ByVal strcbo As String)
         StartMode2()
         Dim strid As String = Guid.NewGuid().ToString("N").Substring(0, 8)
         Modcon.gstremailid = "twoadmins" & strid & "@examserver.test"
@@ -240,6 +246,8 @@ Public Class CandidateGroupTests
             Post("AuthorOperations.php", "op=1", "candidateid=" & stradmin, "authfirstname=Two", "authlastname=Admins", "authemailid=" & Modcon.gstremailid,
                  "authpasswd=pw", "dlink=" & Modcon.gserverurl, "type=auth", "examiner=Yes")
             Modcon.gstrcandid = Post("AuthorCreatedb.php", "op=6", "uemail=" & Modcon.gstremailid)
+            Post("AuthorCreatedb.php", "op=1", "candidateid=" & stradmin, "examname=Two Exam", "examnumber=1", "authname=Two Admin")
+            Post("AuthorOperations.php", "op=3", "candidateid=" & stradmin, "authid=" & Modcon.gstrcandid, "examname=Two Exam", "examtype=Online")
             Dim strclass() As String = {"candidateid=" & Modcon.gstrcandid, "as=2", "adminid=" & stradmin, "groupname=Class of " & stradminmail, "sectionname=Sec"}
             Post("AuthorCandOperations.php", strclass.Concat({"op=9"}).ToArray())
             Post("AuthorOpScript.php", strclass.Concat({"op=1"}).ToArray())
@@ -249,7 +257,8 @@ Public Class CandidateGroupTests
         Dim frmpick = OpenForm(Of frmadminemailids)()
         frmpick.cboadminid.SelectedItem = "admintwo" & strid & "@examserver.test"
         frmpick.butok.PerformClick()
-        Assert.Empty(Application.OpenForms.OfType(Of frmeditdeletegroupdetails)())
-        Assert.Equal({"Class of admintwo" & strid & "@examserver.test"}, OpenForm(Of frmeditdeletesections)().cboclassname.Items.Cast(Of String)())
+        Dim frmscreen As Form = Application.OpenForms.Cast(Of Form)().Last()
+        Assert.IsType(typscreen, frmscreen)
+        Assert.Equal({"Class of admintwo" & strid & "@examserver.test"}, DirectCast(frmscreen.Controls.Find(strcbo, True).Single(), ComboBox).Items.Cast(Of String)())
     End Sub
 End Class
