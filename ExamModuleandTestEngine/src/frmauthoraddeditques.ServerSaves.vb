@@ -155,6 +155,10 @@ Partial Public Class frmauthoraddeditques
                 Dim reader1 As New StreamReader(dataStream)
                 ' Read the content.  
                 responseFromServer = reader1.ReadToEnd()
+                ' Clean up the streams before the reply's Exit Sub.  
+                reader1.Close()
+                dataStream.Close()
+                response.Close()
                 'disply 1-successfull insertion 2-failed
                 If responseFromServer = "1" Then
                     'successfully added
@@ -167,11 +171,6 @@ Partial Public Class frmauthoraddeditques
                     Exit Sub
                 End If
 
-
-                ' Clean up the streams.  
-                reader1.Close()
-                dataStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection To use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -244,6 +243,10 @@ Partial Public Class frmauthoraddeditques
                 Dim reader1 As New StreamReader(dataStream)
                 ' Read the content.  
                 responseFromServer = reader1.ReadToEnd()
+                ' Clean up the streams before the reply's Exit Sub.  
+                reader1.Close()
+                dataStream.Close()
+                response.Close()
                 'disply 1-successfull insertion 2-failed
                 If responseFromServer = "1" Then
                     'successfully added
@@ -256,11 +259,6 @@ Partial Public Class frmauthoraddeditques
                     Exit Sub
                 End If
 
-
-                ' Clean up the streams.  
-                reader1.Close()
-                dataStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection To use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
