@@ -216,7 +216,7 @@ Public Class frmdraganddropimage
             ' The shuffle runs only when the first visible row's AnsRnd is null or 0. Once it is
             ' written, later openings reuse the stored order instead of reshuffling.
             If IIf(IsDBNull(dtr("AnsRnd")), 0, dtr("AnsRnd")) = 0 Then
-                For intcount = 0 To intmax - 1
+                For intcount = intmin - 1 To intmax - 1
 21:
                     Randomize()
                     ' Rnd() is in [0, 1), so this yields a whole number from intmin to intmax.
@@ -234,8 +234,8 @@ Public Class frmdraganddropimage
                         cmd = New OleDbCommand("Update DragDropType1 set AnsRnd =? where QID=? and AnsSrNo=? and AnsCtlVisible=yes", con)
                         cmd.Parameters.AddWithValue("@AnsRnd", intdrawnnums(intcount))
                         cmd.Parameters.AddWithValue("@QID", gintqid)
-                        ' Rows are addressed as AnsSrNo 1 through intmax, so the serial numbers
-                        ' must run from 1 with no gaps for every row to get a shuffled value.
+                        ' Rows are addressed as AnsSrNo intmin through intmax, so the serial
+                        ' numbers must have no gaps for every row to get a shuffled value.
                         cmd.Parameters.AddWithValue("@AnsSrNo", intcount + 1)
                         cmd.ExecuteNonQuery()
                     Catch ex As Exception

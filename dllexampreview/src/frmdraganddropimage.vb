@@ -236,13 +236,13 @@ Public Class frmdraganddropimage
             ' shuffled. Once the order is written back it persists, so later openings reuse it.
             If IIf(IsDBNull(rst("AnsRnd")), 0, rst("AnsRnd")) = 0 Then
                 Dim j As Short
-                For i = 0 To maxansno - 1
+                For i = minansno - 1 To maxansno - 1
 dupli_val:
                     Randomize()
                     ' Rnd() is in [0,1), so this draws an integer from minansno to maxansno
                     ' inclusive. For example, with min 1 and max 4, Int(4 * Rnd() + 1) gives 1 to
-                    ' 4. It assumes AnsSrNo runs 1..max without gaps; otherwise there are fewer
-                    ' distinct values than passes and the retry loop never ends.
+                    ' 4. One pass is made for each number from min to max, so it assumes the
+                    ' visible AnsSrNo have no gaps; otherwise a hidden row's number can be drawn.
                     rnd_no = CShort(Int((maxansno - minansno + 1) * Rnd() + minansno))
                     For j = 0 To maxansno - 1
                         ' ansnos starts at all zeros, and drawn values are at least minansno, so

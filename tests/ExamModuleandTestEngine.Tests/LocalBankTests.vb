@@ -106,6 +106,31 @@ Public Class LocalBankTests
         Assert.Equal({"map.png|Label the picture"}, Rows("select ImgPathType1,QName from Type1ImagePath where QID=1"))
     End Sub
 
+    ' A question whose first answer box is hidden, so its shown answers are numbered 2 to 4: the drag-and-drop
+    ' form of the exam run and the preview's each shuffle them among themselves and show all three.
+    <Fact>
+    Public Sub ImageDragAndDropShufflesAnswersNumberedFromTwo()
+        Execute("insert into DragDropType1(AnsSrNo,AnsCtlVisible,Answer,Qid) values(1,0,'',1),(2,1,'North',1),(3,1,'South',1),(4,1,'West',1)")
+        Modcon.gintqid = 1
+        dllexampreview.Modcon.gintqid = 1
+        dllexampreview.Modcon.gfoldername = strexam
+        dllexampreview.Modcon.procto_accdatabase()
+        Try
+            For Each frm As Form In {New frmdraganddropimage(), New dllexampreview.frmdraganddropimage()}
+                Execute("update DragDropType1 set AnsRnd=0")
+                ' On its own thread, so that a shuffle that never ends fails the test instead of hanging it.
+                Dim thrshuffle As New Threading.Thread(Sub() Invoke(frm, "dispdragtypeansoption")) With {.IsBackground = True}
+                thrshuffle.Start()
+                Assert.True(thrshuffle.Join(TimeSpan.FromSeconds(30)), frm.GetType().FullName & " never finished its shuffle")
+                Assert.Equal({"2", "3", "4"}, Rows("select AnsRnd from DragDropType1 where AnsCtlVisible=1 order by AnsRnd"))
+                Assert.Equal({"North", "South", "West"}, Field(Of Label())(frm, "lbldragtype1ansoption").Take(12).Select(Function(lbl) lbl.Text).Where(Function(str) str <> "").OrderBy(Function(str) str))
+                frm.Dispose()
+            Next
+        Finally
+            dllexampreview.Modcon.Close_DB_Con()
+        End Try
+    End Sub
+
     ' Opened again from the review list and saved, the question keeps its tick on the row that had it.
     <Fact>
     Public Sub MatchingEditorSavesPairsAndCorrectTicks()
