@@ -310,6 +310,11 @@ Public Class frmexportnotes
             procto_download_subsectioncsvfiles()
             procto_download_candexamgroupcsvfiles()
             procto_addnotestodb(strnotesfname)
+            If con Is Nothing Then
+                blnexp = False
+                Me.Cursor = Cursors.Default
+                Return
+            End If
 
             create_textfile_fornotesenc()
             If exportpass <> "" Then
@@ -553,6 +558,7 @@ Public Class frmexportnotes
 
     Private Sub procto_addnotestodb(ByVal strnotefname As String)
         procto_accdatabase1(strnotefname)
+        If con Is Nothing Then Exit Sub
         insertinto_Notes_table()
         insertinto_Notes_category_table()
         insertinto_candidates_table()
@@ -678,7 +684,8 @@ Public Class frmexportnotes
 
 
         Catch ex As Exception
-            MsgBox("Connection failed")
+            MsgBox("Connection failed", vbInformation, "Export content")
+            con = Nothing
         End Try
     End Sub
 

@@ -190,6 +190,31 @@ Public Class ContentTests
         End Try
     End Sub
 
+    ' The export's database is a copy of imagefiles' author_db.mdb: when the copy cannot be opened, the export stops
+    ' at the message and writes no file to the chosen folder.
+    <Fact>
+    Public Sub ExportStopsWhenItsDatabaseCopyCannotBeOpened()
+        Dim strl1name As String = CreateLevel1()
+        Dim strmaster As String = Path.Combine(App_path(), "imagefiles", "author_db.mdb")
+        Dim strtarget As String = Path.Combine(Path.GetTempPath(), "contentexport" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(strtarget)
+        File.Move(strmaster, strmaster & ".away")
+        Try
+            Using answerer As New DialogAnswerer(), frm As New frmexportnotes
+                SetPrivate(frm, "stradminid", gstradminid)
+                answerer.Inputs.Enqueue(strtarget)
+                CallPrivate(frm, "procto_zipfilesandfolders", "nocopyexport")
+                Assert.Equal({"Connection failed"}, answerer.Messages)
+            End Using
+            Assert.Empty(Directory.GetFiles(strtarget))
+        Finally
+            File.Move(strmaster & ".away", strmaster)
+            Directory.Delete(strtarget, True)
+            Directory.Delete(Path.Combine(App_path(), "nocopyexport"), True)
+            DeleteLevel1(strl1name)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ConverterWritesTheContentTablesToBothSqliteCopies()
         Dim strfolder As String = CreateContentDatabase(

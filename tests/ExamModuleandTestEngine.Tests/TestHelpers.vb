@@ -58,8 +58,9 @@ Friend Module TestHelpers
     End Function
 End Module
 
-' Answers the program's message boxes (Yes, or OK), input boxes (the next queued text) and Mono's file dialogs (the
-' next queued text as the file name, then Open) while a test drives a form, and keeps what the message boxes said.
+' Answers the program's message boxes (Yes, or OK), input boxes (the next queued text) and Mono's file and folder dialogs
+' (the next queued text as the file name, then Open; or as the folder, then OK) while a test drives a form, and keeps
+' what the message boxes said.
 ' A WinForms timer of the test thread ticks inside the dialog's own loop.
 Friend NotInheritable Class DialogAnswerer
     Implements IDisposable
@@ -75,7 +76,15 @@ Friend NotInheritable Class DialogAnswerer
     Private Sub tmrdialogs_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrdialogs.Tick
         For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToArray()
             If Not frm.Modal OrElse frm.IsDisposed Then Continue For
-            Dim dlgfile As FileDialog = TryCast(frm.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(frm), FileDialog)
+            Dim objowner As Object = frm.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(frm)
+            If TypeOf objowner Is FolderBrowserDialog Then
+                If Inputs.Count > 0 Then
+                    DirectCast(objowner, FolderBrowserDialog).SelectedPath = Inputs.Dequeue()
+                    frm.DialogResult = DialogResult.OK
+                End If
+                Continue For
+            End If
+            Dim dlgfile As FileDialog = TryCast(objowner, FileDialog)
             If dlgfile IsNot Nothing Then
                 If Inputs.Count > 0 Then
                     GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlgfile).Text = Inputs.Dequeue()
