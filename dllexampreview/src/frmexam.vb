@@ -90,8 +90,8 @@ Public Class frmexam
         MyBase.WndProc(m)
     End Sub
     ''' <summary>
-    ''' Rebuilds the FB1 controls at the new width. Rebuilt boxes are empty, so the answers are
-    ''' filled again when they are shown.
+    ''' Rebuilds the FB1 controls at the new width. Rebuilt boxes are empty, so the typed text is
+    ''' put back into them, and the answers are filled again when they are shown.
     ''' </summary>
     Private Sub setscreenfor_fillinblanktypeques()
         'remove label ctls
@@ -99,10 +99,15 @@ Public Class frmexam
             panelques.Controls.Remove(Modcon.lblfilltypeques(i))
         Next
         'remove txt box ctls
+        Dim strtyped(UBound(Modcon.txtfillans)) As String
         For i = 0 To UBound(Modcon.txtfillans)
+            strtyped(i) = Modcon.txtfillans(i).Text
             panelques.Controls.Remove(Modcon.txtfillans(i))
         Next
         proctodisp_fillinblanktypeques()
+        For i = 0 To UBound(Modcon.txtfillans)
+            Modcon.txtfillans(i).Text = strtyped(i)
+        Next
         If butshowans.BackColor = Color.White Then
             Show_fillinblanktypeans()
         End If

@@ -265,6 +265,29 @@ Public Class LocalBankTests
         End Using
     End Sub
 
+    ' Windows sends the preview WM_SIZE (restored) at each step of dragging its border: a fill-in-the-blank question is
+    ' laid out again at the new width, and what was typed in its boxes stays.
+    <Fact>
+    Public Sub PreviewKeepsTheTypedBlanksWhenResized()
+        Using frm As Frmfillinblanktypeques = OpenEditor(Of Frmfillinblanktypeques)("FB1")
+            frm.rtxtquest.Text = "Paris is in ** and Rome in **."
+            frm.cmdAnswer.PerformClick()
+            Field(Of TextBox())(frm, "txtansopt")(0).Text = "France"
+            Field(Of TextBox())(frm, "txtansopt")(1).Text = "Italy"
+            frm.butsave.PerformClick()
+        End Using
+        Using hub As New Frmauthor
+            hub.Show()
+            hub.butpreview.PerformClick()
+            Dim preview As Form = Application.OpenForms.OfType(Of dllexampreview.frmexam)().Single()
+            dllexampreview.Modcon.txtfillans(0).Text = "France"
+            Invoke(preview, "WndProc", Message.Create(preview.Handle, 5, IntPtr.Zero, IntPtr.Zero))
+            Dim strtexts As String() = dllexampreview.Modcon.txtfillans.Select(Function(txt) txt.Text).ToArray()
+            preview.Close()
+            Assert.Equal({"France", ""}, strtexts)
+        End Using
+    End Sub
+
     ' The caller deletes htmleditortxt.txt, shows the editor and reads the file back: OK writes the text, an
     ' empty text as <P></P>, and Cancel writes nothing, so the caller keeps its own text.
     <Fact>
