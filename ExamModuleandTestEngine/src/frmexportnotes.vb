@@ -363,8 +363,9 @@ Public Class frmexportnotes
                 File.Delete(strauthtarget)
             End If
             File.Move(strauthsource, strauthtarget)
-            upload_exportfileto_ftp(strauthtarget, strnotesfname)
-            MsgBox("Auth file for content is exported to selected location and also uploaded to following FTP path" & vbCrLf & struploadedpath & " and for your reference FTP path for auth file is copied to clipboard", vbInformation, "Export content")
+            If upload_exportfileto_ftp(strauthtarget, strnotesfname) Then
+                MsgBox("Auth file for content is exported to selected location and also uploaded to following FTP path" & vbCrLf & struploadedpath & " and for your reference FTP path for auth file is copied to clipboard", vbInformation, "Export content")
+            End If
 
             procto_delete_folder(strnotesfname)
             If Not (con Is Nothing) Then
@@ -1935,7 +1936,7 @@ Public Class frmexportnotes
         ds.Dispose()
 
     End Sub
-    Private Sub upload_exportfileto_ftp(ByVal strsrcfname As String, ByVal strfoldename As String)
+    Private Function upload_exportfileto_ftp(ByVal strsrcfname As String, ByVal strfoldename As String) As Boolean
         Dim strsubfoldername As String
         Dim strftppath As String = functoretfinalftppath()
         strsubfoldername = ""
@@ -1962,10 +1963,11 @@ Public Class frmexportnotes
                 dataStream.Close()
                 dataStream.Dispose()
                 Call copy_toclipboard(struploadedpath)
+                Return True
 
             Else
                 MsgBox("You need internet connection to upload user image", vbInformation, "No internet connection")
-                Exit Sub
+                Exit Function
             End If
         Catch ex As Net.WebException
             Dim response As FtpWebResponse = CType(ex.Response, FtpWebResponse)
@@ -1973,12 +1975,12 @@ Public Class frmexportnotes
                 MessageBox.Show("FTP login failed,please enter FTP login details", "FTP login failure")
             Else
                 MsgBox("Unable upload user export file,please check your internet connection", vbInformation, "FTP login failure")
-                Exit Sub
+                Exit Function
             End If
 
         End Try
 
-    End Sub
+    End Function
 
     Private Sub copy_toclipboard(ByVal struploadedpath As String)
         Try

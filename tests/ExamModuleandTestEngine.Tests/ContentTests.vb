@@ -215,6 +215,30 @@ Public Class ContentTests
         End Try
     End Sub
 
+    ' An export whose upload the FTP server refuses keeps its .auth in the chosen folder and says only that the upload
+    ' failed, not that the file was also uploaded.
+    <Fact>
+    Public Sub ExportWhoseUploadIsRefusedDoesNotSayItWasUploaded()
+        Dim strl1name As String = CreateLevel1()
+        Dim strtarget As String = Path.Combine(Path.GetTempPath(), "contentexport" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(strtarget)
+        Dim strpasswd As String = gstrserpasswd
+        Try
+            Using answerer As New DialogAnswerer(), frm As New frmexportnotes
+                SetPrivate(frm, "stradminid", gstradminid)
+                answerer.Inputs.Enqueue(strtarget)
+                gstrserpasswd = "not the password"
+                CallPrivate(frm, "procto_zipfilesandfolders", "refusedexport")
+                Assert.Equal({"FTP login failed,please enter FTP login details"}, answerer.Messages)
+            End Using
+            Assert.Single(Directory.GetFiles(strtarget, "*.auth"))
+        Finally
+            gstrserpasswd = strpasswd
+            Directory.Delete(strtarget, True)
+            DeleteLevel1(strl1name)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ConverterWritesTheContentTablesToBothSqliteCopies()
         Dim strfolder As String = CreateContentDatabase(
