@@ -171,6 +171,10 @@ Partial Public Class clsrestrorebackup
                 responseStream = response.GetResponseStream()
                 Dim objreader As StreamReader = New StreamReader(responseStream)
                 Dim res As String = objreader.ReadToEnd
+                ' Close the Readers.
+                objreader.Close()
+                responseStream.Close()
+                response.Close()
 
                 If res = "0" Then
                     'Record Already exists
@@ -182,10 +186,6 @@ Partial Public Class clsrestrorebackup
                     Exit Sub
                 End If
 
-                ' Close the Readers.
-                objreader.Close()
-                responseStream.Close()
-                response.Close()
             Else
 
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
@@ -234,6 +234,10 @@ Partial Public Class clsrestrorebackup
                 responseStream = response.GetResponseStream()
                 Dim objreader As StreamReader = New StreamReader(responseStream)
                 Dim res As String = objreader.ReadToEnd
+                ' Close the Readers.
+                objreader.Close()
+                responseStream.Close()
+                response.Close()
 
                 If res = "0" Then
                     'Record Already exists
@@ -245,10 +249,6 @@ Partial Public Class clsrestrorebackup
                     Exit Sub
                 End If
 
-                ' Close the Readers.
-                objreader.Close()
-                responseStream.Close()
-                response.Close()
             Else
 
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
@@ -298,6 +298,10 @@ Partial Public Class clsrestrorebackup
                 responseStream = response.GetResponseStream()
                 Dim objreader As StreamReader = New StreamReader(responseStream)
                 Dim res As String = objreader.ReadToEnd
+                ' Close the Readers.
+                objreader.Close()
+                responseStream.Close()
+                response.Close()
 
                 If res = "0" Then
                     'Record Already exists
@@ -309,10 +313,6 @@ Partial Public Class clsrestrorebackup
                     Exit Sub
                 End If
 
-                ' Close the Readers.
-                objreader.Close()
-                responseStream.Close()
-                response.Close()
             Else
 
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
@@ -407,6 +407,10 @@ Partial Public Class clsrestrorebackup
                 responseStream = response.GetResponseStream()
                 Dim objreader As StreamReader = New StreamReader(responseStream)
                 Dim res As String = objreader.ReadToEnd
+                ' Close the Readers.
+                objreader.Close()
+                responseStream.Close()
+                response.Close()
 
                 If res = "0" Then
                     'Record Already exists
@@ -419,10 +423,6 @@ Partial Public Class clsrestrorebackup
                     Exit Sub
                 End If
 
-                ' Close the Readers.
-                objreader.Close()
-                responseStream.Close()
-                response.Close()
             Else
 
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
