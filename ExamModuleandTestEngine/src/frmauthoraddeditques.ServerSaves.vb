@@ -495,7 +495,7 @@ Partial Public Class frmauthoraddeditques
         oldfilepath = strfilepath
         Dim intpos As Integer
 
-        intpos = InStrRev(strfilepath, "\")
+        intpos = InStrRev(strfilepath, Path.DirectorySeparatorChar)
         If intpos > 0 Then
             strfilepath = Mid$(strfilepath, 1, intpos - 1)
         End If
@@ -513,8 +513,8 @@ Partial Public Class frmauthoraddeditques
             strimprofpic = IIf(IsDBNull(item1("ProfilePic")), "", item1("ProfilePic"))
             If (strimprofpic) <> "" Then
                 If File.Exists(strfilepath & "\" & strimprofpic) Then
-                    If (File.Exists(App_path() & "\import_questions\" & strimprofpic) = False) Then
-                        File.Copy(strfilepath & "\" & strimprofpic, App_path() & "\import_questions\" & strimprofpic)
+                    If (File.Exists(App_path() & "\import_candidates\" & strimprofpic) = False) Then
+                        File.Copy(strfilepath & "\" & strimprofpic, App_path() & "\import_candidates\" & strimprofpic)
                     End If
                 End If
             End If

@@ -440,6 +440,7 @@ Public Class frmeditdeletesubgroup
                 strgrpsname = res3
                 If res3 = "1" Then
                     MsgBox("No classes found", MsgBoxStyle.Information, "Edit/Delete class")
+                    strgrpsname = ""
                 ElseIf res3 = "2" Then
                     MsgBox("No class associated with this account", MsgBoxStyle.Information, "Edit/Delete class")
                     strgrpsname = ""

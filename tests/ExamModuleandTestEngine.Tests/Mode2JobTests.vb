@@ -201,6 +201,31 @@ Public Class Mode2JobTests
         Assert.Equal(1, Modcon.functoret_groupcount())
     End Sub
 
+    ' Import Candidate(s) from a sheet picked in the file dialog, whose candidate's profile picture lies beside it: the
+    ' picture is copied into import_candidates with the sheet, and goes up to the server with the candidate.
+    <Fact>
+    Public Sub ImportedSheetTakesTheProfilePictureBesideIt()
+        Dim stradmin As String = NewAuthor("Online")
+        Dim strsheet As String = Path.Combine(Path.GetTempPath(), "jobimport" & strtag, "jobimport" & strtag & ".csv")
+        Directory.CreateDirectory(Path.GetDirectoryName(strsheet))
+        File.WriteAllLines(strsheet, {"Slno,Name,UserId,EmailId,Password,ProfilePic,ClassName,SectionName,GroupName",
+            "1,Job Pic,jobpic,jobpic" & strtag & "@example.com,secret1,jobimport" & strtag & ".png,Job Class,Job Sec,Job Grp"})
+        Using bmp As New Drawing.Bitmap(4, 4)
+            bmp.Save(Path.ChangeExtension(strsheet, ".png"))
+        End Using
+        Dim frmhub As New frmauthoraddeditques
+        frmhub.Show()
+        Using answerer As New DialogAnswerer
+            answerer.Inputs.Enqueue(strsheet)
+            Dim lsttexts = CloseDialogs(Sub() frmhub.butimportcandidate.PerformClick())
+            Assert.Contains("Imported successfully", lsttexts.Concat(answerer.Messages))
+        End Using
+        Directory.Delete(Path.GetDirectoryName(strsheet), True)
+        Using client As New WebClient()
+            Assert.NotEmpty(client.DownloadData(Modcon.gserverurl & "/User" & stradmin & "/jobimport" & strtag & ".png"))
+        End Using
+    End Sub
+
     ' Import questions from a .csv sheet in a folder of its own, picked in frmauthorpenpaper's file dialog: both of its
     ' questions go into the server's bank, the one typed "s" as type S, and the exhibit file beside the sheet goes up with them.
     <Fact>
