@@ -362,7 +362,9 @@ Partial Public Class clsrestrorebackup
         If UBound(strimageandaudio) > 0 Then
             straudiofile = strimageandaudio(1)
 
-            upload_exhibit_toftpserver(straudiofile, strfilepath, strexname)
+            If straudiofile <> "" And straudiofile <> "NA" Then
+                upload_exhibit_toftpserver(straudiofile, strfilepath, strexname)
+            End If
         Else
 
 

@@ -833,7 +833,7 @@ Public Class frmexportnotes
             FS.Close()
             End Using
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 

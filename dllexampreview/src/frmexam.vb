@@ -1463,6 +1463,7 @@ top:
             strexhpath = reader.Item(3)
             If strexhpath <> "" And strexhpath <> "NA" Then
                 pic1 = Image.FromFile(gstrpath & reader.Item(3))
+                pic1.Dispose()
             End If
         End If
         reader.Close()

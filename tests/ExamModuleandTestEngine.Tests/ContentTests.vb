@@ -35,10 +35,14 @@ Public Class ContentTests
 
     ' The Level1 goes with its content (op 19); the content files are deleted by FTP.
     Private Shared Sub DeleteLevel1(ByVal strl1name As String)
+        DeleteLevel1Files(strl1name)
+        functo_postnotes("19", "Name", strl1name)
+    End Sub
+
+    Private Shared Sub DeleteLevel1Files(ByVal strl1name As String)
         For Each row As DataRow In functo_fetch_notes(functo_postnotes("5", "Name", strl1name, "Type", "L1")).Rows
             functo_ftpnotesfile(row("Type") & "/" & row("Notes"), WebRequestMethods.Ftp.DeleteFile)
         Next
-        functo_postnotes("19", "Name", strl1name)
     End Sub
 
     Private Shared Function ServerFileText(ByVal strrelpath As String) As String
@@ -211,6 +215,28 @@ Public Class ContentTests
             File.Move(strmaster & ".away", strmaster)
             Directory.Delete(strtarget, True)
             Directory.Delete(Path.Combine(App_path(), "nocopyexport"), True)
+            DeleteLevel1(strl1name)
+        End Try
+    End Sub
+
+    ' An export one of whose content files is gone from the server says that its download failed.
+    <Fact>
+    Public Sub ExportReportsAContentFileItCannotDownload()
+        Dim strl1name As String = CreateLevel1()
+        AddText(strl1name, "", "Gone", "Gone from the server")
+        DeleteLevel1Files(strl1name)
+        Dim strtarget As String = Path.Combine(Path.GetTempPath(), "contentexport" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(strtarget)
+        Try
+            Using answerer As New DialogAnswerer(), frm As New frmexportnotes
+                SetPrivate(frm, "stradminid", gstradminid)
+                gstrexportmode = "mt"
+                answerer.Inputs.Enqueue(strtarget)
+                CallPrivate(frm, "procto_zipfilesandfolders", "goneexport")
+                Assert.Contains(answerer.Messages, Function(strtext) strtext.Contains("404"))
+            End Using
+        Finally
+            Directory.Delete(strtarget, True)
             DeleteLevel1(strl1name)
         End Try
     End Sub

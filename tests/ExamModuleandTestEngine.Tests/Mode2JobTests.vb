@@ -126,13 +126,14 @@ Public Class Mode2JobTests
         End Using
     End Sub
 
-    ' Backup, then Restore into an empty account, of an exam whose second question has no options (as start.sh adds
-    ' its questions) and whose drag-and-drop question has two rows: each question comes back with its own options and
-    ' rows, so a second Backup holds the same Answers.csv and DragNDropType1.csv.
+    ' Backup, then Restore into an empty account, of an exam whose first question's level names no explanation audio
+    ' (B#NA), whose second question has no options (as start.sh adds its questions) and whose drag-and-drop question
+    ' has two rows: the restore reports no error, and each question comes back with its own options and rows, so a
+    ' second Backup holds the same Answers.csv and DragNDropType1.csv.
     <Fact>
     Public Sub RestoreKeepsEachQuestionsOwnOptionsAndAShortDragAndDrop()
         Dim strsrcadmin As String = NewAuthor("Online")
-        Post("AuthorExamOperations.php", "op=5", "candidateid=" & strsrcadmin, "as=1", "examname=" & strexam, "qname=Which planet is red?", "difflevel=NA",
+        Post("AuthorExamOperations.php", "op=5", "candidateid=" & strsrcadmin, "as=1", "examname=" & strexam, "qname=Which planet is red?", "difflevel=B#NA",
              "qtype=S", "exhibit=NA", "grade=1", "catid=Job Cat", "expln=NA", "ans1=Venus", "ans2=Mars", "c1=0", "c2=1", "subcatid=NA", "subqtype=NA")
         Post("PaperExamScripts.php", "op=4", "as=1", "candidateid=" & strsrcadmin, "examname=" & strexam, "qname=Why is the sky blue?", "qtype=S",
              "subqtype=NA", "dlevel=NA", "exhibit=NA", "grade=1", "catid=Job Cat", "expln=NA", "subcatid=NA")
@@ -143,8 +144,9 @@ Public Class Mode2JobTests
         CloseDialogs(Sub() CallPrivate(New frmauthoraddeditques, "butbackup_Click", Nothing, EventArgs.Empty))
         Dim stradmin As String = NewAuthor("Online")
         Dim strmsg As String = "not run"
-        CloseDialogs(Sub() strmsg = New clsrestrorebackup().proctorestore_examdata(Directory.GetFiles(App_path(), "User" & strsrcadmin & "_*Backup.zip").Single()))
+        Dim lsttexts = CloseDialogs(Sub() strmsg = New clsrestrorebackup().proctorestore_examdata(Directory.GetFiles(App_path(), "User" & strsrcadmin & "_*Backup.zip").Single()))
         Assert.Null(strmsg)
+        Assert.Empty(lsttexts)
         CloseDialogs(Sub() CallPrivate(New frmauthoraddeditques, "butbackup_Click", Nothing, EventArgs.Empty))
         Dim csvof = Function(stradminid As String, strcsv As String)
                         Using zip = Compression.ZipFile.OpenRead(Directory.GetFiles(App_path(), "User" & stradminid & "_*Backup.zip").Single())
