@@ -642,9 +642,9 @@ Public Class frmadminemailids
     ''' when there is no network or the request throws.
     ''' </summary>
     Private Function fetch_subjectdetails()
-        ' This overwrites the gstradminid and gstradminname that the caller has just extracted,
-        ' whenever the author lookup gives at least two '#' fields.
-        Dim stradmindetails As String = modexportexam.fetch_adminid_forauthor()
+        ' This sets gstradminid and gstradminname again from the account selected in cboadminid,
+        ' whenever the lookup gives at least two '#' fields.
+        Dim stradmindetails As String = modexportexam.fetch_adminid(cboadminid.Text, gstrorderid)
         procto_extractadmin_details(stradmindetails)
         Dim url As System.Uri
         Dim myHttpWebRequest As HttpWebRequest

@@ -29,7 +29,7 @@ Public Class frmexportnotes
 
         lblcurserver.Text = ""
         lblcurserver.Text = "Currently using: " & struri
-        If gstrmode = "2" Then
+        If gstrmode = "2" And gstradminid = "" Then
             stradmindetails = fetch_adminid_forauthor()
             procto_extractadmin_details(stradmindetails)
         End If

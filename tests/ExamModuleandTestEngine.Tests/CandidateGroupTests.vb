@@ -261,4 +261,30 @@ Public Class CandidateGroupTests
         Assert.IsType(typscreen, frmscreen)
         Assert.Equal({"Class of admintwo" & strid & "@examserver.test"}, DirectCast(frmscreen.Controls.Find(strcbo, True).Single(), ComboBox).Items.Cast(Of String)())
     End Sub
+
+    ' An author of two admins, of which only the second has content, picks the second admin for Export content: the
+    ' export screen opens on that admin's subject, not the "No notes" message of the first admin.
+    <Fact>
+    Public Sub Mode2AuthorOfTwoAdminsExportsTheContentOfThePickedAdmin()
+        StartMode2()
+        Dim strid As String = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Modcon.gstremailid = "twoadmins" & strid & "@examserver.test"
+        Modcon.gblnpreview = False
+        Dim stradmin As String = ""
+        For Each stradminmail In {"adminone" & strid & "@examserver.test", "admintwo" & strid & "@examserver.test"}
+            Post("desktop_login.php", "op=1", "fname=Two", "lname=Admin", "uemail=" & stradminmail, "pwd=pw", "dlink=" & Modcon.gserverurl)
+            stradmin = Post("AuthorCreatedb.php", "op=5", "uemail=" & stradminmail)
+            Post("AuthorOperations.php", "op=1", "candidateid=" & stradmin, "authfirstname=Two", "authlastname=Admins", "authemailid=" & Modcon.gstremailid,
+                 "authpasswd=pw", "dlink=" & Modcon.gserverurl, "type=auth", "examiner=Yes")
+        Next
+        Modcon.gstrcandid = Post("AuthorCreatedb.php", "op=6", "uemail=" & Modcon.gstremailid)
+        Post("AuthorCreatedbNotes.php", "op=2", "adminid=" & stradmin, "Name=Subject " & strid, "Type=L1")
+        Dim frmhub As New frmauthoraddeditques
+        frmhub.GetType().GetMethod("mnuexportcontent_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frmhub, {Nothing, EventArgs.Empty})
+        Dim frmpick = OpenForm(Of frmadminemailids)()
+        frmpick.cboadminid.SelectedItem = "admintwo" & strid & "@examserver.test"
+        frmpick.butok.PerformClick()
+        Assert.DoesNotContain("No notes associated with this account", answerer.Messages)
+        Assert.Equal({"Subject " & strid}, OpenForm(Of frmexportnotes)().cbosubject.Items.Cast(Of String)())
+    End Sub
 End Class
