@@ -199,12 +199,16 @@ Public Class ContentTests
     <Fact>
     Public Sub ExportStopsWhenItsDatabaseCopyCannotBeOpened()
         Dim strl1name As String = CreateLevel1()
+        AddText(strl1name, "", "Stopped", "Not exported.")
         Dim strmaster As String = Path.Combine(App_path(), "imagefiles", "author_db.mdb")
         Dim strtarget As String = Path.Combine(Path.GetTempPath(), "contentexport" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(strtarget)
         File.Move(strmaster, strmaster & ".away")
         Try
             Using answerer As New DialogAnswerer(), frm As New frmexportnotes
+                frm.Show()
+                frm.cbosubject.SelectedItem = strl1name
+                CallPrivate(frm, "procto_export_subjectwise")
                 SetPrivate(frm, "stradminid", gstradminid)
                 answerer.Inputs.Enqueue(strtarget)
                 CallPrivate(frm, "procto_zipfilesandfolders", "nocopyexport")
@@ -229,6 +233,9 @@ Public Class ContentTests
         Directory.CreateDirectory(strtarget)
         Try
             Using answerer As New DialogAnswerer(), frm As New frmexportnotes
+                frm.Show()
+                frm.cbosubject.SelectedItem = strl1name
+                CallPrivate(frm, "procto_export_subjectwise")
                 SetPrivate(frm, "stradminid", gstradminid)
                 gstrexportmode = "mt"
                 answerer.Inputs.Enqueue(strtarget)
@@ -246,11 +253,15 @@ Public Class ContentTests
     <Fact>
     Public Sub ExportWhoseUploadIsRefusedDoesNotSayItWasUploaded()
         Dim strl1name As String = CreateLevel1()
+        AddText(strl1name, "", "Refused", "Kept in the folder.")
         Dim strtarget As String = Path.Combine(Path.GetTempPath(), "contentexport" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(strtarget)
         Dim strpasswd As String = gstrserpasswd
         Try
             Using answerer As New DialogAnswerer(), frm As New frmexportnotes
+                frm.Show()
+                frm.cbosubject.SelectedItem = strl1name
+                CallPrivate(frm, "procto_export_subjectwise")
                 SetPrivate(frm, "stradminid", gstradminid)
                 answerer.Inputs.Enqueue(strtarget)
                 gstrserpasswd = "not the password"
