@@ -54,6 +54,16 @@ Public Class ContentTests
         End Try
     End Function
 
+    ' The Export Content screen on the Level1, after the server's export of it that OK posts first.
+    Private Shared Function ExportScreen(ByVal strl1name As String) As frmexportnotes
+        Dim frm As New frmexportnotes
+        frm.Show()
+        frm.cbosubject.SelectedItem = strl1name
+        CallPrivate(frm, "procto_export_subjectwise")
+        SetPrivate(frm, "stradminid", gstradminid)
+        Return frm
+    End Function
+
     ' Adds TEXT content through frmaddlessons under the Level1 (and the Level2 when given).
     Private Shared Function AddText(ByVal strl1name As String, ByVal strl2name As String, ByVal strtitle As String, ByVal strtext As String) As String
         Using frm As New frmaddlessons
@@ -205,11 +215,7 @@ Public Class ContentTests
         Directory.CreateDirectory(strtarget)
         File.Move(strmaster, strmaster & ".away")
         Try
-            Using answerer As New DialogAnswerer(), frm As New frmexportnotes
-                frm.Show()
-                frm.cbosubject.SelectedItem = strl1name
-                CallPrivate(frm, "procto_export_subjectwise")
-                SetPrivate(frm, "stradminid", gstradminid)
+            Using answerer As New DialogAnswerer(), frm As frmexportnotes = ExportScreen(strl1name)
                 answerer.Inputs.Enqueue(strtarget)
                 CallPrivate(frm, "procto_zipfilesandfolders", "nocopyexport")
                 Assert.Equal({"Connection failed"}, answerer.Messages)
@@ -232,11 +238,7 @@ Public Class ContentTests
         Dim strtarget As String = Path.Combine(Path.GetTempPath(), "contentexport" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(strtarget)
         Try
-            Using answerer As New DialogAnswerer(), frm As New frmexportnotes
-                frm.Show()
-                frm.cbosubject.SelectedItem = strl1name
-                CallPrivate(frm, "procto_export_subjectwise")
-                SetPrivate(frm, "stradminid", gstradminid)
+            Using answerer As New DialogAnswerer(), frm As frmexportnotes = ExportScreen(strl1name)
                 gstrexportmode = "mt"
                 answerer.Inputs.Enqueue(strtarget)
                 CallPrivate(frm, "procto_zipfilesandfolders", "goneexport")
@@ -258,11 +260,7 @@ Public Class ContentTests
         Directory.CreateDirectory(strtarget)
         Dim strpasswd As String = gstrserpasswd
         Try
-            Using answerer As New DialogAnswerer(), frm As New frmexportnotes
-                frm.Show()
-                frm.cbosubject.SelectedItem = strl1name
-                CallPrivate(frm, "procto_export_subjectwise")
-                SetPrivate(frm, "stradminid", gstradminid)
+            Using answerer As New DialogAnswerer(), frm As frmexportnotes = ExportScreen(strl1name)
                 answerer.Inputs.Enqueue(strtarget)
                 gstrserpasswd = "not the password"
                 CallPrivate(frm, "procto_zipfilesandfolders", "refusedexport")
