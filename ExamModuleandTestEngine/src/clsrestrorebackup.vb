@@ -595,8 +595,11 @@ Partial Public Class clsrestrorebackup
 
                     If stresult = "1" Then
                     ElseIf stresult = "2" Then
+                        MsgBox("Candidate " & strcandemailid & " is not added", MsgBoxStyle.Information, "Add candidate")
                     ElseIf stresult = "3" Then
+                        MsgBox("Candidate " & strcandemailid & " is not added", MsgBoxStyle.Information, "Add candidate")
                     ElseIf stresult = "4" Then
+                        MsgBox("Candidate " & strcandemailid & " is not added", MsgBoxStyle.Information, "Add candidate")
                     End If
 
                     sr.Close()

@@ -346,10 +346,13 @@ Partial Public Class frmauthoraddeditques
                         'successfully added
                     ElseIf responseFromServer = "2" Then
                         'failed
+                        MsgBox("Candidate " & strcandemailid & " is not added", MsgBoxStyle.Information, "Add candidate")
                     ElseIf responseFromServer = "3" Then
                         'failed
+                        MsgBox("Candidate " & strcandemailid & " is not added", MsgBoxStyle.Information, "Add candidate")
                     ElseIf responseFromServer = "4" Then
                         'failed
+                        MsgBox("Candidate " & strcandemailid & " is not added", MsgBoxStyle.Information, "Add candidate")
                     End If
 
 

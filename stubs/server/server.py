@@ -608,11 +608,11 @@ def author_cand_operations(p):
         c = q1('select * from cands where owner=? and lower(email)=lower(?)', oid, p.get('candemailid', ''))
         vals = (p.get('candname', ''), p.get('candemailid', ''), encode(p.get('candpasswd', '')), p.get('userid', ''),
                 p.get('candprofpic', 'NA'))
-        if op == '1':
+        if op == '1':  # "1" added; "2" the email is taken
             if c:
-                return '1'
+                return '2'
             ex('insert into cands(owner,name,email,pwd,userid,pic) values(?,?,?,?,?,?)', oid, *vals)
-            return '3'
+            return '1'
         if not c:
             return '1'
         ex('update cands set name=?,email=?,pwd=?,userid=?,pic=? where id=?', *vals, c['id'])

@@ -96,7 +96,8 @@ Public Class Mode2JobTests
 
     ' The hub's Backup (the server zips the author's exams, the program fetches the zip by FTP), then Restore of that
     ' zip into an account that has the exam but nothing in it, as after losing the server's data. A result whose
-    ' PassScore and Percentage are empty is restored with 0 there, as a second Backup shows.
+    ' PassScore and Percentage are empty is restored with 0 there, as a second Backup shows. A second Restore reports
+    ' the candidate that is already there as not added.
     <Fact>
     Public Sub BackupThenRestoreBringsBackQuestionsCandidatesAndClasses()
         Dim strsrcadmin As String = NewAuthor("Online")
@@ -124,6 +125,7 @@ Public Class Mode2JobTests
         Using zip = Compression.ZipFile.OpenRead(Directory.GetFiles(App_path(), "User" & stradmin & "_*Backup.zip").Single())
             Assert.Contains("Job Cand,c1," & strexam & ",,,3,0,4,0,Pass", New StreamReader(zip.GetEntry("User" & stradmin & "/results.csv").Open()).ReadToEnd())
         End Using
+        Assert.Contains("Candidate jobcand@example.com is not added", CloseDialogs(Sub() objrestore.proctorestore_examdata(strzip)))
     End Sub
 
     ' Backup, then Restore into an empty account, of an exam whose first question's level names no explanation audio
